@@ -1,0 +1,3 @@
+Partial Public Module UserCode
+
+End Module

@@ -1,0 +1,9 @@
+Option Compare Text
+Friend Class ADOXColumn
+
+    ''' <summary>
+    ''' The DataRow this column wrapper is tied to.
+    ''' </summary>
+    Private _Row As System.Data.DataRow
+
+End Class

@@ -1,0 +1,19 @@
+Option Compare Text
+
+Public Class ContextMenuEventArgs
+
+    ''' <summary>
+    ''' Read-only to handlers; the menu cannot be replaced through this class.
+    ''' </summary>
+    Private _contextMenu As RibbonMenu.ContextMenu
+
+    ''' <summary>
+    ''' 取得菜单。
+    ''' </summary>
+    Public ReadOnly Property ContextMenu() As RibbonMenu.ContextMenu
+        Get
+            Return _contextMenu
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,205 @@
+Partial Friend Class ControlPanel
+
+    ''' <summary>
+    ''' When True, the Activated setter still stores the new value but does not raise
+    ''' ActivatedChanged.
+    ''' </summary>
+    Private stopRaiseActivatedChangeEvent As Boolean = False
+    ''' <summary>
+    ''' When True, the Selected setter returns early, so there is no repaint and no
+    ''' SelectedChanged.
+    ''' </summary>
+    Private stopRaiseSelectedChangeEvent As Boolean = False
+
+    ''' <summary>
+    ''' Backing value for Activated. ActivatedChanged is raised only when this value actually
+    ''' flips.
+    ''' </summary>
+    Private oldActivated As Boolean
+
+    Private _key As String
+    Private _dataRow As DataRow
+    Private _dynamicKey As String
+
+    Public Event ActivatedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Public Event SelectedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Public Event LockedChanged(ByVal sender As Object, ByVal locked As Boolean)
+    Public Event DockStyleChanged(ByVal sender As Object, ByVal e As EventArgs)
+
+    Friend TabIndexBox As TabIndexBox
+
+    Private mousePosBeforeMove As Point
+
+    Private locationBeforeMove As Point
+
+    Private oldHoverControl As System.Windows.Forms.Control
+
+    ''' <summary>
+    ''' 子控件是否正在移动到当前窗体内
+    ''' </summary>
+    Private childMoving As Boolean
+
+    Private hoverControl As System.Windows.Forms.Control
+
+    Private _controlType As ControlTypeEnum
+
+    Private _propertyHolder As PropertyHolder
+
+    Private _containerHolder As ContainerHolder
+
+    Private _treeNodeItem As TreeNodeItem
+
+    Private mouseLocationInHeader As Point
+
+#Region "属性"
+
+    <System.ComponentModel.Browsable(False)> Public ReadOnly Property DisplayName() As String
+        Get
+
+        End Get
+    End Property
+
+    Public Property Key() As String
+        Get
+
+        End Get
+        Set(ByVal Value As String)
+
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 获取数据行
+    ''' </summary>
+    Public Property DataRow() As DataRow
+        Get
+            Return Me._dataRow
+        End Get
+        Set(ByVal Value As DataRow)
+            Me._dataRow = Value
+        End Set
+    End Property
+
+    '获取或设置当前控件及其容器是否处于激活状态
+    Public Property Activated() As Boolean
+        Get
+            Return Me.oldActivated
+        End Get
+        Set(ByVal Value As Boolean)
+            ' Assigning the current value is a no-op, so handlers never see an event for an
+            ' unchanged state.
+            If Me.oldActivated = Value Then
+                Return
+            End If
+            Me.oldActivated = Value
+            If Me.stopRaiseActivatedChangeEvent = False Then
+                RaiseEvent ActivatedChanged(Me, EventArgs.Empty)
+            End If
+
+        End Set
+    End Property
+
+    '获取或设置当前控件及其容器是否被选中
+    Public Property Selected() As Boolean
+        Get
+            ' Selected has no field of its own. It is read from the border style, so anything
+            ' that changes BorderStyle also changes what Selected reports.
+            Return Me.BorderStyle = BorderStyle.FixedSingle
+        End Get
+        Set(ByVal Value As Boolean)
+            If Value = Me.Selected Then
+                Return
+            End If
+            ' This flag is checked after the equality test. A suppressed set neither
+            ' invalidates nor raises SelectedChanged.
+            If Me.stopRaiseSelectedChangeEvent = True Then
+                Return
+            End If
+            ' The repaint is queued before handlers run, so handlers that read Selected see
+            ' the same state the next paint uses.
+            Me.Invalidate()
+            RaiseEvent SelectedChanged(Me, EventArgs.Empty)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 获取或设置锁定状态
+    ''' </summary>
+    Public Property Locked() As Boolean
+        Get
+            ' Locked always reads True here. The setter therefore raises LockedChanged only
+            ' when False is assigned.
+            Return True
+        End Get
+        Set(ByVal Value As Boolean)
+            If Value = Me.Locked Then
+                Return
+            End If
+            ' Handlers get the new value as the locked argument instead of EventArgs.
+            RaiseEvent LockedChanged(Me, Value)
+
+        End Set
+    End Property
+
+    Public Property ControlType() As ControlTypeEnum
+        Get
+
+        End Get
+        Set(ByVal Value As ControlTypeEnum)
+
+        End Set
+    End Property
+
+    Public ReadOnly Property IsContainer() As Boolean
+        Get
+
+        End Get
+    End Property
+
+    Public Property ChildControl() As System.Windows.Forms.Control
+        Get
+
+        End Get
+        Set(ByVal Value As System.Windows.Forms.Control)
+
+        End Set
+    End Property
+
+    Public ReadOnly Property IsFixedWidth() As Boolean
+        Get
+
+        End Get
+    End Property
+
+    Public ReadOnly Property IsFixedHeight() As Boolean
+        Get
+
+        End Get
+    End Property
+
+    Public ReadOnly Property ParentHolder() As ControlPanel
+        Get
+
+        End Get
+    End Property
+
+    Public Property DynamicKey() As String
+        Get
+
+        End Get
+        Set(ByVal Value As String)
+
+        End Set
+    End Property
+
+#End Region
+
+#Region "事件处理"
+
+    Public Sub ChildControlClickEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,3 @@
+Partial Class CopyOptionsForm
+
+End Class

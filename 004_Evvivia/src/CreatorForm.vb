@@ -1,0 +1,3 @@
+Partial Class CreatorForm
+
+End Class

@@ -1,0 +1,47 @@
+Option Compare Text
+
+Public Class DataTableCollection
+    Implements IEnumerable(Of DataTable)
+
+    Private _tables As Dictionary(Of String, DataTable)
+    Private _allowEdit As Boolean
+
+    Default Public ReadOnly Property Item(ByVal name As String) As DataTable
+        Get
+            ' Uses the dictionary's own comparer. A missing name throws KeyNotFoundException.
+            Return _tables(name)
+        End Get
+    End Property
+
+    Default Public ReadOnly Property Item(ByVal index As Integer) As DataTable
+        Get
+            ' ElementAt walks the values on every call, so each lookup is O(n) and follows
+            ' dictionary enumeration order.
+            Return _tables.Values.ElementAt(index)
+        End Get
+    End Property
+
+    Public ReadOnly Property Count() As Integer
+        Get
+            Return _tables.Count
+        End Get
+    End Property
+
+    Public Property AllowEdit() As Boolean
+        Get
+            Return _allowEdit
+        End Get
+        Set(ByVal value As Boolean)
+            _allowEdit = value
+        End Set
+    End Property
+
+    Public Function GetEnumerator() As IEnumerator(Of DataTable) Implements IEnumerable(Of DataTable).GetEnumerator
+        Return _tables.Values.GetEnumerator()
+    End Function
+
+    Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+
+End Class

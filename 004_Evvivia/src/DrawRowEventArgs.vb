@@ -1,0 +1,33 @@
+''' <summary>
+''' Table and Row are read-only; only Height can be set by a handler.
+''' </summary>
+Public Class DrawRowEventArgs
+    Private m_Table As Table
+    Private m_Row As Row
+    Private m_Height As Integer
+
+#Region "对象公开属性"
+
+    Public ReadOnly Property Table() As Table
+        Get
+            Return m_Table
+        End Get
+    End Property
+
+    Public ReadOnly Property Row() As Row
+        Get
+            Return m_Row
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Write-only: a handler sets the wanted height but cannot read the current one.
+    ''' </summary>
+    Public WriteOnly Property Height() As Integer
+        Set(ByVal value As Integer)
+            Me.m_Height = value
+        End Set
+    End Property
+
+#End Region
+End Class

@@ -1,0 +1,59 @@
+Option Compare Text
+
+Partial Friend Class DropDownEditor
+    Inherits C1.Win.C1Input.C1DropDownControl
+    Implements SetReadOnlyInterFace
+
+    ''' <summary>
+    ''' Shadows hides the base ReadOnly and changes its type to BooleanEnum; code that holds the
+    ''' editor as C1DropDownControl still uses the base Boolean property, not this one.
+    ''' </summary>
+    Public Shadows Property [ReadOnly]() As BooleanEnum
+        Get
+            Return Me.readOnlyValue
+        End Get
+        Set(ByVal value As BooleanEnum)
+            Me.readOnlyValue = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Starts as the BooleanEnum member whose value is zero.
+    ''' </summary>
+    Private readOnlyValue As BooleanEnum
+
+    Public Property AllowEditValue() As Boolean
+        Get
+            Return Me.allowEditValueFlag
+        End Get
+        Set(ByVal value As Boolean)
+            Me.allowEditValueFlag = value
+        End Set
+    End Property
+    Private allowEditValueFlag As Boolean
+
+    Friend Property DropFormName() As String
+        Get
+            Return Me.dropFormNameValue
+        End Get
+        Set(ByVal value As String)
+            Me.dropFormNameValue = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Friend, so only this assembly can read or set DropFormName.
+    ''' </summary>
+    Private dropFormNameValue As String
+
+    Public Property AutoClose() As Boolean
+        Get
+            Return Me.autoCloseFlag
+        End Get
+        Set(ByVal value As Boolean)
+            Me.autoCloseFlag = value
+        End Set
+    End Property
+    Private autoCloseFlag As Boolean
+
+    Private valueText As String
+
+End Class

@@ -1,0 +1,6 @@
+Option Compare Text
+Imports Microsoft.VisualBasic
+
+Partial Friend Class DualComboForm
+
+End Class

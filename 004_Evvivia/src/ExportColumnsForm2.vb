@@ -1,0 +1,10 @@
+Imports System.Data.OleDb
+
+Friend Class ExportColumnsForm2
+
+    ''' <summary>
+    ''' Friend, so other code in the assembly can read this separator.
+    ''' </summary>
+    Friend _exportSeparator As String
+
+End Class

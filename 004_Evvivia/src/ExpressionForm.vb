@@ -1,0 +1,3 @@
+Partial Class ExpressionForm
+
+End Class

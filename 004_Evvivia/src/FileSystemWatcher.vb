@@ -1,0 +1,154 @@
+Option Compare Text
+
+''' <summary>
+''' 文件系统监视器
+''' </summary>
+''' <remarks></remarks>
+Public Class FileSystemWatcher
+
+
+    ''' <summary>
+    ''' fw and Timer1 exist only while Enabled is True; Path, Filter and Delay use them directly, so
+    ''' Enabled must be set first.
+    ''' </summary>
+    Private WithEvents fw As System.IO.FileSystemWatcher
+    ''' <summary>
+    ''' Keyed by full path so a burst of events for one file collapses into a single entry holding
+    ''' the latest event.
+    ''' </summary>
+    Private UniqueChangeEvent As Dictionary(Of String, IO.FileSystemEventArgs)
+    Private WithEvents Timer1 As Timers.Timer
+
+    Sub New()
+        MyBase.new()
+        Me.UniqueChangeEvent = New Dictionary(Of String, System.IO.FileSystemEventArgs)
+    End Sub
+
+    ''' <summary>
+    ''' 获取或设置监视器是否已打开
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns>Boolean</returns>
+    ''' <remarks></remarks>
+    Public Property Enabled() As Boolean
+        Get
+
+            ' Enabled has no stored flag; it is derived from whether the watcher exists.
+            Return Me.fw IsNot Nothing
+        End Get
+        Set(ByVal value As Boolean)
+            ' Setting the current value again returns early, so no second watcher is made and
+            ' handlers are not added twice.
+            If value = Me.Enabled Then
+                Return
+            End If
+            If value Then
+                Me.fw = New System.IO.FileSystemWatcher
+                Me.Timer1 = New Timers.Timer
+
+    
+                AddHandler fw.Created, AddressOf Me.OnChanged
+                AddHandler fw.Changed, AddressOf Me.OnChanged
+                AddHandler fw.Deleted, AddressOf Me.OnChanged
+
+
+            Else
+                ' Handlers are detached before Dispose, and the field is cleared so Enabled then
+                ' reads False.
+                RemoveHandler fw.Created, AddressOf Me.OnChanged
+                RemoveHandler fw.Changed, AddressOf Me.OnChanged
+                RemoveHandler fw.Deleted, AddressOf Me.OnChanged
+
+                Me.fw.Dispose()
+                Me.fw = Nothing
+
+    
+                If Me.Timer1 IsNot Nothing Then
+                    Me.Timer1.Dispose()
+                    Me.Timer1 = Nothing
+                End If
+
+
+            End If
+
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 获取或设置要监视的目录
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns>String</returns>
+    ''' <remarks></remarks>
+    Public Property Path() As String
+        Get
+            Return Me.fw.Path
+        End Get
+        Set(ByVal value As String)
+            Me.fw.Path = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 获取或设置要监视的文件类型(例如："*.txt"),默认是所有文件。
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns>String</returns>
+    ''' <remarks></remarks>
+    Public Property Filter() As String
+        Get
+
+            Return Me.fw.Filter
+        End Get
+        Set(ByVal value As String)
+            ' Nothing and the empty string both map to "*.*" so every file is watched.
+            If value Is Nothing OrElse String.IsNullOrEmpty(value) OrElse value = "" Then
+                Me.fw.Filter = "*.*"
+            Else
+                Me.fw.Filter = value
+            End If
+        End Set
+    End Property
+
+
+    ''' <summary>
+    ''' 获取或设置延迟时间。默认100毫秒
+    ''' </summary>
+    ''' <value></value>
+    ''' <returns>Double</returns>
+    ''' <remarks></remarks>
+    Public Property Delay() As Double
+        Get
+            ' A new Timers.Timer starts with an interval of 100 ms; values of zero or below throw
+            ' ArgumentException.
+            Return Me.Timer1.Interval
+        End Get
+        Set(ByVal value As Double)
+            Me.Timer1.Interval = value
+        End Set
+    End Property
+
+
+    Private Sub OnChanged(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs)
+        ' Watcher events arrive on thread-pool threads, so the dictionary and timer start are
+        ' guarded by locking this instance.
+        SyncLock Me
+            ' Only the first event of a burst starts the timer; later events just update the
+            ' dictionary.
+            If Not Me.Timer1.Enabled Then
+                Me.Timer1.Start()
+            End If
+            ' A later event for the same path replaces the earlier one, e.g. Created then Changed
+            ' on a.txt leaves only Changed.
+            If Me.UniqueChangeEvent.ContainsKey(e.FullPath) Then
+                Me.UniqueChangeEvent(e.FullPath) = e
+            Else
+                Me.UniqueChangeEvent.Add(e.FullPath, e)
+            End If
+        End SyncLock
+
+
+    End Sub
+
+  
+End Class

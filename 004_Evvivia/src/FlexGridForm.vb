@@ -1,0 +1,3 @@
+Partial Class FlexGridForm
+
+End Class

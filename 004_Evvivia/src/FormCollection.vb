@@ -1,0 +1,32 @@
+''' <summary>
+''' 窗体集合
+''' </summary>
+''' <remarks></remarks>
+Partial Public Class FormCollection
+    Implements IEnumerable(Of Evvivia.WinForm.Form)
+
+    ''' <summary>
+    ''' Forms are stored by string key, so each key maps to at most one form.
+    ''' </summary>
+    Private Codes As Dictionary(Of String, Evvivia.WinForm.Form)
+    ''' <summary>
+    ''' System.Timers.Timer raises Elapsed on a thread-pool thread, so a handler must marshal to the
+    ''' UI thread before touching forms.
+    ''' </summary>
+    Private WithEvents TT As System.Timers.Timer
+    Private _tickCount As Integer
+    Private _isChecking As Boolean
+    Private _lastTime As Date
+    Private _interval As Integer
+    Friend _activeForm As Evvivia.WinForm.Form
+    Private _lastText As String
+
+    Private Class RegistryValues
+        Private Hid As String
+        Private Reg As String
+        Private HidVal As Integer
+        Private RegVal As Integer
+        Private Tmp As String
+    End Class
+
+End Class

@@ -1,0 +1,3 @@
+Partial Class PageOperator
+
+End Class

@@ -1,0 +1,89 @@
+Option Compare Text
+
+Imports System.ComponentModel
+Imports System.Drawing.Printing
+
+''' <summary>
+''' 打印页面属性
+''' </summary>
+Public Class PrintPageProperty
+    ''' <summary>
+    ''' 打印机名称
+    ''' </summary>
+    Public Property PrinterName() As String
+
+    ''' <summary>
+    ''' 纸张种类
+    ''' </summary>
+    <DefaultValue(PaperKind.A4)> _
+    Public Property PaperKind() As System.Drawing.Printing.PaperKind
+        Get
+            Return _PaperKind
+        End Get
+        Set(ByVal value As System.Drawing.Printing.PaperKind)
+            _PaperKind = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' DefaultValue only guides the designer's reset and serialisation. It does not set this field,
+    ''' which starts at the enum's zero value rather than A4. The same applies to PaperSourceKind
+    ''' and to the margins, which start at 0, not 25.4.
+    ''' </summary>
+    Private _PaperKind As System.Drawing.Printing.PaperKind
+
+    ''' <summary>
+    '''  纸张来源
+    ''' </summary>
+    <DefaultValue(PaperSourceKind.FormSource)> _
+    Public Property PaperSourceKind() As PaperSourceKind
+        Get
+            Return _PaperSourceKind
+        End Get
+        Set(ByVal value As PaperSourceKind)
+            _PaperSourceKind = value
+        End Set
+    End Property
+    Private _PaperSourceKind As PaperSourceKind
+
+    ''' <summary>
+    ''' 是否横向打印
+    ''' </summary>
+    <DefaultValue(False)> _
+    Public Property Landscape() As Boolean
+
+    ''' <summary>
+    ''' 宽度
+    ''' </summary>
+    Public Property Width() As Double
+
+    ''' <summary>
+    ''' 高度
+    ''' </summary>
+    Public Property Height() As Double
+
+    ''' <summary>
+    ''' 左边距
+    ''' </summary>
+    <DefaultValue(25.4)> _
+    Public Property LeftMargin() As Double
+
+    ''' <summary>
+    ''' 右边距
+    ''' </summary>
+    <DefaultValue(25.4)> _
+      Public Property RightMargin() As Double
+
+    ''' <summary>
+    ''' 上边距
+    ''' </summary>
+    <DefaultValue(25.4)> _
+    Public Property TopMargin() As Double
+    ''' <summary>
+    ''' 下边距
+    ''' </summary>
+    <DefaultValue(25.4)> _
+    Public Property BottomMargin() As Double
+
+    Private _printerSettings As PrinterSettings
+
+End Class

@@ -1,0 +1,5 @@
+Option Compare Text
+
+Partial Public Class ProgressForm
+
+End Class

@@ -1,0 +1,17 @@
+Partial Friend Class PropertyEditorForm
+    Private _appearance As GridAppearance
+    Private _sourceTable As DataTable
+
+    ''' <summary>
+    ''' Applies the settings but leaves the form open, unlike the close button.
+    ''' </summary>
+    Private Sub ApplyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ApplySettings()
+    End Sub
+
+
+    Private Sub CloseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.Close()
+    End Sub
+
+End Class

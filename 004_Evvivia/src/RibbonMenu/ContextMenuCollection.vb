@@ -1,0 +1,35 @@
+Option Compare Text
+Imports C1.Win.C1Command
+Namespace RibbonMenu
+    Partial Public Class ContextMenuCollection
+        Inherits System.Object
+        Implements System.Collections.IEnumerable
+
+        Private ht As System.Collections.Generic.Dictionary(Of String, C1ContextMenu)
+
+        Default Public ReadOnly Property Items(ByVal index As Integer) As ContextMenu
+            Get
+                ' Values are copied into a new array on every lookup, so a loop over all indexes
+                ' copies the dictionary once per step. Order follows the dictionary's value order.
+                Dim array(Me.Count - 1) As C1ContextMenu
+                ht.Values.CopyTo(array, 0)
+                Return array(index)
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Items(ByVal contextMenuName As String) As ContextMenu
+            Get
+                ' An unknown name throws KeyNotFoundException instead of returning Nothing.
+                Return ht.Item(contextMenuName)
+            End Get
+
+        End Property
+
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return ht.Count
+            End Get
+        End Property
+
+    End Class
+End Namespace

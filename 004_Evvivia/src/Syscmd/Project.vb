@@ -1,0 +1,143 @@
+Option Compare Text
+Imports Evvivia.Syscmd
+Imports Evvivia.Printing
+Imports Evvivia.WinForm
+Namespace Syscmd
+''' <summary>
+''' 表示Project操作的过程类。
+''' </summary>
+Partial Public Module Project
+
+
+    ''' <summary>
+    ''' 新建一个项目。
+    ''' </summary>
+    Public Sub Create()
+
+    End Sub
+
+    ''' <summary>
+    ''' 修改当前项目属性。
+    ''' </summary>
+    Public Sub ModifyProperty()
+
+    End Sub
+
+    ''' <summary>
+    ''' 将当前项目另存为一个新的项目。
+    ''' </summary>
+    Public Sub SaveAs()
+
+    End Sub
+
+    ''' <summary>
+    ''' 将Project保存为另一种格式。
+    ''' </summary>
+    Public Sub Export()
+
+    End Sub
+
+    ''' <summary>
+    ''' 将项目导出为Access项目。
+    ''' </summary>
+    Public Sub ExportToAccess()
+
+    End Sub
+
+    ''' <summary>
+    ''' 显示用于设计命令行表达式的命令窗口。
+    ''' </summary>
+    Public Sub CommandWindow()
+
+    End Sub
+
+
+    ''' <summary>
+    ''' 刷新当前项目。
+    ''' </summary>
+    Public Sub Refresh()
+        ' Refreshing reloads the whole project.
+        Load()
+    End Sub
+
+    ''' <summary>
+    ''' 进入主窗体设计器。
+    ''' </summary>
+    Public Sub MainFormDesigner()
+        FormDesigner()
+    End Sub
+
+    ''' <summary>
+    ''' 进入功能区设计模式。
+    ''' </summary>
+    Public Sub Redirect()
+
+    End Sub
+
+    ''' <summary>
+    ''' 检查是否是最新版本
+    ''' </summary>
+    Private Sub CheckVertion()
+        ' This passes a different argument to CheckUpdate than UpdateEvviVia does.
+        SharedStrings.CheckUpdate(2)
+    End Sub
+
+    ''' <summary>
+    ''' 编辑自定义变量。
+    ''' </summary>
+    Public Sub Variable()
+
+    End Sub
+
+    ''' <summary>
+    ''' 编辑VB公共代码。
+    ''' </summary>
+    Public Sub VBCode()
+
+    End Sub
+
+    ''' <summary>
+    ''' 设置应用程序引用了其中功能的DLL程序集。
+    ''' </summary>
+    Public Sub Refrence()
+
+    End Sub
+
+    ''' <summary>
+    ''' 进入端口属性设置界面。
+    ''' </summary>
+    Public Sub SetPortWatcher()
+        ' The port and SMS commands open the same device watcher settings.
+        SetDeviceWatcher()
+    End Sub
+
+    ''' <summary>
+    ''' 进入短信属性设置界面。
+    ''' </summary>
+    Public Sub SetSMSWatcher()
+        SetDeviceWatcher()
+    End Sub
+
+    ''' <summary>
+    ''' 演示二维码控件
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub QRCode()
+    End Sub
+    ''' <summary>
+    ''' 检查系统更新
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub UpdateEvviVia()
+        SharedStrings.CheckUpdate(1)
+    End Sub
+    ''' <summary>
+    ''' 设置此程序的加密锁
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub SetUKey()
+
+    End Sub
+
+End Module
+End Namespace

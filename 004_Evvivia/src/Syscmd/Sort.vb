@@ -1,0 +1,30 @@
+Option Compare Text
+
+Imports System.Windows.Forms
+Imports WinDraw = System.Drawing.Drawing2D
+Imports C1.Win.C1FlexGrid
+
+Namespace Syscmd
+
+    ''' <summary>
+    ''' 排序命令的集合。
+    ''' </summary>
+    ''' <remarks></remarks>
+    Partial Public Module Sort
+
+#Region "升序"
+
+        ''' <summary>
+        ''' 升序。
+        ''' </summary>
+        ''' <remarks></remarks>
+        Public Sub Ascending()
+            ' Ascending is the False case of Sort's flag.
+            Sort(False)
+        End Sub
+
+#End Region
+
+    End Module
+
+End Namespace

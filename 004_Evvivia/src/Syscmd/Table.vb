@@ -1,0 +1,78 @@
+Option Compare Text
+
+Imports System.Data.OleDb
+
+Namespace Syscmd
+    Partial Public Module Table
+
+        '菜单：数据表|新建数据表
+        Public Sub AddDataTable()
+
+        End Sub
+
+        '菜单：数据表|修改表结构
+        Public Sub ModiStructure()
+
+        End Sub
+
+        '菜单：数据表|新建外部表
+        Public Sub AddOuterTable()
+
+        End Sub
+
+        '菜单：数据表|修改外部表设置
+        Public Sub ModifyOuterTableSetting()
+
+        End Sub
+
+        '菜单：数据表|新建外部查询
+        Public Sub AddOuterQuery()
+
+        End Sub
+
+        '菜单：数据表|修改外部查询设置
+        Public Sub ModifyOuterQuerySetting()
+
+        End Sub
+
+        '菜单：数据表|新建内部查询
+        Public Sub AddInnerQuery()
+
+        End Sub
+
+        Public Sub ModifyInnerQuery()
+
+        End Sub
+
+        Public Sub Delete()
+
+        End Sub
+
+        Public Sub ModifyDataRelation()
+
+        End Sub
+
+        '菜单：数据表|获取全部值
+        Public Sub GetAllValue()
+
+        End Sub
+
+        '菜单：数据表|状态查看器
+        Public Sub StatusViewer()
+
+        End Sub
+
+        '菜单：数据表|刷新
+        Public Sub Refresh()
+            ' Refresh has no logic of its own; it only calls Load, so any change to what a refresh
+            ' does belongs in Load.
+            Load()
+        End Sub
+
+        '菜单：数据表|设置函数字段
+        Public Sub SetFunctionColumn()
+
+        End Sub
+
+    End Module
+End Namespace

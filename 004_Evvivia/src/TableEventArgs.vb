@@ -1,0 +1,13 @@
+''' <summary>
+''' Carries only the table; handlers cannot change anything through it.
+''' </summary>
+Public Class TableEventArgs
+    Private m_Table As Table
+#Region "对象公开属性"
+    Public ReadOnly Property Table() As Table
+        Get
+            Return m_Table
+        End Get
+    End Property
+#End Region
+End Class

@@ -1,0 +1,3 @@
+Partial Class TableListForm3
+
+End Class

@@ -1,0 +1,4 @@
+Option Compare Text
+Partial Friend Class TableSelectionForm
+
+End Class

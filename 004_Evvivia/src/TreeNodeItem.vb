@@ -1,0 +1,16 @@
+Partial Friend Class TreeNodeItem
+    Implements IUndoBase
+
+    ''' <summary>
+    ''' Holds a tree node together with a ControlPanel and its own text.
+    ''' </summary>
+    Private _node As TreeNode
+    Private _panel As ControlPanel
+    Private _text As String
+
+    Public ReadOnly Property NodeText() As String
+        Get
+        End Get
+    End Property
+
+End Class

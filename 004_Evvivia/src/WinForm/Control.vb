@@ -1,0 +1,383 @@
+Namespace WinForm
+    ''' <summary>
+    ''' 控件基础类
+    ''' </summary>
+    Public Class Control
+
+        ''' <summary>
+        ''' The wrapped Windows Forms control. It is private, so only this class can replace it.
+        ''' </summary>
+        Private _baseControl As System.Windows.Forms.Control
+        ''' <summary>
+        ''' Friend field, so any type in the assembly can read or overwrite the control type without
+        ''' going through a property.
+        ''' </summary>
+        Friend Type As ControlTypeEnum
+        ''' <summary>
+        ''' Backing field for Name. It is Nothing until something inside this class assigns it.
+        ''' </summary>
+        Private _name As String
+        ''' <summary>
+        ''' Friend field named like the public Form property. Code in the assembly can assign it
+        ''' directly.
+        ''' </summary>
+        Friend _Form As Form
+
+        ''' <summary>
+        ''' Write-only and overridable, so derived controls such as BarCode replace it. There is no
+        ''' getter to read the binding back.
+        ''' </summary>
+        Public Overridable WriteOnly Property BindingField() As String
+            Set(ByVal Value As String)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The brackets are required because ReadOnly is a Visual Basic keyword. The value is a
+        ''' BooleanEnum, not a Boolean.
+        ''' </summary>
+        Public Overridable WriteOnly Property [ReadOnly]() As BooleanEnum
+            Set(ByVal Value As BooleanEnum)
+
+            End Set
+        End Property
+
+        Public ReadOnly Property BaseControl() As System.Windows.Forms.Control
+            Get
+
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的名称
+        ''' </summary>
+        Public Overridable Property Name() As String
+            Get
+                ' Returns the stored name with no fallback, so an unnamed control yields Nothing.
+                Return Me._name
+            End Get
+            Set(ByVal Value As String)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置一个值，该值指示控件是否可以对用户交互作出响应。
+        ''' </summary>
+        Public Property Enabled() As Boolean
+            Get
+
+            End Get
+            Set(ByVal Value As Boolean)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置一个值，该值指示该控件及其所有父控件是否显示
+        ''' </summary>
+        Public Property Visible() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的左边缘与其容器的工作区左边缘之间的距离，以像素为单位。
+        ''' </summary>
+        Public Property Left() As Integer
+            Get
+            End Get
+            Set(ByVal Value As Integer)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的上边缘与其容器的工作区上边缘之间的距离，以像素为单位
+        ''' </summary>
+        Public Property Top() As Integer
+            Get
+            End Get
+            Set(ByVal Value As Integer)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的宽度，单位为像素
+        ''' </summary>
+        Public Overridable Property Width() As Integer
+            Get
+
+            End Get
+            Set(ByVal Value As Integer)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的高度，单位为像素
+        ''' </summary>
+        Public Overridable Property Height() As Integer
+            Get
+
+            End Get
+            Set(ByVal Value As Integer)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件绑定到容器的边缘
+        ''' </summary>
+        Public Property Anchor() As System.Windows.Forms.AnchorStyles
+            Get
+
+            End Get
+            Set(ByVal Value As System.Windows.Forms.AnchorStyles)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置组件的边框停靠
+        ''' </summary>
+        Public Property Dock() As System.Windows.Forms.DockStyle
+            Get
+
+            End Get
+            Set(ByVal Value As System.Windows.Forms.DockStyle)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的背景色
+        ''' </summary>
+        Public Overridable Property BackColor() As Color
+            Get
+
+            End Get
+            Set(ByVal Value As Color)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的前景色
+        ''' </summary>
+        Public Overridable Property ForeColor() As Color
+            Get
+
+            End Get
+            Set(ByVal Value As Color)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件中文本的字体
+        ''' </summary>
+        Public Property Font() As Font
+            Get
+
+            End Get
+            Set(ByVal Value As Font)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件在其容器的内控件集合中的 TabIndex 值
+        ''' </summary>
+        Public Property TabIndex() As Integer
+            Get
+            End Get
+            Set(ByVal Value As Integer)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 一个值，该值指示是否可以使用 Tab 键将焦点定位到控件
+        ''' </summary>
+        Public Property TabStop() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置一个值，该值指示当此控件的 CausesValidation 属性设置为真，并调用 Validating 事件时，将验证此控件所需的控件
+        ''' </summary>
+        Public Property CausesValidation() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' TopMost and BackMost are two separate Boolean properties, not one enum.
+        ''' </summary>
+        Public Property TopMost() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        Public Property BackMost() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置一个值，指示是否可以打印控件
+        ''' </summary>
+        Public Property Printable() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        Public Property NewPage() As Boolean
+            Get
+            End Get
+            Set(ByVal Value As Boolean)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的坐标
+        ''' </summary>
+        Public Property Location() As Point
+            Get
+            End Get
+            Set(ByVal Value As Point)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的大小
+        ''' </summary>
+        Public Property Size() As Size
+            Get
+            End Get
+            Set(ByVal Value As Size)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取一个值，该值指示控件是否有输入焦点
+        ''' </summary>
+        Public ReadOnly Property Focused() As Boolean
+            Get
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置当鼠标指针位于控件上时显示的鼠标指针
+        ''' </summary>
+        Public Property Cursor() As Cursor
+            Get
+            End Get
+            Set(ByVal Value As Cursor)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件显示的标准鼠标指针
+        ''' </summary>
+        Public Property CursorType() As CursorEnum
+            Get
+            End Get
+            Set(ByVal Value As CursorEnum)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件相关联的 ToolTip 文本
+        ''' </summary>
+        Public Property ToolTip() As String
+            Get
+            End Get
+            Set(ByVal Value As String)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取或设置控件的验证错误描述字符串
+        ''' </summary>
+        Public Property [Error]() As String
+            Get
+            End Get
+            Set(ByVal Value As String)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Friend and read-only, unlike the public ToolTip property. Only this assembly can read
+        ''' it.
+        ''' </summary>
+        Friend ReadOnly Property ToolTipText() As String
+            Get
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取此组件绑定到的Table
+        ''' </summary>
+        Public ReadOnly Property BindTable() As Evvivia.Table
+            Get
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取此组件所绑定到的表中的行
+        ''' </summary>
+        Public ReadOnly Property BindRow() As Row
+            Get
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取此组件所绑定到的表中的列
+        ''' </summary>
+        Public ReadOnly Property BindCol() As Col
+            Get
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 该组件文本输入中文输入法
+        ''' </summary>
+        Public Property ImeMode() As BooleanEnum
+            Get
+
+            End Get
+            Set(ByVal Value As BooleanEnum)
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' 获取组件所处的表单
+        ''' </summary>
+        Public ReadOnly Property Form() As Form
+            Get
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取此组件的容器
+        ''' </summary>
+        Public ReadOnly Property Parent() As Object
+            Get
+            End Get
+        End Property
+
+    End Class
+End Namespace

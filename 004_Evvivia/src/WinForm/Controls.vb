@@ -1,0 +1,234 @@
+Option Compare Text
+
+Imports C1.Win.C1Command
+Imports System.Windows.Forms.Design
+Imports System.Windows.Forms.ComponentModel.Com2Interop
+Imports System.Drawing.Printing
+Imports C1.Win.C1TopicBar
+Imports System.ComponentModel
+
+Namespace WinForm
+Public Class TabPage
+    Inherits C1.Win.C1Command.C1DockingTabPage
+
+
+    Private _ImageFile As String
+    ''' <summary>
+    ''' The path is stored first and the image is then loaded at once through DB.LoadTabImage.
+    ''' Assigning the same path again loads it again.
+    ''' </summary>
+    Public Property ImageFile() As String
+        Get
+            Return _ImageFile
+        End Get
+        Set(ByVal value As String)
+            _ImageFile = value
+            DB.LoadTabImage(Me, value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Write-only. It maps to TabVisible, so only the tab header is hidden or shown, not the page
+    ''' control.
+    ''' </summary>
+    Public WriteOnly Property Visible() As Boolean
+        Set(ByVal value As Boolean)
+            Me.TabVisible = value
+        End Set
+    End Property
+
+End Class
+
+Partial Public Class NavPage
+    Inherits C1.Win.C1Command.C1NavBarPanel
+
+    Private _ButtonImageFile As String
+
+    Private _ButtonSmallImageFile As String
+
+    ''' <summary>
+    ''' Both image properties call LoadButtonImage. Setting either one reloads the button image
+    ''' using the current values of both paths.
+    ''' </summary>
+    Public Property ButtonImageFile() As String
+        Get
+            Return _ButtonImageFile
+        End Get
+        Set(ByVal value As String)
+            _ButtonImageFile = value
+            LoadButtonImage()
+        End Set
+    End Property
+
+    Public Property ButtonSmallImageFile() As String
+        Get
+            Return _ButtonSmallImageFile
+        End Get
+        Set(ByVal value As String)
+            _ButtonSmallImageFile = value
+            LoadButtonImage()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The getter returns Enabled, not the base Visible. The setter keeps both in step, so a hidden
+    ''' page is also disabled.
+    ''' </summary>
+    Public Overloads Property Visible() As Boolean
+        Get
+            Return Me.Enabled
+        End Get
+        Set(ByVal value As Boolean)
+            Me.Enabled = value
+            MyBase.Visible = value
+        End Set
+    End Property
+
+End Class
+
+Public Class NavBar
+    Inherits Control
+
+    Private _navBar As C1NavBar
+
+#Region "运行时"
+    <Browsable(False)> _
+    Public Shadows WriteOnly Property Panels() As String
+        Set(ByVal value As String)
+
+        End Set
+    End Property
+
+#End Region
+
+End Class
+
+
+#Region "其他控件"
+
+Public Class Table
+    Inherits Control
+
+    Private _editor As TableEditor
+    Private _columnList As String
+    Private _printRowNumber As Boolean
+    Private _listMode As Boolean
+End Class
+
+Partial Public Class PictureBox
+    Inherits Control
+    Implements DynaBnd
+
+    Private _bindingField As String
+    Private _remote As Boolean
+    Private _host As String
+    Private _account As String
+    Private _password As String
+    Private _utf8 As Boolean
+    Private _imagePanel As ImagePanel
+End Class
+
+Public Class TopicBar
+    Inherits Control
+
+    Private _topicBar As C1TopicBar
+    Private _pages As TopicPageCollection
+End Class
+
+Public Class Label
+    Inherits Control
+    Implements DynaBnd
+
+    Private _label As System.Windows.Forms.Label
+
+    ''' <summary>
+    ''' DynaBnd entry point. It only assigns BindingField, so binding rules are those of the
+    ''' BindingField setter.
+    ''' </summary>
+    Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
+        BindingField=value
+    End Sub
+End Class
+
+Public Class Line
+    Inherits Control
+
+    Private _line As LineControl
+End Class
+
+Partial Public Class TextBox
+    Inherits Control
+    Implements DynaBnd
+
+    Private _editor As TextBoxBaseEditor
+    Private _stringValue As String
+End Class
+
+Public Class TimeSpanBox
+    Inherits Control
+    Implements DynaBnd
+
+    Private _editor As TextBoxEditor
+    Private _stringValue As String
+
+    Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
+        BindingField=value
+    End Sub
+End Class
+
+Partial Public Class ListBox
+    Inherits Control
+    Implements DynaBnd
+
+    Private _editor As ListBoxEditor
+End Class
+
+Public Class RadioButton
+    Inherits Control
+    Implements DynaBnd
+
+    Private _editor As RadioButtonEditor
+
+    Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
+        BindingField=value
+    End Sub
+End Class
+
+#End Region
+End Namespace
+
+Partial Class TextBoxEditor
+    Inherits C1.Win.C1Input.C1TextBox
+    Implements SetReadOnlyInterFace
+
+    Private _readOnly As BooleanEnum
+End Class
+
+Class ListBoxEditor
+    Inherits System.Windows.Forms.ListBox
+
+    Private _readOnly As BooleanEnum
+End Class
+
+Partial Class RadioButtonEditor
+    Inherits System.Windows.Forms.RadioButton
+    Implements SetReadOnlyInterFace
+
+    Private _readOnly As BooleanEnum
+
+    ''' <summary>
+    ''' Editor events, property changes and the interface call all go through ApplyReadOnly, so
+    ''' every path ends in the same read-only state.
+    ''' </summary>
+    Private Sub OnEditorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ApplyReadOnly()
+    End Sub
+
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        ApplyReadOnly()
+    End Sub
+
+    Private Sub OnEditorPropertyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ApplyReadOnly()
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Partial Class frmChart
+
+End Class

@@ -1,0 +1,16 @@
+Option Compare Text
+
+Imports System.Data.OleDb
+
+Partial Public Class frmJoinTableBuilder
+    Inherits System.Windows.Forms.Form
+
+    Private connection As OleDbConnection
+    Private row As DataRow
+    ''' <summary>
+    ''' Held as a field, so the same drop-down form reference lasts across event handlers of one
+    ''' builder.
+    ''' </summary>
+    Private dropDownForm As TreeDropDownForm2
+
+End Class

@@ -1,0 +1,15 @@
+Option Compare Text
+
+Imports System.Data.OleDb
+
+Partial Friend Class frmOuterTableEditor
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Both fields are private, so only members of this form can reach the connection and the
+    ''' DataRow.
+    ''' </summary>
+    Private connection As OleDbConnection
+    Private row As DataRow
+
+End Class

@@ -1,0 +1,5 @@
+Option Compare Text
+
+Partial Friend Class frmSymbol
+
+End Class
