@@ -1,5 +1,5 @@
 Option Compare Text
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports Evvivia
 Imports Evvivia.Sys

@@ -6,4 +6,8 @@ Friend Class ADOXColumn
     ''' </summary>
     Private _Row As System.Data.DataRow
 
+    Friend Sub New(ByVal row As System.Data.DataRow)
+        _Row = row
+    End Sub
+
 End Class

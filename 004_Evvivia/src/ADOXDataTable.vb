@@ -8,6 +8,10 @@ Friend Class ADOXDataTable
     Private _Columns As ADOXColumnCollection
     Private _Row As System.Data.DataRow
 
+    Friend Sub New(ByVal row As System.Data.DataRow)
+        _Row = row
+    End Sub
+
     ''' <summary>
     ''' Returns the same collection instance on every call, or Nothing if _Columns was never set.
     ''' </summary>

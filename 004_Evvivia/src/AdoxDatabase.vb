@@ -1,7 +1,7 @@
 Option Compare Text
 Imports Microsoft.VisualBasic
 Imports System.Data.SqlClient
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Class AdoxDatabase
 
@@ -14,7 +14,7 @@ Class AdoxDatabase
     Private GDs As DataSet
     Private strConnection As String
 
-    Private OleDbConnect As OleDbConnection
+    Private OleDbConnect As OdbcConnection
 
     Private DataBeCreated As Boolean
     Private HasvType As Boolean

@@ -9,6 +9,11 @@ Public Class CellStyle
     Private table As DataTable
     Private styleName As String
 
+    Friend Sub New(ByVal table As DataTable, ByVal styleName As String)
+        Me.table = table
+        Me.styleName = styleName
+    End Sub
+
     ''' <summary>
     ''' 获取或者设置背景颜色
     ''' </summary>

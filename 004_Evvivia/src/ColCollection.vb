@@ -75,4 +75,12 @@ Partial Public Class ColCollection
             Me._Table.Grid.Cols.Frozen = value
         End Set
     End Property
+
+    Public Function GetEnumerator() As IEnumerator(Of Col) Implements IEnumerable(Of Col).GetEnumerator
+        Return New ColEnumerator(Me._Table)
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
 End Class

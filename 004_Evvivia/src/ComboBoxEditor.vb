@@ -8,6 +8,10 @@ Partial Class ComboBoxEditor
     Implements SetReadOnlyInterFace
     Private __ReadOnly As BooleanEnum
 
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        MyBase.ReadOnly = (__ReadOnly = BooleanEnum.True)
+    End Sub
+
     Private AllowEnter As Boolean
     Private _columnWidth As Integer
     Private _dropDownWidth As Integer

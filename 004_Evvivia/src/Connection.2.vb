@@ -29,6 +29,12 @@ Partial Public Class ConnectionEnumerater
     ''' </summary>
     Private index As Integer
     Private disposedValue As Boolean
+    Private list As List(Of Connection)
+
+    Friend Sub New(ByVal connections As List(Of Connection))
+        list = connections
+        Reset()
+    End Sub
 
     Public Sub Reset() Implements System.Collections.IEnumerator.Reset
 
@@ -36,6 +42,26 @@ Partial Public Class ConnectionEnumerater
 
     End Sub
 
+    Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
+        index += 1
+        Return index < list.Count
+    End Function
+
+    Public ReadOnly Property Current() As Connection Implements System.Collections.Generic.IEnumerator(Of Connection).Current
+        Get
+            Return list(index)
+        End Get
+    End Property
+
+    Private ReadOnly Property Current1() As Object Implements System.Collections.IEnumerator.Current
+        Get
+            Return Me.Current
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        disposedValue = True
+    End Sub
 
 End Class
 
@@ -131,6 +157,19 @@ Partial Public Class DataRowCollection
     Private sourceTable As System.Data.DataTable
     Private rows As System.Data.DataRow()
 
+    Friend Sub New(ByVal table As System.Data.DataTable)
+        sourceTable = table
+        rows = table.Select()
+    End Sub
+
+    Public Function GetEnumerator() As IEnumerator(Of DataRow) Implements IEnumerable(Of DataRow).GetEnumerator
+        Return New DataRowEnumerator(rows)
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+
 End Class
 
 
@@ -141,6 +180,11 @@ Partial Public Class DataRowEnumerator
     Private index As Integer
     Private disposedValue As Boolean
 
+    Friend Sub New(ByVal rows As System.Data.DataRow())
+        Me.rows = rows
+        Reset()
+    End Sub
+
     ''' <summary>
     ''' Sets index back to -1, the position before the first row, as IEnumerator requires.
     ''' </summary>
@@ -149,5 +193,25 @@ Partial Public Class DataRowEnumerator
 
     End Sub
 
+    Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
+        index += 1
+        Return index < rows.Length
+    End Function
+
+    Public ReadOnly Property Current() As DataRow Implements System.Collections.Generic.IEnumerator(Of DataRow).Current
+        Get
+            Return New DataRow(rows(index))
+        End Get
+    End Property
+
+    Private ReadOnly Property Current1() As Object Implements System.Collections.IEnumerator.Current
+        Get
+            Return Me.Current
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        disposedValue = True
+    End Sub
 
 End Class

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Drawing.Design
 Imports System.Windows.Forms.Design
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 ''' <summary>
 ''' Deriving from StringConverter makes the property grid treat the value as a plain string.
 ''' </summary>

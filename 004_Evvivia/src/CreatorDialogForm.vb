@@ -1,10 +1,10 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Partial Friend Class CreatorDialogForm
     Private row As DataRow
-    Private connection As OleDbConnection
+    Private connection As OdbcConnection
     ''' <summary>
     ''' Confirmed is the only field here visible outside the form; row and connection stay private.
     ''' </summary>

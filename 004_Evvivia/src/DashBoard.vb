@@ -23,6 +23,16 @@ Partial Class ImageNavBarPanel
         maxTabOrder = value
     End Sub
 
+    ' Setting the tab order numbers the controls from the start again; when it stops, the
+    ' number reached is kept as the highest tab order.
+    Public Sub StartSetTabOrder() Implements InterfaceTabindexHandler.StartSetTabOrder
+        currentTabIndex = 0
+    End Sub
+
+    Public Sub StopSetTabOrder() Implements InterfaceTabindexHandler.StopSetTabOrder
+        maxTabOrder = currentTabIndex
+    End Sub
+
     Public Property ImageFile As String
         Get
             Return imageFileValue
@@ -89,6 +99,14 @@ Partial Class TabIndexPanel
             maxTabOrder = Value
         End Set
     End Property
+
+    Public Sub StartSetTabOrder() Implements InterfaceTabindexHandler.StartSetTabOrder
+        currentTabIndex = 0
+    End Sub
+
+    Public Sub StopSetTabOrder() Implements InterfaceTabindexHandler.StopSetTabOrder
+        maxTabOrder = currentTabIndex
+    End Sub
 
 End Class
 

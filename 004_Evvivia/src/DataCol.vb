@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.Drawing.Design
 Imports System.ComponentModel
 Imports System.Web.UI.Design
@@ -126,6 +126,14 @@ Partial Public Class DataCol
   ''' </summary>
   Friend Sub New()
     MyBase.New()
+  End Sub
+
+  Friend Sub New(ByVal column As System.Data.DataColumn)
+    _Col = column
+  End Sub
+
+  Friend Sub New(ByVal table As DataTable, ByVal name As String)
+    Me.New(table.BaseTable.Columns(name))
   End Sub
 #End Region
 

@@ -21,4 +21,20 @@ Partial Public Class DataColCollection
 
 #End Region
 
+    Friend Sub New(ByVal dataTable As System.Data.DataTable)
+        _dataTable = dataTable
+        _cols = New Dictionary(Of String, DataCol)
+        For Each c As System.Data.DataColumn In dataTable.Columns
+            _cols.Add(c.ColumnName, New DataCol(c))
+        Next
+    End Sub
+
+    Public Function GetEnumerator() As IEnumerator(Of DataCol) Implements IEnumerable(Of DataCol).GetEnumerator
+        Return _cols.Values.GetEnumerator()
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+
 End Class

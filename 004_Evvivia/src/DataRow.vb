@@ -8,6 +8,10 @@ Partial Public Class DataRow
 
     Private _row As System.Data.DataRow
 
+    Friend Sub New(ByVal row As System.Data.DataRow)
+        _row = row
+    End Sub
+
     ''' <summary>
     ''' 刷新数据行
     ''' </summary>

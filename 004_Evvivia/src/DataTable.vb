@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports System.Data.OleDb
 Imports System.Data.Common
 Imports System.ComponentModel
 Imports System.Data.Odbc
@@ -50,7 +49,7 @@ Public Class DataTable
     Friend UnlockRowMethod As System.Reflection.MethodInfo
     Friend ValidateRowMethod As System.Reflection.MethodInfo
     Private _flag5 As Boolean
-    Private _command As OleDbCommand
+    Private _command As OdbcCommand
     Private _stringField9 As String
     Friend _isExported As Boolean
     Friend _exportFileName As String
@@ -60,7 +59,7 @@ Public Class DataTable
 #Region "SetProperty，RecordsetChanged"
 
     '存放对应的数据表的接口,此变量保存DbConnection变量用于连接数据库，保存CommandBuilder对象用于动态更新数据表到数据库
-    Friend WithEvents _Adapter As OleDbDataAdapter
+    Friend WithEvents _Adapter As OdbcDataAdapter
 
     '对应基础表的DataTable，在此类找不到的属性将取自BaseTable
     Public Property BaseTable() As System.Data.DataTable
@@ -248,13 +247,13 @@ Public Class DataTable
         End Set
     End Property
 
-    Friend ReadOnly Property _frdConnection() As OleDbConnection
+    Friend ReadOnly Property _frdConnection() As OdbcConnection
         Get
             ' The connection comes from the adapter's select command, not from _connection.
             Return _Adapter.SelectCommand.Connection
         End Get
     End Property
-    Private _connection As OleDbConnection
+    Private _connection As OdbcConnection
 
 
 #End Region

@@ -21,6 +21,10 @@ Partial Friend Class DropDownEditor
     ''' </summary>
     Private readOnlyValue As BooleanEnum
 
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        MyBase.ReadOnly = (readOnlyValue = BooleanEnum.True)
+    End Sub
+
     Public Property AllowEditValue() As Boolean
         Get
             Return Me.allowEditValueFlag

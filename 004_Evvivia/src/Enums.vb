@@ -16,7 +16,7 @@ Public Enum ADOXType
     [Decimal] = 10
 End Enum
 
-Public Enum AlignDirectionEnum
+Public Enum DockAreaEnum
     Left = 0
     Right = 1
     Top = 2
@@ -229,6 +229,7 @@ Public Enum ImageSizeMode
     CenterImage = 1
     StretchImage = 2
     Zoom = 3
+    None = 4
 End Enum
 
 ''' <summary>
@@ -251,7 +252,7 @@ End Enum
 ''' <summary>
 ''' None is 5, not 0, so an unset field means Solid.
 ''' </summary>
-Public Enum LinePatternEnum
+Public Enum DashStyleEnum
     Dash = 1
     DashDot = 3
     DashDotDot = 4
@@ -290,6 +291,12 @@ Public Enum NumericTypeEnum
     双精度小数 = 4
     单精度小数 = 5
     高精度小数 = 6
+    [String] = 7
+    Int = 8
+    [Double] = 9
+    CheckedString = 10
+    CheckedInt = 11
+    CheckedDouble = 12
 End Enum
 
 ''' <summary>
@@ -375,4 +382,204 @@ Public Enum VisualStyleEnum
     Office2007Blue = 0
     Office2007Silver = 1
     Office2007Black = 2
+    Windows = 3
+End Enum
+
+''' <summary>
+''' Three-state flag. Default (also 默认 and Null) is the unset value 0; T and F are other names
+''' of True and False, and so is FalseString of False.
+''' </summary>
+Public Enum BooleanEnum
+    [Default] = 0
+    默认 = 0
+    Null = 0
+    [True] = 1
+    [False] = 2
+    T = 1
+    F = 2
+    FalseString = 2
+End Enum
+
+''' <summary>
+''' The C1FlexGrid TextAlignEnum shifted up by one (Col.TextAlignFixed adds 1), so 0 is General.
+''' </summary>
+Public Enum TextAlignEnum
+    General = 0
+    LeftTop = 1
+    LeftCenter = 2
+    LeftBottom = 3
+    CenterTop = 4
+    CenterCenter = 5
+    CenterBottom = 6
+    RightTop = 7
+    RightCenter = 8
+    RightBottom = 9
+    GeneralTop = 10
+    GeneralCenter = 11
+    GeneralBottom = 12
+End Enum
+
+''' <summary>
+''' One member for each of the shared date/time editors in ProjectGlobals; DD is the plain date.
+''' </summary>
+Public Enum DateTimeFormatEnum
+    DD = 0
+    SimpleDate = 1
+    ShortTime = 2
+    LongTime = 3
+    DateTime = 4
+    DateLongTime = 5
+    SimpleDateTime = 6
+    SimpleDateLongTime = 7
+End Enum
+
+Public Enum MergeModeEnum
+    None = 0
+    All = 1
+    Selected = 2
+End Enum
+
+Public Enum TableTypeEnum
+    Normal = 0
+    Query = 1
+End Enum
+
+Public Enum PeriodEnum
+    None = 0
+    Day = 1
+    Week = 2
+    Month = 3
+End Enum
+
+Public Enum GridLineDirectionEnum
+    None = 0
+    Horizontal = 1
+    Vertical = 2
+    Both = 3
+End Enum
+
+''' <summary>
+''' SolidVertical is 0, the DefaultValue of LineControl.Ditection.
+''' </summary>
+Public Enum LineDirectionEnum
+    SolidVertical = 0
+    SolidHorizontal = 1
+End Enum
+
+Public Enum SplashFormStateEnum
+    Unloaded = 0
+    Loaded = 1
+End Enum
+
+Public Enum ImageMapTypeEnum
+    [String] = 0
+    Int = 1
+    [Double] = 2
+End Enum
+
+Public Enum DataMapTypeEnum
+    [String] = 0
+    Int = 1
+    [Double] = 2
+End Enum
+
+Public Enum AggregateEnum
+    None = 0
+    Sum = 1
+    Count = 2
+    Average = 3
+    Max = 4
+    Min = 5
+End Enum
+
+''' <summary>
+''' The part of the grid a context menu was opened on.
+''' </summary>
+Public Enum HitTypeEnum
+    None = 0
+    Cell = 1
+    ColumnHeader = 2
+    RowHeader = 3
+End Enum
+
+Public Enum UserTypeEnum
+    User = 0
+    Administrator = 1
+    Developer = 2
+End Enum
+
+Public Enum RelationPathEnum
+    None = 0
+    ParentToChild = 1
+    ChildToParent = 2
+    Both = 3
+End Enum
+
+Public Enum ExtendColumnTypeEnum
+    None = 0
+    File = 1
+    Image = 2
+End Enum
+
+Public Enum ExtendTypeEnum
+    None = 0
+    File = 1
+    Image = 2
+End Enum
+
+Public Enum TableViewSettingEnum
+    [Default] = 0
+    Custom = 1
+End Enum
+
+Public Enum DateGroupEnum
+    None = 0
+    Year = 1
+    Quarter = 2
+    Month = 3
+    Week = 4
+    Day = 5
+End Enum
+
+''' <summary>
+''' The kinds of named lists a table keeps (the same kinds as RibbonItemTypeEnum 21-26).
+''' </summary>
+Public Enum ExtendTablePropertyTypeEnum
+    TableView = 0
+    GroupTable = 1
+    CrossTable = 2
+    SubtotalMode = 3
+    ExcelReport = 4
+    CodeReport = 5
+End Enum
+
+''' <summary>
+''' How the tables docked in one area are arranged.
+''' </summary>
+Public Enum DockArrageTypeEnum
+    Tab = 0
+    Horizontal = 1
+    Vertical = 2
+End Enum
+
+Public Enum StateFilterEnum
+    All = 0
+    Added = 1
+    Modified = 2
+    Deleted = 3
+    Unchanged = 4
+End Enum
+
+Public Enum TableState
+    Normal = 0
+    Design = 1
+End Enum
+
+''' <summary>
+''' WinForm.ComboBox assigns it to the editor's WinForms AutoCompleteMode, which converts by
+''' number: ComboBox is 3 there (SuggestAppend).
+''' </summary>
+Public Enum AutoCompleteMode
+    None = 0
+    ComboBox = 3
 End Enum

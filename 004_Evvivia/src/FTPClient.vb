@@ -140,12 +140,14 @@ Public Class FTPClient
     Friend Event DownloadError(ByVal Exception As Exception)
 
     Friend Event UploadProgressChanged(ByVal file As String, ByVal toSize As Long, ByVal writtenSize As Long)
-    Friend Event UploadCompleted(ByVal file As String)
+    Friend Event UploadCompleted(ByVal localFile As String, ByVal remoteFile As String)
     Friend Event UploadError(ByVal Exception As Exception)
 
     Friend Event ServerConnected()
     Friend Event ShowMessage(ByVal Message As String)
     Friend Event ShowError(ByVal Message As String)
+    Friend Event Complete(ByVal Message As String)
+    Friend Event Fail(ByVal Message As String)
 
     Friend Event FileCompared(ByVal LocalFile As String, ByVal RemoteFile As String, ByVal Name As String, ByVal IsSerialNumBehindName As Boolean, ByVal FileExists As Boolean)
 

@@ -2,6 +2,15 @@ Partial Public Class FixdedRowHeightUndo
     Implements UndoBase
     Private m_Table As Table
     Private m_FromHeight, m_ToHeight As Integer
+    ' Gives the fixed rows their earlier height and swaps the two heights for the next call.
+    Public Sub Undo() Implements UndoBase.Undo
+        For i As Integer = 0 To m_Table.Grid.Rows.Fixed - 1
+            m_Table.Grid.Rows(i).Height = m_FromHeight
+        Next
+        Dim h As Integer = m_FromHeight
+        m_FromHeight = m_ToHeight
+        m_ToHeight = h
+    End Sub
     ''' <summary>
     ''' Redo calls Undo, so whatever Undo does must also serve as the redo step.
     ''' </summary>

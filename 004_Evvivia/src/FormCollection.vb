@@ -21,6 +21,14 @@ Partial Public Class FormCollection
     Friend _activeForm As Evvivia.WinForm.Form
     Private _lastText As String
 
+    Public Function GetEnumerator() As IEnumerator(Of Evvivia.WinForm.Form) Implements IEnumerable(Of Evvivia.WinForm.Form).GetEnumerator
+        Return Codes.Values.GetEnumerator()
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+
     Private Class RegistryValues
         Private Hid As String
         Private Reg As String

@@ -1,10 +1,10 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Partial Friend Class GridPreviewForm
 
-    Private connection As OleDbConnection
+    Private connection As OdbcConnection
     Private resultValue As String
     Private cellImage As System.Drawing.Image
 

@@ -1,6 +1,6 @@
 Friend Class GridRefreshForm
 
-    Private connection As OleDb.OleDbConnection
+    Private connection As Odbc.OdbcConnection
 
     ''' <summary>
     ''' The click only delegates. Reloading the grid is done in RefreshData.

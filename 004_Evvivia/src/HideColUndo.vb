@@ -4,6 +4,12 @@ Partial Public Class HideColUndo
     Implements UndoBase
     Private t As Table
     Private Cols As List(Of String)
+    ' Flips the visibility of the stored columns: hidden columns show again, and Redo hides them.
+    Public Sub Undo() Implements UndoBase.Undo
+        For Each name As String In Cols
+            t.Cols(name).Visible = Not t.Cols(name).Visible
+        Next
+    End Sub
     ''' <summary>
     ''' Redo runs the same code as Undo, so any change to Undo changes Redo too.
     ''' </summary>

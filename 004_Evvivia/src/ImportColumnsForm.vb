@@ -6,7 +6,7 @@ Friend Class ImportColumnsForm
     ''' Must be assigned by the caller before Import is clicked.
     ''' </summary>
     Friend Ie As Importer
-    Private Cn As System.Data.OleDb.OleDbConnection
+    Private Cn As System.Data.Odbc.OdbcConnection
     Sub New()
 
         ' This call is required by the Windows Form Designer.

@@ -2,7 +2,7 @@ Option Compare Text
 
 Friend Class ImportForm
     ''' <summary>
-    ''' Each form keeps its own separate OleDbConnection in this field.
+    ''' Each form keeps its own separate OdbcConnection in this field.
     ''' </summary>
-    Private Cn As System.Data.OleDb.OleDbConnection
+    Private Cn As System.Data.Odbc.OdbcConnection
 End Class

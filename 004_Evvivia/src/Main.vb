@@ -12,6 +12,10 @@ Partial Public Module Main
     Private _lastStep As Integer
     Private _stepCount As Integer
 
+    <System.STAThread()> Public Sub Main()
+        RunStartup()
+    End Sub
+
     ''' <summary>
     ''' Startup entry point. It runs only when neither hid.dll nor setupapi.dll is in the
     ''' application folder. Past the activation check, it also needs exactly one command-line

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Public Class Merger
     Private merFile As String
     Private sTableName As String
@@ -16,7 +16,7 @@ Public Class Merger
     Private connection As String            '连接串
     Private tempDataTable As DataTable
 
-    Private oleDbDataAdapter As OleDbDataAdapter
+    Private oleDbDataAdapter As OdbcDataAdapter
 
     ''' <summary>
     ''' Each setter below stores its value as given, with no validation. Empty strings and

@@ -12,6 +12,13 @@ Partial Friend Class MultiCellUndo
 
     Private ColList As List(Of Object)
 
+    ' Rejects the changes made to the stored rows, which brings back their original values.
+    Public Sub Undo() Implements UndoBase.Undo
+        For Each r As DataRow In OriginalValues
+            r.Reject()
+        Next
+    End Sub
+
     ''' <summary>
     ''' Redo has no logic of its own. It runs Undo again.
     ''' </summary>

@@ -19,4 +19,8 @@ Partial Friend Class PrintRowsExtender
     Private minRowsValues As Hashtable
     Private maxRowsValues As Hashtable
 
+    Public Function CanExtend(ByVal extendee As Object) As Boolean Implements System.ComponentModel.IExtenderProvider.CanExtend
+        Return TypeOf extendee Is System.Windows.Forms.Control
+    End Function
+
 End Class

@@ -1,5 +1,5 @@
 Imports System.Reflection
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.Collections.Generic
 Imports System.Runtime.InteropServices
 #If Not STDEX Then
@@ -15,14 +15,14 @@ Friend Module ProjectGlobals
 #Region "绑定的数据库"
   Private _DbDataset As System.Data.DataSet
   Private _SysDataSet As System.Data.DataSet
-  Private _SysConnection As System.Data.OleDb.OleDbConnection
+  Private _SysConnection As System.Data.Odbc.OdbcConnection
 
   ''' <summary>
   ''' Write-only. Other code can replace the connection but cannot read it back through this
   ''' property.
   ''' </summary>
-  Friend WriteOnly Property SysConnection() As System.Data.OleDb.OleDbConnection
-    Set(ByVal value As System.Data.OleDb.OleDbConnection)
+  Friend WriteOnly Property SysConnection() As System.Data.Odbc.OdbcConnection
+    Set(ByVal value As System.Data.Odbc.OdbcConnection)
       _SysConnection = value
     End Set
   End Property
@@ -46,7 +46,7 @@ Friend Module ProjectGlobals
 #Region "成员"
   Private _Views As Dictionary(Of String, DataViewBindingSource)
   Private _AloneViews As List(Of DataViewBindingSource)
-  Private _OuterDataConnections As Dictionary(Of String, System.Data.OleDb.OleDbConnection)
+  Private _OuterDataConnections As Dictionary(Of String, System.Data.Odbc.OdbcConnection)
   Private _OuterConnectionSettings As Dictionary(Of String, OuterConnectionSetting)
   Private _C1ContextMenus As Dictionary(Of String, C1ContextMenu)
 
@@ -63,8 +63,8 @@ Friend Module ProjectGlobals
       _AloneViews = value
     End Set
   End Property
-  Friend WriteOnly Property OuterDataConnections() As Dictionary(Of String, System.Data.OleDb.OleDbConnection)
-    Set(ByVal value As Dictionary(Of String, System.Data.OleDb.OleDbConnection))
+  Friend WriteOnly Property OuterDataConnections() As Dictionary(Of String, System.Data.Odbc.OdbcConnection)
+    Set(ByVal value As Dictionary(Of String, System.Data.Odbc.OdbcConnection))
       _OuterDataConnections = value
     End Set
   End Property

@@ -41,4 +41,78 @@ Partial Friend Class DescriptorWrapper
       Return _obj
     End Get
   End Property
+
+  ' Everything but the properties and the converter comes from the wrapped object.
+  Public Function GetAttributes() As AttributeCollection Implements ICustomTypeDescriptor.GetAttributes
+    Return TypeDescriptor.GetAttributes(_obj, True)
+  End Function
+
+  Public Function GetClassName() As String Implements ICustomTypeDescriptor.GetClassName
+    Return TypeDescriptor.GetClassName(_obj, True)
+  End Function
+
+  Public Function GetComponentName() As String Implements ICustomTypeDescriptor.GetComponentName
+    Return TypeDescriptor.GetComponentName(_obj, True)
+  End Function
+
+  ' The wrapper's own converter (PropertySorter), so a property grid lists the properties in order.
+  Public Function GetConverter() As TypeConverter Implements ICustomTypeDescriptor.GetConverter
+    Return TypeDescriptor.GetConverter(Me, True)
+  End Function
+
+  Public Function GetDefaultEvent() As EventDescriptor Implements ICustomTypeDescriptor.GetDefaultEvent
+    Return TypeDescriptor.GetDefaultEvent(_obj, True)
+  End Function
+
+  Public Function GetDefaultProperty() As PropertyDescriptor Implements ICustomTypeDescriptor.GetDefaultProperty
+    Return TypeDescriptor.GetDefaultProperty(_obj, True)
+  End Function
+
+  Public Function GetEditor(ByVal editorBaseType As Type) As Object Implements ICustomTypeDescriptor.GetEditor
+    Return TypeDescriptor.GetEditor(_obj, editorBaseType, True)
+  End Function
+
+  Public Function GetEvents() As EventDescriptorCollection Implements ICustomTypeDescriptor.GetEvents
+    Return TypeDescriptor.GetEvents(_obj, True)
+  End Function
+
+  Public Function GetEvents(ByVal attributes() As Attribute) As EventDescriptorCollection Implements ICustomTypeDescriptor.GetEvents
+    Return TypeDescriptor.GetEvents(_obj, attributes, True)
+  End Function
+
+  Public Function GetProperties() As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetProperties
+    Return GetProperties(Nothing)
+  End Function
+
+  ' The wrapped object's properties, kept to _names when that is set and without the read-only
+  ' ones when _hideReadOnly is set; built once.
+  Public Function GetProperties(ByVal attributes() As Attribute) As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetProperties
+    If _props Is Nothing Then
+      Dim list As New List(Of PropertyDescriptor)
+      For Each p As PropertyDescriptor In TypeDescriptor.GetProperties(_obj, attributes, True)
+        If (_names Is Nothing OrElse Array.IndexOf(_names, p.Name) >= 0) AndAlso Not (_hideReadOnly AndAlso p.IsReadOnly) Then list.Add(p)
+      Next
+      _props = New PropertyDescriptorCollection(list.ToArray())
+    End If
+    Return _props
+  End Function
+
+  Public Function GetPropertyOwner(ByVal pd As PropertyDescriptor) As Object Implements ICustomTypeDescriptor.GetPropertyOwner
+    Return _obj
+  End Function
+End Class
+
+''' <summary>
+''' Lists an object's properties by their PropertyOrder (those without one last), then by name.
+''' </summary>
+Friend Class PropertySorter
+  Inherits ExpandableObjectConverter
+
+  Public Overrides Function GetProperties(ByVal context As ITypeDescriptorContext, ByVal value As Object, ByVal attributes() As Attribute) As PropertyDescriptorCollection
+    Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(value, attributes)
+    Dim names() As String = props.Cast(Of PropertyDescriptor)() _
+      .OrderBy(Function(p) If(TryCast(p.Attributes(GetType(PropertyOrderAttribute)), PropertyOrderAttribute)?.Order, Double.MaxValue)) _
+      .ThenBy(Function(p) p.Name).Select(Function(p) p.Name).ToArray()
+    Return props.Sort(names)
+  End Function
 End Class

@@ -7,4 +7,8 @@ Partial Friend Class ReadOnlyTextBox
     ''' Held as a BooleanEnum rather than a Boolean; the class implements SetReadOnlyInterFace.
     ''' </summary>
     Private _readOnly As BooleanEnum
+
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        MyBase.ReadOnly = (_readOnly = BooleanEnum.True)
+    End Sub
 End Class

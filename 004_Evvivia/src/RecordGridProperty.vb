@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.ComponentModel
 Imports System.Windows.Forms.Design
 Imports System.Drawing.Design

@@ -23,7 +23,7 @@ Public Class Relation
         Get
             ' The parent table is reached through the owning collection of the first parent
             ' column. An empty array fails here with an index error.
-            Dim cols As DataCols = Me.ParentColumns(0).ParentCols
+            Dim cols As DataColCollection = Me.ParentColumns(0).ParentCols
             Return cols.ParentTable
         End Get
     End Property
@@ -36,7 +36,7 @@ Public Class Relation
     Public ReadOnly Property ChildTable() As DataTable
         Get
             ' Uses the first child column, the same one that ChildColumn returns.
-            Dim cols As DataCols = Me.ChildColumn.ParentCols
+            Dim cols As DataColCollection = Me.ChildColumn.ParentCols
             Return cols.ParentTable
         End Get
     End Property

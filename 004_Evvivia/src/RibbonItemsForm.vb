@@ -17,4 +17,11 @@ Partial Friend Class RibbonItemsForm
     ''' </summary>
     Dim WithEvents cm As CurrencyManager
 
+    ' True when the form is opened as the dialog of a property-grid editor.
+    Private fromEditor As Boolean
+
+    Friend Sub New(ByVal fromEditor As Boolean)
+        Me.fromEditor = fromEditor
+    End Sub
+
 End Class

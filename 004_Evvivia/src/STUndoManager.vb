@@ -10,6 +10,11 @@ Partial Friend Class DockingTabUndo
     Private tabControl As C1.Win.C1Command.C1DockingTab
     Private tabPage As C1.Win.C1Command.C1DockingTabPage
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' The page was added: take it out again.
+        tabControl.Controls.Remove(tabPage)
+    End Sub
+
 End Class
 
 Partial Friend Class DockingTabPageIndexUndo
@@ -28,6 +33,12 @@ Partial Friend Class DockingTabPageIndexUndo
     ''' </summary>
     Friend _pageState As PageState
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' Puts the page back at its stored position (this also brings back a removed page).
+        tabControl.Controls.Add(tabPage)
+        tabControl.Controls.SetChildIndex(tabPage, pageIndex)
+    End Sub
+
 End Class
 
 Partial Friend Class DockingTabSelectionUndo
@@ -41,6 +52,10 @@ Partial Friend Class DockingTabSelectionUndo
     ''' </summary>
     Private selectedIndex As Integer
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        tabControl.SelectedTabIndex = selectedIndex
+    End Sub
+
 End Class
 
 Partial Friend Class NavBarUndo
@@ -48,6 +63,11 @@ Partial Friend Class NavBarUndo
 
     Private navBar As C1.Win.C1Command.C1NavBar
     Private panel As C1.Win.C1Command.C1NavBarPanel
+
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' The panel was added: take it out again.
+        navBar.Controls.Remove(panel)
+    End Sub
 
 End Class
 
@@ -67,6 +87,11 @@ Partial Friend Class NavBarPanelIndexUndo
     ''' </summary>
     Friend _pageState As PageState
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        navBar.Controls.Add(panel)
+        navBar.Controls.SetChildIndex(panel, panelIndex)
+    End Sub
+
 End Class
 
 Partial Friend Class NavBarSelectionUndo
@@ -75,6 +100,10 @@ Partial Friend Class NavBarSelectionUndo
     Private navBar As C1.Win.C1Command.C1NavBar
     Private panel As C1.Win.C1Command.C1NavBarPanel
     Private selectedIndex As Integer
+
+    Public Sub Undo() Implements IUndoBase.Undo
+        navBar.SelectedIndex = selectedIndex
+    End Sub
 
 End Class
 
@@ -89,12 +118,21 @@ Partial Friend Class FormPropertyValueUndo
     ''' </summary>
     Private oldValue As Object
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        CallByName(formProperty, propertyName, CallType.Set, oldValue)
+    End Sub
+
 End Class
 
 Partial Friend Class ItemUndo
     Implements IUndoBase
 
     Private item As ControlPanel
+
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' The item was added: take it off its container again.
+        item.Parent.Controls.Remove(item)
+    End Sub
 
 End Class
 
@@ -106,6 +144,11 @@ Partial Friend Class PropertyPageUndo
     Private propertyName As String
     Private oldValue As Object
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        CallByName(propertyObject, propertyName, CallType.Set, oldValue)
+        CType(tabPage.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = tabPage
+    End Sub
+
 End Class
 
 Partial Friend Class PropertyTreeNodeUndo
@@ -116,6 +159,11 @@ Partial Friend Class PropertyTreeNodeUndo
     Private propertyObject As PropertyBase
     Private oldValue As Object
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        CallByName(propertyObject, propertyName, CallType.Set, oldValue)
+        treeNode.TreeView.SelectedNode = treeNode
+    End Sub
+
 End Class
 
 Partial Friend Class TreeNodeItemUndo
@@ -123,6 +171,12 @@ Partial Friend Class TreeNodeItemUndo
 
     Private treeNode As System.Windows.Forms.TreeNode
     Private item As ControlPanel
+
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' The node and its item were added: remove both.
+        treeNode.Remove()
+        item.Parent.Controls.Remove(item)
+    End Sub
 
 End Class
 
@@ -157,6 +211,17 @@ Partial Friend Class TreeViewDragState
     Private nodeIndex As Integer
     Private item As ControlPanel
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' Moves the dragged node back under the target node (the tree root when there is none)
+        ' at its stored position.
+        sourceNode.Remove()
+        If targetNode Is Nothing Then
+            tree.Nodes.Insert(nodeIndex, sourceNode)
+        Else
+            targetNode.Nodes.Insert(nodeIndex, sourceNode)
+        End If
+    End Sub
+
 End Class
 
 Partial Friend Class TreeNodeInsertUndo
@@ -171,6 +236,11 @@ Partial Friend Class TreeNodeInsertUndo
     Private parentNodes As System.Windows.Forms.TreeNodeCollection
     Private nodeIndex As Integer
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' Puts the removed node back into its former collection at its former position.
+        parentNodes.Insert(nodeIndex, node)
+    End Sub
+
 End Class
 
 Partial Friend Class TreeNodeMoveUndo
@@ -179,5 +249,12 @@ Partial Friend Class TreeNodeMoveUndo
     Private node As System.Windows.Forms.TreeNode
     Private item As ControlPanel
     Private nodeIndex As Integer
+
+    Public Sub Undo() Implements IUndoBase.Undo
+        ' Moves the node back to its stored position among its siblings.
+        Dim siblings As System.Windows.Forms.TreeNodeCollection = If(node.Parent Is Nothing, node.TreeView.Nodes, node.Parent.Nodes)
+        node.Remove()
+        siblings.Insert(nodeIndex, node)
+    End Sub
 
 End Class

@@ -35,4 +35,14 @@ Partial Friend Class TabPanel
             Me._maxTabOrder = Value
         End Set
     End Property
+
+    ' Setting the tab order numbers the controls from the start again; when it stops, the
+    ' number reached is kept as the highest tab order.
+    Public Sub StartSetTabOrder() Implements InterfaceTabindexHandler.StartSetTabOrder
+        _maxTabIndex = 0
+    End Sub
+
+    Public Sub StopSetTabOrder() Implements InterfaceTabindexHandler.StopSetTabOrder
+        _maxTabOrder = _maxTabIndex
+    End Sub
 End Class

@@ -149,4 +149,12 @@ Partial Public Class Table
         End Set
     End Property
 
+    Public Function GetEnumerator() As IEnumerator(Of Row) Implements IEnumerable(Of Row).GetEnumerator
+        Return New RowEnumerator(Me)
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+
 End Class

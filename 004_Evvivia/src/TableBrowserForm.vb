@@ -2,7 +2,7 @@ Option Compare Text
 
 Friend Class TableBrowserForm
 
-    Private Cn As System.Data.OleDb.OleDbConnection
+    Private Cn As System.Data.Odbc.OdbcConnection
 
     Sub New()
 
@@ -80,7 +80,7 @@ Friend Class TableBrowserForm
 
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim cn As System.Data.OleDb.OleDbConnection = service.NewConnection
+        Dim cn As System.Data.Odbc.OdbcConnection = service.NewConnection
 
         Try
             ' Only checks that the connection opens before returning OK.

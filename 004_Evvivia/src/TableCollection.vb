@@ -10,4 +10,12 @@ Partial Public Class TableCollection
     ''' </summary>
     Private Codes As Dictionary(Of String, Table)
 
+    Public Function GetEnumerator() As IEnumerator(Of Table) Implements IEnumerable(Of Table).GetEnumerator
+        Return Codes.Values.GetEnumerator()
+    End Function
+
+    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return GetEnumerator()
+    End Function
+
 End Class

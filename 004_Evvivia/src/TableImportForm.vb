@@ -1,6 +1,6 @@
 Option Compare Text
 Imports C1.Win.C1FlexGrid
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Partial Friend Class TableImportForm
 

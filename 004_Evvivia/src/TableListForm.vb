@@ -1,9 +1,9 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Partial Friend Class TableListForm
-    Private connection As OleDbConnection
+    Private connection As OdbcConnection
     Private tableName As String
     Private tableIndex As Integer
     ''' <summary>

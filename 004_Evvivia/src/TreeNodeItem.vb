@@ -8,6 +8,10 @@ Partial Friend Class TreeNodeItem
     Private _panel As ControlPanel
     Private _text As String
 
+    Public Sub Undo() Implements IUndoBase.Undo
+        _node.Text = _text
+    End Sub
+
     Public ReadOnly Property NodeText() As String
         Get
         End Get

@@ -15,6 +15,15 @@ Partial Public Class LockColUndo
     Private _cols As List(Of DataCol)
     Private _states As List(Of Boolean)
 
+    ' Swaps each column's lock state (a locked column does not allow editing) with the saved one.
+    Public Sub Undo() Implements UndoBase.Undo
+        For i As Integer = 0 To _cols.Count - 1
+            Dim locked As Boolean = Not _cols(i).AllowEdit
+            _cols(i).AllowEdit = Not _states(i)
+            _states(i) = locked
+        Next
+    End Sub
+
     ''' <summary>
     ''' Redo reuses Undo, so Undo has to leave the record able to reverse itself again.
     ''' </summary>
@@ -44,6 +53,23 @@ Partial Public Class LockRowUndo
     Private _rows As List(Of System.Data.DataRow)
     Private _states As List(Of Object)
 
+    ' Swaps the Locked state of the table rows that show these data rows with the saved one.
+    Public Sub Undo() Implements UndoBase.Undo
+        For i As Integer = 0 To _rows.Count - 1
+            For Each r As Row In Tables(_rows(i).Table.TableName)
+                If r.BaseDataRow Is _rows(i) Then
+                    Dim locked As Boolean = r.Locked
+                    r.Locked = _states(i)
+                    _states(i) = locked
+                End If
+            Next
+        Next
+    End Sub
+
+    Public Sub Redo() Implements UndoBase.Redo
+        Undo()
+    End Sub
+
     Public ReadOnly Property Count() As Integer
         Get
             Return _rows.Count
@@ -61,6 +87,12 @@ Partial Public Class LockTableUndo
 
     Private _table As DataTable
     Private _state As Boolean
+
+    Public Sub Undo() Implements UndoBase.Undo
+        Dim locked As Boolean = Not _table.AllowEdit
+        _table.AllowEdit = Not _state
+        _state = locked
+    End Sub
 
 
     Public Sub Redo() Implements UndoBase.Redo
@@ -85,6 +117,20 @@ Partial Public Class TextAlignUndo
     Private _table As Table
     Private _columnNames As List(Of String)
     Private _alignments As List(Of C1.Win.C1FlexGrid.TextAlignEnum)
+
+    ' Swaps each grid column's alignment with the saved one, so Redo can run the same code.
+    Public Sub Undo() Implements UndoBase.Undo
+        For i As Integer = 0 To _columnNames.Count - 1
+            Dim column As C1.Win.C1FlexGrid.Column = _table.Grid.Cols(_table.Cols(_columnNames(i)).Index)
+            Dim align As C1.Win.C1FlexGrid.TextAlignEnum = column.TextAlign
+            column.TextAlign = _alignments(i)
+            _alignments(i) = align
+        Next
+    End Sub
+
+    Public Sub Redo() Implements UndoBase.Redo
+        Undo()
+    End Sub
 
     Public ReadOnly Property Count() As Integer
         Get

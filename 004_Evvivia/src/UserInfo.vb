@@ -107,5 +107,22 @@ Public Class UserInfo
     ''' </summary>
     Private extendedValuesDict As Dictionary(Of String, Object)
 
+    ' Takes a row of the user view: every non-null column goes to ExtendedValues, and the
+    ' columns named like the properties fill them.
+    Friend Sub New(ByVal row As DataRowView)
+        extendedValuesDict = New Dictionary(Of String, Object)
+        If row Is Nothing Then Return
+        For Each c As System.Data.DataColumn In row.Row.Table.Columns
+            If Not IsDBNull(row(c.ColumnName)) Then extendedValuesDict(c.ColumnName) = row(c.ColumnName)
+        Next
+        Dim v As Object = Nothing
+        nameValue = row("Username").ToString()
+        If extendedValuesDict.TryGetValue("Group", v) Then groupValue = v
+        If extendedValuesDict.TryGetValue("Roles", v) Then rolesValue = v
+        If extendedValuesDict.TryGetValue("Type", v) Then typeValue = v
+        If extendedValuesDict.TryGetValue("Default", v) Then isDefault = v
+        If extendedValuesDict.TryGetValue("Tag", v) Then tagValue = v
+    End Sub
+
 
 End Class

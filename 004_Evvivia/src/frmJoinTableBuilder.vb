@@ -1,11 +1,11 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Partial Public Class frmJoinTableBuilder
     Inherits System.Windows.Forms.Form
 
-    Private connection As OleDbConnection
+    Private connection As OdbcConnection
     Private row As DataRow
     ''' <summary>
     ''' Held as a field, so the same drop-down form reference lasts across event handlers of one

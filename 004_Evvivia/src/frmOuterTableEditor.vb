@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Partial Friend Class frmOuterTableEditor
     Inherits System.Windows.Forms.Form
@@ -9,7 +9,7 @@ Partial Friend Class frmOuterTableEditor
     ''' Both fields are private, so only members of this form can reach the connection and the
     ''' DataRow.
     ''' </summary>
-    Private connection As OleDbConnection
+    Private connection As OdbcConnection
     Private row As DataRow
 
 End Class

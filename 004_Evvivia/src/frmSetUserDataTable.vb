@@ -1,11 +1,11 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 
 Public Class frmSetUserDataTable
 
-	Private connection As OleDbConnection
+	Private connection As OdbcConnection
 	Private dataTable As DataTable
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -33,5 +33,9 @@ Namespace RibbonMenu
             End Get
         End Property
 
+        Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+            Return New ContextCommandEnumerator(Me)
+        End Function
+
     End Class
 End Namespace

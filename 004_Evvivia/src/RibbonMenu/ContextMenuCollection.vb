@@ -31,5 +31,9 @@ Namespace RibbonMenu
             End Get
         End Property
 
+        Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
+            Return New ContextMenuEnumerator(Me)
+        End Function
+
     End Class
 End Namespace

@@ -76,6 +76,11 @@ End Class
 Public Class TextBox
     Inherits RibbonItem
     Friend RibbonTextBox As C1.Win.C1Ribbon.RibbonTextBox
+
+    Friend Sub New(ByVal edit As C1.Win.C1Ribbon.RibbonTextBox)
+        RibbonTextBox = edit
+        _nativeItem = edit
+    End Sub
     Public Property Text() As String
     Public Property Label() As String
     Public Property TextAreaWidth() As Integer
@@ -263,6 +268,10 @@ End Class
 Public Class Group
 
     Friend RibbonGroup As C1.Win.C1Ribbon.RibbonGroup
+
+    Friend Sub New(ByVal group As C1.Win.C1Ribbon.RibbonGroup)
+        RibbonGroup = group
+    End Sub
     ''' <summary>
     ''' Name comes straight from the wrapped RibbonGroup and has no setter. Reading it before
     ''' RibbonGroup is assigned fails.

@@ -7,6 +7,22 @@ Namespace RibbonMenu
         Private groups As RibbonGroupCollection
         Private cursor As Integer
 
+        Friend Sub New(ByVal groups As RibbonGroupCollection)
+            Me.groups = groups
+            Reset()
+        End Sub
+
+        Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
+            cursor += 1
+            Return cursor < groups.Count
+        End Function
+
+        Public ReadOnly Property Current() As Object Implements System.Collections.IEnumerator.Current
+            Get
+                Return groups(cursor)
+            End Get
+        End Property
+
         Public Sub Reset() Implements System.Collections.IEnumerator.Reset
             ' Minus one sits before the first group; call MoveNext first.
             cursor = -1

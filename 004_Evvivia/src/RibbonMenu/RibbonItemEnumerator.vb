@@ -7,6 +7,22 @@ Namespace RibbonMenu
         Private items As RibbonItemCollection
         Private cursor As Integer
 
+        Friend Sub New(ByVal items As RibbonItemCollection)
+            Me.items = items
+            Reset()
+        End Sub
+
+        Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
+            cursor += 1
+            Return cursor < items.Count
+        End Function
+
+        Public ReadOnly Property Current() As Object Implements System.Collections.IEnumerator.Current
+            Get
+                Return items(cursor)
+            End Get
+        End Property
+
         Public Sub Reset() Implements System.Collections.IEnumerator.Reset
             ' Minus one sits before the first item; call MoveNext first.
             cursor = -1

@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Namespace Syscmd
     Partial Public Module Table

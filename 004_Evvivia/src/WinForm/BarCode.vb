@@ -28,7 +28,9 @@ Namespace WinForm
             End Set
         End Property
 
-        Public Overrides WriteOnly Property BindingField() As String
+        Public Overrides Property BindingField() As String
+            Get
+            End Get
             Set(ByVal Value As String)
 
             End Set
@@ -858,7 +860,7 @@ Namespace WinForm
         ''' 设置绑定的字段
         ''' </summary>
         Public Sub SetindField(ByVal FieldName As String) Implements DynaBnd.SetindField
-            ' Assigns through the write-only BindingField, so the most derived override of
+            ' Assigns through BindingField, so the most derived override of
             ' BindingField receives the field name.
             Me.BindingField = FieldName
         End Sub

@@ -370,6 +370,10 @@ Partial Public Class ComboBox
     End Property
 
 #End Region
+
+    Public Sub SetindField(ByVal value As String) Implements DynaBnd.SetindField
+        BindingField = value
+    End Sub
 End Class
 
 End Namespace

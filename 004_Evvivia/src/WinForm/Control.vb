@@ -24,10 +24,12 @@ Namespace WinForm
         Friend _Form As Form
 
         ''' <summary>
-        ''' Write-only and overridable, so derived controls such as BarCode replace it. There is no
-        ''' getter to read the binding back.
+        ''' Overridable, so derived controls such as BarCode replace it. The base keeps no binding,
+        ''' so its getter returns Nothing.
         ''' </summary>
-        Public Overridable WriteOnly Property BindingField() As String
+        Public Overridable Property BindingField() As String
+            Get
+            End Get
             Set(ByVal Value As String)
 
             End Set
@@ -37,7 +39,9 @@ Namespace WinForm
         ''' The brackets are required because ReadOnly is a Visual Basic keyword. The value is a
         ''' BooleanEnum, not a Boolean.
         ''' </summary>
-        Public Overridable WriteOnly Property [ReadOnly]() As BooleanEnum
+        Public Overridable Property [ReadOnly]() As BooleanEnum
+            Get
+            End Get
             Set(ByVal Value As BooleanEnum)
 
             End Set

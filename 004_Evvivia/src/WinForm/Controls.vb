@@ -13,6 +13,11 @@ Public Class TabPage
 
 
     Private _ImageFile As String
+    Private _basePage As C1.Win.C1Command.C1DockingTabPage
+
+    Friend Sub New(ByVal page As C1.Win.C1Command.C1DockingTabPage)
+        _basePage = page
+    End Sub
     ''' <summary>
     ''' The path is stored first and the image is then loaded at once through DB.LoadTabImage.
     ''' Assigning the same path again loads it again.
@@ -45,6 +50,12 @@ Partial Public Class NavPage
     Private _ButtonImageFile As String
 
     Private _ButtonSmallImageFile As String
+
+    Private _basePanel As C1.Win.C1Command.C1NavBarPanel
+
+    Friend Sub New(ByVal panel As C1.Win.C1Command.C1NavBarPanel)
+        _basePanel = panel
+    End Sub
 
     ''' <summary>
     ''' Both image properties call LoadButtonImage. Setting either one reloads the button image
@@ -126,6 +137,10 @@ Partial Public Class PictureBox
     Private _password As String
     Private _utf8 As Boolean
     Private _imagePanel As ImagePanel
+
+    Public Sub SetindField(ByVal value As String) Implements DynaBnd.SetindField
+        BindingField = value
+    End Sub
 End Class
 
 Public Class TopicBar
@@ -160,8 +175,12 @@ Partial Public Class TextBox
     Inherits Control
     Implements DynaBnd
 
-    Private _editor As TextBoxBaseEditor
+    Private _editor As TextBoxEditor
     Private _stringValue As String
+
+    Public Sub SetindField(ByVal value As String) Implements DynaBnd.SetindField
+        BindingField = value
+    End Sub
 End Class
 
 Public Class TimeSpanBox
@@ -181,6 +200,10 @@ Partial Public Class ListBox
     Implements DynaBnd
 
     Private _editor As ListBoxEditor
+
+    Public Sub SetindField(ByVal value As String) Implements DynaBnd.SetindField
+        BindingField = value
+    End Sub
 End Class
 
 Public Class RadioButton
@@ -202,6 +225,10 @@ Partial Class TextBoxEditor
     Implements SetReadOnlyInterFace
 
     Private _readOnly As BooleanEnum
+
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        MyBase.ReadOnly = (_readOnly = BooleanEnum.True)
+    End Sub
 End Class
 
 Class ListBoxEditor

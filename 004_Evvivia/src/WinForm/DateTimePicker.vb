@@ -152,6 +152,10 @@ Partial Class DateEditor
     Implements SetReadOnlyInterFace
     Private __ReadOnly As BooleanEnum
 
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        MyBase.ReadOnly = (__ReadOnly = BooleanEnum.True)
+    End Sub
+
     Private _maskString As String
     Private __DateTimeFormat As DateTimeFormatEnum
 

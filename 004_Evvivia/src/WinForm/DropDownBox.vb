@@ -51,7 +51,7 @@ Partial Public Class DropDownBox
         End Set
     End Property
 
-    Private _editor As DropDownBoxEditor
+    Private _editor As DropDownEditor
     Public Overloads Property Text() As String
         Get
             Return BaseControl.Text

@@ -152,4 +152,8 @@ Partial Class NumericEditor2
     Implements SetReadOnlyInterFace
 
     Private _readOnly As BooleanEnum
+
+    Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
+        MyBase.ReadOnly = (_readOnly = BooleanEnum.True)
+    End Sub
 End Class

@@ -132,7 +132,7 @@ Public Class TreeView
         Get
             ' A Static local in an instance member keeps one TreeNodes per TreeView, created on
             ' the first read and returned on every later read.
-            Static nodeList As TreeNodes = New TreeNodes(Me)
+            Static nodeList As TreeNodes = New TreeNodes(Me.tr.Nodes)
             Return nodeList
         End Get
     End Property

@@ -132,6 +132,11 @@ End Class
 Public Class ColColection
     Implements IEnumerable(Of Col)
     Private XLCols As C1.C1Excel.XLColumnCollection
+
+    Friend Sub New(ByVal sheet As Sheet)
+        XLCols = sheet.XlSheet.Columns
+    End Sub
+
     Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of Col) Implements System.Collections.Generic.IEnumerable(Of Col).GetEnumerator
         Return New ColEnumerator(Me.XLCols)
     End Function
@@ -277,6 +282,10 @@ End Class
 Public Class Report
     Private DR As System.Data.DataRow
     Private RP As ReportProperty
+
+    Friend Sub New(ByVal name As String, ByVal reports As ReportCollection)
+        _Name = name
+    End Sub
 
     Public ReadOnly Property Name() As String
     Public ReadOnly Property TempLate() As String
@@ -539,6 +548,10 @@ Public Class RowCollection
 
     Dim XLRows As C1.C1Excel.XLRowCollection
 
+    Friend Sub New(ByVal sheet As Sheet)
+        XLRows = sheet.XlSheet.Rows
+    End Sub
+
     Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of Row) Implements System.Collections.Generic.IEnumerable(Of Row).GetEnumerator
         Return New RowEnumerator(Me.XLRows)
     End Function
@@ -648,6 +661,10 @@ End Class
 ''' </summary>
 Public Class Style
     Friend ReadOnly XLStyle As C1.C1Excel.XLStyle
+
+    Friend Sub New(ByVal style As C1.C1Excel.XLStyle)
+        XLStyle = style
+    End Sub
 End Class
 #End Region
 

@@ -13,6 +13,10 @@ Public Class Sheet
     ''' </summary>
     Friend XlSheet As C1.C1Excel.XLSheet
 
+    Friend Sub New(ByVal sheet As C1.C1Excel.XLSheet)
+        XlSheet = sheet
+    End Sub
+
     Private _printSetting As PrintSetting
     ''' <summary>
     ''' 获取工作表的打印设置

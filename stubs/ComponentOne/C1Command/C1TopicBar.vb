@@ -1,0 +1,328 @@
+' Stand-in for ComponentOne C1.Win.C1Command topic bar (not served by any registry): a painted, scrolling
+' navigation panel that lists its visible C1TopicPages as headers (a click collapses or expands a page)
+' with their visible C1TopicLinks under them; a click on a link raises LinkClick, and ToolTip texts show.
+Imports System.Collections.ObjectModel
+
+Namespace C1.Win.C1Command
+
+    Public Class C1TopicBarClickEventArgs
+        Inherits EventArgs
+
+        Public Sub New(link As C1TopicLink)
+            Me.Link = link
+        End Sub
+
+        Public ReadOnly Property Link As C1TopicLink
+    End Class
+
+    Public Class C1TopicBar
+        Inherits ScrollableControl
+
+        Private Const HeaderHeight As Integer = 26, LinkHeight As Integer = 22
+        Private ReadOnly _tip As New ToolTip()
+        Private _hot As Object
+        Private _boldFont As Font
+
+        Public Event LinkClick As EventHandler(Of C1TopicBarClickEventArgs)
+
+        Public Sub New()
+            Pages = New C1TopicPageCollection(Me)
+            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
+                     ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
+            AutoScroll = True
+            BackColor = SystemColors.Window
+        End Sub
+
+        Public ReadOnly Property Pages As C1TopicPageCollection
+
+        Protected Overridable Sub OnLinkClick(e As C1TopicBarClickEventArgs)
+            RaiseEvent LinkClick(Me, e)
+        End Sub
+
+        ' Every shown page header and link with its rectangle at the current scroll position, top to bottom.
+        Private Iterator Function Entries() As IEnumerable(Of (Item As Object, Bounds As Rectangle))
+            Dim y = AutoScrollPosition.Y
+            For Each p In Pages
+                If Not p.Visible Then Continue For
+                Yield (p, New Rectangle(0, y, ClientSize.Width, HeaderHeight))
+                y += HeaderHeight
+                If Not p.Collapsed Then
+                    For Each l In p.Links
+                        If Not l.Visible Then Continue For
+                        Yield (l, New Rectangle(10, y, ClientSize.Width - 10, LinkHeight))
+                        y += LinkHeight
+                    Next
+                End If
+                y += 4
+            Next
+        End Function
+
+        ' Called when a page or link changes: sets the scroll range and repaints.
+        Friend Sub Changed()
+            Dim bottom = 0
+            For Each en In Entries()
+                bottom = en.Bounds.Bottom - AutoScrollPosition.Y
+            Next
+            AutoScrollMinSize = New Size(0, bottom)
+            Invalidate()
+        End Sub
+
+        Private Function HitTest(pt As Point) As Object
+            For Each en In Entries()
+                If en.Bounds.Contains(pt) Then Return en.Item
+            Next
+            Return Nothing
+        End Function
+
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If _boldFont Is Nothing Then _boldFont = New Font(Font, FontStyle.Bold)
+            For Each en In Entries()
+                Dim r = en.Bounds
+                Dim page = TryCast(en.Item, C1TopicPage)
+                If page IsNot Nothing Then
+                    e.Graphics.FillRectangle(SystemBrushes.Control, r)
+                    e.Graphics.DrawLine(SystemPens.ControlDark, r.Left, r.Bottom - 1, r.Right, r.Bottom - 1)
+                    DrawEntry(e.Graphics, r, page.Image, page.Text, _boldFont, SystemColors.ControlText)
+                    TextRenderer.DrawText(e.Graphics, If(page.Collapsed, "+", "-"), _boldFont,
+                        New Rectangle(r.Right - 20, r.Y, 16, r.Height), SystemColors.ControlText, TextFormatFlags.VerticalCenter)
+                Else
+                    Dim link = DirectCast(en.Item, C1TopicLink)
+                    Using f As New Font(Font, If(link Is _hot, FontStyle.Underline, FontStyle.Regular))
+                        DrawEntry(e.Graphics, r, link.Image, link.Text, f, SystemColors.HotTrack)
+                    End Using
+                End If
+            Next
+        End Sub
+
+        Private Shared Sub DrawEntry(g As Graphics, r As Rectangle, img As Image, text As String, f As Font, color As Color)
+            Dim x = r.X + 4
+            If img IsNot Nothing Then g.DrawImage(img, x, r.Y + (r.Height - 16) \ 2, 16, 16) : x += 20
+            TextRenderer.DrawText(g, text, f, New Rectangle(x, r.Y, r.Right - x - 20, r.Height), color,
+                                  TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
+        End Sub
+
+        Protected Overrides Sub OnFontChanged(e As EventArgs)
+            _boldFont = Nothing
+            MyBase.OnFontChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim hit = HitTest(e.Location)
+            If hit Is _hot Then Return
+            _hot = hit
+            Cursor = If(TypeOf hit Is C1TopicLink, Cursors.Hand, Cursors.Default)
+            _tip.SetToolTip(Me, If(TryCast(hit, C1TopicLink)?.ToolTip, TryCast(hit, C1TopicPage)?.ToolTip))
+            Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnMouseLeave(e As EventArgs)
+            MyBase.OnMouseLeave(e)
+            _hot = Nothing
+            Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            Dim hit = HitTest(e.Location)
+            If TypeOf hit Is C1TopicPage Then
+                Dim page = DirectCast(hit, C1TopicPage)
+                page.Collapsed = Not page.Collapsed
+            ElseIf TypeOf hit Is C1TopicLink Then
+                OnLinkClick(New C1TopicBarClickEventArgs(DirectCast(hit, C1TopicLink)))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnResize(e As EventArgs)
+            MyBase.OnResize(e)
+            Changed()
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then _tip.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
+    Public Class C1TopicPage
+        Private _text As String, _image As Image
+        Private _visible As Boolean = True, _collapsed As Boolean
+        Friend Owner As C1TopicBar
+
+        Public Sub New()
+            Links = New C1TopicLinkCollection(Me)
+        End Sub
+
+        Public Sub New(text As String)
+            Me.New()
+            _text = text
+        End Sub
+
+        Public Property Name As String
+        Public Property ToolTip As String
+        ' Stored only; the program loads the image itself.
+        Public Property ImageFile As String
+        Public ReadOnly Property Links As C1TopicLinkCollection
+
+        Public Property Text As String
+            Get
+                Return _text
+            End Get
+            Set(value As String)
+                _text = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property Image As Image
+            Get
+                Return _image
+            End Get
+            Set(value As Image)
+                _image = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                Changed()
+            End Set
+        End Property
+
+        ' True shows only the header, without the links.
+        Public Property Collapsed As Boolean
+            Get
+                Return _collapsed
+            End Get
+            Set(value As Boolean)
+                _collapsed = value
+                Changed()
+            End Set
+        End Property
+
+        Friend Sub Changed()
+            Owner?.Changed()
+        End Sub
+    End Class
+
+    Public Class C1TopicLink
+        Private _text As String, _image As Image
+        Private _visible As Boolean = True
+        Friend Page As C1TopicPage
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(text As String)
+            _text = text
+        End Sub
+
+        Public Property Name As String
+        Public Property ToolTip As String
+        ' Stored only; the program loads the image itself.
+        Public Property ImageFile As String
+
+        Public Property Text As String
+            Get
+                Return _text
+            End Get
+            Set(value As String)
+                _text = value
+                Page?.Changed()
+            End Set
+        End Property
+
+        Public Property Image As Image
+            Get
+                Return _image
+            End Get
+            Set(value As Image)
+                _image = value
+                Page?.Changed()
+            End Set
+        End Property
+
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                Page?.Changed()
+            End Set
+        End Property
+    End Class
+
+    Public Class C1TopicPageCollection
+        Inherits Collection(Of C1TopicPage)
+
+        Private ReadOnly _owner As C1TopicBar
+
+        Friend Sub New(owner As C1TopicBar)
+            _owner = owner
+        End Sub
+
+        ' The page with the given Name, or Nothing.
+        Default Public Overloads ReadOnly Property Item(name As String) As C1TopicPage
+            Get
+                Return Me.FirstOrDefault(Function(p) p.Name = name)
+            End Get
+        End Property
+
+        Protected Overrides Sub InsertItem(index As Integer, item As C1TopicPage)
+            MyBase.InsertItem(index, item)
+            item.Owner = _owner
+            _owner.Changed()
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index)
+            _owner.Changed()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            _owner.Changed()
+        End Sub
+    End Class
+
+    Public Class C1TopicLinkCollection
+        Inherits Collection(Of C1TopicLink)
+
+        Private ReadOnly _page As C1TopicPage
+
+        Friend Sub New(page As C1TopicPage)
+            _page = page
+        End Sub
+
+        ' The link with the given Name, or Nothing.
+        Default Public Overloads ReadOnly Property Item(name As String) As C1TopicLink
+            Get
+                Return Me.FirstOrDefault(Function(l) l.Name = name)
+            End Get
+        End Property
+
+        Protected Overrides Sub InsertItem(index As Integer, item As C1TopicLink)
+            MyBase.InsertItem(index, item)
+            item.Page = _page
+            _page.Changed()
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index)
+            _page.Changed()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            _page.Changed()
+        End Sub
+    End Class
+
+End Namespace

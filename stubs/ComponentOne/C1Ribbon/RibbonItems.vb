@@ -1,0 +1,427 @@
+' Stand-in for ComponentOne C1.Win.C1Ribbon items (not served by any registry): each RibbonItem is shown by
+' one WinForms ToolStripItem that follows its Text, images, TextImageRelation, ToolTip, ForeColor, Enabled
+' and Visible, and whose click raises the item's Click; tabs hold groups, groups hold items.
+Imports System.Collections.ObjectModel
+Imports System.ComponentModel
+Imports WinTextImageRelation = System.Windows.Forms.TextImageRelation
+
+Namespace C1.Win.C1Ribbon
+
+    Public Class RibbonItem
+        Inherits Component
+
+        Private _text, _toolTip As String
+        Private _enabled As Boolean = True, _visible As Boolean = True, _autoHideText As Boolean
+        Private _foreColor As Color = Color.Empty
+        Private _largeImage, _smallImage As Image
+        Private _textImageRelation As TextImageRelationEnum = TextImageRelationEnum.Automatic
+        Private _tool As ToolStripItem
+
+        Public Event Click As EventHandler
+
+        Public Property Name As String
+        Public Property UserData As Object
+
+        Public Property Text As String
+            Get
+                Return _text
+            End Get
+            Set(value As String)
+                _text = value
+                Sync()
+            End Set
+        End Property
+
+        Public Property ToolTip As String
+            Get
+                Return _toolTip
+            End Get
+            Set(value As String)
+                _toolTip = value
+                Sync()
+            End Set
+        End Property
+
+        Public Property Enabled As Boolean
+            Get
+                Return _enabled
+            End Get
+            Set(value As Boolean)
+                _enabled = value
+                Sync()
+            End Set
+        End Property
+
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                Sync()
+            End Set
+        End Property
+
+        ' Hides the text while the item shows its small image.
+        Public Property AutoHideText As Boolean
+            Get
+                Return _autoHideText
+            End Get
+            Set(value As Boolean)
+                _autoHideText = value
+                Sync()
+            End Set
+        End Property
+
+        Public Property ForeColor As Color
+            Get
+                Return _foreColor
+            End Get
+            Set(value As Color)
+                _foreColor = value
+                Sync()
+            End Set
+        End Property
+
+        Public Property LargeImage As Image
+            Get
+                Return _largeImage
+            End Get
+            Set(value As Image)
+                _largeImage = value
+                Sync()
+            End Set
+        End Property
+
+        Public Property SmallImage As Image
+            Get
+                Return _smallImage
+            End Get
+            Set(value As Image)
+                _smallImage = value
+                Sync()
+            End Set
+        End Property
+
+        ' Automatic and ImageAboveText show the large image (when there is one) above the text;
+        ' ImageBeforeText shows the small image before it.
+        Public Property TextImageRelation As TextImageRelationEnum
+            Get
+                Return _textImageRelation
+            End Get
+            Set(value As TextImageRelationEnum)
+                _textImageRelation = value
+                Sync()
+            End Set
+        End Property
+
+        ' The tool item that shows this ribbon item, made on first use.
+        Friend ReadOnly Property ToolItem As ToolStripItem
+            Get
+                If _tool Is Nothing Then
+                    _tool = CreateToolItem()
+                    _tool.Tag = Me
+                    AddHandler _tool.Click, Sub() OnClick(EventArgs.Empty)
+                    Sync()
+                End If
+                Return _tool
+            End Get
+        End Property
+
+        Friend Overridable Function CreateToolItem() As ToolStripItem
+            Return New ToolStripButton()
+        End Function
+
+        Protected Overridable Sub OnClick(e As EventArgs)
+            RaiseEvent Click(Me, e)
+        End Sub
+
+        Friend Overridable Sub Sync()
+            If _tool Is Nothing Then Return
+            Dim large = _largeImage IsNot Nothing AndAlso _textImageRelation <> TextImageRelationEnum.ImageBeforeText
+            Dim img = If(large, _largeImage, _smallImage)
+            If TypeOf _tool IsNot ToolStripControlHost OrElse TypeOf _tool Is ToolStripTextBox Then
+                _tool.Text = If(_autoHideText AndAlso Not large AndAlso img IsNot Nothing, "", _text)
+            End If
+            _tool.Image = img
+            _tool.ImageScaling = ToolStripItemImageScaling.None
+            _tool.TextImageRelation = If(large, WinTextImageRelation.ImageAboveText, WinTextImageRelation.ImageBeforeText)
+            _tool.ToolTipText = _toolTip
+            _tool.Enabled = _enabled
+            _tool.Visible = _visible
+            If Not _foreColor.IsEmpty Then _tool.ForeColor = _foreColor
+        End Sub
+    End Class
+
+    Public Class RibbonButton
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonLabel
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripLabel()
+        End Function
+    End Class
+
+    Public Class RibbonTextBox
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripTextBox()
+        End Function
+    End Class
+
+    Public Class RibbonComboBox
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripComboBox()
+        End Function
+    End Class
+
+    Public Class RibbonFontComboBox
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Dim box As New ToolStripComboBox()
+            box.Items.AddRange(FontFamily.Families.Select(Function(f) f.Name).ToArray())
+            Return box
+        End Function
+    End Class
+
+    Public Class RibbonCheckBox
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripButton() With {.CheckOnClick = True}
+        End Function
+    End Class
+
+    Public Class RibbonToggleButton
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripButton() With {.CheckOnClick = True}
+        End Function
+    End Class
+
+    Public Class RibbonSeparator
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripSeparator()
+        End Function
+    End Class
+
+    Public Class RibbonProgressBar
+        Inherits RibbonItem
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripProgressBar()
+        End Function
+    End Class
+
+    Public Class RibbonDatePicker
+        Inherits RibbonItem
+
+        Private ReadOnly _picker As New DateTimePicker With {.ShowCheckBox = True, .Checked = False, .Format = DateTimePickerFormat.Short, .Width = 110}
+
+        ' True while no date is chosen (the picker's check box is clear).
+        Public Property ValueIsNull As Boolean
+            Get
+                Return Not _picker.Checked
+            End Get
+            Set(value As Boolean)
+                _picker.Checked = Not value
+            End Set
+        End Property
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripControlHost(_picker)
+        End Function
+    End Class
+
+    Public Class RibbonNumericBox
+        Inherits RibbonItem
+
+        Private ReadOnly _box As New NumericUpDown With {.Width = 70, .Text = ""}
+
+        ' True while the box is empty.
+        Public Property ValueIsNull As Boolean
+            Get
+                Return _box.Text.Trim() = ""
+            End Get
+            Set(value As Boolean)
+                If value Then _box.Text = "" Else _box.Text = _box.Value.ToString()
+            End Set
+        End Property
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return New ToolStripControlHost(_box)
+        End Function
+    End Class
+
+    Public Class RibbonApplicationMenu
+        Inherits RibbonItem
+
+        Public Property DropDownWidth As Integer = 300
+    End Class
+
+    Public Class RibbonSplitButton
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonMenu
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonColorPicker
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonQat
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonConfigToolBar
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonToolBar
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonToggleGroup
+        Inherits RibbonItem
+    End Class
+
+    Public Class RibbonTab
+        Inherits RibbonItem
+
+        Friend Ribbon As C1Ribbon
+
+        Public ReadOnly Property Groups As New RibbonGroupCollection
+
+        ' A click on the tab's button selects the tab.
+        Protected Overrides Sub OnClick(e As EventArgs)
+            If Ribbon IsNot Nothing Then Ribbon.SelectedTab = Me
+            MyBase.OnClick(e)
+        End Sub
+    End Class
+
+    Public Class RibbonGroup
+        Inherits RibbonItem
+
+        Private _panel As Panel
+        Private _strip As ToolStrip
+        Private _caption As Label
+
+        Public ReadOnly Property Items As New RibbonItemCollection
+
+        ' The panel that shows the group: its items in a ToolStrip over a caption with the group's Text.
+        Friend Function GroupPanel() As Panel
+            If _panel Is Nothing Then
+                _strip = New ToolStrip With {.GripStyle = ToolStripGripStyle.Hidden, .Dock = DockStyle.Fill, .AutoSize = False}
+                _caption = New Label With {.Dock = DockStyle.Bottom, .Height = 18, .TextAlign = ContentAlignment.MiddleCenter}
+                _panel = New Panel With {.BorderStyle = BorderStyle.FixedSingle, .Margin = New Padding(2)}
+                _panel.Controls.Add(_strip)
+                _panel.Controls.Add(_caption)
+            End If
+            _strip.Items.Clear()
+            For Each it In Items
+                _strip.Items.Add(it.ToolItem)
+            Next
+            Sync()
+            Return _panel
+        End Function
+
+        Friend Overrides Sub Sync()
+            MyBase.Sync()
+            If _panel Is Nothing Then Return
+            _caption.Text = Text
+            _panel.Visible = Visible
+            _panel.Width = Math.Max(_strip.GetPreferredSize(Size.Empty).Width, TextRenderer.MeasureText(If(Text, ""), _caption.Font).Width) + 8
+        End Sub
+    End Class
+
+    Public Class RibbonItemCollection
+        Inherits Collection(Of RibbonItem)
+
+        ' Called after an item is added or removed, so the owner can show the change.
+        Friend OnChange As Action
+
+        ' The item with the given Name, or Nothing.
+        Default Public Overloads ReadOnly Property Item(name As String) As RibbonItem
+            Get
+                Return Me.FirstOrDefault(Function(i) i.Name = name)
+            End Get
+        End Property
+
+        Protected Overrides Sub InsertItem(index As Integer, item As RibbonItem)
+            MyBase.InsertItem(index, item)
+            OnChange?.Invoke()
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index)
+            OnChange?.Invoke()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            OnChange?.Invoke()
+        End Sub
+    End Class
+
+    Public Class RibbonGroupCollection
+        Inherits Collection(Of RibbonGroup)
+
+        Friend OnChange As Action
+
+        ' The group with the given Name, or Nothing.
+        Default Public Overloads ReadOnly Property Item(name As String) As RibbonGroup
+            Get
+                Return Me.FirstOrDefault(Function(g) g.Name = name)
+            End Get
+        End Property
+
+        Protected Overrides Sub InsertItem(index As Integer, item As RibbonGroup)
+            MyBase.InsertItem(index, item)
+            OnChange?.Invoke()
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index)
+            OnChange?.Invoke()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            OnChange?.Invoke()
+        End Sub
+    End Class
+
+    Public Class RibbonTabCollection
+        Inherits Collection(Of RibbonTab)
+
+        Friend OnChange As Action
+
+        Protected Overrides Sub InsertItem(index As Integer, item As RibbonTab)
+            MyBase.InsertItem(index, item)
+            OnChange?.Invoke()
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index)
+            OnChange?.Invoke()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            OnChange?.Invoke()
+        End Sub
+    End Class
+
+End Namespace
