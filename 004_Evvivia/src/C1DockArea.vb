@@ -56,4 +56,28 @@ Partial Friend Class C1DockArea
     Private Sub DoAutoHide()
         HideDockArea()
     End Sub
+
+    ''' <summary>
+    ''' While auto-hide is on: the area opens to its dock size when the mouse is over it and folds
+    ''' away when the mouse has left and the focus is elsewhere.
+    ''' </summary>
+    Private Sub Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer.Tick
+        If Me.ClientRectangle.Contains(Me.PointToClient(Cursor.Position)) Then
+            SetExtent(_dockSize)
+        ElseIf Not Me.ContainsFocus Then
+            DoAutoHide()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Folds the area to a 24-pixel strip along its edge, which the mouse can still reach.
+    ''' </summary>
+    Private Sub HideDockArea()
+        SetExtent(24)
+    End Sub
+
+    Private Sub SetExtent(ByVal size As Integer)
+        If size <= 0 Then Return
+        If Me.Dock = DockStyle.Left OrElse Me.Dock = DockStyle.Right Then Me.Width = size Else Me.Height = size
+    End Sub
 End Class

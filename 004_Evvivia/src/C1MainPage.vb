@@ -20,4 +20,20 @@ Partial Friend Class C1MainPage
         UpdateLayout()
     End Sub
 
+    ''' <summary>
+    ''' Puts the dock areas on the page and lets the table's grid fill the space they leave.
+    ''' </summary>
+    Private Sub UpdateLayout()
+        Me.SuspendLayout()
+        For Each area As C1DockArea In {_topDockArea, _bottomDockArea, _leftDockArea, _rightDockArea}
+            If area IsNot Nothing AndAlso area.Parent IsNot Me Then Me.Controls.Add(area)
+        Next
+        If Table IsNot Nothing AndAlso Table.Grid IsNot Nothing Then
+            Table.Grid.Dock = DockStyle.Fill
+            If Table.Grid.Parent IsNot Me Then Me.Controls.Add(Table.Grid)
+            Table.Grid.BringToFront()
+        End If
+        Me.ResumeLayout()
+    End Sub
+
 End Class

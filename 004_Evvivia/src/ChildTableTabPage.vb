@@ -11,6 +11,18 @@ Partial Friend Class ChildTableTabPage
     ''' <summary>
     ''' Reloads the page only by calling FillData.
     ''' </summary>
+    ''' <summary>
+    ''' Shows the child table's grid on this page, filling it, and repaints it.
+    ''' </summary>
+    Private Sub FillData()
+        If Table Is Nothing OrElse Table.Grid Is Nothing Then Return
+        If Table.Grid.Parent IsNot Me Then
+            Table.Grid.Dock = DockStyle.Fill
+            Me.Controls.Add(Table.Grid)
+        End If
+        Table.Grid.Refresh()
+    End Sub
+
     Private Sub RefreshData()
         Me.FillData()
     End Sub

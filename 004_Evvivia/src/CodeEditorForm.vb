@@ -17,6 +17,14 @@ Friend Class CodeEditorForm
         UpdateView()
     End Sub
 
+    ''' <summary>
+    ''' Shows the current values in both property grids again.
+    ''' </summary>
+    Private Sub UpdateView()
+        PropertyGrid1.Refresh()
+        PropertyGrid2.Refresh()
+    End Sub
+
     Private Sub RefreshForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Refresh()
     End Sub

@@ -34,6 +34,35 @@ Partial Public Class Col
     Private _AllowMerging As Boolean
 
     ''' <summary>
+    ''' The column of the table that shows the data column of this name; it starts visible and
+    ''' editable. (Optional parameters, so that ButtonCol is made without them.)
+    ''' </summary>
+    Friend Sub New(Optional ByVal table As Table = Nothing, Optional ByVal name As String = Nothing)
+        _Table = table
+        _Name = name
+        _visible = BooleanEnum.T
+        _allowedit = BooleanEnum.T
+    End Sub
+
+    ''' <summary>
+    ''' Whether the data column holds numbers.
+    ''' </summary>
+    Public ReadOnly Property IsNumeric() As Boolean
+        Get
+            Return Me.DataCol.IsNumeric
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Whether the data column holds dates.
+    ''' </summary>
+    Public ReadOnly Property IsDate() As Boolean
+        Get
+            Return Me.DataCol.IsDate
+        End Get
+    End Property
+
+    ''' <summary>
     ''' 获取此列的名称。
     ''' </summary>
     ''' <value></value>
@@ -625,7 +654,7 @@ Partial Public Class Col
     ''' 获取弹出下拉菜单的控件
     ''' </summary>
     ''' <remarks></remarks>
-    Friend ColWindowControl As System.Windows.Forms.Control
+    Friend ColWindowControl As Object
     ''' <summary>
     ''' 获取文件管理器
     ''' </summary>
@@ -649,4 +678,14 @@ Partial Public Class Col
             Return TryCast(Me.ColWindowControl, Evvivia.WinForm.PictureViewer)
         End Get
     End Property
+
+    ''' <summary>
+    ''' Column settings can only be changed while the table is in design state; a column that
+    ''' belongs to no table accepts any change.
+    ''' </summary>
+    Private Sub CheckDesignTime()
+        If Me._Table IsNot Nothing AndAlso Me._Table.State <> TableState.Design Then
+            Throw New NotSupportedException("只能在设计状态下修改列的设置")
+        End If
+    End Sub
 End Class

@@ -9,6 +9,45 @@ Partial Public Class ColCollection
     ''' </summary>
     Private _cols As Dictionary(Of String, Evvivia.Col)
     Private _Table As Table
+
+    Friend Sub New(ByVal table As Table)
+        _Table = table
+        _cols = New Dictionary(Of String, Evvivia.Col)
+    End Sub
+
+    ''' <summary>
+    ''' Whether a column of this name is in the collection.
+    ''' </summary>
+    Public Function Contains(ByVal name As String) As Boolean
+        Return Me._cols.ContainsKey(name)
+    End Function
+
+    ''' <summary>
+    ''' The column of this name, made and added when the collection does not have it yet.
+    ''' </summary>
+    Friend Function Add(ByVal name As String) As Col
+        If Not Me._cols.ContainsKey(name) Then Me._cols.Add(name, New Col(Me._Table, name))
+        Return Me._cols(name)
+    End Function
+
+    ''' <summary>
+    ''' The index of the named column in this collection, or -1 when there is none.
+    ''' </summary>
+    Friend Function GetColIndex(ByVal name As String) As Integer
+        For i As Integer = 0 To Me.Count - 1
+            If Me(i).Name = name Then Return i
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' The column layout can only be changed while the table is in design state.
+    ''' </summary>
+    Private Sub CheckDesignTime()
+        If Me._Table.State <> TableState.Design Then
+            Throw New NotSupportedException("只能在设计状态下修改列的设置")
+        End If
+    End Sub
     ''' <summary>
     ''' 获取与指定的名称相关联的 Col。
     ''' </summary>

@@ -669,4 +669,13 @@ Friend Class ColumnProperties
 
 #End Region
 
+    ''' <summary>
+    ''' Kept for the column but not shown in the grid: the folder a file was last taken from, and
+    ''' the dictionaries DataCol.Initdata builds from DataMap and ImageMap.
+    ''' </summary>
+    <Browsable(False)> Public Property LastFolder() As String
+    <Browsable(False)> Public Property DataDictionary() As System.Collections.IDictionary
+    <Browsable(False)> Public Property imageDictionary() As System.Collections.IDictionary
+    <Browsable(False)> Public Property imageValues() As String
+
 End Class

@@ -148,6 +148,22 @@ Public Class DataRowEventArgs
 
 End Class
 
+Partial Public Class Connection
+
+    Friend ReadOnly Property Name() As String
+        Get
+            Return _name
+        End Get
+    End Property
+
+    Friend ReadOnly Property ConnectionString() As String
+        Get
+            Return _connectionstring
+        End Get
+    End Property
+
+End Class
+
 Partial Public Class DataRowCollection
     Implements IEnumerable(Of DataRow)
 
@@ -161,6 +177,18 @@ Partial Public Class DataRowCollection
         sourceTable = table
         rows = table.Select()
     End Sub
+
+    Public ReadOnly Property Count() As Integer
+        Get
+            Return rows.Length
+        End Get
+    End Property
+
+    Default Public ReadOnly Property Item(ByVal index As Integer) As DataRow
+        Get
+            Return New DataRow(rows(index))
+        End Get
+    End Property
 
     Public Function GetEnumerator() As IEnumerator(Of DataRow) Implements IEnumerable(Of DataRow).GetEnumerator
         Return New DataRowEnumerator(rows)

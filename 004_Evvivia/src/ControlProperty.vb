@@ -198,20 +198,20 @@ Public Overloads Property TabStop() As Boolean
             ' Control declares no TopMost, so this call is bound at run time against ChildCtl's
             ' actual type. A type without the member throws MissingMemberException as soon as the
             ' grid reads this row.
-            Return ChildCtl.TopMost
+            Return CObj(ChildCtl).TopMost
         End Get
         Set(ByVal value As Boolean)
-            ChildCtl.TopMost = value
+            CObj(ChildCtl).TopMost = value
         End Set
     End Property
     <Category("行为"), DisplayName("最底层"), PropertyOrder(4.002), DefaultValue(False), MergableProperty(False), Description("设置控件是否位于其它控件之下。")> _
 Overloads Property BackMost() As Boolean
         Get
             ' This is bound at run time like TopMost, so ChildCtl's type must expose BackMost too.
-            Return ChildCtl.BackMost
+            Return CObj(ChildCtl).BackMost
         End Get
         Set(ByVal value As Boolean)
-            ChildCtl.BackMost = value
+            CObj(ChildCtl).BackMost = value
         End Set
     End Property
 
@@ -431,19 +431,19 @@ Friend Class CalendarProperty
     <PropertyOrder(0.6), Category("外观"), DefaultValue(1), DisplayName("水平月数"), MergableProperty(True)> _
     Overloads Property XMonths() As Integer
         Get
-            Return CType(ChildCtl, MonthCalendar).XMonths
+            Return CType(ChildCtl, MonthCalendar).CalendarDimensions.Width
         End Get
         Set(ByVal value As Integer)
-            CType(ChildCtl, MonthCalendar).XMonths = value
+            CType(ChildCtl, MonthCalendar).CalendarDimensions = New Size(value, CType(ChildCtl, MonthCalendar).CalendarDimensions.Height)
         End Set
     End Property
     <PropertyOrder(0.7), Category("外观"), DefaultValue(1), DisplayName("垂直月数"), MergableProperty(True)> _
   Overloads Property YMonths() As Integer
         Get
-            Return CType(ChildCtl, MonthCalendar).YMonths
+            Return CType(ChildCtl, MonthCalendar).CalendarDimensions.Height
         End Get
         Set(ByVal value As Integer)
-            CType(ChildCtl, MonthCalendar).YMonths = value
+            CType(ChildCtl, MonthCalendar).CalendarDimensions = New Size(CType(ChildCtl, MonthCalendar).CalendarDimensions.Width, value)
         End Set
     End Property
     <PropertyOrder(2.1), Category("外观"), DefaultValue(CInt(-16777216)), DisplayName("标题背景颜色"), MergableProperty(True)> _
@@ -706,21 +706,21 @@ Public Shadows Property DoubleClick() As EventString
     <Category("样式"), DisplayName("边框颜色"), PropertyOrder(1), DefaultValue(0), MergableProperty(True)> _
     Public Property BorderColor() As Color
         Get
-            ' The style rows cast to the Button type that carries BorderSettings and
-            ' ColorSettings. A control without them throws InvalidCastException here.
-            Return CType(Me.ChildCtl, Button).BorderSettings.Color
+            ' The style rows cast to Button and use its FlatAppearance (border and mouse colours).
+            ' A control that is not a Button throws InvalidCastException here.
+            Return CType(Me.ChildCtl, Button).FlatAppearance.BorderColor
         End Get
         Set(ByVal value As Color)
-            CType(Me.ChildCtl, Button).BorderSettings.Color = value
+            CType(Me.ChildCtl, Button).FlatAppearance.BorderColor = value
         End Set
     End Property
     <Category("样式"), DisplayName("边框厚度"), PropertyOrder(1.1), DefaultValue(1), MergableProperty(True)> _
   Public Property BorderSize() As Integer
         Get
-            Return CType(Me.ChildCtl, Button).BorderSettings.Width
+            Return CType(Me.ChildCtl, Button).FlatAppearance.BorderSize
         End Get
         Set(ByVal value As Integer)
-            CType(Me.ChildCtl, Button).BorderSettings.Width = value
+            CType(Me.ChildCtl, Button).FlatAppearance.BorderSize = value
         End Set
     End Property
     <Category("样式"), DisplayName("背景颜色"), PropertyOrder(2), MergableProperty(True)> _
@@ -737,19 +737,19 @@ Public Shadows Property DoubleClick() As EventString
     <Category("样式"), DisplayName("鼠标按下时的背景颜色"), PropertyOrder(3), MergableProperty(True), DefaultValue(0)> _
  Public Property MouseDownBackColor() As Color
         Get
-            Return CType(Me.ChildCtl, Button).ColorSettings.MouseDown
+            Return CType(Me.ChildCtl, Button).FlatAppearance.MouseDownBackColor
         End Get
         Set(ByVal value As Color)
-            CType(Me.ChildCtl, Button).ColorSettings.MouseDown = value
+            CType(Me.ChildCtl, Button).FlatAppearance.MouseDownBackColor = value
         End Set
     End Property
     <Category("样式"), DisplayName("鼠标经过时的背景颜色"), PropertyOrder(4), DefaultValue(0), MergableProperty(True)> _
    Public Property MouseOverBackColor() As Color
         Get
-            Return CType(Me.ChildCtl, Button).ColorSettings.MouseOver
+            Return CType(Me.ChildCtl, Button).FlatAppearance.MouseOverBackColor
         End Get
         Set(ByVal value As Color)
-            CType(Me.ChildCtl, Button).ColorSettings.MouseOver = value
+            CType(Me.ChildCtl, Button).FlatAppearance.MouseOverBackColor = value
         End Set
     End Property
 End Class

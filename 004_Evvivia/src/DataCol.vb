@@ -320,7 +320,7 @@ Partial Public Class DataCol
     Get
       ' The column must belong to a table. The lookup goes by the ADO.NET table name, so a
       ' renamed DataTable has to stay in step with the Tables key.
-      Return Tables(_Col.Table.TableName)
+      Return DataTables(_Col.Table.TableName)
     End Get
   End Property
 #End Region
@@ -633,10 +633,10 @@ Partial Public Class DataCol
   End Property
   Friend Property TreeSourceTable() As String
     Get
-      Return _Setting.TreeSourceTable
+      Return _Setting.TreeDataTable
     End Get
     Set(ByVal value As String)
-      _Setting.TreeSourceTable = value
+      _Setting.TreeDataTable = value
     End Set
   End Property
   Friend Property TreeBuildCols() As String
@@ -901,13 +901,13 @@ Partial Public Class DataCol
 
   Public Property DefaultFolder() As String
     Get
-      Return _Setting.DefaultFolder
+      Return _Setting.FolderName
     End Get
     Set(ByVal value As String)
 #If Not Cloud Then
       CheckUpdating()
 #End If
-      _Setting.DefaultFolder = value
+      _Setting.FolderName = value
     End Set
   End Property
 
@@ -1221,10 +1221,10 @@ Partial Public Class DataCol
 
   Friend Property CustomImage() As String
     Get
-      Return _Setting.CustomImage
+      Return _Setting.DockImage
     End Get
     Set(ByVal value As String)
-      _Setting.CustomImage = value
+      _Setting.DockImage = value
     End Set
   End Property
 
@@ -1279,6 +1279,94 @@ Partial Public Class DataCol
     End Set
   End Property
 
+#End Region
+
+#Region "关系和检查"
+  ''' <summary>
+  ''' Whether the data column numbers its values itself.
+  ''' </summary>
+  Public ReadOnly Property AutoIncrement() As Boolean
+    Get
+      Return _Col.AutoIncrement
+    End Get
+  End Property
+
+  ''' <summary>
+  ''' The column collection of the data table this column belongs to.
+  ''' </summary>
+  Friend ReadOnly Property ParentCols() As DataColCollection
+    Get
+      Return Me.DataTable.DataCols
+    End Get
+  End Property
+
+  ''' <summary>
+  ''' Settings of the relation in which this column is the child column; Relation writes them to
+  ''' all of its child columns.
+  ''' </summary>
+  Friend Property ParentCascadeDelete As Boolean
+  Friend Property ParentCascadeUpdate As Boolean
+  Friend Property RelationPath As RelationPathEnum
+
+  ''' <summary>
+  ''' The column's settings can only be changed while the project is in design mode.
+  ''' </summary>
+  Private Sub CheckUpdating()
+    If Not ProjectGlobals.IsDesignMode Then
+      Throw New NotSupportedException("只能在设计状态下修改数据列的属性")
+    End If
+  End Sub
+
+  ''' <summary>
+  ''' With numeric True: whether the column holds numbers; with False: whether it holds dates.
+  ''' </summary>
+  Private Shared Function CheckColType(ByVal col As System.Data.DataColumn, ByVal numeric As Boolean) As Boolean
+    Select Case Type.GetTypeCode(col.DataType)
+      Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32,
+           TypeCode.Int64, TypeCode.UInt64, TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+        Return numeric
+      Case TypeCode.DateTime
+        Return Not numeric
+    End Select
+    Return False
+  End Function
+
+  ''' <summary>
+  ''' NumericType is read-only, so it changes only here; a change is noted in TypeChanged.
+  ''' </summary>
+  Private Sub SetNumericType(ByVal value As NumericTypeEnum)
+    If _NumericType <> value Then
+      _NumericType = value
+      TypeChanged = True
+    End If
+  End Sub
+
+  ''' <summary>
+  ''' Rebuilds the dictionaries from DataMap and ImageMap. A map lists its entries separated by
+  ''' "|", each entry being "value,display text" (for ImageMap "value,image file", the file relative
+  ''' to the project folder); imageValues lists the values that have an image, separated by "|".
+  ''' </summary>
+  Private Sub Initdata()
+    Dim data As New Dictionary(Of String, String)
+    For Each pair As String() In SplitMap(_Setting.DataMap)
+      data(pair(0)) = pair(1)
+    Next
+    Dim images As New Dictionary(Of String, Image)
+    For Each pair As String() In SplitMap(_Setting.ImageMap)
+      Dim file As String = IO.Path.Combine(If(GlobalProperties.ProjectPath, ""), pair(1))
+      If IO.File.Exists(file) Then images(pair(0)) = Image.FromFile(file)
+    Next
+    _Setting.DataDictionary = data
+    _Setting.imageDictionary = images
+    _Setting.imageValues = String.Join("|", images.Keys)
+  End Sub
+
+  Private Shared Iterator Function SplitMap(ByVal map As String) As IEnumerable(Of String())
+    For Each entry As String In If(map, "").Split("|"c)
+      Dim i As Integer = entry.IndexOf(","c)
+      If i > 0 Then Yield New String() {entry.Substring(0, i), entry.Substring(i + 1)}
+    Next
+  End Function
 #End Region
 
 #Region "实现类似子例行程序"

@@ -29,6 +29,26 @@ Partial Public Class DataColCollection
         Next
     End Sub
 
+    ''' <summary>
+    ''' The column of that name, or Nothing when the table has none.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal name As String) As DataCol
+        Get
+            Dim col As DataCol = Nothing
+            _cols.TryGetValue(name, col)
+            Return col
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The project's data table these columns belong to.
+    ''' </summary>
+    Public ReadOnly Property ParentTable() As DataTable
+        Get
+            Return GlobalProperties.DataTables(_dataTable.TableName)
+        End Get
+    End Property
+
     Public Function GetEnumerator() As IEnumerator(Of DataCol) Implements IEnumerable(Of DataCol).GetEnumerator
         Return _cols.Values.GetEnumerator()
     End Function

@@ -65,7 +65,7 @@ Public Class DataTable
     Public Property BaseTable() As System.Data.DataTable
         Set(ByVal value As System.Data.DataTable)
             ' Replacing the base table does not clear _dataCols or _Rows, which were built
-            ' over the previous table. Only Refresh clears _Rows.
+            ' over the previous table. Refresh and changes of the rows clear _Rows.
             _DataTable = value
         End Set
         Get
@@ -193,6 +193,11 @@ Public Class DataTable
     Friend Property _frdAsmCrcString() As String
 
     Friend Property _frdCustomImage() As String
+
+    ''' <summary>
+    ''' The images of the tables, by image name; one list for all tables.
+    ''' </summary>
+    Friend Shared ReadOnly _TableImageList As New System.Windows.Forms.ImageList
 
     Friend ReadOnly Property _frdIcon() As Image
         Get
@@ -497,7 +502,7 @@ Public Class DataTable
     Friend _Rows As DataRowCollection
 
     ''' <summary>
-    ''' Rebuilt on the next read after Refresh clears _Rows.
+    ''' Rebuilt on the next read after Refresh, or a change of the rows, clears _Rows.
     ''' </summary>
     Public ReadOnly Property DataRows() As DataRowCollection
         Get
@@ -544,9 +549,187 @@ Public Class DataTable
     ''' <summary>
     ''' Only the row wrapper is dropped. DataCols stays cached.
     ''' </summary>
+    ''' <summary>
+    ''' Adds the variable to this table (rows of Name and Value, keyed by Name), or changes the value
+    ''' of the variable already there.
+    ''' </summary>
+    Friend Sub AddVar(ByVal name As String, ByVal value As Object)
+        If _DataTable Is Nothing Then _DataTable = New System.Data.DataTable("Vars")
+        If _DataTable.Columns.Count = 0 Then
+            _DataTable.PrimaryKey = {_DataTable.Columns.Add("Name", GetType(String))}
+            _DataTable.Columns.Add("Value", GetType(Object))
+        End If
+        Dim row As System.Data.DataRow = _DataTable.Rows.Find(name)
+        If row Is Nothing Then _DataTable.Rows.Add(name, value) Else row("Value") = value
+    End Sub
+
     Public Sub Refresh()
         '把基础表的关联销毁，重新生成基础表的datarow
         _Rows = Nothing
+    End Sub
+
+    Private Sub _DataTable_RowsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _DataTable.RowChanged, _DataTable.RowDeleted, _DataTable.TableCleared
+        _Rows = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The first row (or the one at index) of those that match the filter, in the order of sort;
+    ''' Nothing when there is none.
+    ''' </summary>
+    Public Function Find(ByVal filter As String, Optional ByVal sort As String = "", Optional ByVal index As Integer = 0) As DataRow
+        Dim rows As System.Data.DataRow() = _DataTable.Select(filter, sort)
+        If index < 0 OrElse index >= rows.Length Then Return Nothing
+        Return New DataRow(rows(index))
+    End Function
+
+    ''' <summary>
+    ''' The distinct values of the column among the rows that match the filter, joined by "|" as a
+    ''' combo list, in the order of sort (by default of the column itself).
+    ''' </summary>
+    Public Function GetComboListString(ByVal column As String, Optional ByVal filter As String = "", Optional ByVal sort As String = "") As String
+        Dim values As New List(Of String)
+        For Each r As System.Data.DataRow In _DataTable.Select(filter, If(sort = "", "[" & column & "]", sort))
+            If Not r.IsNull(column) AndAlso Not values.Contains(r(column).ToString()) Then values.Add(r(column).ToString())
+        Next
+        Return String.Join("|", values)
+    End Function
+
+    ''' <summary>
+    ''' A WHERE condition (SQL of the database) for the rows Load reads; empty reads them all.
+    ''' </summary>
+    Public Property LoadFilter() As String
+        Get
+            Return _loadFilter
+        End Get
+        Set(ByVal value As String)
+            _loadFilter = value
+        End Set
+    End Property
+    Private _loadFilter As String
+
+    ''' <summary>
+    ''' Reads the rows (those of LoadFilter) from the database again. With overwrite unsaved changes
+    ''' are dropped; without it the rows with unsaved changes stay as they are (the rows read for
+    ''' them, found by KeyColumns, are left out).
+    ''' </summary>
+    Public Sub Load(ByVal overwrite As Boolean)
+        Dim sql As String = _Adapter.SelectCommand.CommandText
+        If _loadFilter <> "" Then sql = "SELECT * FROM (" & sql & ") WHERE " & _loadFilter
+        Dim fresh As System.Data.DataTable = _DataTable.Clone()
+        Using command As New OdbcCommand(sql, _Adapter.SelectCommand.Connection)
+                If overwrite Then _DataTable.Clear()
+            FillTable(command, If(overwrite, _DataTable, fresh))
+        End Using
+        If overwrite Then Return
+        Dim keys As DataColumn() = KeyColumns()
+        Dim keyOf = Function(r As System.Data.DataRow, version As DataRowVersion) String.Join(ChrW(1), keys.Select(Function(c) r(c.ColumnName, version).ToString()))
+        Dim kept As New HashSet(Of String)(_DataTable.Select("", "", DataViewRowState.ModifiedOriginal Or DataViewRowState.Deleted).Select(Function(r) keyOf(r, DataRowVersion.Original)))
+        For Each r As System.Data.DataRow In _DataTable.Select("", "", DataViewRowState.Unchanged)
+            _DataTable.Rows.Remove(r)
+        Next
+        For Each r As System.Data.DataRow In fresh.Rows
+            If Not kept.Contains(keyOf(r, DataRowVersion.Current)) Then _DataTable.ImportRow(r)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes the added, changed and deleted rows to the database; they are then unchanged.
+    ''' </summary>
+    Public Sub Save()
+        SaveRows(_DataTable.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted))
+    End Sub
+
+    ''' <summary>
+    ''' Writes the given rows of this table to the database through the adapter, which accepts
+    ''' their changes.
+    ''' </summary>
+    Friend Sub SaveRows(ByVal rows As System.Data.DataRow())
+        If rows.Length = 0 Then Return
+        If _Adapter.InsertCommand Is Nothing Then BuildCommands()
+        _Adapter.Update(rows)
+    End Sub
+
+    ''' <summary>
+    ''' The columns that identify a row in the database: the primary key, else _Identify (which a
+    ''' new row has null until it is saved, so it cannot be the primary key of the base table).
+    ''' </summary>
+    Friend Function KeyColumns() As DataColumn()
+        Dim keys As DataColumn() = _DataTable.PrimaryKey
+        If keys.Length = 0 AndAlso _DataTable.Columns.Contains("_Identify") Then keys = {_DataTable.Columns("_Identify")}
+        If keys.Length = 0 Then Throw New InvalidOperationException("数据表没有主键: " & Name)
+        Return keys
+    End Function
+
+    ''' <summary>
+    ''' Gives the adapter its insert, update and delete commands on this table, rows found by
+    ''' KeyColumns. They are written here, not by an OdbcCommandBuilder: Mono's ODBC reports
+    ''' non-ASCII table and column names with garbage after them, so the builder's SQL names columns
+    ''' that do not exist.
+    ''' </summary>
+    Private Sub BuildCommands()
+        Dim keys As DataColumn() = KeyColumns()
+        Dim cols As List(Of DataColumn) = _DataTable.Columns.Cast(Of DataColumn)().Where(Function(c) c.Expression = "").ToList()
+        Dim connection As OdbcConnection = _Adapter.SelectCommand.Connection
+        Dim table As String = "[" & _DataTable.TableName & "]"
+        Dim where As String = " WHERE " & String.Join(" AND ", keys.Select(Function(c) "[" & c.ColumnName & "] = ?"))
+        _Adapter.InsertCommand = NewCommand("INSERT INTO " & table & " (" & String.Join(", ", cols.Select(Function(c) "[" & c.ColumnName & "]")) &
+                                            ") VALUES (" & String.Join(", ", cols.Select(Function(c) "?")) & ")", connection, cols, DataRowVersion.Current)
+        _Adapter.UpdateCommand = NewCommand("UPDATE " & table & " SET " & String.Join(", ", cols.Select(Function(c) "[" & c.ColumnName & "] = ?")) & where,
+                                            connection, cols, DataRowVersion.Current)
+        For Each c As DataColumn In keys
+            _Adapter.UpdateCommand.Parameters.Add(New OdbcParameter With {.ParameterName = "k" & c.Ordinal, .SourceColumn = c.ColumnName, .SourceVersion = DataRowVersion.Original})
+        Next
+        _Adapter.DeleteCommand = NewCommand("DELETE FROM " & table & where, connection, keys, DataRowVersion.Original)
+    End Sub
+
+    Private Shared Function NewCommand(ByVal sql As String, ByVal connection As OdbcConnection, ByVal columns As IEnumerable(Of DataColumn), ByVal version As DataRowVersion) As OdbcCommand
+        Dim command As New OdbcCommand(sql, connection)
+        For Each c As DataColumn In columns
+            command.Parameters.Add(New OdbcParameter With {.ParameterName = "p" & c.Ordinal, .SourceColumn = c.ColumnName, .SourceVersion = version})
+        Next
+        Return command
+    End Function
+
+    ''' <summary>
+    ''' A row just inserted takes the _Identify the database gave it.
+    ''' </summary>
+    Private Sub _Adapter_RowUpdated(ByVal sender As Object, ByVal e As OdbcRowUpdatedEventArgs) Handles _Adapter.RowUpdated
+        If e.StatementType <> StatementType.Insert OrElse e.Status <> UpdateStatus.Continue Then Return
+        If Not e.Row.Table.Columns.Contains("_Identify") OrElse Not e.Row.IsNull("_Identify") Then Return
+        Using command As New OdbcCommand("SELECT last_insert_rowid()", e.Command.Connection)
+            e.Row("_Identify") = command.ExecuteScalar()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Fills the table with the rows the command reads, adding the columns it lacks. The adapter's
+    ''' Fill is not used: Mono's ODBC gives a non-ASCII column name with a NUL and garbage after it
+    ''' (seen with SQLite3), so the names are cut at the NUL here.
+    ''' </summary>
+    Friend Shared Sub FillTable(ByVal command As OdbcCommand, ByVal table As System.Data.DataTable)
+        Dim opened As Boolean = command.Connection.State = ConnectionState.Closed
+        If opened Then command.Connection.Open()
+        table.BeginLoadData()
+        Try
+            Using reader As OdbcDataReader = command.ExecuteReader()
+                Dim ordinals(reader.FieldCount - 1) As Integer
+                For i As Integer = 0 To reader.FieldCount - 1
+                    Dim name As String = reader.GetName(i).Split(ChrW(0))(0)
+                    If Not table.Columns.Contains(name) Then table.Columns.Add(name, reader.GetFieldType(i))
+                    ordinals(i) = table.Columns(name).Ordinal
+                Next
+                While reader.Read()
+                    Dim values(table.Columns.Count - 1) As Object
+                    For i As Integer = 0 To reader.FieldCount - 1
+                        values(ordinals(i)) = reader.GetValue(i)
+                    Next
+                    table.LoadDataRow(values, True)
+                End While
+            End Using
+        Finally
+            table.EndLoadData()
+            If opened Then command.Connection.Close()
+        End Try
     End Sub
 
 End Class

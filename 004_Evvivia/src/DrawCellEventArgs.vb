@@ -5,7 +5,28 @@ Public Class DrawCellEventArgs
     Private m_Text As String
     Private m_Grid As C1.Win.C1FlexGrid.C1FlexGrid
     Private m_MouseHover As Boolean
+    Private m_Style As String
+
+    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col)
+        m_Table = table
+        m_Row = row
+        m_Col = col
+    End Sub
+
 #Region "对象公开属性"
+    ''' <summary>
+    ''' The name of the cell style to draw the cell with (one of the data table's styles); Nothing
+    ''' keeps the usual look.
+    ''' </summary>
+    Public Property Style() As String
+        Get
+            Return Me.m_Style
+        End Get
+        Set(ByVal value As String)
+            Me.m_Style = value
+        End Set
+    End Property
+
     Public ReadOnly Property MouseHover() As Boolean
         Get
             Return Me.m_MouseHover

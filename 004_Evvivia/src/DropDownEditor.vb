@@ -60,4 +60,48 @@ Partial Friend Class DropDownEditor
 
     Private valueText As String
 
+    Private _bindingField As String
+    Private _formatString As String
+    ''' <summary>
+    ''' Trimming of the typed text before it becomes the value.
+    ''' </summary>
+    Friend ReadOnly FormatControl As New TextFormatControl
+
+    Public Property BindingField() As String
+        Get
+            Return _bindingField
+        End Get
+        Set(ByVal value As String)
+            _bindingField = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Format of the shown value when it is a number or a date.
+    ''' </summary>
+    Public Property FormatString() As String
+        Get
+            Return _formatString
+        End Get
+        Set(ByVal value As String)
+            _formatString = value
+            Text = FormatValue(Me.Value)
+        End Set
+    End Property
+
+    Friend ReadOnly Property IsDropDownVisible() As Boolean
+        Get
+            Return DroppedDown
+        End Get
+    End Property
+
+    Protected Overrides Function ParseText(ByVal text As String) As Object
+        Return MyBase.ParseText(FormatControl.Apply(text))
+    End Function
+
+    Protected Overrides Function FormatValue(ByVal value As Object) As String
+        If String.IsNullOrEmpty(_formatString) OrElse Not TypeOf value Is IFormattable Then Return MyBase.FormatValue(value)
+        Return DirectCast(value, IFormattable).ToString(_formatString, Nothing)
+    End Function
+
 End Class

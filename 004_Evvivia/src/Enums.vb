@@ -583,3 +583,14 @@ Public Enum AutoCompleteMode
     None = 0
     ComboBox = 3
 End Enum
+
+''' <summary>
+''' The state of a data row, with the values of System.Data.DataRowState.
+''' </summary>
+Public Enum DataRowState
+    Detached = 1
+    Unchanged = 2
+    Added = 4
+    Deleted = 8
+    Modified = 16
+End Enum

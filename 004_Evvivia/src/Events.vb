@@ -46,7 +46,10 @@ Public Class ControlEventArgs
     ''' <summary>
     ''' 设置是否取消事件
     ''' </summary>
-    Public WriteOnly Property Cancel() As Boolean
+    Public Property Cancel() As Boolean
+        Friend Get
+            Return _Cancel
+        End Get
         Set(ByVal value As Boolean)
             ' Write-only from scripts. The flag is kept in _Cancel and has no public getter.
             _Cancel = value
@@ -147,7 +150,7 @@ Public Class ListItemFormatEventArgs
     ''' <summary>
     ''' 获取或设置表示要式化的值的数据源项。
     ''' </summary>
-    Public ReadOnly Property ListItem() As DataRow
+    Public ReadOnly Property ListItem() As System.Data.DataRow
         Get
             ' Requires a list source of DataRowView items, as from a DataView or DataTable.
             ' Any other item type throws InvalidCastException here.

@@ -17,6 +17,18 @@ Partial Friend Class CodeHelpPanel
         ''' Redo delegates to Undo, so one entry is applied the same way in either direction, and
         ''' any change to Undo changes both.
         ''' </summary>
+        ''' <summary>
+        ''' Puts OldText back over the recorded range and keeps the text it replaced, so the entry
+        ''' can be applied again the other way.
+        ''' </summary>
+        Friend Sub Undo(ByVal textBox As System.Windows.Forms.RichTextBox)
+            textBox.Select(SelectionStart, SelectionLength)
+            Dim replaced As String = textBox.SelectedText
+            textBox.SelectedText = OldText
+            SelectionLength = If(OldText, "").Length
+            OldText = replaced
+        End Sub
+
         Friend Sub Redo(ByVal textBox As System.Windows.Forms.RichTextBox)
             Undo(textBox)
         End Sub
@@ -51,7 +63,7 @@ Partial Friend Class CodeHelpPanel
     Private _helpData As DataSet
 
     Private Class DataRowItem
-        Private dr As DataRow
+        Private dr As System.Data.DataRow
         Public ReadOnly Property Name() As String
             Get
                 ' The column value is converted to String implicitly, so a DBNull Name throws
@@ -59,7 +71,7 @@ Partial Friend Class CodeHelpPanel
                 Return dr("Name")
             End Get
         End Property
-        Public ReadOnly Property Row() As DataRow
+        Public ReadOnly Property Row() As System.Data.DataRow
             Get
                 Return dr
             End Get

@@ -44,6 +44,7 @@ Public Class FileSystemWatcher
             End If
             If value Then
                 Me.fw = New System.IO.FileSystemWatcher
+                Me.fw.InternalBufferSize = Me._bufferSize
                 Me.Timer1 = New Timers.Timer
 
     
@@ -71,6 +72,22 @@ Public Class FileSystemWatcher
 
             End If
 
+        End Set
+    End Property
+
+    Private _bufferSize As Integer = 8192
+
+    ''' <summary>
+    ''' The watcher's buffer size in bytes; it may be set before Enabled and is applied when the
+    ''' watcher opens.
+    ''' </summary>
+    Public Property InternalBufferSize() As Integer
+        Get
+            Return _bufferSize
+        End Get
+        Set(ByVal value As Integer)
+            _bufferSize = value
+            If Me.fw IsNot Nothing Then Me.fw.InternalBufferSize = value
         End Set
     End Property
 

@@ -1,6 +1,6 @@
 Option Compare Text
 Imports C1.Win.C1FlexGrid
-Partial Friend Class FlexGridEx
+Partial Public Class FlexGridEx
     Inherits C1.Win.C1FlexGrid.C1FlexGrid
 
     ''' <summary>
@@ -45,6 +45,193 @@ Partial Friend Class FlexGridEx
             _lf = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Set while an action over several rows is under way; Row.Locked then leaves the scroll
+    ''' position alone.
+    ''' </summary>
+    Friend _acs As Object
+    Private ReadOnly _checkedRows As New HashSet(Of C1.Win.C1FlexGrid.Row)
+
+    ''' <summary>
+    ''' A grid position: row and column as C1FlexGrid counts them (fixed ones included).
+    ''' </summary>
+    Friend Structure GridCell
+        Friend Row As Integer
+        Friend Col As Integer
+    End Structure
+
+    ''' <summary>
+    ''' The position of the current cell; -1 for both when there is none.
+    ''' </summary>
+    Friend Shadows ReadOnly Property CurrentCell() As GridCell
+        Get
+            Dim cell As DataGridViewCell = MyBase.CurrentCell
+            If cell Is Nothing Then Return New GridCell With {.Row = -1, .Col = -1}
+            Return New GridCell With {.Row = cell.RowIndex + Rows.Fixed, .Col = cell.ColumnIndex}
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Scrolls the data row at the grid position into view; with toTop it becomes the first
+    ''' shown row even when it is already visible.
+    ''' </summary>
+    Friend Sub MakeVisiblePosition(ByVal row As Integer, ByVal toTop As Boolean)
+        Dim gridRows As DataGridViewRowCollection = DirectCast(Me, DataGridView).Rows
+        Dim i As Integer = row - Rows.Fixed
+        If i < 0 OrElse i >= gridRows.Count Then Return
+        If toTop OrElse Not gridRows(i).Displayed Then FirstDisplayedScrollingRowIndex = i
+    End Sub
+
+    Friend Function GetRowChecked(ByVal row As Integer) As Boolean
+        Return _checkedRows.Contains(Rows(row))
+    End Function
+
+    ''' <summary>
+    ''' Checks or unchecks the row; a checked row shows a tick in its row header.
+    ''' </summary>
+    Friend Sub SetRowChecked(ByVal row As Integer, ByVal value As Boolean)
+        If value Then _checkedRows.Add(Rows(row)) Else _checkedRows.Remove(Rows(row))
+        Rows(row)(-1) = If(value, "√", Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Lays the grid out again and repaints it; resizeCols also fits the columns to their content.
+    ''' </summary>
+    Friend Sub RecalcLayout(ByVal resizeCols As Boolean)
+        If resizeCols Then AutoResizeColumns()
+        PerformLayout()
+        Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' The view the grid shows. While it shows group rows (ShowRows) the grid holds its rows
+    ''' itself, and _rowViews gives each grid data row its view row (Nothing for a group row).
+    ''' </summary>
+    Private _view As DataView
+    Private _rowViews As List(Of DataRowView)
+    Private _extendLastCol As Boolean
+
+    ''' <summary>
+    ''' Binds the grid to the view; each column after the fixed ones shows the table's Col of its
+    ''' data column.
+    ''' </summary>
+    Friend Sub Bind(ByVal view As DataView)
+        If _rowViews IsNot Nothing Then RemoveHandler _view.ListChanged, AddressOf OnViewChanged
+        _rowViews = Nothing
+        _view = view
+        DataSource = view
+        For i As Integer = Cols.Fixed To Cols.Count - 1
+            Cols(i).UserData = Table.Cols.Add(Columns(i).DataPropertyName)
+        Next
+        ApplyExtendLastCol()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the rows given, unbound: a DataRowView is a data row of the view; an Object() is a group
+    ''' row, its outline level first and then a value for each grid column after the fixed one. The
+    ''' columns keep their Cols; an edit goes to the data row. Any change of the view's rows other
+    ''' than a value binds the grid to the view again, which drops the group rows.
+    ''' </summary>
+    Friend Sub ShowRows(ByVal items As List(Of Object))
+        Dim old As New List(Of DataGridViewColumn)
+        For i As Integer = Cols.Fixed To Columns.Count - 1
+            old.Add(Columns(i))
+        Next
+        Dim userData As List(Of Object) = Enumerable.Range(Cols.Fixed, old.Count).Select(Function(i) Cols(i).UserData).ToList()
+        If _rowViews Is Nothing Then AddHandler _view.ListChanged, AddressOf OnViewChanged
+        _updating = True
+        Try
+            DirectCast(Me, DataGridView).DataSource = Nothing
+            While Columns.Count > Cols.Fixed
+                Columns.RemoveAt(Columns.Count - 1)
+            End While
+            Rows.Count = Rows.Fixed
+            For i As Integer = 0 To old.Count - 1
+                Columns.Add(New DataGridViewTextBoxColumn With {.Name = old(i).Name, .DataPropertyName = old(i).DataPropertyName,
+                    .HeaderText = old(i).HeaderText, .Width = old(i).Width, .Visible = old(i).Visible, .ValueType = old(i).ValueType})
+                Cols(Cols.Fixed + i).UserData = userData(i)
+            Next
+            Cols.Fixed = Cols.Fixed ' lays the fixed and frozen columns out again over the new columns
+            _rowViews = New List(Of DataRowView)
+            For Each item As Object In items
+                Dim r As C1.Win.C1FlexGrid.Row = Rows.Add()
+                Dim drv As DataRowView = TryCast(item, DataRowView)
+                _rowViews.Add(drv)
+                If drv IsNot Nothing Then
+                    For i As Integer = Cols.Fixed To Columns.Count - 1
+                        r(i) = drv(Columns(i).DataPropertyName)
+                    Next
+                Else
+                    Dim values As Object() = DirectCast(item, Object())
+                    r.IsNode = True
+                    r.Node.Level = CInt(values(0))
+                    For i As Integer = 1 To values.Length - 1
+                        r(i) = values(i)
+                    Next
+                    Dim gridRow As DataGridViewRow = DirectCast(Me, DataGridView).Rows(r.Index - Rows.Fixed)
+                    gridRow.ReadOnly = True
+                    gridRow.DefaultCellStyle.Font = New Font(Font, FontStyle.Bold)
+                    gridRow.DefaultCellStyle.BackColor = SystemColors.Info
+                End If
+            Next
+        Finally
+            _updating = False
+        End Try
+        ApplyExtendLastCol()
+    End Sub
+
+    Private Sub OnViewChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+        If e.ListChangedType <> System.ComponentModel.ListChangedType.ItemChanged Then Bind(_view)
+    End Sub
+
+    Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+        MyBase.OnCellValueChanged(e)
+        If _updating OrElse _rowViews Is Nothing OrElse e.RowIndex < 0 OrElse e.ColumnIndex < Cols.Fixed Then Return
+        Dim drv As DataRowView = _rowViews(e.RowIndex)
+        If drv IsNot Nothing Then drv.Row(Columns(e.ColumnIndex).DataPropertyName) = If(DirectCast(Me, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value, DBNull.Value)
+    End Sub
+
+    ''' <summary>
+    ''' The view row shown at the grid position; Nothing for a group row or a position outside the
+    ''' data rows.
+    ''' </summary>
+    Friend Function RowView(ByVal row As Integer) As DataRowView
+        Dim i As Integer = row - Rows.Fixed
+        If i < 0 OrElse i >= Rows.Count - Rows.Fixed Then Return Nothing
+        If _rowViews IsNot Nothing Then Return _rowViews(i)
+        Return TryCast(DirectCast(Me, DataGridView).Rows(i).DataBoundItem, DataRowView)
+    End Function
+
+    ''' <summary>
+    ''' Makes the data row at the grid position current, keeping the current column when there is
+    ''' one (else the first shown data column).
+    ''' </summary>
+    Friend Sub SetCurrentRow(ByVal row As Integer)
+        Dim col As DataGridViewColumn = If(MyBase.CurrentCell Is Nothing, Nothing, Columns(MyBase.CurrentCell.ColumnIndex))
+        If col Is Nothing Then col = Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.Index < Cols.Fixed).First(Function(c) c.Visible)
+        MyBase.CurrentCell = DirectCast(Me, DataGridView).Rows(row - Rows.Fixed).Cells(col.Index)
+    End Sub
+
+    ''' <summary>
+    ''' Whether the last shown column widens to fill the grid's free width.
+    ''' </summary>
+    Public Property ExtendLastCol() As Boolean
+        Get
+            Return _extendLastCol
+        End Get
+        Set(ByVal value As Boolean)
+            _extendLastCol = value
+            ApplyExtendLastCol()
+        End Set
+    End Property
+
+    Private Sub ApplyExtendLastCol()
+        Dim last As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn)().LastOrDefault(Function(c) c.Visible)
+        For Each c As DataGridViewColumn In Columns
+            If Not c.Frozen Then c.AutoSizeMode = If(_extendLastCol AndAlso c Is last, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
+        Next
+    End Sub
 
     Private Sub OnLayoutChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Any layout change triggers a recalculation, with False passed as its argument.

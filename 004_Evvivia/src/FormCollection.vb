@@ -8,7 +8,7 @@ Partial Public Class FormCollection
     ''' <summary>
     ''' Forms are stored by string key, so each key maps to at most one form.
     ''' </summary>
-    Private Codes As Dictionary(Of String, Evvivia.WinForm.Form)
+    Private Codes As New Dictionary(Of String, Evvivia.WinForm.Form)(StringComparer.OrdinalIgnoreCase)
     ''' <summary>
     ''' System.Timers.Timer raises Elapsed on a thread-pool thread, so a handler must marshal to the
     ''' UI thread before touching forms.
@@ -20,6 +20,25 @@ Partial Public Class FormCollection
     Private _interval As Integer
     Friend _activeForm As Evvivia.WinForm.Form
     Private _lastText As String
+
+    ''' <summary>
+    ''' 获取指定名称的窗体（名称不分大小写）
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal name As String) As Evvivia.WinForm.Form
+        Get
+            Return Codes(name)
+        End Get
+    End Property
+
+    Public ReadOnly Property Count() As Integer
+        Get
+            Return Codes.Count
+        End Get
+    End Property
+
+    Friend Sub Add(ByVal form As Evvivia.WinForm.Form)
+        Codes(form.Name) = form
+    End Sub
 
     Public Function GetEnumerator() As IEnumerator(Of Evvivia.WinForm.Form) Implements IEnumerable(Of Evvivia.WinForm.Form).GetEnumerator
         Return Codes.Values.GetEnumerator()

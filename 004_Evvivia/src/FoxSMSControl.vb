@@ -9,6 +9,11 @@ Partial Public Class FoxSMSControl
     Inherits JinDI_SmsComLib.SmsControlClass
 
     ''' <summary>
+    ''' What the control reaches the running application through (a FoxApplicationHolder).
+    ''' </summary>
+    Friend Property ApplicationHolder As Object = New FoxApplicationHolder
+
+    ''' <summary>
     '''  读取短信盒检查是否有短信等待读取
     ''' </summary>
     ''' <value></value>

@@ -212,6 +212,14 @@ Public Module GlobalProperties
 
     Public Event MainTableChanged(ByVal sender As Object, ByVal e As EventArgs)
 
+    Private Sub OnCurrentTableChanged(ByVal e As EventArgs)
+        RaiseEvent CurrentTableChanged(Nothing, e)
+    End Sub
+
+    Private Sub OnMainTableChanged(ByVal e As EventArgs)
+        RaiseEvent MainTableChanged(Nothing, e)
+    End Sub
+
     ''' <summary>
     ''' Unlike CurrentTable, this setter is public. A change is detected by reference, not by
     ''' content.
@@ -541,6 +549,14 @@ Public Module GlobalProperties
             Return C1.C1Report.C1PrintDocument.DefaultPrinter
         End Get
     End Property
+
+    ''' <summary>
+    ''' The image of the file, a relative name being taken from the project's folder; Nothing when
+    ''' there is no such file.
+    ''' </summary>
+    Public Function GetImage(ByVal file As String) As Image
+        Return DB.LoadImage(file)
+    End Function
 
     Public Sub ActiveEvvivia()
         RegistryNames.Ol0ll1ll1lO00l00O()

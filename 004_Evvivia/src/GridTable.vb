@@ -959,7 +959,7 @@ Friend Class GridTable
     ''' in a TypeInitializationException, and every later use of GridTable fails the same way.
     ''' </summary>
     Shared Sub New()
-        Dim row As DataRow
+        Dim row As System.Data.DataRow
         ' Rows.Find searches by primary key, so GlobalSettingTable needs one. Without a
         ' primary key, DataRowCollection.Find throws MissingPrimaryKeyException instead of
         ' returning Nothing. When no row has the key "DataFiles", the result is Nothing.

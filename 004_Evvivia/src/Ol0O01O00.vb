@@ -22,6 +22,13 @@ Public Class MyPortCollections
         End Get
     End Property
 
+    ''' <summary>
+    ''' The names of the serial ports of this computer.
+    ''' </summary>
+    Private Function GetPortNames() As List(Of String)
+        Return New List(Of String)(System.IO.Ports.SerialPort.GetPortNames())
+    End Function
+
 End Class
 
 

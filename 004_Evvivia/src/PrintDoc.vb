@@ -117,4 +117,11 @@ Public Class PrintDoc
 
 #End Region
 
+    ''' <summary>
+    ''' 打印预览
+    ''' </summary>
+    Public Sub Preview()
+        Me.PrintPreview()
+    End Sub
+
 End Class

@@ -30,6 +30,15 @@ Namespace WinForm
 
 #Region "私有变量"
         Private _InnerProgressBar As Evvivia.InternalProgressBar
+        Private _bindingField As String
+
+        Private Function GetBindingField() As String
+            Return _bindingField
+        End Function
+
+        Private Sub SetBindingField(ByVal value As String)
+            _bindingField = value
+        End Sub
 #End Region
 
 #Region "属性"

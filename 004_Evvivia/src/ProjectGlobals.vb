@@ -77,6 +77,24 @@ Friend Module ProjectGlobals
 
 
 #Region "属性"
+  Private _GlobalSettingTable As System.Data.DataTable
+
+  ''' <summary>
+  ''' The program's settings, one row per key (primary key Name, value in Config): the system
+  ''' data set's GlobalSetting table, or an empty table of that shape while there is none.
+  ''' </summary>
+  Friend ReadOnly Property GlobalSettingTable() As System.Data.DataTable
+    Get
+      If _SysDataSet IsNot Nothing AndAlso _SysDataSet.Tables.Contains("GlobalSetting") Then Return _SysDataSet.Tables("GlobalSetting")
+      If _GlobalSettingTable Is Nothing Then
+        _GlobalSettingTable = New System.Data.DataTable("GlobalSetting")
+        _GlobalSettingTable.PrimaryKey = {_GlobalSettingTable.Columns.Add("Name", GetType(String))}
+        _GlobalSettingTable.Columns.Add("Config", GetType(String))
+      End If
+      Return _GlobalSettingTable
+    End Get
+  End Property
+
   Friend ReadOnly Property DefaultRibbonFile() As String
     Get
       ' Plain concatenation. If ApplicationDataPath already ends in a backslash, the result
@@ -253,6 +271,10 @@ Friend Module ProjectGlobals
   Friend CommandButton As C1.Win.C1Ribbon.RibbonButton
   Friend CurrentUserName As String
   Friend RecentFiles As List(Of String)
+  ''' <summary>
+  ''' How many recent files the application menu shows.
+  ''' </summary>
+  Friend RecentFileCount As Integer
   Friend TempPath As String
 #End Region
 #End Region

@@ -1168,6 +1168,16 @@ Friend Class ProjectSettings
     ''' </summary>
     Private _tabAlign As StringAlignment
 
+    ''' <summary>
+    ''' Set when a caption setting of the tabs changes: the change is not applied to tabs already
+    ''' shown.
+    ''' </summary>
+    Friend TabSettingsChanged As Boolean
+
+    Private Sub NoneApplication()
+        TabSettingsChanged = True
+    End Sub
+
 
     ''' <summary>
     ''' 获取或设置标题文字的绘制方式

@@ -61,11 +61,14 @@ End Class
 ''' itself.
 ''' </summary>
 Public Class BeforeGetImageEventArgs
-    Private _Control As System.Windows.Forms.Control
-    Private _File As String
+    Private _Control As Object
+    Friend _File As String
     Private _Form As Evvivia.WinForm.Form
 
-    Friend Sub New(ByVal ctl As System.Windows.Forms.Control, ByVal F As Evvivia.WinForm.Form)
+    ''' <summary>
+    ''' ctl is the form's picture box (WinForm.PictureBox), so handlers can cast Sender to it.
+    ''' </summary>
+    Friend Sub New(ByVal ctl As Object, ByVal F As Evvivia.WinForm.Form)
         _Control = ctl
         _Form = F
     End Sub

@@ -10,6 +10,13 @@ Partial Friend Class PropertyEditorForm
     End Sub
 
 
+    ''' <summary>
+    ''' Hands the edited appearance to the data table.
+    ''' </summary>
+    Private Sub ApplySettings()
+        If _sourceTable IsNot Nothing Then _sourceTable._frdLookAndFeel = _appearance
+    End Sub
+
     Private Sub CloseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub

@@ -14,6 +14,14 @@ Friend Class PropertyPagesForm
     ApplySettings()
   End Sub
 
+  ''' <summary>
+  ''' Makes the edited settings the project's settings.
+  ''' </summary>
+  Private Sub ApplySettings()
+    ProjectGlobals.CurrentSettings = panel
+    modified = False
+  End Sub
+
   Private Sub PropertyGrid_PropertyValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs)
     ' Only flags a pending change; the value is not applied until ApplySettings runs.
     modified = True

@@ -22,4 +22,12 @@ Friend Module RegistryNames
     Private Function GetDllVersion(ByVal fileName As String) As Integer
     End Function
 
+    ''' <summary>
+    ''' Activation (GlobalProperties.ActiveEvvivia): it rests on the USB key, and without a key it
+    ''' refuses the same way the start does.
+    ''' </summary>
+    Friend Sub Ol0ll1ll1lO00l00O()
+        If IssueName() = "" Then Throw New Exception("错误100")
+    End Sub
+
 End Module

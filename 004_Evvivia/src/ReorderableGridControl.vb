@@ -22,4 +22,27 @@ Partial Friend Class ReorderableGridControl
     Private Sub MoveDownMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         MoveDownRow()
     End Sub
+
+    Private Sub MoveUpRow()
+        MoveRow(-1)
+    End Sub
+
+    Private Sub MoveDownRow()
+        MoveRow(1)
+    End Sub
+
+    ''' <summary>
+    ''' Swaps the current row's values with those of the row offset places away and moves to it.
+    ''' </summary>
+    Private Sub MoveRow(ByVal offset As Integer)
+        If Not _allowReorder OrElse cm Is Nothing Then Return
+        Dim i As Integer = cm.Position, j As Integer = cm.Position + offset
+        If i < 0 OrElse j < 0 OrElse j >= cm.Count Then Return
+        Dim a As System.Data.DataRow = CType(cm.List(i), DataRowView).Row
+        Dim b As System.Data.DataRow = CType(cm.List(j), DataRowView).Row
+        Dim values() As Object = a.ItemArray
+        a.ItemArray = b.ItemArray
+        b.ItemArray = values
+        cm.Position = j
+    End Sub
 End Class

@@ -15,6 +15,16 @@ Partial Public Class Row
     ''' 缓存获取行位置时的行号
     ''' </summary>
     Private _index As Integer
+
+    ''' <summary>
+    ''' The row at the grid position; its data row is the one the grid shows there (none for a
+    ''' group row).
+    ''' </summary>
+    Friend Sub New(ByVal table As Table, ByVal position As Integer)
+        _table = table
+        _index = position
+        If table.State <> TableState.Design Then _dataRowView = table.Grid.RowView(position)
+    End Sub
     ''' <summary>
     ''' 获取此行所在的数据表格。
     ''' </summary>
@@ -204,6 +214,57 @@ Partial Public Class Row
         End Set
     End Property
 #End Region
+    ''' <summary>
+    ''' The value of the column's data column in this row (Nothing for a null value); a row with
+    ''' no data row, such as a group row, gives the value shown in the grid cell.
+    ''' </summary>
+    Private Function GetValue(ByVal col As Col) As Object
+        Dim dr As System.Data.DataRow = Me.BaseDataRow
+        If dr Is Nothing Then Return Me._table.Grid.Rows(Me.GetPosition)(col.Index + 1)
+        Dim value As Object = dr(col.DataCol.BaseColumn)
+        Return If(IsDBNull(value), Nothing, value)
+    End Function
+
+    ''' <summary>
+    ''' Writes the value (Nothing as a null value) to the column's data column in this row, or to
+    ''' the grid cell when the row has no data row.
+    ''' </summary>
+    Private Sub SetData(ByVal col As Col, ByVal value As Object)
+        Dim dr As System.Data.DataRow = Me.BaseDataRow
+        If dr Is Nothing Then
+            Me._table.Grid.Rows(Me.GetPosition)(col.Index + 1) = value
+        Else
+            dr(col.DataCol.BaseColumn) = If(value, DBNull.Value)
+        End If
+    End Sub
+    ''' <summary>
+    ''' Whether the cell of the named column is empty (a null value).
+    ''' </summary>
+    Public Function IsNull(ByVal key As String) As Boolean
+        Return Me.GetValue(Me._table.Cols(key)) Is Nothing
+    End Function
+
+    ''' <summary>
+    ''' Writes this row's changes to the database.
+    ''' </summary>
+    Public Sub Save()
+        Me._table.DataTable.SaveRows({Me.BaseDataRow})
+    End Sub
+
+    ''' <summary>
+    ''' Marks this row deleted (a new row is removed at once); saving removes it from the database.
+    ''' </summary>
+    Public Sub Delete()
+        Me.BaseDataRow.Delete()
+    End Sub
+
+    ''' <summary>
+    ''' Drops this row's unsaved changes (a new row is removed).
+    ''' </summary>
+    Public Sub Reject()
+        Me.BaseDataRow.RejectChanges()
+    End Sub
+
 #Region "定位"
     ''' <summary>
     ''' 获取此行的位置

@@ -149,6 +149,317 @@ Partial Public Class Table
         End Set
     End Property
 
+    Private _groupAboveData As Boolean
+    Private _treeVisible As Boolean
+
+    ''' <summary>
+    ''' The table named name over the project's data table of that name: its grid shows the data
+    ''' table's default view, with a Col for each data column.
+    ''' </summary>
+    Friend Sub New(ByVal name As String, ByVal dataTableName As String)
+        _name = name
+        _tableName = dataTableName
+        _foxGrid = New FlexGridEx With {.Table = Me, .BindingContext = New BindingContext()}
+        _foxGrid.Bind(DataTable.BaseTable.DefaultView)
+    End Sub
+
+    ''' <summary>
+    ''' The grid that shows this table.
+    ''' </summary>
+    Public ReadOnly Property Grid() As FlexGridEx
+        Get
+            Return _foxGrid
+        End Get
+    End Property
+
+    Public ReadOnly Property Cols() As ColCollection
+        Get
+            If _cols Is Nothing Then _cols = New ColCollection(Me)
+            Return _cols
+        End Get
+    End Property
+
+    Public ReadOnly Property Rows() As RowCollection
+        Get
+            If _rows Is Nothing Then _rows = New RowCollection(Me)
+            Return _rows
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The data table behind this table, found by its name among the project's DataTables.
+    ''' </summary>
+    Public ReadOnly Property DataTable() As DataTable
+        Get
+            Return GlobalProperties.DataTables(_tableName)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The index of the current row (as Rows counts); -1 when there is none. A value outside the
+    ''' rows leaves the current row as it is.
+    ''' </summary>
+    Public Property Position() As Integer
+        Get
+            Dim row As Integer = Grid.CurrentCell.Row
+            Return If(row < Grid.Rows.Fixed, -1, row - Grid.Rows.Fixed)
+        End Get
+        Set(ByVal value As Integer)
+            If value >= 0 AndAlso value < Rows.Count Then Grid.SetCurrentRow(value + Grid.Rows.Fixed)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The current row; Nothing when there is none.
+    ''' </summary>
+    Public ReadOnly Property Current() As Row
+        Get
+            Dim i As Integer = Position
+            Return If(i < 0, Nothing, Rows(i))
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The row filter of the view the grid shows (the syntax of DataView.RowFilter).
+    ''' </summary>
+    Public Property Filter() As String
+        Get
+            Return DataTable.BaseTable.DefaultView.RowFilter
+        End Get
+        Set(ByVal value As String)
+            DataTable.BaseTable.DefaultView.RowFilter = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Adds a row to the data table and makes it current; the new row, or Nothing when the view
+    ''' does not show it.
+    ''' </summary>
+    Public Function AddNew() As Row
+        Dim dr As System.Data.DataRow = DataTable.BaseTable.NewRow()
+        DataTable.BaseTable.Rows.Add(dr)
+        Dim i As Integer = FindRow(New DataRow(dr))
+        If i < 0 Then Return Nothing
+        Position = i
+        Return Rows(i)
+    End Function
+
+    ''' <summary>
+    ''' The index of the row that shows the data row; -1 when none does.
+    ''' </summary>
+    Public Function FindRow(ByVal dataRow As DataRow) As Integer
+        For i As Integer = 0 To Rows.Count - 1
+            Dim drv As DataRowView = Grid.RowView(i + Grid.Rows.Fixed)
+            If drv IsNot Nothing AndAlso drv.Row Is dataRow.BaseDataRow Then Return i
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' The index of the first row from start on whose data row matches the filter, continuing from
+    ''' the first row when wrap is set; -1 when none does.
+    ''' </summary>
+    Public Function FindRow(ByVal filter As String, ByVal start As Integer, ByVal wrap As Boolean) As Integer
+        Dim found As New HashSet(Of System.Data.DataRow)(DataTable.BaseTable.Select(filter))
+        Dim count As Integer = Rows.Count
+        For n As Integer = 0 To If(wrap, count, count - Math.Max(start, 0)) - 1
+            Dim i As Integer = (Math.Max(start, 0) + n) Mod count
+            Dim drv As DataRowView = Grid.RowView(i + Grid.Rows.Fixed)
+            If drv IsNot Nothing AndAlso found.Contains(drv.Row) Then Return i
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' Whether the cells can be edited in the grid.
+    ''' </summary>
+    Public Property AllowEdit() As Boolean
+        Get
+            Return Not Grid.ReadOnly
+        End Get
+        Set(ByVal value As Boolean)
+            Grid.ReadOnly = Not value
+        End Set
+    End Property
+
+    Public ReadOnly Property SubtotalGroups() As List(Of SubtotalGroup)
+        Get
+            If _subtotalGroups Is Nothing Then _subtotalGroups = New List(Of SubtotalGroup)
+            Return _subtotalGroups
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Whether Subtotal puts a group's row above its rows rather than below them.
+    ''' </summary>
+    Public Property GroupAboveData() As Boolean
+        Get
+            Return _groupAboveData
+        End Get
+        Set(ByVal value As Boolean)
+            _groupAboveData = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Whether the outline tree of the group rows is shown. The grid draws no outline tree, so the
+    ''' group rows always show flat.
+    ''' </summary>
+    Public Property TreeVisible() As Boolean
+        Get
+            Return _treeVisible
+        End Get
+        Set(ByVal value As Boolean)
+            _treeVisible = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Shows the SubtotalGroups: a group row for each run of rows with the same values of the group
+    ''' columns (of this group and the ones before it; "*" makes one run of all rows), with its
+    ''' caption and the aggregate of each TotalOn column over the run, below the run (above with
+    ''' GroupAboveData). With sort the view is first sorted on the group columns, so each value
+    ''' makes one run. With no groups the grid shows the plain rows again. A change of the rows
+    ''' drops the group rows.
+    ''' </summary>
+    Public Sub Subtotal(ByVal sort As Boolean)
+        Dim view As DataView = DataTable.BaseTable.DefaultView
+        Dim groups As List(Of SubtotalGroup) = SubtotalGroups
+        If groups.Count = 0 Then
+            Grid.Bind(view)
+            Return
+        End If
+        Dim keyCols As List(Of String) = groups.Where(Function(g) g.GroupOn <> "*").Select(Function(g) g.GroupOn).ToList()
+        If sort AndAlso keyCols.Count > 0 Then view.Sort = String.Join(", ", keyCols.Select(Function(c) "[" & c & "]"))
+        Dim rows As List(Of DataRowView) = view.Cast(Of DataRowView)().ToList()
+        ' The key of row i at level k: the values of the group columns of the groups up to k.
+        Dim key = Function(i As Integer, k As Integer) String.Join(ChrW(1), groups.Take(k + 1).Where(Function(g) g.GroupOn <> "*").Select(Function(g) rows(i)(g.GroupOn).ToString()))
+        Dim items As New List(Of Object)
+        For i As Integer = 0 To rows.Count - 1
+            If _groupAboveData Then
+                For k As Integer = 0 To groups.Count - 1
+                    If i = 0 OrElse key(i, k) <> key(i - 1, k) Then
+                        Dim last As Integer = i
+                        While last + 1 < rows.Count AndAlso key(last + 1, k) = key(i, k)
+                            last += 1
+                        End While
+                        items.Add(GroupRow(groups(k), k, rows.GetRange(i, last - i + 1)))
+                    End If
+                Next
+            End If
+            items.Add(rows(i))
+            If Not _groupAboveData Then
+                For k As Integer = groups.Count - 1 To 0 Step -1
+                    If i = rows.Count - 1 OrElse key(i, k) <> key(i + 1, k) Then
+                        Dim first As Integer = i
+                        While first > 0 AndAlso key(first - 1, k) = key(i, k)
+                            first -= 1
+                        End While
+                        items.Add(GroupRow(groups(k), k, rows.GetRange(first, i - first + 1)))
+                    End If
+                Next
+            End If
+        Next
+        Grid.ShowRows(items)
+    End Sub
+
+    ''' <summary>
+    ''' The group row of the run for FlexGridEx.ShowRows: the level, then per grid column the caption
+    ''' (in the group column, for "*" in the first visible column) or the aggregate of a TotalOn
+    ''' column.
+    ''' </summary>
+    Private Function GroupRow(ByVal group As SubtotalGroup, ByVal level As Integer, ByVal run As List(Of DataRowView)) As Object()
+        Dim values(Grid.Cols.Count - 1) As Object
+        values(0) = level
+        If group.GroupOn = "*" Then
+            values(Cols.First(Function(c) c.Visible).Index + 1) = group.Caption
+        Else
+            values(Cols(group.GroupOn).Index + 1) = (run(0)(group.GroupOn).ToString() & " " & group.Caption).Trim()
+        End If
+        For Each name As String In If(group.TotalOn, "").Split(","c).Select(Function(s) s.Trim()).Where(Function(s) s <> "")
+            Dim present As List(Of Object) = run.Select(Function(r) r(name)).Where(Function(v) Not IsDBNull(v)).ToList()
+            Dim result As Object = Nothing
+            Select Case group.Aggregate
+                Case AggregateEnum.Sum
+                    result = present.Sum(Function(v) CDec(v))
+                Case AggregateEnum.Count
+                    result = present.Count
+                Case AggregateEnum.Average
+                    If present.Count > 0 Then result = present.Average(Function(v) CDec(v))
+                Case AggregateEnum.Max
+                    If present.Count > 0 Then result = present.Max()
+                Case AggregateEnum.Min
+                    If present.Count > 0 Then result = present.Min()
+            End Select
+            values(Cols(name).Index + 1) = result
+        Next
+        Return values
+    End Function
+
+    ''' <summary>
+    ''' The number of header rows of the grid (and of the report header CreateReportHeader writes).
+    ''' </summary>
+    Public ReadOnly Property HeaderRows() As Integer
+        Get
+            Return Grid.Rows.Fixed
+        End Get
+    End Property
+
+    Public ReadOnly Property Font() As Font
+        Get
+            Return Grid.Font
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Writes the column captions into the first HeaderRows rows of the report table, one report
+    ''' column per column (per visible column with visibleOnly).
+    ''' </summary>
+    Public Sub CreateReportHeader(ByVal report As C1.C1Preview.RenderTable, ByVal visibleOnly As Boolean)
+        Dim cc As Integer = 0
+        For Each c As Col In Cols
+            If c.Visible OrElse Not visibleOnly Then
+                report.Cells(0, cc).Text = If(String.IsNullOrEmpty(c.Caption), c.Name, c.Caption)
+                cc += 1
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The cell at the row and column indexes (as Rows and Cols count): its value, or with formatted
+    ''' the text the grid shows.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal row As Integer, ByVal col As Integer, ByVal formatted As Boolean) As Object
+        Get
+            If formatted Then Return DirectCast(Grid, DataGridView).Rows(row).Cells(col + 1).FormattedValue
+            Return Rows(row)(col)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Saves the visible columns of the rows the grid shows (group rows too) as a sheet of an Excel
+    ''' file, captions in the first row.
+    ''' </summary>
+    Public Sub SaveExcel(ByVal fileName As String, ByVal sheetName As String)
+        Dim book As New C1.C1Excel.C1XLBook()
+        Dim sheet As C1.C1Excel.XLSheet = book.Sheets(0)
+        sheet.Name = sheetName
+        Dim shown As List(Of Col) = Cols.Where(Function(c) c.Visible).ToList()
+        For j As Integer = 0 To shown.Count - 1
+            sheet(0, j).Value = If(String.IsNullOrEmpty(shown(j).Caption), shown(j).Name, shown(j).Caption)
+        Next
+        For i As Integer = 0 To Rows.Count - 1
+            Dim r As Row = Rows(i)
+            For j As Integer = 0 To shown.Count - 1
+                sheet(i + 1, j).Value = r(shown(j))
+            Next
+        Next
+        book.Save(fileName)
+    End Sub
+
+    Friend Property State As TableState
+    Friend Property IconList As IconList
+
     Public Function GetEnumerator() As IEnumerator(Of Row) Implements IEnumerable(Of Row).GetEnumerator
         Return New RowEnumerator(Me)
     End Function

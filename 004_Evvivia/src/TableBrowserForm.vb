@@ -16,8 +16,8 @@ Friend Class TableBrowserForm
             Cn.Open()
 
             ' The fourth restriction is the table type; "TABLE" leaves out views.
-            Dim dt As DataTable = Cn.GetSchema("Tables", New String() {Nothing, Nothing, Nothing, "TABLE"})
-            For Each dr As DataRow In dt.Rows
+            Dim dt As System.Data.DataTable = Cn.GetSchema("Tables", New String() {Nothing, Nothing, Nothing, "TABLE"})
+            For Each dr As System.Data.DataRow In dt.Rows
                 Me.lstTables.Items.Add(dr("TABLE_NAME"))
             Next
 
@@ -58,10 +58,10 @@ Friend Class TableBrowserForm
                 Cn.Open()
 
                 ' The third restriction filters the column schema to the selected table.
-                Dim dt As DataTable = Cn.GetSchema("Columns", New String() {Nothing, Nothing, Me.lstTables.Text, Nothing})
+                Dim dt As System.Data.DataTable = Cn.GetSchema("Columns", New String() {Nothing, Nothing, Me.lstTables.Text, Nothing})
                 ' Count 1 keeps only the header row, clearing the previous table's columns.
                 Me.Grid.Rows.Count = 1
-                For Each dr As DataRow In dt.Rows
+                For Each dr As System.Data.DataRow In dt.Rows
                     Dim row As C1.Win.C1FlexGrid.Row = Me.Grid.Rows.Add
 
                     ' Each column starts unchecked.

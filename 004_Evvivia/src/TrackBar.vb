@@ -33,6 +33,15 @@ Namespace WinForm
         ''' not a shadowed one.
         ''' </summary>
         Private _InnerTrackBar As System.Windows.Forms.TrackBar
+        Private _bindingField As String
+
+        Private Function GetBindingField() As String
+            Return _bindingField
+        End Function
+
+        Private Sub SetBindingField(ByVal value As String)
+            _bindingField = value
+        End Sub
 #End Region
 
 

@@ -19,6 +19,26 @@ Friend Class frmFTPDialog
     End Sub
 
     ''' <summary>
+    ''' Fills the folder list with the remote root folder; without force a list that was filled
+    ''' before stays. Listing the server's folders needs the FTP client's commands.
+    ''' </summary>
+    Private Sub RefreshRemoteFolders(ByVal force As Boolean)
+        If RefreshOK AndAlso Not force Then Return
+        cmbFTPPath.Items.Clear()
+        If Not String.IsNullOrEmpty(RemoteRootFolder) Then cmbFTPPath.Items.Add(RemoteRootFolder)
+        RefreshOK = True
+        LastRefreshTime = Now
+    End Sub
+
+    ''' <summary>
+    ''' Makes the folder chosen in the list the remote folder, and refreshes the list when asked.
+    ''' </summary>
+    Private Sub OpenRemoteFolder(ByVal refresh As Boolean)
+        If cmbFTPPath.Text <> "" Then RemoteRootFolder = cmbFTPPath.Text
+        If refresh Then RefreshRemoteFolders(True)
+    End Sub
+
+    ''' <summary>
     ''' Marks every key as handled, so the control this is attached to never processes a key press
     ''' itself.
     ''' </summary>

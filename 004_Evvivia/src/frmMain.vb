@@ -31,6 +31,11 @@ Partial Friend Class frmMain
     Private _busy As Boolean
     Friend ToolTip2 As System.Windows.Forms.ToolTip
     Private WithEvents US As VisualStyleClass
+    ''' <summary>
+    ''' The ribbon and the status bar as GlobalProperties hands them to user code.
+    ''' </summary>
+    Friend RibbonMenuStrip1 As RibbonMenuStrip
+    Friend StatusMenuStrip1 As New RibbonMenu.StatusBar
 
 
 End Class

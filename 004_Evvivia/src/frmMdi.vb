@@ -19,6 +19,15 @@ Partial Friend Class frmMdi
     End Sub
 
 
+    ''' <summary>
+    ''' Undoes the one recorded step; it is then gone.
+    ''' </summary>
+    Private Sub OOlO()
+        If _undoRecord Is Nothing Then Return
+        _undoRecord.Undo()
+        _undoRecord = Nothing
+    End Sub
+
     Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
         _undoRecord = Nothing '有新操作记录时，都应删除以前的
     End Sub

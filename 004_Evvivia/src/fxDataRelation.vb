@@ -3,6 +3,8 @@ Option Compare Text
 Partial Friend Class fxDataRelation
     Inherits System.Data.DataRelation
 
+    Private relationPathValue As RelationPathEnum
+
     Public Sub New(ByVal relationName As String, ByVal parentColumn As System.Data.DataColumn, ByVal childColumn As System.Data.DataColumn)
         MyBase.New(relationName, parentColumn, childColumn)
     End Sub

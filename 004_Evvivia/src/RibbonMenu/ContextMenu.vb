@@ -2,6 +2,10 @@ Namespace RibbonMenu
 Public Class ContextMenu
     Private m_Menu As C1.Win.C1Command.C1ContextMenu
     Private m_Items As ContextCommandCollection
+
+    Friend Sub New(ByVal menu As C1.Win.C1Command.C1ContextMenu)
+        m_Menu = menu
+    End Sub
 #Region "创建菜单属性"
     ''' <summary>
     ''' Forwards to m_Menu, so this throws when m_Menu is Nothing.

@@ -13,14 +13,14 @@ Namespace RibbonMenu
                 ' copies the dictionary once per step. Order follows the dictionary's value order.
                 Dim array(Me.Count - 1) As C1ContextMenu
                 ht.Values.CopyTo(array, 0)
-                Return array(index)
+                Return New ContextMenu(array(index))
             End Get
         End Property
 
         Default Public ReadOnly Property Items(ByVal contextMenuName As String) As ContextMenu
             Get
                 ' An unknown name throws KeyNotFoundException instead of returning Nothing.
-                Return ht.Item(contextMenuName)
+                Return New ContextMenu(ht.Item(contextMenuName))
             End Get
 
         End Property

@@ -11,7 +11,39 @@ Namespace Syscmd
         ''' </summary>
         ''' <remarks></remarks>
         Public Sub InsertFile()
-            Dim T As Table = GlobalProperties.CurrentTable
+            Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+        End Sub
+
+        ''' <summary>
+        ''' The changes Undo took back in each table, last one last, for Redo; the table's undo list
+        ''' (Table._undoList) holds the changes that can be undone.
+        ''' </summary>
+        Private ReadOnly _redoLists As New Runtime.CompilerServices.ConditionalWeakTable(Of Evvivia.Table, List(Of UndoBase))
+
+        ''' <summary>
+        ''' 撤销：takes back the last change of the current table's undo list and keeps it for Redo.
+        ''' </summary>
+        Public Sub Undo()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing OrElse t._undoList Is Nothing OrElse t._undoList.Count = 0 Then Return
+            Dim u As UndoBase = t._undoList(t._undoList.Count - 1)
+            t._undoList.RemoveAt(t._undoList.Count - 1)
+            u.Undo()
+            _redoLists.GetOrCreateValue(t).Add(u)
+        End Sub
+
+        ''' <summary>
+        ''' 重做：makes again the change Undo took back last, which goes back on the undo list.
+        ''' </summary>
+        Public Sub Redo()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            Dim redo As List(Of UndoBase) = Nothing
+            If t Is Nothing OrElse Not _redoLists.TryGetValue(t, redo) OrElse redo.Count = 0 Then Return
+            Dim u As UndoBase = redo(redo.Count - 1)
+            redo.RemoveAt(redo.Count - 1)
+            u.Redo()
+            If t._undoList Is Nothing Then t._undoList = New List(Of UndoBase)
+            t._undoList.Add(u)
         End Sub
 
     End Module

@@ -131,6 +131,49 @@ Partial Public Module Project
     Public Sub UpdateEvviVia()
         SharedStrings.CheckUpdate(1)
     End Sub
+
+    ''' <summary>
+    ''' 保存项目：saves every data table that has changes.
+    ''' </summary>
+    Public Sub Save()
+        If GlobalProperties.DataTables Is Nothing Then Return
+        For Each dt As DataTable In GlobalProperties.DataTables
+            If dt.HasChanges Then dt.Save()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 检查更新：looks in GlobalProperties.UpdatePath for a newer version and reports what it finds.
+    ''' </summary>
+    Public Sub Update()
+        SharedStrings.CheckUpdate(1)
+    End Sub
+    ''' <summary>
+    ''' Reads the data of every table of the project from the database again.
+    ''' </summary>
+    Private Sub Load()
+        If GlobalProperties.DataTables Is Nothing Then Return
+        For Each dt As DataTable In GlobalProperties.DataTables
+            Table.Reload(dt)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens the form designer.
+    ''' </summary>
+    Private Sub FormDesigner()
+        Dim f As New frmMdi
+        f.Show()
+    End Sub
+
+    ''' <summary>
+    ''' The port and SMS watcher settings: shows the serial ports this computer has.
+    ''' </summary>
+    Private Sub SetDeviceWatcher()
+        Dim names As List(Of String) = GlobalProperties.Ports.PortNames
+        MessageBox.Show(If(names.Count = 0, "本机没有可用的串口。", "本机可用的串口：" & String.Join(", ", names)), "端口设置", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
     ''' <summary>
     ''' 设置此程序的加密锁
     ''' </summary>

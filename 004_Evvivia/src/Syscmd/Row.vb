@@ -17,5 +17,81 @@ Partial Public Module Row
 
     Public Sub ShowHideRows()
     End Sub
+
+    Public Sub MoveUp()
+        Move(-1)
+    End Sub
+
+    Public Sub MoveDown()
+        Move(1)
+    End Sub
+
+    ''' <summary>
+    ''' Moves the current row of the current table one place up (-1) or down (1). The rows stand in
+    ''' the order of the view's sort columns, so the row swaps its values of those columns (keys,
+    ''' counters and expressions excepted) with its neighbour's and the new order is saved with the
+    ''' data; a view without a sort has no order to change. The moved row stays current.
+    ''' </summary>
+    Private Sub Move(ByVal offset As Integer)
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.Grid.CurrentCell.Row < t.Grid.Rows.Fixed Then Return
+        Dim grid As DataGridView = t.Grid
+        grid.EndEdit()
+        Dim view As DataView = t.DataTable.BaseTable.DefaultView
+        Dim i As Integer = t.Grid.CurrentCell.Row - t.Grid.Rows.Fixed, j As Integer = i + offset
+        If j < 0 OrElse j >= view.Count Then Return
+        Dim col As Integer = grid.CurrentCell.ColumnIndex
+        view(i).EndEdit()
+        Dim a As System.Data.DataRow = view(i).Row, b As System.Data.DataRow = view(j).Row
+        For Each part As String In view.Sort.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim name As String = Text.RegularExpressions.Regex.Replace(part.Trim(), "\s+(ASC|DESC)$", "", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            If name.StartsWith("[") Then name = name.Substring(1, name.Length - 2).Replace("\]", "]").Replace("\\", "\")
+            Dim c As DataColumn = a.Table.Columns(name)
+            If c Is Nothing OrElse c.ReadOnly OrElse c.AutoIncrement OrElse c.Expression <> "" OrElse a.Table.PrimaryKey.Contains(c) Then Continue For
+            Dim v As Object = a(c)
+            a(c) = b(c)
+            b(c) = v
+        Next
+        For k As Integer = 0 To view.Count - 1
+            If view(k).Row Is a Then grid.CurrentCell = grid.Rows(k).Cells(col)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Adds count new rows to the data table of the current table.
+    ''' </summary>
+    Private Sub AddNews(ByVal count As Integer)
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Return
+        For i As Integer = 1 To count
+            t.DataTable.BaseTable.Rows.Add(t.DataTable.BaseTable.NewRow())
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Reads the current row of the current table from the database again.
+    ''' </summary>
+    Private Sub Load()
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.Grid.CurrentCell.Row < t.Grid.Rows.Fixed Then Return
+        Dim r As DataRow = New Evvivia.Row(t, t.Grid.CurrentCell.Row).DataRow
+        If r IsNot Nothing Then r.Load(True)
+    End Sub
+
+    ''' <summary>
+    ''' Mode 1 keeps only the checked (selected) rows of the current table, mode 0 only the others.
+    ''' The rows are found by the data table's primary key.
+    ''' </summary>
+    Private Sub SelectedRowsFilter(ByVal mode As Integer)
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.DataTable.BaseTable.PrimaryKey.Length <> 1 Then Return
+        Dim key As DataColumn = t.DataTable.BaseTable.PrimaryKey(0)
+        Dim values As New List(Of String)
+        For i As Integer = t.Grid.Rows.Fixed To t.Grid.Rows.Count - 1
+            Dim r As System.Data.DataRow = New Evvivia.Row(t, i).BaseDataRow
+            If r IsNot Nothing AndAlso t.Grid.GetRowChecked(i) = (mode = 1) Then values.Add(Filter.Literal(r(key)))
+        Next
+        Filter.ApplyFilter(t, If(values.Count = 0, "1 = 0", "[" & key.ColumnName & "] IN (" & String.Join(", ", values) & ")"))
+    End Sub
 End Module
 End Namespace

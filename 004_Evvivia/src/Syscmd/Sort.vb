@@ -25,6 +25,16 @@ Namespace Syscmd
 
 #End Region
 
+        ''' <summary>
+        ''' Sorts the current table on the current column, descending when asked.
+        ''' </summary>
+        Private Sub Sort(ByVal descending As Boolean)
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            Dim c As Evvivia.Col = Filter.CurrentCol(t)
+            If c Is Nothing Then Return
+            t.DataTable.BaseTable.DefaultView.Sort = Filter.FieldName(c) & If(descending, " DESC", " ASC")
+        End Sub
+
     End Module
 
 End Namespace

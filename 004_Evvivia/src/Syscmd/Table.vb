@@ -3,7 +3,8 @@ Option Compare Text
 Imports System.Data.Odbc
 
 Namespace Syscmd
-    Partial Public Module Table
+    ' Friend, so that in user code importing Evvivia and Evvivia.Syscmd a bare Table means Evvivia.Table.
+    Partial Friend Module Table
 
         '菜单：数据表|新建数据表
         Public Sub AddDataTable()
@@ -67,6 +68,20 @@ Namespace Syscmd
             ' Refresh has no logic of its own; it only calls Load, so any change to what a refresh
             ' does belongs in Load.
             Load()
+        End Sub
+
+        ''' <summary>
+        ''' Reads the data of the current table from the database again, through its adapter.
+        ''' </summary>
+        Private Sub Load()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing Then Reload(t.DataTable)
+        End Sub
+
+        Friend Sub Reload(ByVal dt As DataTable)
+            dt.BaseTable.Clear()
+            dt._Adapter.Fill(dt.BaseTable)
+            dt.Refresh()
         End Sub
 
         '菜单：数据表|设置函数字段

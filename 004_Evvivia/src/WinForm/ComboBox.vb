@@ -21,9 +21,18 @@ Partial Public Class ComboBox
         End Set
     End Property
     Private _editor As ComboBoxEditor
+    Friend Sub New(ByVal name As String)
+        _editor = New ComboBoxEditor()
+        Attach(name, _editor)
+    End Sub
+    Friend Shadows ReadOnly Property BaseControl() As ComboBoxEditor
+        Get
+            Return _editor
+        End Get
+    End Property
     Public Overloads Property Value() As Object
         Get
-            Return BaseControl.Value
+            Return NullToNothing(BaseControl.Value)
         End Get
         Set(ByVal value As Object)
             BaseControl.Value = value
@@ -201,12 +210,16 @@ Partial Public Class ComboBox
             BaseControl.MaxDropDownItems = value
         End Set
     End Property
+    ''' <summary>
+    ''' The list's items as one text, separated by "|" ("博士|硕士|本科"); "" empties the list.
+    ''' </summary>
     Public Property ComboList() As String
         Get
-            Return ComboList
+            Return String.Join("|", BaseControl.ListBox.Items.Cast(Of Object).Select(Function(i) BaseControl.ListBox.GetItemText(i)))
         End Get
         Set(ByVal value As String)
-            Value = value
+            BaseControl.ListBox.Items.Clear()
+            If Not String.IsNullOrEmpty(value) Then BaseControl.ListBox.Items.AddRange(value.Split("|"c))
         End Set
     End Property
 
@@ -300,7 +313,7 @@ Partial Public Class ComboBox
             BaseControl.ListBox.SelectedIndex = value
             ' Value is copied from the list's SelectedValue, so the edit value follows the list.
             ' Setting SelectedIndex to -1 leaves no selection, so Value becomes Nothing.
-            BaseControl.Value = BaseControl.ListBox.SelectedValue
+            BaseControl.Value = If(BaseControl.ListBox.SelectedValue, BaseControl.ListBox.SelectedItem)
             DirectCast(BaseControl.ListBox, ListBoxEditor).RaiseSelectedIndexChanged = True
         End Set
     End Property

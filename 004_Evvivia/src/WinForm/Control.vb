@@ -49,9 +49,29 @@ Namespace WinForm
 
         Public ReadOnly Property BaseControl() As System.Windows.Forms.Control
             Get
-
+                Return _baseControl
             End Get
         End Property
+
+        ''' <summary>
+        ''' Links the wrapper and its WinForms control both ways: the wrapper keeps it in _baseControl,
+        ''' and the control's Name and Tag carry the name and the wrapper. Each kind's constructor
+        ''' calls it with the control it builds.
+        ''' </summary>
+        Friend Sub Attach(ByVal name As String, ByVal ctl As System.Windows.Forms.Control)
+            _name = name
+            _baseControl = ctl
+            ctl.Name = name
+            ctl.Tag = Me
+        End Sub
+
+        ''' <summary>
+        ''' An empty editor holds DBNull; callers get Nothing instead, which compares equal to "" and
+        ''' converts to any type.
+        ''' </summary>
+        Friend Shared Function NullToNothing(ByVal value As Object) As Object
+            Return If(IsDBNull(value), Nothing, value)
+        End Function
 
         ''' <summary>
         ''' 获取或设置控件的名称
@@ -70,10 +90,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Enabled() As Boolean
             Get
-
+                Return _baseControl.Enabled
             End Get
             Set(ByVal Value As Boolean)
-
+                _baseControl.Enabled = Value
             End Set
         End Property
 
@@ -82,8 +102,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Visible() As Boolean
             Get
+                Return _baseControl.Visible
             End Get
             Set(ByVal Value As Boolean)
+                _baseControl.Visible = Value
             End Set
         End Property
 
@@ -372,8 +394,29 @@ Namespace WinForm
         ''' </summary>
         Public ReadOnly Property Form() As Form
             Get
+                Return _Form
             End Get
         End Property
+
+        ''' <summary>
+        ''' One tip window serves every control; it shows under the control until HideToolTip.
+        ''' </summary>
+        Private Shared _tip As System.Windows.Forms.ToolTip
+
+        ''' <summary>
+        ''' 在控件下方显示提示文本
+        ''' </summary>
+        Public Sub ShowToolTip(ByVal text As String)
+            If _tip Is Nothing Then _tip = New System.Windows.Forms.ToolTip()
+            _tip.Show(text, _baseControl, 0, _baseControl.Height)
+        End Sub
+
+        ''' <summary>
+        ''' 隐藏 ShowToolTip 显示的提示文本
+        ''' </summary>
+        Public Sub HideToolTip()
+            If _tip IsNot Nothing Then _tip.Hide(_baseControl)
+        End Sub
 
         ''' <summary>
         ''' 获取此组件的容器

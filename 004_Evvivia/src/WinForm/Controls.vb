@@ -38,7 +38,7 @@ Public Class TabPage
     ''' </summary>
     Public WriteOnly Property Visible() As Boolean
         Set(ByVal value As Boolean)
-            Me.TabVisible = value
+            _basePage.TabVisible = value
         End Set
     End Property
 
@@ -95,6 +95,11 @@ Partial Public Class NavPage
         End Set
     End Property
 
+    Private Sub LoadButtonImage()
+        Me.Button.Image = DB.LoadImage(_ButtonImageFile)
+        Me.Button.SmallImage = DB.LoadImage(_ButtonSmallImageFile)
+    End Sub
+
 End Class
 
 Public Class NavBar
@@ -141,6 +146,44 @@ Partial Public Class PictureBox
     Public Sub SetindField(ByVal value As String) Implements DynaBnd.SetindField
         BindingField = value
     End Sub
+
+    ''' <summary>
+    ''' The picture fills the panel, scaled to fit.
+    ''' </summary>
+    Friend Sub New(ByVal name As String)
+        _imagePanel = New ImagePanel()
+        _imagePanel.PictureBox1 = New System.Windows.Forms.PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom}
+        _imagePanel.Controls.Add(_imagePanel.PictureBox1)
+        Attach(name, _imagePanel)
+        AddHandler _imagePanel.VisibleChanged, Sub() If _imagePanel.Visible Then LoadImage()
+    End Sub
+
+    ''' <summary>
+    ''' Raised each time the box comes into view, before it shows its image.
+    ''' </summary>
+    Friend Event BeforeGetImage(ByVal e As BeforeGetImageEventArgs)
+
+    ''' <summary>
+    ''' 获取或设置显示的图片
+    ''' </summary>
+    Public Property Image() As Image
+        Get
+            Return _imagePanel.PictureBox1.Image
+        End Get
+        Set(ByVal value As Image)
+            _imagePanel.PictureBox1.Image = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Shows the file a BeforeGetImage handler names (e.File); a name without a folder is taken
+    ''' from the project's folder. Without a file the image stays as it is.
+    ''' </summary>
+    Friend Sub LoadImage()
+        Dim e As New BeforeGetImageEventArgs(Me, _Form)
+        RaiseEvent BeforeGetImage(e)
+        If Not String.IsNullOrEmpty(e._File) Then Image = GetImage(e._File)
+    End Sub
 End Class
 
 Public Class TopicBar
@@ -155,6 +198,20 @@ Public Class Label
     Implements DynaBnd
 
     Private _label As System.Windows.Forms.Label
+
+    Friend Sub New(ByVal name As String)
+        _label = New System.Windows.Forms.Label()
+        Attach(name, _label)
+    End Sub
+
+    Public Property Text() As String
+        Get
+            Return _label.Text
+        End Get
+        Set(ByVal value As String)
+            _label.Text = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' DynaBnd entry point. It only assigns BindingField, so binding rules are those of the
@@ -181,6 +238,55 @@ Partial Public Class TextBox
     Public Sub SetindField(ByVal value As String) Implements DynaBnd.SetindField
         BindingField = value
     End Sub
+
+    Friend Sub New(ByVal name As String)
+        _editor = New TextBoxEditor()
+        Attach(name, _editor)
+    End Sub
+
+    Public Property Text() As String
+        Get
+            Return _editor.Text
+        End Get
+        Set(ByVal value As String)
+            _editor.Text = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The value the editor took from its text (when the box was left or Enter pressed).
+    ''' </summary>
+    Public Property Value() As Object
+        Get
+            Return NullToNothing(_editor.Value)
+        End Get
+        Set(ByVal value As Object)
+            _editor.Value = value
+        End Set
+    End Property
+End Class
+
+Public Class CheckBox
+    Inherits Control
+
+    Private _checkBox As System.Windows.Forms.CheckBox
+
+    Friend Sub New(ByVal name As String)
+        _checkBox = New System.Windows.Forms.CheckBox()
+        Attach(name, _checkBox)
+    End Sub
+
+    ''' <summary>
+    ''' 获取或设置复选框是否选中
+    ''' </summary>
+    Public Property Checked() As Boolean
+        Get
+            Return _checkBox.Checked
+        End Get
+        Set(ByVal value As Boolean)
+            _checkBox.Checked = value
+        End Set
+    End Property
 End Class
 
 Public Class TimeSpanBox
@@ -235,6 +341,16 @@ Class ListBoxEditor
     Inherits System.Windows.Forms.ListBox
 
     Private _readOnly As BooleanEnum
+
+    ''' <summary>
+    ''' False while code changes the selection, so that only the user's picks raise the selection
+    ''' events.
+    ''' </summary>
+    Friend RaiseSelectedIndexChanged As Boolean = True
+
+    Protected Overrides Sub OnSelectedIndexChanged(ByVal e As System.EventArgs)
+        If RaiseSelectedIndexChanged Then MyBase.OnSelectedIndexChanged(e)
+    End Sub
 End Class
 
 Partial Class RadioButtonEditor
@@ -257,5 +373,12 @@ Partial Class RadioButtonEditor
 
     Private Sub OnEditorPropertyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ApplyReadOnly()
+    End Sub
+
+    ''' <summary>
+    ''' A read-only button does not change its check when clicked.
+    ''' </summary>
+    Private Sub ApplyReadOnly()
+        AutoCheck = (_readOnly <> BooleanEnum.True)
     End Sub
 End Class

@@ -21,10 +21,19 @@ Partial Public Class DateTimePicker
         End Set
     End Property
     Private _editor As DateEditor
+    Friend Sub New(ByVal name As String)
+        _editor = New DateEditor()
+        Attach(name, _editor)
+    End Sub
+    Friend Shadows ReadOnly Property BaseControl() As DateEditor
+        Get
+            Return _editor
+        End Get
+    End Property
     Public Overloads Property Value() As Object
         Get
 
-            Return BaseControl.Value
+            Return NullToNothing(BaseControl.Value)
         End Get
         Set(ByVal value As Object)
             BaseControl.Value = value
@@ -148,7 +157,7 @@ End Class
 End Namespace
 
 Partial Class DateEditor
-    Inherits C1.Win.C1Input.C1DateEdit
+    Inherits DateEditEx
     Implements SetReadOnlyInterFace
     Private __ReadOnly As BooleanEnum
 
@@ -199,6 +208,44 @@ Partial Class DateEditor
             _maskString = value
         End Set
     End Property
+
+    Private _bindingField As String
+    Public Property BindingField() As String
+        Get
+            Return _bindingField
+        End Get
+        Set(ByVal value As String)
+            _bindingField = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' How the value is shown: DD is the culture's short date, the Simple formats show a short
+    ''' year-month-day, and times are short or long (without or with seconds).
+    ''' </summary>
+    Public Property DateTimeFormat() As DateTimeFormatEnum
+        Get
+            Return __DateTimeFormat
+        End Get
+        Set(ByVal value As DateTimeFormatEnum)
+            __DateTimeFormat = value
+            Text = FormatValue(Me.Value)
+        End Set
+    End Property
 #End Region
+
+    Private Shared ReadOnly DateTimeFormats() As String = {"d", "yy-M-d", "t", "T", "g", "G", "yy-M-d H:mm", "yy-M-d H:mm:ss"}
+
+    Protected Overrides Function FormatValue(ByVal value As Object) As String
+        If Not TypeOf value Is Date Then Return MyBase.FormatValue(value)
+        Return CDate(value).ToString(DateTimeFormats(__DateTimeFormat))
+    End Function
+
+    ''' <summary>
+    ''' Dates are typed without an input method; none at all while read-only.
+    ''' </summary>
+    Private Sub SetIMEModeAutomatic()
+        ImeMode = If(__ReadOnly = BooleanEnum.True, ImeMode.Disable, ImeMode.Off)
+    End Sub
 
 End Class

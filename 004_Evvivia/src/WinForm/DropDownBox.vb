@@ -52,6 +52,15 @@ Partial Public Class DropDownBox
     End Property
 
     Private _editor As DropDownEditor
+    Friend Sub New(ByVal name As String)
+        _editor = New DropDownEditor()
+        Attach(name, _editor)
+    End Sub
+    Friend Shadows ReadOnly Property BaseControl() As DropDownEditor
+        Get
+            Return _editor
+        End Get
+    End Property
     Public Overloads Property Text() As String
         Get
             Return BaseControl.Text
@@ -62,7 +71,7 @@ Partial Public Class DropDownBox
     End Property
     Public Overloads Property Value() As Object
         Get
-            Return BaseControl.Value
+            Return NullToNothing(BaseControl.Value)
         End Get
         Set(ByVal value As Object)
             BaseControl.Value = value
@@ -77,6 +86,7 @@ Partial Public Class DropDownBox
         End Get
         Set(ByVal value As BooleanEnum)
             BaseControl.ReadOnly = value
+            BaseControl.SetReadOnlyProperty()
         End Set
     End Property
     Public Overrides Property BindingField() As String
@@ -268,6 +278,12 @@ Partial Public Class DropDownBox
 #End Region
     Private _stringValue As String
     ''' <summary>
+    ''' 关闭下拉窗体
+    ''' </summary>
+    Public Sub CloseDropdown()
+        BaseControl.CloseDropDown()
+    End Sub
+    ''' <summary>
     ''' DynaBnd entry point. It only assigns BindingField.
     ''' </summary>
     Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
@@ -276,3 +292,13 @@ Partial Public Class DropDownBox
 End Class
 
 End Namespace
+
+Partial Friend Class DropDownEditor
+    ''' <summary>
+    ''' The drop-down shows the form that DropFormName names.
+    ''' </summary>
+    Public Overrides Sub OpenDropDown()
+        If Not DroppedDown AndAlso Not MyBase.ReadOnly AndAlso Not String.IsNullOrEmpty(DropFormName) Then Forms(DropFormName).DropIn(Me)
+        MyBase.OpenDropDown()
+    End Sub
+End Class

@@ -18,13 +18,22 @@ Partial Public Class NumericComboBox
         End Set
     End Property
     Private _editor As NumericEditor2
+    Friend Sub New(ByVal name As String)
+        _editor = New NumericEditor2()
+        Attach(name, _editor)
+    End Sub
+    Friend Shadows ReadOnly Property BaseControl() As NumericEditor2
+        Get
+            Return _editor
+        End Get
+    End Property
     ''' <summary>
     ''' Value is typed Object and forwarded untouched, so any conversion to a number happens in
     ''' BaseControl.
     ''' </summary>
     Public Overloads Property Value() As Object
         Get
-            Return BaseControl.Value
+            Return NullToNothing(BaseControl.Value)
         End Get
         Set(ByVal value As Object)
             BaseControl.Value = value
@@ -156,4 +165,46 @@ Partial Class NumericEditor2
     Public Sub SetReadOnlyProperty() Implements SetReadOnlyInterFace.SetReadOnlyProperty
         MyBase.ReadOnly = (_readOnly = BooleanEnum.True)
     End Sub
+
+    Private _bindingField As String
+    Private _formatString As String
+
+    ''' <summary>
+    ''' The three-state setting; SetReadOnlyProperty passes it on to the box.
+    ''' </summary>
+    Public Shadows Property [ReadOnly]() As BooleanEnum
+        Get
+            Return _readOnly
+        End Get
+        Set(ByVal value As BooleanEnum)
+            _readOnly = value
+        End Set
+    End Property
+
+    Public Property BindingField() As String
+        Get
+            Return _bindingField
+        End Get
+        Set(ByVal value As String)
+            _bindingField = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Format of the shown number, e.g. "0.00" or "#,##0".
+    ''' </summary>
+    Public Property FormatString() As String
+        Get
+            Return _formatString
+        End Get
+        Set(ByVal value As String)
+            _formatString = value
+            Text = FormatValue(Me.Value)
+        End Set
+    End Property
+
+    Protected Overrides Function FormatValue(ByVal value As Object) As String
+        If String.IsNullOrEmpty(_formatString) OrElse Not TypeOf value Is IFormattable Then Return MyBase.FormatValue(value)
+        Return DirectCast(value, IFormattable).ToString(_formatString, Nothing)
+    End Function
 End Class

@@ -13,7 +13,12 @@ Namespace WinForm
 
 #Region "设计时"
 
-        Private _panel As System.Windows.Forms.Panel
+        Private _panel As ExtendPanel
+        Friend Shadows ReadOnly Property BaseControl() As ExtendPanel
+            Get
+                Return _panel
+            End Get
+        End Property
 
         Public Shadows Property BorderStyle() As Windows.Forms.BorderStyle
             Get
@@ -80,3 +85,20 @@ Namespace WinForm
     End Class
 
 End Namespace
+
+''' <summary>
+''' The panel of WinForm.Panel. ExtendSize is the size of its scrollable area, which may be larger
+''' than the panel.
+''' </summary>
+Friend Class ExtendPanel
+    Inherits System.Windows.Forms.Panel
+
+    Public Property ExtendSize() As Size
+        Get
+            Return AutoScrollMinSize
+        End Get
+        Set(ByVal value As Size)
+            AutoScrollMinSize = value
+        End Set
+    End Property
+End Class

@@ -13,6 +13,15 @@ Partial Public Class TabControl
 
 
     Private _dockingTab As C1.Win.C1Command.C1DockingTab
+    Friend Sub New(ByVal name As String)
+        _dockingTab = New C1.Win.C1Command.C1DockingTab()
+        Attach(name, _dockingTab)
+    End Sub
+    Friend Shadows ReadOnly Property BaseControl() As C1.Win.C1Command.C1DockingTab
+        Get
+            Return _dockingTab
+        End Get
+    End Property
 
     ''' <summary>
     ''' Assigned values are discarded, so BackColor always reads the base control's colour.
@@ -111,6 +120,15 @@ Partial Public Class TabControl
     End Property
 
 #Region "运行时"
+    ''' <summary>
+    ''' 获取选项卡页集合 (zero-based)
+    ''' </summary>
+    Public ReadOnly Property TabPages() As TabPageCollection
+        Get
+            Return New TabPageCollection(BaseControl.TabPages)
+        End Get
+    End Property
+
     Public Shadows WriteOnly Property Pages() As String
         Set(ByVal value As String)
 

@@ -29,6 +29,8 @@ Public Class TreeNode
         ' Wraps an existing node and overwrites its Tag, so any earlier Tag value is lost.
         Me._baseNode = node
         node.Tag = Me
+        Me.Name = node.Name
+        Me.Text = node.Text
     End Sub
 
 #End Region
@@ -146,6 +148,13 @@ Public Class TreeNode
     End Property
 
 #End Region
+
+    ''' <summary>
+    ''' 删除此节点（连同其子节点）
+    ''' </summary>
+    Public Sub Delete()
+        Me._baseNode.Remove()
+    End Sub
 
 End Class
 End Namespace

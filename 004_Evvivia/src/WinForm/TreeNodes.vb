@@ -64,5 +64,76 @@ Namespace WinForm
             Return New TreeNodeEnumerator(_Nodes)
         End Function
 
+        ''' <summary>
+        ''' 添加节点: name is its Name, text (name when omitted) the text shown.
+        ''' </summary>
+        Public Function Add(ByVal name As String, Optional ByVal text As String = Nothing) As TreeNode
+            Dim node As New TreeNode(Me)
+            node.Name = name
+            node.Text = If(text, name)
+            node.BaseNode.Name = node.Name
+            node.BaseNode.Text = node.Text
+            Return node
+        End Function
+
+        Friend ReadOnly Property BaseNodes() As System.Windows.Forms.TreeNodeCollection
+            Get
+                Return _Nodes
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' 获取所有节点（含各级子节点）的列表
+        ''' </summary>
+        Public Function GetAllNodes() As List(Of TreeNode)
+            Dim list As New List(Of TreeNode)
+            For Each n As System.Windows.Forms.TreeNode In _Nodes
+                list.Add(If(TryCast(n.Tag, TreeNode), New TreeNode(n)))
+                list.AddRange(New TreeNodes(n.Nodes).GetAllNodes())
+            Next
+            Return list
+        End Function
+
+        ''' <summary>
+        ''' The nodes as XML: &lt;Nodes&gt; holding one &lt;Node&gt; per node, with its children inside.
+        ''' </summary>
+        Public Function ToXmlString() As String
+            Return ToXml(_Nodes, New XElement("Nodes")).ToString()
+        End Function
+
+        Private Shared Function ToXml(ByVal nodes As System.Windows.Forms.TreeNodeCollection, ByVal parent As XElement) As XElement
+            For Each n As System.Windows.Forms.TreeNode In nodes
+                Dim w As TreeNode = TryCast(n.Tag, TreeNode)
+                parent.Add(ToXml(n.Nodes, New XElement("Node", New XAttribute("Name", n.Name), New XAttribute("Text", n.Text),
+                    New XAttribute("Tooltip", n.ToolTipText), New XAttribute("Checked", n.Checked),
+                    New XAttribute("BackColor", ColorTranslator.ToHtml(n.BackColor)), New XAttribute("ForeColor", ColorTranslator.ToHtml(n.ForeColor)),
+                    New XAttribute("ImageFile", If(w Is Nothing, "", If(w.ImageFile, ""))), New XAttribute("SelectedImageFile", If(w Is Nothing, "", If(w.NodeSelectedImageFile, ""))),
+                    New XAttribute("Tag", If(w Is Nothing, "", If(w.Tag, ""))))))
+            Next
+            Return parent
+        End Function
+
+        ''' <summary>
+        ''' Replaces the nodes of the tree with those of a ToXmlString text.
+        ''' </summary>
+        Friend Shared Sub FromXmlString(ByVal tree As TreeView, ByVal xml As String)
+            tree.Nodes.BaseNodes.Clear()
+            If Not String.IsNullOrEmpty(xml) Then FromXml(tree.Nodes, XElement.Parse(xml))
+        End Sub
+
+        Private Shared Sub FromXml(ByVal nodes As TreeNodes, ByVal parent As XElement)
+            For Each x As XElement In parent.Elements("Node")
+                Dim w As New TreeNode(nodes)
+                w.Name = x.@Name : w.Text = x.@Text : w.Tooltip = x.@Tooltip : w.Checked = (x.@Checked = "true")
+                w.Backcolor = ColorTranslator.FromHtml(x.@BackColor) : w.ForeColor = ColorTranslator.FromHtml(x.@ForeColor)
+                w.ImageFile = x.@ImageFile : w.NodeSelectedImageFile = x.@SelectedImageFile : w.Tag = x.@Tag
+                With w.BaseNode
+                    .Name = w.Name : .Text = w.Text : .ToolTipText = w.Tooltip : .Checked = w.Checked
+                    .BackColor = w.Backcolor : .ForeColor = w.ForeColor
+                End With
+                FromXml(w.Nodes, x)
+            Next
+        End Sub
+
     End Class
 End Namespace

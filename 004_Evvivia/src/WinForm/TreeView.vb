@@ -14,6 +14,11 @@ Public Class TreeView
     ''' </summary>
     Private tr As System.Windows.Forms.TreeView
 
+    Friend Sub New(ByVal name As String)
+        tr = New System.Windows.Forms.TreeView()
+        Attach(name, tr)
+    End Sub
+
     ''' <summary>
     ''' The image file paths are only stored here. No image is loaded when they are set.
     ''' </summary>
@@ -184,6 +189,26 @@ Public Class TreeView
         End Get
 
     End Property
+
+    ''' <summary>
+    ''' 根据数据表生成目录树: levels names the columns of the levels ("一类|二类|三类"); each
+    ''' distinct value becomes a node (Name and Text) under the node of the level above, in the
+    ''' order of sort. A row ends at its first empty column. The old nodes are removed first.
+    ''' </summary>
+    Public Sub BuildTree(ByVal tableName As String, ByVal levels As String, Optional ByVal filter As String = "", Optional ByVal sort As String = "")
+        tr.Nodes.Clear()
+        Dim cols() As String = levels.Split("|"c)
+        For Each row As System.Data.DataRow In DataTables(tableName).BaseTable.Select(filter, sort)
+            Dim nodes As System.Windows.Forms.TreeNodeCollection = tr.Nodes
+            For Each col As String In cols
+                If row.IsNull(col) OrElse CStr(row(col)) = "" Then Exit For
+                Dim v As String = CStr(row(col))
+                Dim node As System.Windows.Forms.TreeNode = nodes(v)
+                If node Is Nothing Then node = New TreeNode(nodes.Add(v, v)).BaseNode
+                nodes = node.Nodes
+            Next
+        Next
+    End Sub
 
 End Class
 End Namespace

@@ -13,6 +13,11 @@ Namespace WinForm
 #End Region
 
 
+        Friend Sub New(ByVal name As String)
+            _InnerBrowser = New System.Windows.Forms.WebBrowser()
+            Attach(name, _InnerBrowser)
+        End Sub
+
 #Region "URL属性"
         Public Property Address() As String
             Get

@@ -11,6 +11,13 @@ Public Class Cell
     Private R As Integer
     Private C As Integer
 
+    Friend Sub New(ByVal sheet As C1.C1Excel.XLSheet, ByVal row As Integer, ByVal col As Integer)
+        Me.Sheet = sheet
+        Me.R = row
+        Me.C = col
+        Me.xlcell = sheet(row, col)
+    End Sub
+
     Public Property Value() As Object
         Get
             Return Me.xlcell.Value
@@ -498,6 +505,20 @@ End Class
 ''' </summary>
 Public Class Row
     Friend XLRow As C1.C1Excel.XLRow
+    ''' <summary>
+    ''' The sheet and the row's index in it; RowCollection sets them so cells can be reached.
+    ''' </summary>
+    Friend XLSheet As C1.C1Excel.XLSheet
+    Friend Index As Integer
+
+    ''' <summary>
+    ''' The cell of this row in the column.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal colIndex As Integer) As Cell
+        Get
+            Return New Cell(Me.XLSheet, Me.Index, colIndex)
+        End Get
+    End Property
 
     Public Property Height() As Integer
         Get
@@ -547,9 +568,11 @@ Public Class RowCollection
     Implements IEnumerable(Of Row)
 
     Dim XLRows As C1.C1Excel.XLRowCollection
+    Dim XLSheet As C1.C1Excel.XLSheet
 
     Friend Sub New(ByVal sheet As Sheet)
         XLRows = sheet.XlSheet.Rows
+        XLSheet = sheet.XlSheet
     End Sub
 
     Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of Row) Implements System.Collections.Generic.IEnumerable(Of Row).GetEnumerator
@@ -574,7 +597,7 @@ Public Class RowCollection
     Default Public ReadOnly Property Item(ByVal Index As Integer) As Row
         Get
             ' Returns a new wrapper on each access, as ColColection does.
-            Return New Row() With {.XLRow = Me.XLRows(Index)}
+            Return New Row() With {.XLRow = Me.XLRows(Index), .XLSheet = Me.XLSheet, .Index = Index}
         End Get
     End Property
 

@@ -27,6 +27,18 @@ Namespace C1.Win.C1Command
             MyBase.OnTextChanged(e)
             Parent?.PerformLayout()
         End Sub
+
+        ' Icon drawn at the left of the page's tab header.
+        Private _image As Image
+        Public Property Image As Image
+            Get
+                Return _image
+            End Get
+            Set(value As Image)
+                _image = value
+                Parent?.Invalidate()
+            End Set
+        End Property
     End Class
 
     Public Class C1DockingTabPages
@@ -315,6 +327,7 @@ Namespace C1.Win.C1Command
                     Dim r = kv.Value, sel = kv.Key Is SelectedTab
                     g.FillRectangle(If(sel, SystemBrushes.Window, SystemBrushes.Control), r)
                     g.DrawRectangle(SystemPens.ControlDark, r.X, r.Y, r.Width - 1, r.Height - 1)
+                    If kv.Key.Image IsNot Nothing Then g.DrawImage(kv.Key.Image, r.X + 2, r.Y + (r.Height - 16) \ 2, 16, 16)
                     Dim state = g.Save()
                     g.TranslateTransform(r.X + r.Width / 2.0F, r.Y + r.Height / 2.0F)
                     g.RotateTransform(angle)

@@ -3,8 +3,16 @@
 ' is shown under a caption with its Text, and a click on an enabled panel's button selects that panel.
 Namespace C1.Win.C1Command
 
+    ' The panel's button at the bottom of the nav bar: its images are drawn there.
+    Public Class C1NavBarButton
+        Public Property Image As Image
+        Public Property SmallImage As Image
+    End Class
+
     Public Class C1NavBarPanel
         Inherits Panel
+
+        Public ReadOnly Property Button As New C1NavBarButton
 
         Protected Overrides Sub OnTextChanged(e As EventArgs)
             MyBase.OnTextChanged(e)
@@ -140,6 +148,8 @@ Namespace C1.Win.C1Command
                 Dim r = ButtonRect(i)
                 g.FillRectangle(If(i = _selected, SystemBrushes.ControlLight, SystemBrushes.Control), r)
                 g.DrawRectangle(SystemPens.ControlDark, r.X, r.Y, r.Width - 1, r.Height - 1)
+                Dim img = If(Panels(i).Button.SmallImage, Panels(i).Button.Image)
+                If img IsNot Nothing Then g.DrawImage(img, r.X + 2, r.Y + (r.Height - 16) \ 2, 16, 16) : r.X += 20 : r.Width -= 20
                 TextRenderer.DrawText(g, Panels(i).Text, If(i = _selected, _boldFont, Font), r,
                                       If(Panels(i).Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
             Next

@@ -46,6 +46,31 @@ Namespace C1.Win.C1FlexGrid
         Private ReadOnly _cols As ColumnCollection
         Private _showSort As Boolean = True
 
+        ' Text of the selected cells: columns separated by tabs, rows by CR; setting it pastes from the top-left selected cell.
+        Public Property Clip As String
+            Get
+                Dim cells = SelectedCells.Cast(Of DataGridViewCell)().ToList()
+                If cells.Count = 0 Then Return ""
+                Dim r0 = cells.Min(Function(c) c.RowIndex), r1 = cells.Max(Function(c) c.RowIndex)
+                Dim c0 = cells.Min(Function(c) c.ColumnIndex), c1 = cells.Max(Function(c) c.ColumnIndex)
+                Return String.Join(vbCr, Enumerable.Range(r0, r1 - r0 + 1).Select(Function(r) String.Join(vbTab,
+                    Enumerable.Range(c0, c1 - c0 + 1).Select(Function(c) Convert.ToString(GridRows(r).Cells(c).Value)))))
+            End Get
+            Set(ByVal value As String)
+                Dim cells = SelectedCells.Cast(Of DataGridViewCell)().ToList()
+                If cells.Count = 0 OrElse value Is Nothing Then Return
+                Dim r0 = cells.Min(Function(c) c.RowIndex), c0 = cells.Min(Function(c) c.ColumnIndex)
+                Dim lines = value.Split(vbCr)
+                For i = 0 To lines.Length - 1
+                    If r0 + i >= GridRows.Count Then Exit For
+                    Dim parts = lines(i).Split(vbTab)
+                    For j = 0 To parts.Length - 1
+                        If c0 + j < Columns.Count AndAlso Not Columns(c0 + j).ReadOnly Then GridRows(r0 + i).Cells(c0 + j).Value = parts(j)
+                    Next
+                Next
+            End Set
+        End Property
+
         Public Sub New()
             _rows = New RowCollection(Me)
             _cols = New ColumnCollection(Me)
@@ -231,6 +256,15 @@ Namespace C1.Win.C1FlexGrid
             Get
                 Return If(_gridRow Is Nothing, 0, _gridRow.Index + _grid.Rows.Fixed)
             End Get
+        End Property
+
+        Public Property Height As Integer
+            Get
+                Return If(_gridRow Is Nothing, _grid.ColumnHeadersHeight, _gridRow.Height)
+            End Get
+            Set(ByVal value As Integer)
+                If _gridRow Is Nothing Then _grid.ColumnHeadersHeight = Math.Max(4, value) Else _gridRow.Height = Math.Max(2, value)
+            End Set
         End Property
 
         ' Cell values; on the header row they are the column captions, and column -1 is the row header.
