@@ -41,7 +41,7 @@ Partial Public Module UserCode
             MessageBox.Show("请输入预约时间!")
             e.Cancel = True
         Else
-            Dim t As Table = Tables("维修工单")
+            Dim t As Evvivia.Table = Tables("维修工单")
 
             If t.Current.DataRow.RowState = DataRowState.Unchanged Then
                 t.Position += 1
@@ -101,7 +101,7 @@ Partial Public Module UserCode
             MessageBox.Show("请输入预约时间!")
             e.Cancel = True
         Else
-            Dim t As Table = Tables("维修工单")
+            Dim t As Evvivia.Table = Tables("维修工单")
 
             If t.Current.DataRow.RowState = DataRowState.Unchanged Then
                 t.Position = t.Rows.Count - 1
@@ -276,7 +276,7 @@ Partial Public Module UserCode
             MessageBox.Show("请输入预约时间!")
             e.Cancel = True
         Else
-            Dim t As Table = Tables("维修工单")
+            Dim t As Evvivia.Table = Tables("维修工单")
 
             If t.Current.DataRow.RowState = DataRowState.Unchanged Then
                 t.Position = t.Rows.Count - 1
@@ -392,7 +392,7 @@ Partial Public Module UserCode
             MessageBox.Show("请输入预约时间!")
             e.Cancel = True
         Else
-            Dim t As Table = Tables("维修工单")
+            Dim t As Evvivia.Table = Tables("维修工单")
 
             If t.Current.DataRow.RowState = DataRowState.Unchanged Then
                 t.Position += 1

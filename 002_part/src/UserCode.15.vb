@@ -8,7 +8,7 @@ Partial Public Module UserCode
         '输入，自动过滤VB代码
 
         Dim str As String = e.Form.Controls("TextBox1").Text
-        Dim tbl As Table = GlobalProperties.Tables("配件设置_Table1")
+        Dim tbl As Evvivia.Table = GlobalProperties.Tables("配件设置_Table1")
         ' Empty input removes the filter. Otherwise each listed column is matched as a substring,
         ' and single quotes are doubled so the typed text stays inside the quoted literal.
         If str = "" Then
@@ -327,7 +327,7 @@ Partial Public Module UserCode
         '<pre>输入，自动过滤VB代码
 
         Dim str As String = e.Form.Controls("TextBox1").Text
-        Dim tbl As Table = GlobalProperties.Tables("注册管理_Table1")
+        Dim tbl As Evvivia.Table = GlobalProperties.Tables("注册管理_Table1")
         ' Same rule as the parts search, applied to four columns of the registration list.
         If str = "" Then
             '如果没有输入过滤条件，则取消过滤；

@@ -153,7 +153,7 @@ Partial Public Class Table
     Private _treeVisible As Boolean
 
     ''' <summary>
-    ''' The table named name over the project's data table of that name: its grid shows the data
+    ''' The table named name over the project's data table dataTableName: its grid shows the data
     ''' table's default view, with a Col for each data column.
     ''' </summary>
     Friend Sub New(ByVal name As String, ByVal dataTableName As String)
