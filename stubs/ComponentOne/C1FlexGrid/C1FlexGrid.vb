@@ -111,6 +111,8 @@ Namespace C1.Win.C1FlexGrid
                     Columns.RemoveAt(Columns.Count - 1)
                 End While
                 AutoGenerateColumns = True
+                ' A grid that is on no form yet has no binding context; C1's grid shows its rows at once.
+                If BindingContext Is Nothing Then BindingContext = New BindingContext()
                 MyBase.DataSource = value
                 _cols.ApplyLayout()
             End Set
