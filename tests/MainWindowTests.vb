@@ -2,7 +2,7 @@ Imports Evvivia
 
 Public Class MainWindowTests
     ''' <summary>
-    ''' Behind the key check: RunMainForm opens frmMain with its ribbon, table tabs and status bar.
+    ''' Behind the key check: RunMainForm opens the project in frmMain, with its ribbon, table tabs and status bar, after the login.
     ''' </summary>
     <Fact>
     Public Sub RunMainFormShowsRibbonTabsAndStatusBar()
@@ -11,17 +11,26 @@ Public Class MainWindowTests
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                t.Stop()
+                               ' The project has users: log in as admin first.
+                               Dim login As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = "UserLoginForm")
+                               If login IsNot Nothing Then
+                                   login.Controls("txtPassWord").Text = "admin"
+                                   DirectCast(login.Controls("btnOK"), Button).PerformClick()
+                                   t.Start()
+                                   Return
+                               End If
                                Dim f = Application.OpenForms.Cast(Of Form)().First(Function(x) x.Name = "frmMain")
                                shown = f.Visible
                                kinds.AddRange(f.Controls.Cast(Of Control)().Select(Function(c) c.GetType().Name))
                                f.Close()
                            End Sub
         t.Start()
-        Main.RunMainForm("")
+        Main.RunMainForm(ProjectTests.CopyProject())
         Assert.True(shown)
         Assert.Contains("RibbonMenuStrip", kinds)
         Assert.Contains("C1DockingTab", kinds)
         Assert.Contains("C1StatusBar", kinds)
         Assert.True(GlobalProperties.SystemReady)
+        Assert.Equal("admin", GlobalProperties.User.Name)
     End Sub
 End Class

@@ -4,6 +4,10 @@ Partial Public Class ConnectionCollection
 
     Private _connections As New List(Of Connection)
 
+    Friend Sub Add(ByVal connection As Connection)
+        _connections.Add(connection)
+    End Sub
+
     Public Function GetEnumerator() As IEnumerator(Of Connection) Implements IEnumerable(Of Connection).GetEnumerator
         Return New ConnectionEnumerater(_connections)
     End Function

@@ -620,7 +620,7 @@ Public Class DataTable
                 If overwrite Then _DataTable.Clear()
             FillTable(command, If(overwrite, _DataTable, fresh))
         End Using
-        If overwrite Then Return
+        If overwrite Then OnLoaded() : Return
         Dim keys As DataColumn() = KeyColumns()
         Dim keyOf = Function(r As System.Data.DataRow, version As DataRowVersion) String.Join(ChrW(1), keys.Select(Function(c) r(c.ColumnName, version).ToString()))
         Dim kept As New HashSet(Of String)(_DataTable.Select("", "", DataViewRowState.ModifiedOriginal Or DataViewRowState.Deleted).Select(Function(r) keyOf(r, DataRowVersion.Original)))
@@ -630,6 +630,14 @@ Public Class DataTable
         For Each r As System.Data.DataRow In fresh.Rows
             If Not kept.Contains(keyOf(r, DataRowVersion.Current)) Then _DataTable.ImportRow(r)
         Next
+        OnLoaded()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the table's AfterLoad user code, when its part has one.
+    ''' </summary>
+    Private Sub OnLoaded()
+        If LoadedMethod IsNot Nothing Then ProjectLoader.RunUserCode(LoadedMethod, New LoadEventArgs(Me))
     End Sub
 
     ''' <summary>

@@ -6,6 +6,17 @@ Public Class DataTableCollection
     Private _tables As Dictionary(Of String, DataTable)
     Private _allowEdit As Boolean
 
+    ''' <summary>
+    ''' An empty collection; names are looked up ignoring case (user code writes both Users and users).
+    ''' </summary>
+    Friend Sub New()
+        _tables = New Dictionary(Of String, DataTable)(StringComparer.OrdinalIgnoreCase)
+    End Sub
+
+    Friend Sub Add(ByVal table As DataTable)
+        _tables.Add(table.Name, table)
+    End Sub
+
     Default Public ReadOnly Property Item(ByVal name As String) As DataTable
         Get
             ' Uses the dictionary's own comparer. A missing name throws KeyNotFoundException.

@@ -170,7 +170,10 @@ Public Module GlobalProperties
         End Get
     End Property
 
-    Public ReadOnly Property ProjectPath() As String
+    Public Property ProjectPath() As String
+        Friend Set(ByVal value As String)
+            _ProjectPath = value
+        End Set
         Get
             Return _ProjectPath
         End Get
@@ -261,7 +264,10 @@ Public Module GlobalProperties
     ''' Not created lazily. It returns whatever _Connections holds, which can be Nothing even
     ''' after startup.
     ''' </summary>
-    Public ReadOnly Property Connections() As ConnectionCollection
+    Public Property Connections() As ConnectionCollection
+        Friend Set(ByVal value As ConnectionCollection)
+            _Connections = value
+        End Set
         Get
             '判断系统是否已就位，以免在用户代码中设置为空。
             If Not SystemReady Then

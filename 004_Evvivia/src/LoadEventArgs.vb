@@ -5,6 +5,10 @@ Option Compare Text
 ''' </summary>
 Public Class LoadEventArgs
 
+    Friend Sub New(ByVal table As DataTable)
+        dataTableValue = table
+    End Sub
+
     ''' <summary>
     ''' 获取或者设置数据表
     ''' </summary>

@@ -45,10 +45,17 @@ Partial Public Module Main
     End Function
 
     ''' <summary>
-    ''' Creates the main window, marks the system ready and runs the message loop.
+    ''' Creates the main window, opens the project in it (fileName, or see ProjectToOpen), asks for
+    ''' the user when the project has users, marks the system ready and runs the message loop.
     ''' </summary>
     Friend Sub RunMainForm(ByVal fileName As String)
         _mainForm = New frmMain
+        OpenProject(_mainForm, ProjectToOpen(fileName))
+        If CurrentSettings.HasUsers Then
+            Using login As New UserLoginForm
+                If login.ShowDialog() <> DialogResult.OK Then Return
+            End Using
+        End If
         SystemReady = True
         _isStartupComplete = True
         Application.Run(_mainForm)

@@ -1,50 +1,39 @@
 Option Compare Text
 
+Imports System.Data.Odbc
+
 ''' <summary>
 ''' Module members are shared and can be called without qualification inside the namespace.
 ''' </summary>
 Public Module ProjectConfig
 
     ''' <summary>
-    ''' The project's settings: Item elements (Key attribute, the value as text) of ProjectConfig.xml
-    ''' in the project's folder, or in the program's data folder while no project is open.
-    ''' </summary>
-    Private ReadOnly Property ConfigFile() As String
-        Get
-            Return IO.Path.Combine(If(String.IsNullOrEmpty(GlobalProperties.ProjectPath), Setup.ApplicationDataPath, GlobalProperties.ProjectPath), "ProjectConfig.xml")
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' The value saved under the key (keys ignore case), or defaultValue when there is none.
+    ''' The value saved under the key in the project's settings (the Name and Config columns of the
+    ''' system table ProjectConfigTableName in the project's database), or defaultValue when there is none.
     ''' </summary>
     Public Function GetConfigValue(ByVal key As String, ByVal defaultValue As String) As String
-        Dim item As XElement = FindItem(LoadConfig(), key)
-        Return If(item Is Nothing, defaultValue, item.Value)
+        Using connection As OdbcConnection = OpenProjectDatabase(), command As New OdbcCommand("SELECT Config FROM [" & ProjectConfigTableName & "] WHERE Name = ?", connection)
+            command.Parameters.AddWithValue("@Name", key)
+            Dim value As Object = command.ExecuteScalar()
+            Return If(value Is Nothing OrElse IsDBNull(value), defaultValue, value.ToString())
+        End Using
     End Function
 
     ''' <summary>
-    ''' Saves the value under the key, in place of the value saved there before.
+    ''' Saves the value under the key in the project's settings, in place of the value saved there before.
     ''' </summary>
     Public Sub SaveConfigValue(ByVal key As String, ByVal value As String)
-        Dim config As XElement = LoadConfig()
-        Dim item As XElement = FindItem(config, key)
-        If item Is Nothing Then
-            item = New XElement("Item", New XAttribute("Key", key))
-            config.Add(item)
-        End If
-        item.Value = If(value, "")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(ConfigFile))
-        config.Save(ConfigFile)
+        Using connection As OdbcConnection = OpenProjectDatabase(), command As New OdbcCommand("INSERT OR REPLACE INTO [" & ProjectConfigTableName & "] (Name, Config) VALUES (?, ?)", connection)
+            command.Parameters.AddWithValue("@Name", key)
+            command.Parameters.AddWithValue("@Config", If(value, ""))
+            command.ExecuteNonQuery()
+        End Using
     End Sub
 
-    Private Function LoadConfig() As XElement
-        If IO.File.Exists(ConfigFile) Then Return XElement.Load(ConfigFile)
-        Return New XElement("ProjectConfig")
-    End Function
-
-    Private Function FindItem(ByVal config As XElement, ByVal key As String) As XElement
-        Return config.Elements("Item").FirstOrDefault(Function(x) CStr(x.Attribute("Key")) = key)
+    Private Function OpenProjectDatabase() As OdbcConnection
+        Dim connection As New OdbcConnection("Driver=SQLite3;Database=" & GlobalProperties.ProjectFile)
+        connection.Open()
+        Return connection
     End Function
 
 End Module

@@ -35,6 +35,9 @@ Public Class RibbonCheckBoxEventArgs
     Private e As RibbonMenu.CheckBox
 End Class
 Public Class RibbonButtonEventArgs
+    Friend Sub New(ByVal button As RibbonMenu.Button)
+        e = button
+    End Sub
     Public ReadOnly Property Button() As RibbonMenu.Button
         Get
             Return e
@@ -153,6 +156,9 @@ End Class
 ''' item.
 ''' </summary>
 Public Class RibbonGroupEventArgs
+    Friend Sub New(ByVal group As RibbonMenu.Group)
+        e = group
+    End Sub
     Public ReadOnly Property Group() As RibbonMenu.Group
         Get
             Return e

@@ -7,18 +7,18 @@ Friend Module SystemNames
     ''' The backing fields are private to this module, so only code in this module can assign them.
     ''' The rest of the program reads them through the read-only properties.
     ''' </summary>
-    Private _projectConfigTableName As String
-    Private _userConfigTableName As String
-    Private _relationTableName As String
-    Private _columnExpressionTableName As String
-    Private _dataConfigTableName As String
-    Private _ribbonTableName As String
-    Private _outerDataSourceTableName As String
-    Private _outerDataTableName As String
-    Private _temporaryTableName As String
-    Private _incrmentSeedTableName As String
-    Private _tableExtendTableName As String
-    Private _componentTableName As String
+    Private _projectConfigTableName As String = "SysProject"
+    Private _userConfigTableName As String = "SysUserConfig"
+    Private _relationTableName As String = "SysRelation"
+    Private _columnExpressionTableName As String = "SysExpression"
+    Private _dataConfigTableName As String = "SysTable"
+    Private _ribbonTableName As String = "SysRibbon"
+    Private _outerDataSourceTableName As String = "SysOuterSource"
+    Private _outerDataTableName As String = "SysOuterTable"
+    Private _temporaryTableName As String = "SysTemp"
+    Private _incrmentSeedTableName As String = "SysSeed"
+    Private _tableExtendTableName As String = "SysTableExtend"
+    Private _componentTableName As String = "SysForm"
     ''' <summary>
     ''' Each kind of code has a default password and a second, fallback one, kept in separate
     ''' fields.
@@ -30,18 +30,18 @@ Friend Module SystemNames
     ''' <summary>
     ''' The extension used for project files.
     ''' </summary>
-    Private _fileExtension As String
+    Private _fileExtension As String = ".db"
     ''' <summary>
     ''' Each template has a file name and the name of the table it is stored in.
     ''' </summary>
-    Private _formTemplateFile As String
-    Private _formTemplateTable As String
-    Private _ribbonTemplateFile As String
+    Private _formTemplateFile As String = "DefaultForm.xml"
+    Private _formTemplateTable As String = "SysForm"
+    Private _ribbonTemplateFile As String = "DefaultRibbon.xml"
     ''' <summary>
     ''' This field has no property exposing it here.
     ''' </summary>
     Private _RibbonTemplateFile2 As String
-    Private _ribbonTemplateTable As String
+    Private _ribbonTemplateTable As String = "SysRibbon"
 
 #Region "内部系统保留数据表名"
     ''' <summary>

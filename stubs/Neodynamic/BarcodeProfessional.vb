@@ -467,7 +467,7 @@ Namespace Neodynamic.WinControls.BarcodeProfessional
         Public Property UspsFimPattern As FIM
 
         ' The image the control paints; it shows the encoder's message when Code does not fit the Symbology.
-        Public Function GetBarcodeImage() As Image
+        Private Function GetBarcodeImage() As Image
             Try
                 Return Render()
             Catch ex As Exception

@@ -3,8 +3,7 @@ Option Compare Text
 Imports System.Data.Odbc
 
 Namespace Syscmd
-    ' Friend, so that in user code importing Evvivia and Evvivia.Syscmd a bare Table means Evvivia.Table.
-    Partial Friend Module Table
+    Partial Public Module Table
 
         '菜单：数据表|新建数据表
         Public Sub AddDataTable()

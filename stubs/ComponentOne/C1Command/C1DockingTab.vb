@@ -42,49 +42,17 @@ Namespace C1.Win.C1Command
     End Class
 
     Public Class C1DockingTabPages
-        Implements IEnumerable
+        Inherits ChildControlCollection(Of C1DockingTabPage)
 
         Private ReadOnly _owner As C1DockingTab
-        Friend ReadOnly Inner As New List(Of C1DockingTabPage)
 
         Friend Sub New(owner As C1DockingTab)
             _owner = owner
         End Sub
 
-        Default Public ReadOnly Property Item(index As Integer) As C1DockingTabPage
-            Get
-                Return Inner(index)
-            End Get
-        End Property
-
-        ' The page with the given Name, or Nothing.
-        Default Public ReadOnly Property Item(name As String) As C1DockingTabPage
-            Get
-                Return Inner.FirstOrDefault(Function(p) p.Name = name)
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Inner.Count
-            End Get
-        End Property
-
         Public Sub Add(page As C1DockingTabPage)
             _owner.Controls.Add(page)
         End Sub
-
-        Public Sub Remove(page As C1DockingTabPage)
-            _owner.Controls.Remove(page)
-        End Sub
-
-        Public Function IndexOf(page As C1DockingTabPage) As Integer
-            Return Inner.IndexOf(page)
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Inner.GetEnumerator()
-        End Function
     End Class
 
     Public Class C1DockingTab
@@ -129,7 +97,7 @@ Namespace C1.Win.C1Command
                 Return If(_selected >= 0, TabPages(_selected), Nothing)
             End Get
             Set(value As C1DockingTabPage)
-                SelectedTabIndex = TabPages.IndexOf(value)
+                SelectedTabIndex = TabPages.Inner.IndexOf(value)
             End Set
         End Property
 
@@ -241,18 +209,15 @@ Namespace C1.Win.C1Command
 
         Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
             MyBase.OnControlAdded(e)
-            Dim page = TryCast(e.Control, C1DockingTabPage)
-            If page Is Nothing Then Return
-            TabPages.Inner.Add(page)
+            If Not TabPages.Added(e.Control) Then Return
             If _selected < 0 Then SelectedTabIndex = 0 Else ShowSelected()
         End Sub
 
         Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
             MyBase.OnControlRemoved(e)
-            Dim i = TabPages.Inner.IndexOf(TryCast(e.Control, C1DockingTabPage))
+            Dim i = TabPages.Removed(e.Control)
             If i < 0 Then Return
             Dim wasSelected = i = _selected
-            TabPages.Inner.RemoveAt(i)
             If i < _selected Then _selected -= 1
             _selected = Math.Min(_selected, TabPages.Count - 1)
             ShowSelected()
@@ -260,9 +225,7 @@ Namespace C1.Win.C1Command
         End Sub
 
         Private Sub ShowSelected()
-            For i = 0 To TabPages.Count - 1
-                TabPages(i).Visible = i = _selected
-            Next
+            TabPages.ShowOnly(_selected)
             PerformLayout()
         End Sub
 
@@ -312,9 +275,7 @@ Namespace C1.Win.C1Command
                 Case TabAlignment.Left : r = New Rectangle(strip, 0, r.Width - strip, r.Height)
                 Case Else : r.Width -= strip
             End Select
-            For Each p In TabPages.Inner
-                If p.Bounds <> r Then p.Bounds = r
-            Next
+            TabPages.SetBounds(r)
             Invalidate()
         End Sub
 

@@ -1,5 +1,5 @@
 ' Stand-in for ComponentOne C1.Win.C1Command nav bar (not served by any registry): an Outlook-style bar whose
-' C1NavBarPanel children (Controls.Add or Panels.Add) each get a button at the bottom; the selected panel
+' C1NavBarPanel children (Controls.Add) each get a button at the bottom; the selected panel
 ' is shown under a caption with its Text, and a click on an enabled panel's button selects that panel.
 Namespace C1.Win.C1Command
 
@@ -25,45 +25,10 @@ Namespace C1.Win.C1Command
         End Sub
 
         Public Class PanelCollection
-            Implements IEnumerable
+            Inherits ChildControlCollection(Of C1NavBarPanel)
 
-            Private ReadOnly _owner As C1NavBar
-            Friend ReadOnly Inner As New List(Of C1NavBarPanel)
-
-            Friend Sub New(owner As C1NavBar)
-                _owner = owner
+            Friend Sub New()
             End Sub
-
-            Default Public ReadOnly Property Item(index As Integer) As C1NavBarPanel
-                Get
-                    Return Inner(index)
-                End Get
-            End Property
-
-            ' The panel with the given Name, or Nothing.
-            Default Public ReadOnly Property Item(name As String) As C1NavBarPanel
-                Get
-                    Return Inner.FirstOrDefault(Function(p) p.Name = name)
-                End Get
-            End Property
-
-            Public ReadOnly Property Count As Integer
-                Get
-                    Return Inner.Count
-                End Get
-            End Property
-
-            Public Sub Add(panel As C1NavBarPanel)
-                _owner.Controls.Add(panel)
-            End Sub
-
-            Public Sub Remove(panel As C1NavBarPanel)
-                _owner.Controls.Remove(panel)
-            End Sub
-
-            Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-                Return Inner.GetEnumerator()
-            End Function
         End Class
     End Class
 
@@ -75,7 +40,7 @@ Namespace C1.Win.C1Command
         Private _boldFont As Font
 
         Public Sub New()
-            Panels = New C1NavBarPanel.PanelCollection(Me)
+            Panels = New C1NavBarPanel.PanelCollection()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
                      ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
             Size = New Size(180, 300)
@@ -100,27 +65,22 @@ Namespace C1.Win.C1Command
 
         Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
             MyBase.OnControlAdded(e)
-            Dim panel = TryCast(e.Control, C1NavBarPanel)
-            If panel Is Nothing Then Return
-            Panels.Inner.Add(panel)
+            If Not Panels.Added(e.Control) Then Return
             If _selected < 0 Then _selected = 0
             ShowSelected()
         End Sub
 
         Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
             MyBase.OnControlRemoved(e)
-            Dim i = Panels.Inner.IndexOf(TryCast(e.Control, C1NavBarPanel))
+            Dim i = Panels.Removed(e.Control)
             If i < 0 Then Return
-            Panels.Inner.RemoveAt(i)
             If i < _selected Then _selected -= 1
             _selected = Math.Min(_selected, Panels.Count - 1)
             ShowSelected()
         End Sub
 
         Private Sub ShowSelected()
-            For i = 0 To Panels.Count - 1
-                Panels(i).Visible = i = _selected
-            Next
+            Panels.ShowOnly(_selected)
             PerformLayout()
             Invalidate()
         End Sub
@@ -129,9 +89,7 @@ Namespace C1.Win.C1Command
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
             Dim r As New Rectangle(0, CaptionHeight, ClientSize.Width, Math.Max(0, ClientSize.Height - CaptionHeight - Panels.Count * ButtonHeight))
-            For Each p As C1NavBarPanel In Panels
-                If p.Bounds <> r Then p.Bounds = r
-            Next
+            Panels.SetBounds(r)
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)

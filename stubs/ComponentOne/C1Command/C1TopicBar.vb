@@ -1,19 +1,7 @@
 ' Stand-in for ComponentOne C1.Win.C1Command topic bar (not served by any registry): a painted, scrolling
 ' navigation panel that lists its visible C1TopicPages as headers (a click collapses or expands a page)
-' with their visible C1TopicLinks under them; a click on a link raises LinkClick, and ToolTip texts show.
-Imports System.Collections.ObjectModel
-
+' with their visible C1TopicLinks under them; ToolTip texts show.
 Namespace C1.Win.C1Command
-
-    Public Class C1TopicBarClickEventArgs
-        Inherits EventArgs
-
-        Public Sub New(link As C1TopicLink)
-            Me.Link = link
-        End Sub
-
-        Public ReadOnly Property Link As C1TopicLink
-    End Class
 
     Public Class C1TopicBar
         Inherits ScrollableControl
@@ -22,8 +10,6 @@ Namespace C1.Win.C1Command
         Private ReadOnly _tip As New ToolTip()
         Private _hot As Object
         Private _boldFont As Font
-
-        Public Event LinkClick As EventHandler(Of C1TopicBarClickEventArgs)
 
         Public Sub New()
             Pages = New C1TopicPageCollection(Me)
@@ -34,10 +20,6 @@ Namespace C1.Win.C1Command
         End Sub
 
         Public ReadOnly Property Pages As C1TopicPageCollection
-
-        Protected Overridable Sub OnLinkClick(e As C1TopicBarClickEventArgs)
-            RaiseEvent LinkClick(Me, e)
-        End Sub
 
         ' Every shown page header and link with its rectangle at the current scroll position, top to bottom.
         Private Iterator Function Entries() As IEnumerable(Of (Item As Object, Bounds As Rectangle))
@@ -125,13 +107,8 @@ Namespace C1.Win.C1Command
 
         Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
             MyBase.OnMouseClick(e)
-            Dim hit = HitTest(e.Location)
-            If TypeOf hit Is C1TopicPage Then
-                Dim page = DirectCast(hit, C1TopicPage)
-                page.Collapsed = Not page.Collapsed
-            ElseIf TypeOf hit Is C1TopicLink Then
-                OnLinkClick(New C1TopicBarClickEventArgs(DirectCast(hit, C1TopicLink)))
-            End If
+            Dim page = TryCast(HitTest(e.Location), C1TopicPage)
+            If page IsNot Nothing Then page.Collapsed = Not page.Collapsed
         End Sub
 
         Protected Overrides Sub OnResize(e As EventArgs)
@@ -152,11 +129,6 @@ Namespace C1.Win.C1Command
 
         Public Sub New()
             Links = New C1TopicLinkCollection(Me)
-        End Sub
-
-        Public Sub New(text As String)
-            Me.New()
-            _text = text
         End Sub
 
         Public Property Name As String
@@ -216,13 +188,6 @@ Namespace C1.Win.C1Command
         Private _visible As Boolean = True
         Friend Page As C1TopicPage
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(text As String)
-            _text = text
-        End Sub
-
         Public Property Name As String
         Public Property ToolTip As String
         ' Stored only; the program loads the image itself.
@@ -260,68 +225,22 @@ Namespace C1.Win.C1Command
     End Class
 
     Public Class C1TopicPageCollection
-        Inherits Collection(Of C1TopicPage)
-
-        Private ReadOnly _owner As C1TopicBar
+        Inherits NamedCollection(Of C1TopicPage)
 
         Friend Sub New(owner As C1TopicBar)
-            _owner = owner
-        End Sub
-
-        ' The page with the given Name, or Nothing.
-        Default Public Overloads ReadOnly Property Item(name As String) As C1TopicPage
-            Get
-                Return Me.FirstOrDefault(Function(p) p.Name = name)
-            End Get
-        End Property
-
-        Protected Overrides Sub InsertItem(index As Integer, item As C1TopicPage)
-            MyBase.InsertItem(index, item)
-            item.Owner = _owner
-            _owner.Changed()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            _owner.Changed()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            _owner.Changed()
+            MyBase.New(Function(p) p.Name)
+            OnInsert = Sub(p) p.Owner = owner
+            OnChange = AddressOf owner.Changed
         End Sub
     End Class
 
     Public Class C1TopicLinkCollection
-        Inherits Collection(Of C1TopicLink)
-
-        Private ReadOnly _page As C1TopicPage
+        Inherits NamedCollection(Of C1TopicLink)
 
         Friend Sub New(page As C1TopicPage)
-            _page = page
-        End Sub
-
-        ' The link with the given Name, or Nothing.
-        Default Public Overloads ReadOnly Property Item(name As String) As C1TopicLink
-            Get
-                Return Me.FirstOrDefault(Function(l) l.Name = name)
-            End Get
-        End Property
-
-        Protected Overrides Sub InsertItem(index As Integer, item As C1TopicLink)
-            MyBase.InsertItem(index, item)
-            item.Page = _page
-            _page.Changed()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            _page.Changed()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            _page.Changed()
+            MyBase.New(Function(l) l.Name)
+            OnInsert = Sub(l) l.Page = page
+            OnChange = AddressOf page.Changed
         End Sub
     End Class
 

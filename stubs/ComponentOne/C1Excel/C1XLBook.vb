@@ -1,6 +1,6 @@
 ' Stand-in for ComponentOne C1.C1Excel (not served by any registry): the workbook, its sheet list, styles and the
-' picture-shape type. The workbook lives in an NPOI workbook (NuGet NPOI 2.4.1): Load reads .xls or .xlsx (by content),
-' Save writes the format the book was loaded in; a new book is .xlsx, whatever the file name says.
+' picture-shape type. The workbook lives in an NPOI workbook (NuGet NPOI 2.4.1); Save writes it as .xlsx, whatever the
+' file name says.
 Imports System.ComponentModel
 Imports System.IO
 Imports NPOI.SS.UserModel
@@ -45,15 +45,6 @@ Namespace C1.C1Excel
                 f.IsItalic = value.Italic
             End Set
         End Property
-
-        Public Sub Load(fileName As String)
-            Using fs As New FileStream(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                Workbook = WorkbookFactory.Create(fs)
-            End Using
-            Styles.Clear()
-            _dateStyles.Clear()
-            _sheets.Reload()
-        End Sub
 
         Public Sub Save(fileName As String)
             Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
@@ -139,13 +130,9 @@ Namespace C1.C1Excel
         End Function
     End Class
 
-    ' A cell style of the book (type only for the host: it wraps the workbook's own style, which Load/Save keep).
+    ' A cell style of the book (type only for the host: it wraps the workbook's own style, which Save keeps).
     Public Class XLStyle
         Friend ReadOnly Inner As ICellStyle
-
-        Public Sub New(book As C1XLBook)
-            Me.New(book, book.Workbook.CreateCellStyle())
-        End Sub
 
         Friend Sub New(book As C1XLBook, cs As ICellStyle)
             Inner = cs

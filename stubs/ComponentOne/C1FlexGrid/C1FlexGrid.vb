@@ -31,12 +31,6 @@ Namespace C1.Win.C1FlexGrid
 
     Public Class RowColEventArgs
         Inherits EventArgs
-        Public Sub New(ByVal row As Integer, ByVal col As Integer)
-            Me.Row = row
-            Me.Col = col
-        End Sub
-        Public ReadOnly Property Row As Integer
-        Public ReadOnly Property Col As Integer
     End Class
 
     Public Class C1FlexGrid
@@ -150,25 +144,23 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Public Function GetCellRange(ByVal row As Integer, ByVal col As Integer) As CellRange
-            Return New CellRange(Me, row, col)
+            Return New CellRange(Me, row)
         End Function
     End Class
 
     Public Structure CellRange
         Private ReadOnly _grid As C1FlexGrid
-        Public ReadOnly r1 As Integer
-        Public ReadOnly c1 As Integer
+        Private ReadOnly _row As Integer
 
-        Friend Sub New(ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal col As Integer)
+        Friend Sub New(ByVal grid As C1FlexGrid, ByVal row As Integer)
             _grid = grid
-            r1 = row
-            c1 = col
+            _row = row
         End Sub
 
         ' A group row is an outline node row (Row.IsNode), as subtotals create.
         Public ReadOnly Property IsGroupRow As Boolean
             Get
-                Return r1 >= _grid.Rows.Fixed AndAlso r1 < _grid.Rows.Count AndAlso _grid.Rows(r1).IsNode
+                Return _row >= _grid.Rows.Fixed AndAlso _row < _grid.Rows.Count AndAlso _grid.Rows(_row).IsNode
             End Get
         End Property
     End Structure

@@ -1,7 +1,7 @@
 ' Stand-in for ComponentOne C1.Win.C1Input (not served by any registry): C1DropDownControl is a C1TextBox
 ' with buttons drawn at its right edge (up/down, drop-down, modal "...") that open a DropDownForm under
-' the box, step the value or raise ModalButtonClick; DropDownForm is the borderless form shown as the
-' drop-down, closed again when it loses focus or on Escape.
+' the box or step the value; DropDownForm is the borderless form shown as the drop-down, closed again when
+' it loses focus or on Escape.
 Imports System.ComponentModel
 
 Namespace C1.Win.C1Input
@@ -9,8 +9,6 @@ Namespace C1.Win.C1Input
     Public Class DropDownClosedEventArgs
         Inherits EventArgs
     End Class
-
-    Public Delegate Sub DropDownClosedEventHandler(ByVal sender As Object, ByVal e As DropDownClosedEventArgs)
 
     Public Class DropDownForm
         Inherits Form
@@ -22,8 +20,7 @@ Namespace C1.Win.C1Input
             KeyPreview = True
         End Sub
 
-        <Browsable(False)>
-        Public Property OwnerControl As C1DropDownControl
+        Friend OwnerControl As C1DropDownControl
 
         Protected Overrides Sub OnDeactivate(ByVal e As EventArgs)
             MyBase.OnDeactivate(e)
@@ -68,10 +65,6 @@ Namespace C1.Win.C1Input
         Private _form As DropDownForm
         Private _closing As Boolean
         Private _closedAt As Integer
-
-        Public Event DropDownOpened As EventHandler
-        Public Event DropDownClosed As DropDownClosedEventHandler
-        Public Event ModalButtonClick As EventHandler
 
         Public Sub New()
             _style = New DropDownStyleSettings(Me)
@@ -149,7 +142,6 @@ Namespace C1.Win.C1Input
             _form.Location = p
             _form.Show(FindForm())
             _form.Activate()
-            OnDropDownOpened(EventArgs.Empty)
         End Sub
 
         Public Overridable Sub CloseDropDown()
@@ -159,7 +151,6 @@ Namespace C1.Win.C1Input
                 _form.Hide()
                 _closedAt = Environment.TickCount
                 If CanFocus Then Focus()
-                OnDropDownClosed(New DropDownClosedEventArgs())
             Finally
                 _closing = False
             End Try
@@ -170,18 +161,6 @@ Namespace C1.Win.C1Input
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If disposing AndAlso _form IsNot Nothing AndAlso Not _form.IsDisposed Then _form.Hide() : _form.Owner = Nothing
             MyBase.Dispose(disposing)
-        End Sub
-
-        Protected Overridable Sub OnDropDownOpened(ByVal e As EventArgs)
-            RaiseEvent DropDownOpened(Me, e)
-        End Sub
-
-        Protected Overridable Sub OnDropDownClosed(ByVal e As DropDownClosedEventArgs)
-            RaiseEvent DropDownClosed(Me, e)
-        End Sub
-
-        Protected Overridable Sub OnModalButtonClick(ByVal e As EventArgs)
-            RaiseEvent ModalButtonClick(Me, e)
         End Sub
 
         ' +1 for the up button, -1 for the down button; the numeric editor steps its value.
@@ -199,7 +178,6 @@ Namespace C1.Win.C1Input
                     End If
                 Case 1 : If Not [ReadOnly] Then OnUpDownButtonClick(1)
                 Case -1 : If Not [ReadOnly] Then OnUpDownButtonClick(-1)
-                Case 2 : OnModalButtonClick(EventArgs.Empty)
             End Select
         End Sub
 

@@ -1,5 +1,5 @@
 ' Stand-in for ComponentOne C1.C1Preview.C1PrintDocument (not served by any registry): a document of render objects
-' (Body, page header and footer, watermark) that is laid out into pages and printed or previewed through a
+' (Body, page header and footer, watermark) that is laid out into pages and previewed through a
 ' System.Drawing.Printing.PrintDocument on the printer of DocumentPrinterSettings.
 Imports System.ComponentModel
 Imports System.Drawing.Printing
@@ -42,10 +42,6 @@ Namespace C1.C1Preview
                 Return _pd.PrinterSettings
             End Get
         End Property
-
-        Public Sub Print()
-            _pd.Print()
-        End Sub
 
         ' Through the printer's preview; without a valid printer (none installed) the pages are drawn on A4 bitmaps.
         Public Sub PrintPreview()

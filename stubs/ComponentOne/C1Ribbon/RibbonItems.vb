@@ -1,7 +1,6 @@
 ' Stand-in for ComponentOne C1.Win.C1Ribbon items (not served by any registry): each RibbonItem is shown by
 ' one WinForms ToolStripItem that follows its Text, images, TextImageRelation, ToolTip, ForeColor, Enabled
 ' and Visible, and whose click raises the item's Click; tabs hold groups, groups hold items.
-Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 Imports WinTextImageRelation = System.Windows.Forms.TextImageRelation
 
@@ -347,81 +346,23 @@ Namespace C1.Win.C1Ribbon
     End Class
 
     Public Class RibbonItemCollection
-        Inherits Collection(Of RibbonItem)
+        Inherits NamedCollection(Of RibbonItem)
 
-        ' Called after an item is added or removed, so the owner can show the change.
-        Friend OnChange As Action
-
-        ' The item with the given Name, or Nothing.
-        Default Public Overloads ReadOnly Property Item(name As String) As RibbonItem
-            Get
-                Return Me.FirstOrDefault(Function(i) i.Name = name)
-            End Get
-        End Property
-
-        Protected Overrides Sub InsertItem(index As Integer, item As RibbonItem)
-            MyBase.InsertItem(index, item)
-            OnChange?.Invoke()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            OnChange?.Invoke()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            OnChange?.Invoke()
+        Public Sub New()
+            MyBase.New(Function(i) i.Name)
         End Sub
     End Class
 
     Public Class RibbonGroupCollection
-        Inherits Collection(Of RibbonGroup)
+        Inherits NamedCollection(Of RibbonGroup)
 
-        Friend OnChange As Action
-
-        ' The group with the given Name, or Nothing.
-        Default Public Overloads ReadOnly Property Item(name As String) As RibbonGroup
-            Get
-                Return Me.FirstOrDefault(Function(g) g.Name = name)
-            End Get
-        End Property
-
-        Protected Overrides Sub InsertItem(index As Integer, item As RibbonGroup)
-            MyBase.InsertItem(index, item)
-            OnChange?.Invoke()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            OnChange?.Invoke()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            OnChange?.Invoke()
+        Public Sub New()
+            MyBase.New(Function(g) g.Name)
         End Sub
     End Class
 
     Public Class RibbonTabCollection
-        Inherits Collection(Of RibbonTab)
-
-        Friend OnChange As Action
-
-        Protected Overrides Sub InsertItem(index As Integer, item As RibbonTab)
-            MyBase.InsertItem(index, item)
-            OnChange?.Invoke()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            OnChange?.Invoke()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems()
-            OnChange?.Invoke()
-        End Sub
+        Inherits NotifyingCollection(Of RibbonTab)
     End Class
 
 End Namespace

@@ -1,0 +1,223 @@
+Option Compare Text
+Imports System.Data.Odbc
+Imports System.Reflection
+
+''' <summary>
+''' Opens a user project: a SQLite file, made from the .sql script of the same name beside it when it
+''' is missing. Its system tables (the names SystemNames gives) hold the settings, the user tables and
+''' the part of each table's events, relations, outer data sources, the ribbon and the forms. Each
+''' user table is shown in a grid page of the main window; the user-code parts (assemblies beside the
+''' program, each a module UserCode) run when the events happen, found by name: a table's events by
+''' the event's name, a ribbon item's by the event's name and the item's id (Click_3cb86374).
+''' </summary>
+Friend Module ProjectLoader
+
+    ''' <summary>
+    ''' The folder of the program, where the parts and the shipped project are.
+    ''' </summary>
+    Friend ReadOnly Property ProgramPath() As String
+        Get
+            Return IO.Path.GetDirectoryName(GetType(ProjectLoader).Assembly.Location)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The project to open: the given file, else the last one opened, else the one shipped in the
+    ''' project folder beside the program.
+    ''' </summary>
+    Friend Function ProjectToOpen(ByVal fileName As String) As String
+        If fileName <> "" Then Return fileName
+        If RecentFiles IsNot Nothing AndAlso RecentFiles.Count > 0 Then Return RecentFiles(RecentFiles.Count - 1)
+        Return IO.Path.Combine(ProgramPath, "project", "维修工单" & FileExtension)
+    End Function
+
+    ''' <summary>
+    ''' Opens the project file into the main window and sets SystemReady.
+    ''' </summary>
+    Friend Sub OpenProject(ByVal form As frmMain, ByVal file As String)
+        file = IO.Path.GetFullPath(file)
+        If Not IO.File.Exists(file) Then CreateDatabase(file, IO.Path.ChangeExtension(file, ".sql"))
+        ProjectFile = file
+        ProjectPath = IO.Path.GetDirectoryName(file)
+        Dim connection As New OdbcConnection("Driver=SQLite3;Database=" & file)
+        SysConnection = connection
+        Dim sys As New DataSet("Sys")
+        For Each name As String In {ProjectConfigTableName, DataConfigTableName, RelationTableName, OuterDataSourceTableName, RibbonTableName, ComponentTableName}
+            DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & name & "]", connection), sys.Tables.Add(name))
+        Next
+        SysDataSet = sys
+        Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
+        CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName")}
+
+        ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder.
+        Dim outer As New Dictionary(Of String, OdbcConnection)(StringComparer.OrdinalIgnoreCase)
+        Dim connections As New ConnectionCollection
+        For Each r As System.Data.DataRow In sys.Tables(OuterDataSourceTableName).Rows
+            Dim cs As String = r("Config").ToString().Replace("{ProjectPath}", ProjectPath)
+            outer(r("Name").ToString()) = New OdbcConnection(cs)
+            connections.Add(New Connection(r("Name").ToString(), cs))
+        Next
+        OuterDataConnections = outer
+        GlobalProperties.Connections = connections
+
+        ' The user tables (Sort > 0, in that order) and their relations.
+        Dim data As New DataSet("Data")
+        Dim tables As New DataTableCollection
+        ProjectGlobals.TableNames = New List(Of String)
+        Dim tableRows As System.Data.DataRow() = sys.Tables(DataConfigTableName).Select("Sort > 0", "Sort")
+        For Each r As System.Data.DataRow In tableRows
+            Dim name As String = r("Name").ToString()
+            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter("SELECT * FROM [" & name & "]", connection), .Caption = r("Caption").ToString()}
+            DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
+            tables.Add(dt)
+            ProjectGlobals.TableNames.Add(name)
+        Next
+        For Each r As System.Data.DataRow In sys.Tables(RelationTableName).Rows
+            data.Relations.Add(r("Name").ToString(), data.Tables(r("ParentTable").ToString()).Columns(r("ParentColumn").ToString()),
+                               data.Tables(r("ChildTable").ToString()).Columns(r("ChildColumn").ToString()), False)
+        Next
+        DbDataset = data
+        GlobalProperties.DataTables = tables
+        SystemReady = True
+
+        ' A grid page for each user table, then the events of the table's part.
+        GlobalProperties.Tables = New TableCollection
+        For Each r As System.Data.DataRow In tableRows
+            Dim t As New Table(r("Name").ToString(), r("Name").ToString())
+            GlobalProperties.Tables.Add(t)
+            t.Grid.Dock = DockStyle.Fill
+            Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = t._name, .Text = r("Caption").ToString()}
+            page.Controls.Add(t.Grid)
+            form.MainPages.TabPages.Add(page)
+        Next
+        For Each r As System.Data.DataRow In tableRows
+            If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
+        Next
+        BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
+        For Each dt As DataTable In tables
+            If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
+        Next
+        If RecentFiles Is Nothing Then RecentFiles = New List(Of String)
+        RecentFiles.Remove(file)
+        RecentFiles.Add(file)
+    End Sub
+
+    ''' <summary>
+    ''' Makes the SQLite file from the script: statements that end with ";" at the end of a line.
+    ''' </summary>
+    Private Sub CreateDatabase(ByVal file As String, ByVal script As String)
+        Using connection As New OdbcConnection("Driver=SQLite3;Database=" & file)
+            connection.Open()
+            Dim sql As String = String.Join(vbLf, IO.File.ReadAllLines(script).Where(Function(l) Not l.TrimStart().StartsWith("--")))
+            For Each statement As String In sql.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                If statement.Trim().TrimEnd(";"c) = "" Then Continue For
+                Using command As New OdbcCommand(statement.Trim().TrimEnd(";"c), connection)
+                    command.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The module UserCode of the part (an assembly beside the program), loaded once.
+    ''' </summary>
+    Friend Function LoadPart(ByVal name As String) As Type
+        Dim asm As Assembly = AppDomain.CurrentDomain.GetAssemblies().FirstOrDefault(Function(a) a.GetName().Name = name)
+        If asm Is Nothing Then asm = Assembly.LoadFrom(IO.Path.Combine(ProgramPath, name & ".dll"))
+        Return asm.GetType("UserCode", True)
+    End Function
+
+    Private Function Handler(ByVal code As Type, ByVal name As String) As MethodInfo
+        Return code.GetMethod(name, BindingFlags.Public Or BindingFlags.Static Or BindingFlags.IgnoreCase)
+    End Function
+
+    ''' <summary>
+    ''' Runs a user-code handler; an error in it is reported and does not stop the program.
+    ''' </summary>
+    Friend Sub RunUserCode(ByVal method As MethodInfo, ByVal e As Object)
+        Try
+            method.Invoke(Nothing, {e})
+        Catch ex As TargetInvocationException
+            Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Joins the table's grid events to the handlers of its part: PrepareEdit (may cancel the edit),
+    ''' AfterEdit, PositionChanged and CurrentChanged, DrawCell, DoubleClick; AfterLoad follows each
+    ''' Load of the data table.
+    ''' </summary>
+    Private Sub BindTable(ByVal t As Table, ByVal code As Type)
+        t._assembly = code.Assembly
+        Dim dt As DataTable = t.DataTable
+        dt._pluginAssembly = code.Assembly
+        dt.LoadedMethod = Handler(code, "AfterLoad")
+        dt._isPluginLoaded = True
+        Dim g As FlexGridEx = t.Grid
+        Dim colAt = Function(i As Integer) t.Cols(g.Columns(i).DataPropertyName)
+        Dim prepareEdit As MethodInfo = Handler(code, "PrepareEdit"), afterEdit As MethodInfo = Handler(code, "AfterEdit")
+        Dim positionChanged As MethodInfo = Handler(code, "PositionChanged"), currentChanged As MethodInfo = Handler(code, "CurrentChanged")
+        Dim drawCell As MethodInfo = Handler(code, "DrawCell"), doubleClick As MethodInfo = Handler(code, "DoubleClick")
+        If prepareEdit IsNot Nothing Then
+            AddHandler g.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
+                                            Dim args As New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex))
+                                            RunUserCode(prepareEdit, args)
+                                            e.Cancel = args.Cancel
+                                        End Sub
+        End If
+        If afterEdit IsNot Nothing Then
+            AddHandler g.CellEndEdit, Sub(s As Object, e As DataGridViewCellEventArgs)
+                                          Dim drv As DataRowView = g.RowView(e.RowIndex + g.Rows.Fixed)
+                                          If drv IsNot Nothing Then drv.EndEdit()
+                                          RunUserCode(afterEdit, New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex)))
+                                      End Sub
+        End If
+        If positionChanged IsNot Nothing OrElse currentChanged IsNot Nothing Then
+            Dim last As Integer = -1
+            AddHandler g.CurrentCellChanged, Sub()
+                                                 If t.Position = last Then Return
+                                                 last = t.Position
+                                                 If positionChanged IsNot Nothing Then RunUserCode(positionChanged, New TableEventArgs(t))
+                                                 If currentChanged IsNot Nothing Then RunUserCode(currentChanged, New TableEventArgs(t))
+                                             End Sub
+        End If
+        If drawCell IsNot Nothing Then
+            AddHandler g.CellFormatting, Sub(s As Object, e As DataGridViewCellFormattingEventArgs)
+                                             If e.RowIndex < 0 OrElse e.ColumnIndex < g.Cols.Fixed OrElse g.RowView(e.RowIndex + g.Rows.Fixed) Is Nothing Then Return
+                                             Dim args As New DrawCellEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex))
+                                             RunUserCode(drawCell, args)
+                                             If args.Text IsNot Nothing Then e.Value = args.Text : e.FormattingApplied = True
+                                         End Sub
+        End If
+        If doubleClick IsNot Nothing Then
+            AddHandler g.DoubleClick, Sub() RunUserCode(doubleClick, New TableEventArgs(t))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds the ribbon rows (Type a RibbonItemTypeEnum: tabs, their groups, the groups' buttons, in
+    ''' the order of Sort) into the main window's ribbon; a button's click runs Click_ and its id.
+    ''' </summary>
+    Private Sub BuildRibbon(ByVal form As frmMain, ByVal rows As System.Data.DataTable, ByVal code As Type)
+        Dim children = Function(parent As String) rows.Select("[Parent] = '" & parent & "'", "Sort")
+        Dim first As C1.Win.C1Ribbon.RibbonTab = Nothing
+        For Each tabRow As System.Data.DataRow In children("")
+            Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString()}
+            For Each groupRow As System.Data.DataRow In children(tabRow("Id").ToString())
+                Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = groupRow("Name").ToString(), .Text = groupRow("Text").ToString()}
+                For Each itemRow As System.Data.DataRow In children(groupRow("Id").ToString())
+                    Dim button As New C1.Win.C1Ribbon.RibbonButton With {.Name = itemRow("Name").ToString(), .Text = itemRow("Text").ToString(), .UserData = itemRow("Id").ToString()}
+                    Dim click As MethodInfo = Handler(code, "Click_" & itemRow("Id").ToString())
+                    Dim wrapper As New RibbonMenu.Button With {._nativeItem = button, .RibbonButton = button}
+                    If click IsNot Nothing Then AddHandler button.Click, Sub() RunUserCode(click, New RibbonButtonEventArgs(wrapper))
+                    group.Items.Add(button)
+                Next
+                tab.Groups.Add(group)
+            Next
+            form.RibbonMenuStrip1.Tabs.Add(tab)
+            If first Is Nothing Then first = tab
+        Next
+        If first IsNot Nothing Then form.RibbonMenuStrip1.SelectedTab = first
+    End Sub
+
+End Module

@@ -1,0 +1,104 @@
+Imports System.Data.Odbc
+Imports Evvivia
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Behind the key check: the shipped work-order project opens in the main window (a copy of it in
+''' a temp folder), its tables load, and its user code runs on a ribbon click and on a table event.
+''' </summary>
+Public Class ProjectTests
+    Implements IDisposable
+
+    Private ReadOnly _file As String = CopyProject()
+    Private ReadOnly _form As New frmMain
+
+    ''' <summary>
+    ''' A copy of the shipped project (its script) in a new temp folder; the path of its database.
+    ''' </summary>
+    Friend Shared Function CopyProject() As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvivia-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        IO.File.Copy(IO.Path.Combine(ProjectLoader.ProgramPath, "project", "维修工单.sql"), IO.Path.Combine(folder, "维修工单.sql"))
+        Return IO.Path.Combine(folder, "维修工单.db")
+    End Function
+
+    Public Sub New()
+        ProjectLoader.OpenProject(_form, _file)
+        _form.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _form.Close()
+        _form.Dispose()
+    End Sub
+
+    Private Function Scalar(ByVal sql As String) As Object
+        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & _file), cmd As New OdbcCommand(sql, cn)
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ProjectOpensWithTablesRibbonAndAfterLoad()
+        Assert.True(GlobalProperties.SystemReady)
+        Assert.Equal(3, GlobalProperties.Tables("维修工单").Rows.Count)
+        Assert.Same(GlobalProperties.DataTables("Users"), GlobalProperties.DataTables("users"))
+        Assert.Equal(4, GlobalProperties.Tables("users").Rows.Count)
+        Assert.Equal(11, _form.MainPages.TabPages.Count)
+        Dim buttons = _form.RibbonMenuStrip1.Tabs.SelectMany(Function(t) t.Groups).SelectMany(Function(g) g.Items).ToList()
+        Assert.Equal(20, buttons.Count)
+        Assert.Contains(buttons, Function(b) CStr(b.UserData) = "b0b0d81b")
+        ' 001's AfterLoad ran when 维修工单 loaded: 售出配件 loads the parts of the loaded orders.
+        Assert.Contains("'GD0002'", GlobalProperties.DataTables("售出配件").LoadFilter)
+    End Sub
+
+    <Fact>
+    Public Sub RibbonClickRunsItsHandler()
+        Scalar("INSERT INTO 维修工单 (工单编号, 建单时间) VALUES ('GD0004', '2026-12-15 08:00:00')")
+        ' The shown ribbon: the selected tab's groups hold a tool strip item for each button.
+        Dim items = AllControls(_form.RibbonMenuStrip1).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)())
+        Dim refresh = items.First(Function(i) CStr(DirectCast(i.Tag, C1.Win.C1Ribbon.RibbonItem).UserData) = "b0b0d81b")
+        refresh.PerformClick()
+        Assert.Equal(4, GlobalProperties.Tables("维修工单").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AfterEditOfWorkOrderSavesTheRow()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        _form.MainPages.SelectedTabIndex = 0
+        Application.DoEvents()
+        Dim g As DataGridView = t.Grid
+        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "工程师").Index)
+        Assert.True(g.BeginEdit(True))
+        g.EditingControl.Text = "张工"
+        g.EndEdit()
+        Assert.Equal("张工", Scalar("SELECT 工程师 FROM 维修工单 WHERE _Identify = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub DataTableFindsFiltersAddsEditsDeletesAndSaves()
+        Dim t As Table = GlobalProperties.Tables("配件")
+        Dim dt As Evvivia.DataTable = t.DataTable
+        Assert.Equal("排水泵", dt.Find("内部代码 = 'P003'")("产品名称"))
+        t.Filter = "适用品牌 = '海尔'"
+        Assert.Equal(2, t.Rows.Count)
+        t.Filter = ""
+        Dim r As Row = t.AddNew()
+        r("内部代码") = "P005"
+        r("产品名称") = "遥控器"
+        dt.Find("内部代码 = 'P001'")("统一零售价") = 36
+        dt.Find("内部代码 = 'P004'").Delete()
+        dt.Save()
+        Assert.Equal("遥控器", Scalar("SELECT 产品名称 FROM 配件 WHERE 内部代码 = 'P005'"))
+        Assert.Equal(36.0, CDbl(Scalar("SELECT 统一零售价 FROM 配件 WHERE 内部代码 = 'P001'")))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 配件 WHERE 内部代码 = 'P004'")))
+        Assert.Equal(5L, CLng(r("_Identify")))
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+End Class
