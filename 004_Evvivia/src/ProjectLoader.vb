@@ -8,7 +8,8 @@ Imports System.Reflection
 ''' the part of each table's events, relations, outer data sources, the ribbon and the forms. Each
 ''' user table is shown in a grid page of the main window; the user-code parts (assemblies beside the
 ''' program, each a module UserCode) run when the events happen, found by name: a table's events by
-''' the event's name, a ribbon item's by the event's name and the item's id (Click_3cb86374).
+''' the event's name, a ribbon item's, a form's and a control's by the event's name and the object's
+''' id (Click_3cb86374).
 ''' </summary>
 Friend Module ProjectLoader
 
@@ -94,6 +95,7 @@ Friend Module ProjectLoader
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
         BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
+        BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
@@ -192,6 +194,142 @@ Friend Module ProjectLoader
         If doubleClick IsNot Nothing Then
             AddHandler g.DoubleClick, Sub() RunUserCode(doubleClick, New TableEventArgs(t))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds the forms of the SysForm rows (Type 229; a control's row names its form) into Forms:
+    ''' each control in its place (in a page of a TabControl when Parent names one), bound to its
+    ''' BindingField, with its events and the form's joined to the handlers of the forms' part by the
+    ''' event's name and the object's id (Click_29947540, AfterLoad_7014d13b).
+    ''' </summary>
+    Private Sub BuildForms(ByVal rows As System.Data.DataTable, ByVal code As Type, ByVal tables As System.Data.DataTable)
+        Dim handlers As ILookup(Of String, MethodInfo) = code.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(m) m.Name.Contains("_")) _
+            .ToLookup(Function(m) m.Name.Substring(m.Name.LastIndexOf("_"c) + 1), StringComparer.OrdinalIgnoreCase)
+        For Each formRow As System.Data.DataRow In rows.Select("Type = 229")
+            Dim name As String = formRow("Name").ToString()
+            Dim f As New WinForm.Form(name, formRow("Text").ToString(), CInt(formRow("Width")), CInt(formRow("Height")))
+            Dim controls As New List(Of WinForm.Control)
+            For Each r As System.Data.DataRow In rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) CInt(x("Type")) <> 229 AndAlso x("Form").ToString() = name)
+                Dim c As WinForm.Control = NewControl(r, name, tables)
+                c.BaseControl.Bounds = New Rectangle(CInt(r("X")), CInt(r("Y")), CInt(r("Width")), CInt(r("Height")))
+                Dim parent() As String = r("Parent").ToString().Split("."c)
+                If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
+                Dim field() As String = r("BindingField").ToString().Split("."c)
+                If field.Length = 2 Then BindField(f, c, field(0), field(1))
+                For Each m As MethodInfo In handlers(r("Id").ToString())
+                    BindControlEvent(f, c, m)
+                Next
+                controls.Add(c)
+            Next
+            f.Build(controls)
+            For Each m As MethodInfo In handlers(formRow("Id").ToString())
+                Dim method As MethodInfo = m
+                Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+                    Case "AfterLoad" : AddHandler f.AfterLoad, Sub(e) RunUserCode(method, e)
+                    Case "BeforeClose" : AddHandler f.BeforeClose, Sub(e) RunUserCode(method, e)
+                    Case "AfterClose" : AddHandler f.AfterClose, Sub(e) RunUserCode(method, e)
+                    Case "Click" : AddHandler f.Pane.Click, Sub() RunUserCode(method, New ControlEventArgs(f.Pane, f))
+                End Select
+            Next
+            GlobalProperties.Forms.Add(f)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The control of a SysForm row. Text is the caption (the list of a ComboBox, the pages of a
+    ''' TabControl); a Table is the table formname_name over the data table BindingField names,
+    ''' with the events of its part (its SysTable row).
+    ''' </summary>
+    Private Function NewControl(ByVal r As System.Data.DataRow, ByVal form As String, ByVal tables As System.Data.DataTable) As WinForm.Control
+        Dim name As String = r("Name").ToString(), text As String = r("Text").ToString()
+        Select Case CType(CInt(r("Type")), ControlTypeEnum)
+            Case ControlTypeEnum.TextBox : Return New WinForm.TextBox(name)
+            Case ControlTypeEnum.ComboBox : Return New WinForm.ComboBox(name) With {.ComboList = text}
+            Case ControlTypeEnum.NumericComboBox : Return New WinForm.NumericComboBox(name)
+            Case ControlTypeEnum.DateTimePicker : Return New WinForm.DateTimePicker(name)
+            Case ControlTypeEnum.DropDownBox : Return New WinForm.DropDownBox(name) With {.DropFormName = r("DropForm").ToString()}
+            Case ControlTypeEnum.PictureBox : Return New WinForm.PictureBox(name)
+            Case ControlTypeEnum.TabControl : Return New WinForm.TabControl(name) With {.Pages = text}
+            Case ControlTypeEnum.TreeView : Return New WinForm.TreeView(name)
+            Case ControlTypeEnum.WebBrowser : Return New WinForm.WebBrowser(name)
+            Case ControlTypeEnum.Table
+                Dim t As New Table(form & "_" & name, r("BindingField").ToString())
+                GlobalProperties.Tables.Add(t)
+                Dim part As String = tables.Select("Name = '" & t._name & "'").Select(Function(p) p("Assembly").ToString()).FirstOrDefault()
+                If part <> "" Then BindTable(t, LoadPart(part))
+                Return New WinForm.Table(name, t)
+        End Select
+        Dim c As WinForm.Control
+        Select Case CType(CInt(r("Type")), ControlTypeEnum)
+            Case ControlTypeEnum.Button : c = New WinForm.Button(name)
+            Case ControlTypeEnum.CheckBox : c = New WinForm.CheckBox(name)
+            Case Else : c = New WinForm.Label(name)
+        End Select
+        c.BaseControl.Text = text
+        Return c
+    End Function
+
+    ''' <summary>
+    ''' Joins one event of the control to its handler (the method's name is the event's and the
+    ''' id's) with the event-args the handler takes.
+    ''' </summary>
+    Private Sub BindControlEvent(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal m As MethodInfo)
+        Dim b As System.Windows.Forms.Control = c.BaseControl
+        Dim run As EventHandler = Sub() RunUserCode(m, New ControlEventArgs(b, f))
+        Dim mouse As MouseEventHandler = Sub(s As Object, e As System.Windows.Forms.MouseEventArgs) RunUserCode(m, New ControlMouseEventArgs(e, c, f))
+        Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+            Case "Click" : AddHandler b.Click, run
+            Case "DoubleClick" : AddHandler b.DoubleClick, run
+            Case "TextChanged" : AddHandler b.TextChanged, run
+            Case "Enter" : AddHandler b.Enter, run
+            Case "MouseEnter" : AddHandler b.MouseEnter, run
+            Case "ValueChanged" : AddHandler DirectCast(b, C1.Win.C1Input.C1TextBox).ValueChanged, run
+            Case "SelectedIndexChanged" : AddHandler DirectCast(c, WinForm.ComboBox).BaseControl.ListBox.SelectedIndexChanged, run
+            Case "MouseDown" : AddHandler b.MouseDown, mouse
+            Case "MouseUp" : AddHandler b.MouseUp, mouse
+            Case "NodeMouseClick"
+                AddHandler DirectCast(b, System.Windows.Forms.TreeView).NodeMouseClick,
+                    Sub(s As Object, e As TreeNodeMouseClickEventArgs) RunUserCode(m, New TreeViewEventArgs(New WinForm.TreeNode(e.Node), b, f))
+            Case "BeforeGetImage" : AddHandler DirectCast(c, WinForm.PictureBox).BeforeGetImage, Sub(e) RunUserCode(m, e)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A control bound to table.column shows that column of the table's current row (when the
+    ''' row changes, a value of the table changes, or the form loads) and writes a value the user
+    ''' changes back to the row; a value the column cannot take shows the row's value again.
+    ''' </summary>
+    Private Sub BindField(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal table As String, ByVal column As String)
+        Dim t As Table = GlobalProperties.Tables(table)
+        Dim box As C1.Win.C1Input.C1TextBox = TryCast(c.BaseControl, C1.Win.C1Input.C1TextBox)
+        c.BindingField = table & "." & column
+        Dim showing As Boolean
+        ' The current data row; Nothing while there is none (or the grid is between rows).
+        Dim current = Function() As System.Data.DataRow
+                          Dim drv As DataRowView = If(t.Position < 0, Nothing, t.Grid.RowView(t.Position + t.Grid.Rows.Fixed))
+                          Dim row As System.Data.DataRow = If(drv Is Nothing, Nothing, drv.Row)
+                          Return If(row Is Nothing OrElse row.RowState = System.Data.DataRowState.Deleted, Nothing, row)
+                      End Function
+        Dim show = Sub()
+                       showing = True
+                       Dim row As System.Data.DataRow = current()
+                       box.Value = If(row Is Nothing, Nothing, row(column))
+                       showing = False
+                   End Sub
+        AddHandler box.ValueChanged, Sub()
+                                         Dim row As System.Data.DataRow = current()
+                                         If showing OrElse row Is Nothing Then Return
+                                         Dim value As Object = If(box.Value Is Nothing OrElse "".Equals(box.Value), DBNull.Value, box.Value)
+                                         If Convert.ToString(row(column)) = Convert.ToString(value) Then Return
+                                         Try
+                                             row(column) = value
+                                         Catch ex As ArgumentException
+                                             show()
+                                         End Try
+                                     End Sub
+        AddHandler t.Grid.CurrentCellChanged, Sub() show()
+        AddHandler t.DataTable.BaseTable.DefaultView.ListChanged, Sub() show()
+        AddHandler f.AfterLoad, Sub() show()
     End Sub
 
     ''' <summary>

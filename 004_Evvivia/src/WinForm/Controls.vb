@@ -129,6 +129,13 @@ Public Class Table
     Private _columnList As String
     Private _printRowNumber As Boolean
     Private _listMode As Boolean
+
+    ''' <summary>
+    ''' The form's grid: the grid of the table (Tables("formname_name")) that it shows.
+    ''' </summary>
+    Friend Sub New(ByVal name As String, ByVal table As Evvivia.Table)
+        Attach(name, table.Grid)
+    End Sub
 End Class
 
 Partial Public Class PictureBox
@@ -220,6 +227,29 @@ Public Class Label
     Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
         BindingField=value
     End Sub
+End Class
+
+''' <summary>
+''' A push button of a form; its Click runs the handler of its id.
+''' </summary>
+Public Class Button
+    Inherits Control
+
+    Private _button As System.Windows.Forms.Button
+
+    Friend Sub New(ByVal name As String)
+        _button = New System.Windows.Forms.Button()
+        Attach(name, _button)
+    End Sub
+
+    Public Property Text() As String
+        Get
+            Return _button.Text
+        End Get
+        Set(ByVal value As String)
+            _button.Text = value
+        End Set
+    End Property
 End Class
 
 Public Class Line

@@ -129,9 +129,14 @@ Partial Public Class TabControl
         End Get
     End Property
 
+    ''' <summary>
+    ''' Adds a page for each title of the text, split by "|" ("受理|结单").
+    ''' </summary>
     Public Shadows WriteOnly Property Pages() As String
         Set(ByVal value As String)
-
+            For Each title As String In value.Split("|"c)
+                _dockingTab.TabPages.Add(New C1DockingTabPage With {.Text = title})
+            Next
         End Set
     End Property
 

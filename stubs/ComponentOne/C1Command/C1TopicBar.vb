@@ -122,20 +122,15 @@ Namespace C1.Win.C1Command
         End Sub
     End Class
 
-    Public Class C1TopicPage
+    ' What a topic page and a topic link share; a change of what the bar shows repaints it.
+    Public MustInherit Class C1TopicItem
         Private _text As String, _image As Image
-        Private _visible As Boolean = True, _collapsed As Boolean
-        Friend Owner As C1TopicBar
-
-        Public Sub New()
-            Links = New C1TopicLinkCollection(Me)
-        End Sub
+        Private _visible As Boolean = True
 
         Public Property Name As String
         Public Property ToolTip As String
         ' Stored only; the program loads the image itself.
         Public Property ImageFile As String
-        Public ReadOnly Property Links As C1TopicLinkCollection
 
         Public Property Text As String
             Get
@@ -166,6 +161,21 @@ Namespace C1.Win.C1Command
                 Changed()
             End Set
         End Property
+
+        Friend MustOverride Sub Changed()
+    End Class
+
+    Public Class C1TopicPage
+        Inherits C1TopicItem
+
+        Private _collapsed As Boolean
+        Friend Owner As C1TopicBar
+
+        Public Sub New()
+            Links = New C1TopicLinkCollection(Me)
+        End Sub
+
+        Public ReadOnly Property Links As C1TopicLinkCollection
 
         ' True shows only the header, without the links.
         Public Property Collapsed As Boolean
@@ -178,50 +188,19 @@ Namespace C1.Win.C1Command
             End Set
         End Property
 
-        Friend Sub Changed()
+        Friend Overrides Sub Changed()
             Owner?.Changed()
         End Sub
     End Class
 
     Public Class C1TopicLink
-        Private _text As String, _image As Image
-        Private _visible As Boolean = True
+        Inherits C1TopicItem
+
         Friend Page As C1TopicPage
 
-        Public Property Name As String
-        Public Property ToolTip As String
-        ' Stored only; the program loads the image itself.
-        Public Property ImageFile As String
-
-        Public Property Text As String
-            Get
-                Return _text
-            End Get
-            Set(value As String)
-                _text = value
-                Page?.Changed()
-            End Set
-        End Property
-
-        Public Property Image As Image
-            Get
-                Return _image
-            End Get
-            Set(value As Image)
-                _image = value
-                Page?.Changed()
-            End Set
-        End Property
-
-        Public Property Visible As Boolean
-            Get
-                Return _visible
-            End Get
-            Set(value As Boolean)
-                _visible = value
-                Page?.Changed()
-            End Set
-        End Property
+        Friend Overrides Sub Changed()
+            Page?.Changed()
+        End Sub
     End Class
 
     Public Class C1TopicPageCollection

@@ -141,6 +141,13 @@ Namespace C1.C1Excel
         Friend Function StyleOrDefault(s As XLStyle) As ICellStyle
             Return If(s Is Nothing, Book.Workbook.GetCellStyleAt(0), s.Inner)
         End Function
+
+        ' The frozen rows (True) or columns (False) of the sheet's freeze pane; 0 without one.
+        Friend Function Frozen(rows As Boolean) As Integer
+            Dim p = Sheet.PaneInformation
+            If p Is Nothing OrElse Not p.IsFreezePane() Then Return 0
+            Return If(rows, p.HorizontalSplitPosition, p.VerticalSplitPosition)
+        End Function
     End Class
 
     Public Class XLRowCollection
@@ -165,11 +172,10 @@ Namespace C1.C1Excel
 
         Public Property Frozen As Integer
             Get
-                Dim p = _sheet.Sheet.PaneInformation
-                Return If(p IsNot Nothing AndAlso p.IsFreezePane(), CInt(p.HorizontalSplitPosition), 0)
+                Return _sheet.Frozen(True)
             End Get
             Set(value As Integer)
-                _sheet.Sheet.CreateFreezePane(_sheet.Columns.Frozen, value)
+                _sheet.Sheet.CreateFreezePane(_sheet.Frozen(False), value)
             End Set
         End Property
     End Class
@@ -202,11 +208,10 @@ Namespace C1.C1Excel
 
         Public Property Frozen As Integer
             Get
-                Dim p = _sheet.Sheet.PaneInformation
-                Return If(p IsNot Nothing AndAlso p.IsFreezePane(), CInt(p.VerticalSplitPosition), 0)
+                Return _sheet.Frozen(False)
             End Get
             Set(value As Integer)
-                _sheet.Sheet.CreateFreezePane(value, _sheet.Rows.Frozen)
+                _sheet.Sheet.CreateFreezePane(value, _sheet.Frozen(True))
             End Set
         End Property
     End Class
