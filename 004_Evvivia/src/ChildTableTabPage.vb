@@ -9,6 +9,16 @@ Partial Friend Class ChildTableTabPage
     Friend WithEvents Table As Table
 
     ''' <summary>
+    ''' The page of a child table ("Parent.Child"), captioned with the child data table's caption.
+    ''' </summary>
+    Friend Sub New(ByVal table As Table)
+        Me.Table = table
+        Name = table._name
+        Text = table.DataTable.Caption
+        FillData()
+    End Sub
+
+    ''' <summary>
     ''' Reloads the page only by calling FillData.
     ''' </summary>
     ''' <summary>

@@ -91,6 +91,12 @@ Friend Module ProjectLoader
             page.Controls.Add(t.Grid)
             form.MainPages.TabPages.Add(page)
         Next
+        ' The child table of each relation, "Parent.Child", in the bottom dock area under the parent.
+        For Each rel As System.Data.DataRelation In data.Relations
+            Dim child As New Table(GlobalProperties.Tables(rel.ParentTable.TableName), rel)
+            GlobalProperties.Tables.Add(child)
+            form.AddChildTable(child)
+        Next
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next

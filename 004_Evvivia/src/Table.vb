@@ -164,6 +164,66 @@ Partial Public Class Table
     End Sub
 
     ''' <summary>
+    ''' A child table ("Parent.Child"): the relation, its parent table, the view of the child rows of
+    ''' the parent's current row that the grid shows, and the Filter set on top of it.
+    ''' </summary>
+    Friend _relation As System.Data.DataRelation
+    Friend _parent As Table
+    Private _childView As DataView
+    Private _filter As String = ""
+
+    ''' <summary>
+    ''' The child table of the relation under the parent table: its grid shows the child rows of the
+    ''' parent's current row and follows the parent's position and the parent's rows.
+    ''' </summary>
+    Friend Sub New(ByVal parent As Table, ByVal relation As System.Data.DataRelation)
+        _name = parent._name & "." & relation.ChildTable.TableName
+        _tableName = relation.ChildTable.TableName
+        _parent = parent
+        _relation = relation
+        _childView = New DataView(relation.ChildTable)
+        FollowParent()
+        _foxGrid = New FlexGridEx With {.Table = Me, .BindingContext = New BindingContext()}
+        _foxGrid.Bind(_childView)
+        AddHandler parent.Grid.CurrentCellChanged, Sub() FollowParent()
+        AddHandler parent.View.ListChanged, Sub() FollowParent()
+    End Sub
+
+    ''' <summary>
+    ''' The view the grid shows: the data table's default view, or a child table's own view.
+    ''' </summary>
+    Friend ReadOnly Property View() As DataView
+        Get
+            Return If(_childView, DataTable.BaseTable.DefaultView)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The parent's current data row; Nothing when there is none.
+    ''' </summary>
+    Private Function ParentRow() As System.Data.DataRow
+        Dim i As Integer = _parent.Position
+        Dim drv As DataRowView = If(i < 0, Nothing, _parent.Grid.RowView(i + _parent.Grid.Rows.Fixed))
+        Return If(drv Is Nothing, Nothing, drv.Row)
+    End Function
+
+    ''' <summary>
+    ''' Filters the child view to the rows whose child columns hold the parent row's values (no
+    ''' rows without a parent row or with a null value), within Filter.
+    ''' </summary>
+    Private Sub FollowParent()
+        Dim p As System.Data.DataRow = ParentRow()
+        Dim f As String = "1 = 0"
+        If p IsNot Nothing AndAlso Not _relation.ParentColumns.Any(Function(c) IsDBNull(p(c))) Then
+            f = String.Join(" AND ", _relation.ChildColumns.Select(Function(c, i) "[" & c.ColumnName & "] = " &
+                If(TypeOf p(_relation.ParentColumns(i)) Is String, "'" & CStr(p(_relation.ParentColumns(i))).Replace("'", "''") & "'",
+                   Convert.ToString(p(_relation.ParentColumns(i)), Globalization.CultureInfo.InvariantCulture))))
+        End If
+        If _filter <> "" Then f &= " AND (" & _filter & ")"
+        If _childView.RowFilter <> f Then _childView.RowFilter = f
+    End Sub
+
+    ''' <summary>
     ''' The grid that shows this table.
     ''' </summary>
     Public ReadOnly Property Grid() As FlexGridEx
@@ -220,23 +280,34 @@ Partial Public Class Table
     End Property
 
     ''' <summary>
-    ''' The row filter of the view the grid shows (the syntax of DataView.RowFilter).
+    ''' The row filter of the view the grid shows (the syntax of DataView.RowFilter); a child
+    ''' table's applies within the parent row's child rows.
     ''' </summary>
     Public Property Filter() As String
         Get
+            If _childView IsNot Nothing Then Return _filter
             Return DataTable.BaseTable.DefaultView.RowFilter
         End Get
         Set(ByVal value As String)
+            If _childView IsNot Nothing Then
+                _filter = If(value, "")
+                FollowParent()
+                Return
+            End If
             DataTable.BaseTable.DefaultView.RowFilter = value
         End Set
     End Property
 
     ''' <summary>
-    ''' Adds a row to the data table and makes it current; the new row, or Nothing when the view
-    ''' does not show it.
+    ''' Adds a row to the data table (a child table's row with the parent row's values in the
+    ''' child columns) and makes it current; the new row, or Nothing when the view does not show it.
     ''' </summary>
     Public Function AddNew() As Row
         Dim dr As System.Data.DataRow = DataTable.BaseTable.NewRow()
+        Dim p As System.Data.DataRow = If(_relation Is Nothing, Nothing, ParentRow())
+        For k As Integer = 0 To If(p Is Nothing, -1, _relation.ChildColumns.Length - 1)
+            dr(_relation.ChildColumns(k)) = p(_relation.ParentColumns(k))
+        Next
         DataTable.BaseTable.Rows.Add(dr)
         Dim i As Integer = FindRow(New DataRow(dr))
         If i < 0 Then Return Nothing
@@ -323,7 +394,7 @@ Partial Public Class Table
     ''' drops the group rows.
     ''' </summary>
     Public Sub Subtotal(ByVal sort As Boolean)
-        Dim view As DataView = DataTable.BaseTable.DefaultView
+        Dim view As DataView = Me.View
         Dim groups As List(Of SubtotalGroup) = SubtotalGroups
         If groups.Count = 0 Then
             Grid.Bind(view)

@@ -37,5 +37,35 @@ Partial Friend Class frmMain
     Friend RibbonMenuStrip1 As RibbonMenuStrip
     Friend StatusMenuStrip1 As New RibbonMenu.StatusBar
 
+    ''' <summary>
+    ''' Puts a child table ("Parent.Child") in a page of the bottom dock area, under the main pages.
+    ''' </summary>
+    Friend Sub AddChildTable(ByVal t As Table)
+        If BottomDockTab Is Nothing Then
+            BottomDockTab = New C1.Win.C1Command.C1DockingTab With {.Name = "BottomDockTab", .Dock = DockStyle.Fill}
+            _bottomDockArea = New C1CommandDock With {.Name = "BottomDockArea", .Dock = DockStyle.Bottom, .Height = 200}
+            _bottomDockArea.Controls.Add(BottomDockTab)
+            Controls.Add(_bottomDockArea)
+            Controls.SetChildIndex(_bottomDockArea, 0)
+            MainPages.BringToFront()
+        End If
+        BottomDockTab.TabPages.Add(New ChildTableTabPage(t))
+        MainPages_SelectedIndexChanged(MainPages, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' The bottom dock area shows the child tables of the selected main page's table, and only
+    ''' while it has some.
+    ''' </summary>
+    Private Sub MainPages_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MainPages.SelectedIndexChanged
+        If BottomDockTab Is Nothing Then Return
+        Dim main As String = If(MainPages.SelectedTab Is Nothing, "", MainPages.SelectedTab.Name)
+        Dim shown As List(Of ChildTableTabPage) = BottomDockTab.TabPages.Cast(Of ChildTableTabPage)().Where(Function(p) p.Table._parent._name = main).ToList()
+        For Each p As ChildTableTabPage In BottomDockTab.TabPages
+            p.TabVisible = shown.Contains(p)
+        Next
+        If shown.Count > 0 AndAlso Not shown.Contains(BottomDockTab.SelectedTab) Then BottomDockTab.SelectedTab = shown(0)
+        _bottomDockArea.Visible = shown.Count > 0
+    End Sub
 
 End Class
