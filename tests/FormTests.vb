@@ -25,7 +25,7 @@ Public Class FormTests
         _form.Dispose()
     End Sub
 
-    Private Shared Function Ctl(ByVal form As String, ByVal name As String) As Object
+    Friend Shared Function Ctl(ByVal form As String, ByVal name As String) As Object
         Return GlobalProperties.Forms(form).Controls(name)
     End Function
 

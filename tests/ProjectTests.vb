@@ -14,12 +14,14 @@ Public Class ProjectTests
     Private ReadOnly _form As New frmMain
 
     ''' <summary>
-    ''' A copy of the shipped project (its script) in a new temp folder; the path of its database.
+    ''' A copy of the shipped project (its script and images) in a new temp folder; the path of its database.
     ''' </summary>
     Friend Shared Function CopyProject() As String
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvivia-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        IO.File.Copy(IO.Path.Combine(ProjectLoader.ProgramPath, "project", "维修工单.sql"), IO.Path.Combine(folder, "维修工单.sql"))
+        For Each f As String In {"维修工单.sql", "关锁.ico", "开锁.ico"}
+            IO.File.Copy(IO.Path.Combine(ProjectLoader.ProgramPath, "project", f), IO.Path.Combine(folder, f))
+        Next
         Return IO.Path.Combine(folder, "维修工单.db")
     End Function
 
@@ -35,7 +37,12 @@ Public Class ProjectTests
     End Sub
 
     Private Function Scalar(ByVal sql As String) As Object
-        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & _file), cmd As New OdbcCommand(sql, cn)
+        Return Scalar(_file, sql)
+    End Function
+
+    ''' <summary>The first value the SQL gives in the project database file.</summary>
+    Friend Shared Function Scalar(ByVal file As String, ByVal sql As String) As Object
+        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & file), cmd As New OdbcCommand(sql, cn)
             cn.Open()
             Return cmd.ExecuteScalar()
         End Using
@@ -96,6 +103,57 @@ Public Class ProjectTests
         Assert.Equal(36.0, CDbl(Scalar("SELECT 统一零售价 FROM 配件 WHERE 内部代码 = 'P001'")))
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 配件 WHERE 内部代码 = 'P004'")))
         Assert.Equal(5L, CLng(r("_Identify")))
+    End Sub
+
+    <Fact>
+    Public Sub GridColumnsKeepTheirColsOnceShown()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        _form.MainPages.SelectedTabIndex = 0
+        Application.DoEvents()
+        Dim g As DataGridView = t.Grid
+        Assert.True(g.IsHandleCreated)
+        Dim c As Col = t.Cols("处理状态")
+        Assert.Same(c, t.Cols(c.Index))
+        g.CurrentCell = g.Rows(1).Cells(c.Index + 1)
+        Assert.Same(c, Syscmd.Filter.CurrentCol(t))
+    End Sub
+
+    <Fact>
+    Public Sub DrawCellPaintsTheCellInTheStyleItNames()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        _form.MainPages.SelectedTabIndex = 0
+        Application.DoEvents()
+        t.DataTable.Find("工单编号 = 'GD0003'")("处理状态") = "等待件"
+        Assert.Equal(ColorTranslator.FromHtml("#C0E0FF"), t.DataTable.Styles("待件").BackColor)
+        Dim g As DataGridView = t.Grid
+        Dim rect As Rectangle = g.GetCellDisplayRectangle(t.Cols("客户地址").Index + 1, 2, False)
+        Using bmp As New Bitmap(g.Width, g.Height)
+            g.DrawToBitmap(bmp, New Rectangle(Point.Empty, g.Size))
+            Assert.Equal(ColorTranslator.FromHtml("#C0E0FF").ToArgb(), bmp.GetPixel(rect.Right - 3, rect.Bottom - 3).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MouseEnteringARibbonGroupRunsItsHandler()
+        ' 007's MouseEnter_69b55893 is joined to the group 资料 and runs (bringing the open 配件设置 forward) without error.
+        Dim group = _form.RibbonMenuStrip1.Tabs.SelectMany(Function(t) t.Groups).First(Function(g) g.Text = "资料")
+        Dim joined = GetType(C1.Win.C1Ribbon.RibbonGroup).GetField("MouseEnterEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Assert.NotNull(joined.GetValue(group))
+        Dim entered As Integer
+        AddHandler group.MouseEnter, Sub() entered += 1
+        Dim errors As New IO.StringWriter()
+        Dim listener As New TextWriterTraceListener(errors)
+        Trace.Listeners.Add(listener)
+        GlobalProperties.Forms("配件设置").Show(0, 0)
+        Application.DoEvents()
+        Dim panel As Control = AllControls(_form.RibbonMenuStrip1).OfType(Of Label)().First(Function(l) l.Text = "资料").Parent
+        Dim onMouseEnter = GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        onMouseEnter.Invoke(panel, {EventArgs.Empty})
+        onMouseEnter.Invoke(panel.Controls(0), {EventArgs.Empty}) ' still inside the group: not again
+        Trace.Listeners.Remove(listener)
+        GlobalProperties.Forms("配件设置").Close()
+        Assert.Equal(1, entered)
+        Assert.Equal("", errors.ToString())
     End Sub
 
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)

@@ -151,7 +151,7 @@ Partial Public Module UserCode
         Else
 
             With Tables("维修工单")
-                If .Current.DataRow.RowState = Evvivia.DataRowState.Added Then
+                If .Current.DataRow.RowState = Evvivia.DataRowState.Unchanged Then
                     .Position = 0
                 Else
                     MessageBox.Show("在未保存之前不允许此项操作!", "提示")
@@ -186,7 +186,7 @@ Partial Public Module UserCode
 
     Public Sub Click_4a71257a(ByVal e As Evvivia.ControlEventArgs)
         With Tables("配件设置_Table1")
-            If .Current.DataRow.RowState = Evvivia.DataRowState.Added Then
+            If .Current.DataRow.RowState = Evvivia.DataRowState.Unchanged Then
                 .Position += 1
             End If
         End With

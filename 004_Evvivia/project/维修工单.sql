@@ -30,6 +30,15 @@ INSERT INTO SysTable VALUES ('配件设置_Table1', '配件', '008_part', 0);
 CREATE TABLE SysRelation (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT);
 INSERT INTO SysRelation VALUES ('售出配件', '维修工单', '工单编号', '售出配件', '工单编号');
 
+-- Cell styles of the tables (DrawCell names them): colours as HTML names or #RRGGBB.
+CREATE TABLE SysTableExtend (TableName TEXT, Name TEXT, BackColor TEXT, ForeColor TEXT);
+INSERT INTO SysTableExtend VALUES ('维修工单', '72小时', '#FFFFC0', 'Black');
+INSERT INTO SysTableExtend VALUES ('维修工单', '120小时', '#FFD080', 'Black');
+INSERT INTO SysTableExtend VALUES ('维修工单', '168小时', '#FF8080', 'White');
+INSERT INTO SysTableExtend VALUES ('维修工单', '待件', '#C0E0FF', 'Navy');
+INSERT INTO SysTableExtend VALUES ('维修工单', '待换机', '#E0C0FF', 'Purple');
+INSERT INTO SysTableExtend VALUES ('维修工单', '超时', '#E0E0E0', 'Red');
+
 -- Outer data sources: Config is the connection string, {ProjectPath} the project's folder.
 CREATE TABLE SysOuterSource (Name TEXT PRIMARY KEY, Config TEXT);
 INSERT INTO SysOuterSource VALUES ('pridalia', 'Driver=SQLite3;Database={ProjectPath}/维修工单.db');
@@ -154,7 +163,8 @@ INSERT INTO 网点浏览 (网点) VALUES ('徐汇网点');
 -- 6 NumericComboBox, 8 DateTimePicker, 14 PictureBox, 15 TabControl, 16 TreeView, 25 WebBrowser, 30 DropDownBox,
 -- 231 Table), Id the object id of the handlers in 002_part (x... where no handler names it). A form's row gives its
 -- caption and size; a control's row its form, place and size (in its Parent, a page 'TabControl1.0' of that form,
--- else the form), Text (a ComboBox's list and a TabControl's pages, split by '|'), BindingField (table.column that
+-- else the form), Text (a ComboBox's list, a TabControl's pages, a TreeView's table and
+-- the columns of its levels, split by '|'), BindingField (table.column that
 -- shows the current row of that table; for a Table the data table it shows, as the table formname_name) and the
 -- DropForm a DropDownBox drops down.
 CREATE TABLE SysForm (Id TEXT PRIMARY KEY, Form TEXT, Name TEXT, Type INTEGER, Text TEXT, X INTEGER, Y INTEGER, Width INTEGER,
@@ -298,7 +308,7 @@ INSERT INTO SysForm VALUES ('x0000099', '选择配件', 'TextBox1', 1, '', 158, 
 INSERT INTO SysForm VALUES ('4923fccc', '选择配件', 'Button查询', 2, '查询', 324, 9, 84, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000100', '选择配件', 'Label5', 0, '已选: 0', 420, 14, 160, 20, '', '', '');
 INSERT INTO SysForm VALUES ('x0000101', '选择配件', 'Label6', 0, '', 590, 14, 180, 20, '', '', '');
-INSERT INTO SysForm VALUES ('cdf1d35c', '选择配件', 'TreeView1', 16, '', 12, 42, 150, 360, '', '', '');
+INSERT INTO SysForm VALUES ('cdf1d35c', '选择配件', 'TreeView1', 16, '配件|产品属性|适用品牌|产品种类', 12, 42, 150, 360, '', '', '');
 INSERT INTO SysForm VALUES ('x0000102', '选择配件', 'Table1', 231, '', 168, 42, 380, 360, '配件', '', '');
 INSERT INTO SysForm VALUES ('x0000103', '选择配件', 'Table2', 231, '', 554, 42, 214, 360, '选择配件', '', '');
 INSERT INTO SysForm VALUES ('1714f4da', '选择配件', 'Button选择', 2, '选择', 12, 442, 84, 26, '', '', '');
@@ -312,7 +322,7 @@ INSERT INTO SysForm VALUES ('1ae5e21f', '选择配件', 'Button左移', 2, '列�
 INSERT INTO SysForm VALUES ('6369002d', '选择配件', 'Button右移', 2, '列右移', 12, 410, 84, 26, '', '', '');
 INSERT INTO SysForm VALUES ('894077f5', '配件设置', '配件设置', 229, '配件设置', 0, 0, 780, 480, '', '', '');
 INSERT INTO SysForm VALUES ('9da1f0ca', '配件设置', 'TextBox1', 1, '', 12, 10, 200, 24, '', '', '');
-INSERT INTO SysForm VALUES ('a2d8ed35', '配件设置', 'TreeView1', 16, '', 12, 42, 160, 360, '', '', '');
+INSERT INTO SysForm VALUES ('a2d8ed35', '配件设置', 'TreeView1', 16, '配件|产品属性|适用品牌|产品种类', 12, 42, 160, 360, '', '', '');
 INSERT INTO SysForm VALUES ('x0000104', '配件设置', 'Table1', 231, '', 178, 42, 590, 360, '配件', '', '');
 INSERT INTO SysForm VALUES ('7c4211de', '配件设置', 'Button首条', 2, '首条', 12, 442, 84, 26, '', '', '');
 INSERT INTO SysForm VALUES ('fc4dcd31', '配件设置', 'Button上一条', 2, '上一条', 102, 442, 84, 26, '', '', '');

@@ -1,8 +1,8 @@
 Option Compare Text
 
 ''' <summary>
-''' Cell style: two colors and four independent font flags. The colors start as Color.Empty and the
-''' flags as False until set.
+''' Cell style: two colors and four independent font flags. The colors start as the project's colours
+''' of the style (Color.Empty when it gives none) and the flags as False until set.
 ''' </summary>
 Public Class CellStyle
 
@@ -12,6 +12,11 @@ Public Class CellStyle
     Friend Sub New(ByVal table As DataTable, ByVal styleName As String)
         Me.table = table
         Me.styleName = styleName
+        ' The colours the project gives the style of this name (HTML colour names or #RRGGBB).
+        Dim row As System.Data.DataRow = If(table._styleRows, {}).FirstOrDefault(Function(r) r("Name").ToString() = styleName)
+        If row Is Nothing Then Return
+        BackColor = ColorTranslator.FromHtml(row("BackColor").ToString())
+        ForeColor = ColorTranslator.FromHtml(row("ForeColor").ToString())
     End Sub
 
     ''' <summary>

@@ -246,6 +246,11 @@ Public Class DataTable
 
 
     Private _lookAndFeel As GridAppearance
+    ''' <summary>
+    ''' The project's cell styles of this table: its rows of the system table TableExtendTableName
+    ''' (Name, BackColor, ForeColor), which Styles reads.
+    ''' </summary>
+    Friend _styleRows As System.Data.DataRow()
     Friend WriteOnly Property _frdLookAndFeel() As GridAppearance
         Set(ByVal value As GridAppearance)
             _lookAndFeel = value

@@ -43,7 +43,7 @@ Friend Module ProjectLoader
         Dim connection As New OdbcConnection("Driver=SQLite3;Database=" & file)
         SysConnection = connection
         Dim sys As New DataSet("Sys")
-        For Each name As String In {ProjectConfigTableName, DataConfigTableName, RelationTableName, OuterDataSourceTableName, RibbonTableName, ComponentTableName}
+        For Each name As String In {ProjectConfigTableName, DataConfigTableName, RelationTableName, OuterDataSourceTableName, RibbonTableName, ComponentTableName, TableExtendTableName}
             DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & name & "]", connection), sys.Tables.Add(name))
         Next
         SysDataSet = sys
@@ -68,7 +68,8 @@ Friend Module ProjectLoader
         Dim tableRows As System.Data.DataRow() = sys.Tables(DataConfigTableName).Select("Sort > 0", "Sort")
         For Each r As System.Data.DataRow In tableRows
             Dim name As String = r("Name").ToString()
-            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter("SELECT * FROM [" & name & "]", connection), .Caption = r("Caption").ToString()}
+            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter("SELECT * FROM [" & name & "]", connection), .Caption = r("Caption").ToString(),
+                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'")}
             DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
             tables.Add(dt)
             ProjectGlobals.TableNames.Add(name)
@@ -152,7 +153,8 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' Joins the table's grid events to the handlers of its part: PrepareEdit (may cancel the edit),
-    ''' AfterEdit, PositionChanged and CurrentChanged, DrawCell, DoubleClick; AfterLoad follows each
+    ''' AfterEdit, PositionChanged and CurrentChanged, DrawCell (the cell shows the colours of the data
+    ''' table's style it names), DoubleClick; AfterLoad follows each
     ''' Load of the data table.
     ''' </summary>
     Private Sub BindTable(ByVal t As Table, ByVal code As Type)
@@ -162,7 +164,7 @@ Friend Module ProjectLoader
         dt.LoadedMethod = Handler(code, "AfterLoad")
         dt._isPluginLoaded = True
         Dim g As FlexGridEx = t.Grid
-        Dim colAt = Function(i As Integer) t.Cols(g.Columns(i).DataPropertyName)
+        Dim colAt = Function(i As Integer) DirectCast(g.Cols(i).UserData, Col)
         Dim prepareEdit As MethodInfo = Handler(code, "PrepareEdit"), afterEdit As MethodInfo = Handler(code, "AfterEdit")
         Dim positionChanged As MethodInfo = Handler(code, "PositionChanged"), currentChanged As MethodInfo = Handler(code, "CurrentChanged")
         Dim drawCell As MethodInfo = Handler(code, "DrawCell"), doubleClick As MethodInfo = Handler(code, "DoubleClick")
@@ -195,10 +197,14 @@ Friend Module ProjectLoader
                                              Dim args As New DrawCellEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex))
                                              RunUserCode(drawCell, args)
                                              If args.Text IsNot Nothing Then e.Value = args.Text : e.FormattingApplied = True
+                                             If args.Style Is Nothing Then Return
+                                             Dim style As CellStyle = dt.Styles(args.Style)
+                                             If Not style.BackColor.IsEmpty Then e.CellStyle.BackColor = style.BackColor
+                                             If Not style.ForeColor.IsEmpty Then e.CellStyle.ForeColor = style.ForeColor
                                          End Sub
         End If
         If doubleClick IsNot Nothing Then
-            AddHandler g.DoubleClick, Sub() RunUserCode(doubleClick, New TableEventArgs(t))
+            AddHandler g.DoubleClick, Sub() RunUserCode(doubleClick, New RowColEventArgs(t, t.Current, If(g.CurrentCell.Col < g.Cols.Fixed, Nothing, colAt(g.CurrentCell.Col))))
         End If
     End Sub
 
@@ -222,6 +228,9 @@ Friend Module ProjectLoader
                 If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
                 Dim field() As String = r("BindingField").ToString().Split("."c)
                 If field.Length = 2 Then BindField(f, c, field(0), field(1))
+                ' A TreeView's Text names a table and the columns of its levels: the tree shows them at each load.
+                Dim tree() As String = If(TypeOf c Is WinForm.TreeView, r("Text").ToString().Split("|"c), {})
+                If tree.Length > 1 Then AddHandler f.AfterLoad, Sub() DirectCast(c, WinForm.TreeView).BuildTree(tree(0), String.Join("|", tree.Skip(1)))
                 For Each m As MethodInfo In handlers(r("Id").ToString())
                     BindControlEvent(f, c, m)
                 Next
@@ -340,7 +349,7 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' Builds the ribbon rows (Type a RibbonItemTypeEnum: tabs, their groups, the groups' buttons, in
-    ''' the order of Sort) into the main window's ribbon; a button's click runs Click_ and its id.
+    ''' the order of Sort) into the main window's ribbon; a button's click runs Click_ and its id, the mouse entering a group MouseEnter_ and its id.
     ''' </summary>
     Private Sub BuildRibbon(ByVal form As frmMain, ByVal rows As System.Data.DataTable, ByVal code As Type)
         Dim children = Function(parent As String) rows.Select("[Parent] = '" & parent & "'", "Sort")
@@ -349,6 +358,9 @@ Friend Module ProjectLoader
             Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString()}
             For Each groupRow As System.Data.DataRow In children(tabRow("Id").ToString())
                 Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = groupRow("Name").ToString(), .Text = groupRow("Text").ToString()}
+                Dim mouseEnter As MethodInfo = Handler(code, "MouseEnter_" & groupRow("Id").ToString())
+                Dim groupWrapper As New RibbonMenu.Group(group)
+                If mouseEnter IsNot Nothing Then AddHandler group.MouseEnter, Sub() RunUserCode(mouseEnter, New RibbonGroupEventArgs(groupWrapper))
                 For Each itemRow As System.Data.DataRow In children(groupRow("Id").ToString())
                     Dim button As New C1.Win.C1Ribbon.RibbonButton With {.Name = itemRow("Name").ToString(), .Text = itemRow("Text").ToString(), .UserData = itemRow("Id").ToString()}
                     Dim click As MethodInfo = Handler(code, "Click_" & itemRow("Id").ToString())

@@ -13,7 +13,7 @@ Friend Module SharedStrings
     ''' mode 2 (a check on the side) speaks only when there is a newer version.
     ''' </summary>
     Friend Sub CheckUpdate(ByVal mode As Integer)
-        Dim current As New Version(Application.ProductVersion)
+        Dim current As New Version(FileVersionInfo.GetVersionInfo(Application.ExecutablePath).FileVersion)
         Dim latest As Version = Nothing
         If Not String.IsNullOrEmpty(GlobalProperties.UpdatePath) Then
             Dim file As String = IO.Path.Combine(GlobalProperties.UpdatePath, IO.Path.GetFileName(Application.ExecutablePath))

@@ -161,6 +161,29 @@ Partial Public Class Table
         _tableName = dataTableName
         _foxGrid = New FlexGridEx With {.Table = Me, .BindingContext = New BindingContext()}
         _foxGrid.Bind(DataTable.BaseTable.DefaultView)
+        WatchGrid()
+    End Sub
+
+    ''' <summary>
+    ''' Entering the grid makes this the current table (GlobalProperties.CurrentTable, which Syscmd
+    ''' acts on); each cell edited in it goes on the undo list (Syscmd.Edit.Undo).
+    ''' </summary>
+    Private Sub WatchGrid()
+        AddHandler _foxGrid.Enter, Sub() GlobalProperties.CurrentTable = Me
+        Dim before As Object = Nothing
+        Dim cell = Function(row As Integer, col As Integer) As KeyValuePair(Of DataRowView, String)
+                       Return New KeyValuePair(Of DataRowView, String)(_foxGrid.RowView(row + _foxGrid.Rows.Fixed), _foxGrid.Columns(col).DataPropertyName)
+                   End Function
+        AddHandler _foxGrid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
+                                               Dim c = cell(e.RowIndex, e.ColumnIndex)
+                                               before = If(c.Key Is Nothing OrElse c.Value = "", Nothing, c.Key(c.Value))
+                                           End Sub
+        AddHandler _foxGrid.CellEndEdit, Sub(s As Object, e As DataGridViewCellEventArgs)
+                                             Dim c = cell(e.RowIndex, e.ColumnIndex)
+                                             If c.Key Is Nothing OrElse c.Value = "" OrElse Object.Equals(before, c.Key(c.Value)) Then Return
+                                             If _undoList Is Nothing Then _undoList = New List(Of UndoBase)
+                                             _undoList.Add(New CellUndo(c.Key.Row, c.Value, before))
+                                         End Sub
     End Sub
 
     ''' <summary>
@@ -185,6 +208,7 @@ Partial Public Class Table
         FollowParent()
         _foxGrid = New FlexGridEx With {.Table = Me, .BindingContext = New BindingContext()}
         _foxGrid.Bind(_childView)
+        WatchGrid()
         AddHandler parent.Grid.CurrentCellChanged, Sub() FollowParent()
         AddHandler parent.View.ListChanged, Sub() FollowParent()
     End Sub

@@ -39,6 +39,8 @@ Namespace C1.Win.C1FlexGrid
         Private ReadOnly _rows As RowCollection
         Private ReadOnly _cols As ColumnCollection
         Private _showSort As Boolean = True
+        ' Bound columns dropped since the grid was last given a DataSource, by data field.
+        Private ReadOnly _dropped As New Dictionary(Of String, DataGridViewColumn)
 
         ' Text of the selected cells: columns separated by tabs, rows by CR; setting it pastes from the top-left selected cell.
         Public Property Clip As String
@@ -105,6 +107,7 @@ Namespace C1.Win.C1FlexGrid
                     Columns.RemoveAt(Columns.Count - 1)
                 End While
                 AutoGenerateColumns = True
+                _dropped.Clear()
                 ' A grid that is on no form yet has no binding context; C1's grid shows its rows at once.
                 If BindingContext Is Nothing Then BindingContext = New BindingContext()
                 MyBase.DataSource = value
@@ -137,6 +140,25 @@ Namespace C1.Win.C1FlexGrid
                 If Not value AndAlso SortedColumn IsNot Nothing Then SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
             End Set
         End Property
+
+        ' Mono's DataGridView binds again by itself when its handle is made, generating its columns anew: each
+        ' new column of a dropped one's field takes over its Column (UserData, alignment) and layout, as C1's stay.
+        Protected Overrides Sub OnColumnRemoved(ByVal e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnRemoved(e)
+            If e.Column.DataPropertyName <> "" Then _dropped(e.Column.DataPropertyName) = e.Column
+        End Sub
+
+        Protected Overrides Sub OnColumnAdded(ByVal e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnAdded(e)
+            Dim old As DataGridViewColumn = Nothing
+            If Not _dropped.TryGetValue(e.Column.DataPropertyName, old) Then Return
+            _dropped.Remove(old.DataPropertyName)
+            Dim c As DataGridViewColumn = e.Column
+            c.HeaderText = old.HeaderText : c.Width = old.Width : c.Visible = old.Visible : c.SortMode = old.SortMode
+            c.DefaultCellStyle = old.DefaultCellStyle : c.ReadOnly = old.ReadOnly : c.Frozen = old.Frozen
+            Dim col As Column = TryCast(old.Tag, Column)
+            If col IsNot Nothing Then col._gridColumn = c : c.Tag = col
+        End Sub
 
         Protected Overrides Sub OnSorted(ByVal e As EventArgs)
             MyBase.OnSorted(e)
@@ -388,7 +410,7 @@ Namespace C1.Win.C1FlexGrid
     End Class
 
     Public Class Column
-        Private ReadOnly _gridColumn As DataGridViewColumn
+        Friend _gridColumn As DataGridViewColumn
         Private _align As TextAlignEnum = TextAlignEnum.GeneralCenter
 
         Friend Sub New(ByVal gridColumn As DataGridViewColumn)

@@ -316,8 +316,12 @@ Namespace C1.Win.C1Ribbon
         Private _panel As Panel
         Private _strip As ToolStrip
         Private _caption As Label
+        Private _inside As Boolean
 
         Public ReadOnly Property Items As New RibbonItemCollection
+
+        ' Raised when the mouse enters the group's panel (its items or caption included) from outside it.
+        Public Event MouseEnter As EventHandler
 
         ' The panel that shows the group: its items in a ToolStrip over a caption with the group's Text.
         Friend Function GroupPanel() As Panel
@@ -327,6 +331,12 @@ Namespace C1.Win.C1Ribbon
                 _panel = New Panel With {.BorderStyle = BorderStyle.FixedSingle, .Margin = New Padding(2)}
                 _panel.Controls.Add(_strip)
                 _panel.Controls.Add(_caption)
+                For Each c As Control In {_panel, _strip, _caption}
+                    AddHandler c.MouseEnter, Sub()
+                                                 If Not _inside Then _inside = True : RaiseEvent MouseEnter(Me, EventArgs.Empty)
+                                             End Sub
+                    AddHandler c.MouseLeave, Sub() _inside = _panel.ClientRectangle.Contains(_panel.PointToClient(Control.MousePosition))
+                Next
             End If
             _strip.Items.Clear()
             For Each it In Items
