@@ -65,18 +65,10 @@ Public Class JobTablesTests
     End Sub
 
     Private Sub ClickRibbon(ByVal id As String)
-        Dim items = AllControls(_form.RibbonMenuStrip1).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)())
+        Dim items = ProjectTests.AllControls(_form.RibbonMenuStrip1).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)())
         items.First(Function(i) CStr(DirectCast(i.Tag, C1.Win.C1Ribbon.RibbonItem).UserData) = id).PerformClick()
         Application.DoEvents()
     End Sub
-
-    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
-    Private Shared Function Ctl(ByVal form As String, ByVal name As String) As Object
-        Return GlobalProperties.Forms(form).Controls(name)
-    End Function
 
     <Fact>
     Public Sub J01PrepareEditRefusesTheEngineerOfASalesWageOrder()
@@ -99,14 +91,14 @@ Public Class JobTablesTests
         GlobalProperties.Forms("日常工作窗口").Show()
         Application.DoEvents()
         t.Position = 1 ' 保外维修, 正在处理
-        Assert.True(Ctl("日常工作窗口", "TextBox1").Enabled)
-        Assert.False(Ctl("日常工作窗口", "TextBox23").Enabled)
-        Assert.False(Ctl("日常工作窗口", "TabControl1").BaseControl.TabPages(1).TabVisible)
+        Assert.True(FormTests.Ctl("日常工作窗口", "TextBox1").Enabled)
+        Assert.False(FormTests.Ctl("日常工作窗口", "TextBox23").Enabled)
+        Assert.False(FormTests.Ctl("日常工作窗口", "TabControl1").BaseControl.TabPages(1).TabVisible)
         t.Position = 0 ' 保内维修, 满意结单
-        Assert.False(Ctl("日常工作窗口", "TextBox1").Enabled)
-        Assert.True(Ctl("日常工作窗口", "TextBox44").Enabled)
-        Assert.True(Ctl("日常工作窗口", "DropBox5").Enabled)
-        Assert.True(Ctl("日常工作窗口", "TabControl1").BaseControl.TabPages(1).TabVisible)
+        Assert.False(FormTests.Ctl("日常工作窗口", "TextBox1").Enabled)
+        Assert.True(FormTests.Ctl("日常工作窗口", "TextBox44").Enabled)
+        Assert.True(FormTests.Ctl("日常工作窗口", "DropBox5").Enabled)
+        Assert.True(FormTests.Ctl("日常工作窗口", "TabControl1").BaseControl.TabPages(1).TabVisible)
     End Sub
 
     <Fact>
@@ -123,7 +115,7 @@ Public Class JobTablesTests
         GlobalProperties.Tables("选择配件_Table1").Position = 1
         DoubleClickGrid(GlobalProperties.Tables("选择配件_Table1"))
         Assert.Equal("P002", GlobalProperties.Tables("选择配件_Table2").Rows(0)("内部代码"))
-        Assert.Equal("1", Ctl("选择配件", "Label5").Text)
+        Assert.Equal("1", FormTests.Ctl("选择配件", "Label5").Text)
         ' 008: a double click in 配件设置 opens 配件维护 (modal).
         GlobalProperties.Forms("配件设置").Show()
         Application.DoEvents()
@@ -249,9 +241,9 @@ Public Class JobTablesTests
         pg.Focus()
         pg.CurrentCell = pg.Rows(0).Cells(pg.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "内部代码").Index)
         at = pg.CurrentCell.ColumnIndex
-        DirectCast(Ctl("配件设置", "Button右移").BaseControl, Button).PerformClick()
+        DirectCast(FormTests.Ctl("配件设置", "Button右移").BaseControl, Button).PerformClick()
         Assert.Equal("内部代码", pg.Columns(at + 1).DataPropertyName)
-        DirectCast(Ctl("配件设置", "Button左移").BaseControl, Button).PerformClick()
+        DirectCast(FormTests.Ctl("配件设置", "Button左移").BaseControl, Button).PerformClick()
         Assert.Equal("内部代码", pg.Columns(at).DataPropertyName)
         ' The toolbar form 员工资料 moves the rows of the sorted table the user works in.
         _form.MainPages.SelectedTab = _form.MainPages.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().First(Function(p) p.Name = "员工资料")
@@ -263,10 +255,10 @@ Public Class JobTablesTests
         Dim name As Object = sg.CurrentCell.Value
         GlobalProperties.Forms("员工资料").Show()
         Application.DoEvents()
-        DirectCast(Ctl("员工资料", "Button上移").BaseControl, Button).PerformClick()
+        DirectCast(FormTests.Ctl("员工资料", "Button上移").BaseControl, Button).PerformClick()
         Assert.Equal(name, sg.Rows(0).Cells(sg.CurrentCell.ColumnIndex).Value)
         Assert.Equal(0, sg.CurrentCell.RowIndex)
-        DirectCast(Ctl("员工资料", "Button下移").BaseControl, Button).PerformClick()
+        DirectCast(FormTests.Ctl("员工资料", "Button下移").BaseControl, Button).PerformClick()
         Assert.Equal(name, sg.Rows(1).Cells(sg.CurrentCell.ColumnIndex).Value)
     End Sub
 
@@ -307,7 +299,7 @@ Public Class JobTablesTests
             Dim button As String = CStr(Scalar("SELECT Name FROM SysForm WHERE Id = '" & id & "'"))
             GlobalProperties.Forms(form).Show()
             Application.DoEvents()
-            DirectCast(Ctl(form, button).BaseControl, Button).PerformClick()
+            DirectCast(FormTests.Ctl(form, button).BaseControl, Button).PerformClick()
             Application.DoEvents()
             Assert.False(GlobalProperties.Forms(form).Opened, form)
         Next

@@ -156,7 +156,7 @@ Public Class ProjectTests
         Assert.Equal("", errors.ToString())
     End Sub
 
-    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+    Friend Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 End Class
