@@ -69,7 +69,7 @@ Public Class JobFormTests
     End Function
 
     ''' <summary>Clicks the form's button as a user does, on its tab page.</summary>
-    Private Shared Sub Press(ByVal form As String, ByVal button As String)
+    Friend Shared Sub Press(ByVal form As String, ByVal button As String)
         Dim b As System.Windows.Forms.Control = FormTests.Ctl(form, button).BaseControl
         Dim page = TryCast(b.Parent, C1.Win.C1Command.C1DockingTabPage)
         If page IsNot Nothing Then DirectCast(page.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = page
@@ -84,7 +84,7 @@ Public Class JobFormTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Sub Show(ByVal form As String)
+    Friend Shared Sub Show(ByVal form As String)
         GlobalProperties.Forms(form).Show()
         Application.DoEvents()
     End Sub
@@ -277,15 +277,17 @@ Public Class JobFormTests
     Public Sub PartsMasterExportsToExcelThroughTheSaveDialog()
         Show("配件设置")
         Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "配件.xls")
-        Dim shown = Answering(DialogResult.OK, Sub() Press("配件设置", "Button导出"),
-                              Sub()
-                                  Dim dialog As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.GetType().Name = "DialogForm")
-                                  Dim name As ComboBox = dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "")
-                                  name.Text = file
-                                  dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
-                              End Sub)
+        Dim shown = Answering(DialogResult.OK, Sub() Press("配件设置", "Button导出"), Sub() SaveAs(file))
         Assert.Equal({"数据导出成功!"}, shown)
         Assert.True(IO.File.Exists(file))
+    End Sub
+
+    ''' <summary>Names the file in the open save dialog and presses Save.</summary>
+    Friend Shared Sub SaveAs(ByVal file As String)
+        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.GetType().Name = "DialogForm")
+        Dim name As ComboBox = dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "")
+        name.Text = file
+        dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
     End Sub
 
     ''' <summary>

@@ -199,7 +199,8 @@ Partial Public Class FlexGridEx
     Friend Function RowView(ByVal row As Integer) As DataRowView
         Dim i As Integer = row - Rows.Fixed
         If i < 0 OrElse i >= Rows.Count - Rows.Fixed Then Return Nothing
-        If _rowViews IsNot Nothing Then Return _rowViews(i)
+        ' While ShowRows adds a row, its view is not listed yet.
+        If _rowViews IsNot Nothing Then Return If(i < _rowViews.Count, _rowViews(i), Nothing)
         Return TryCast(DirectCast(Me, DataGridView).Rows(i).DataBoundItem, DataRowView)
     End Function
 

@@ -476,7 +476,8 @@ Partial Public Class Table
             Dim result As Object = Nothing
             Select Case group.Aggregate
                 Case AggregateEnum.Sum
-                    result = present.Sum(Function(v) CDec(v))
+                    ' Text that is no number is left out, as the grid's aggregates do (TotalOn may name a text column).
+                    result = present.Where(Function(v) IsNumeric(v)).Sum(Function(v) CDec(v))
                 Case AggregateEnum.Count
                     result = present.Count
                 Case AggregateEnum.Average
