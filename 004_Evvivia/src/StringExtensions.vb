@@ -2,11 +2,12 @@ Imports System.Runtime.CompilerServices
 
 Friend Module StringExtensions
     ''' <summary>
-    ''' The text without white space and control characters (such as the NULs a native buffer
-    ''' leaves), in upper case.
+    ''' The digits of a native disk id (white space, letters and the NULs a native buffer leaves
+    ''' dropped), "0" when it has none: the caller takes the result as a number (Str).
     ''' </summary>
     <Extension()> _
     Friend Function NormalizeStr(ByVal text As String) As String
-        Return New String(text.Where(Function(c) Not Char.IsWhiteSpace(c) AndAlso Not Char.IsControl(c)).ToArray()).ToUpperInvariant()
+        Dim digits As New String(text.Where(Function(c) c >= "0"c AndAlso c <= "9"c).ToArray())
+        Return If(digits = "", "0", digits)
     End Function
 End Module

@@ -27,7 +27,12 @@ Namespace WinForm
             Set(ByVal value As String)
                 ' The value must be an absolute URI; System.Uri throws UriFormatException for
                 ' relative text.
-                _InnerBrowser.Url = New System.Uri(value)
+                Dim url As New System.Uri(value)
+                ' A server the project names is reached where Evvivia.exe.config's appSettings
+                ' point its host:port (here: this machine).
+                Dim served = System.Configuration.ConfigurationManager.OpenExeConfiguration(GetType(WebBrowser).Assembly.Location).AppSettings.Settings(url.Authority)
+                If served IsNot Nothing Then url = New System.Uri(url.Scheme & "://" & served.Value & url.PathAndQuery)
+                _InnerBrowser.Url = url
             End Set
         End Property
 
