@@ -5,24 +5,7 @@ Imports Evvivia
 ''' J37, AllowEdit on and off, is run by ChildTableTests), run as a user runs them on a temp copy.
 ''' </summary>
 Public Class JobFeesTests
-    Implements IDisposable
-
-    Private ReadOnly _file As String = ProjectTests.CopyProject()
-    Private ReadOnly _form As New frmMain
-
-    Public Sub New()
-        ProjectLoader.OpenProject(_form, _file)
-        _form.Show()
-        Application.DoEvents()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As WinForm.Form In GlobalProperties.Forms
-            f.Close()
-        Next
-        _form.Close()
-        _form.Dispose()
-    End Sub
+    Inherits JobTests
 
     ''' <summary>
     ''' The grid's 总计 row holds, for each visible column whose name is within the listed ones (the

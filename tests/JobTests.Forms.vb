@@ -6,34 +6,7 @@ Imports Evvivia
 ''' master (usercode.md J17..J35), run as a user runs them on a temp copy of the shipped project.
 ''' </summary>
 Public Class JobFormTests
-    Implements IDisposable
-
-    Private ReadOnly _file As String = ProjectTests.CopyProject()
-    Private ReadOnly _form As New frmMain
-    Private ReadOnly _errors As New TextWriterTraceListener(New IO.StringWriter())
-
-    Public Sub New()
-        Trace.Listeners.Add(_errors)
-        ProjectLoader.OpenProject(_form, _file)
-        _form.Show()
-        Application.DoEvents()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As WinForm.Form In GlobalProperties.Forms
-            f.Close()
-        Next
-        _form.Close()
-        _form.Dispose()
-        Trace.Listeners.Remove(_errors)
-    End Sub
-
-    ''' <summary>What the handlers' failures wrote (RunUserCode traces them).</summary>
-    Private ReadOnly Property Errors As String
-        Get
-            Return _errors.Writer.ToString()
-        End Get
-    End Property
+    Inherits JobTests
 
     ''' <summary>
     ''' Runs the action, answering each message box it shows with the button of that name (OK, Yes,
@@ -79,7 +52,7 @@ Public Class JobFormTests
     End Sub
 
     ''' <summary>Raises a WinForms event (OnEnter, OnMouseEnter, OnDoubleClick, ...) of the control.</summary>
-    Private Shared Sub Raise(ByVal c As System.Windows.Forms.Control, ByVal onEvent As String, ByVal e As EventArgs)
+    Friend Shared Sub Raise(ByVal c As System.Windows.Forms.Control, ByVal onEvent As String, ByVal e As EventArgs)
         c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
         Application.DoEvents()
     End Sub
@@ -105,7 +78,7 @@ Public Class JobFormTests
         Assert.Equal({"在未保存之前不允许此项操作!"}, Answering(DialogResult.OK, Sub() Press("日常工作窗口", "Button下一条3")))
         Assert.Equal(0, t.Position)
         Press("日常工作窗口", "Button保存")
-        Assert.Equal("周丽", ProjectTests.Scalar(_file, "SELECT 销售人 FROM 维修工单 WHERE _Identify = 1"))
+        Assert.Equal("周丽", Scalar("SELECT 销售人 FROM 维修工单 WHERE _Identify = 1"))
         For Each move In {("Button下一条4", 1), ("Button末条3", 2), ("Button上一条2", 1), ("Button首条4", 0)}
             Assert.Equal(move.Item1, move.Item1 & String.Concat(Answering(DialogResult.OK, Sub() Press("日常工作窗口", move.Item1))))
             Assert.Equal(move.Item2, t.Position)
@@ -119,7 +92,7 @@ Public Class JobFormTests
         GlobalProperties.Tables("维修工单").Position = 1
         FormTests.Ctl("日常工作窗口", "TextBox1").Value = "150"
         FormTests.Ctl("日常工作窗口", "DropBox配件").Value = "P001"
-        Assert.Equal(150.0, CDbl(ProjectTests.Scalar(_file, "SELECT 实际配件收费 FROM 维修工单 WHERE _Identify = 2")))
+        Assert.Equal(150.0, CDbl(Scalar("SELECT 实际配件收费 FROM 维修工单 WHERE _Identify = 2")))
     End Sub
 
     ''' <summary>
@@ -201,7 +174,7 @@ Public Class JobFormTests
         FormTests.Ctl("批量建单", "NumericComboBox1").Value = 2
         Assert.Empty(Answering(DialogResult.OK, Sub() Press("批量建单", "Button确定")))
         Assert.False(GlobalProperties.Forms("批量建单").Opened)
-        Assert.Equal(2L, CLng(ProjectTests.Scalar(_file, "SELECT COUNT(*) FROM 维修工单 WHERE 客户地址 = '长宁区1号' AND 处理状态 = '等待调度' AND 单据 = '单未交' AND 网点 = '张江网点'")))
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM 维修工单 WHERE 客户地址 = '长宁区1号' AND 处理状态 = '等待调度' AND 单据 = '单未交' AND 网点 = '张江网点'")))
         Assert.Equal(5, GlobalProperties.Tables("维修工单").Rows.Count)
     End Sub
 
@@ -231,21 +204,21 @@ Public Class JobFormTests
         Press("选择配件", "Button移除")
         Assert.Equal(1, picks.Rows.Count)
         Press("选择配件", "Button全部移除")
-        Assert.Equal(0L, CLng(ProjectTests.Scalar(_file, "SELECT COUNT(*) FROM 选择配件")))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 选择配件")))
         Press("选择配件", "Button全选")
         Press("选择配件", "Button确定")
         Assert.False(GlobalProperties.Forms("选择配件").Opened)
         Press("日常工作窗口", "Button保存配件")
-        Assert.Equal(0L, CLng(ProjectTests.Scalar(_file, "SELECT COUNT(*) FROM 选择配件")))
-        Assert.Equal(4L, CLng(ProjectTests.Scalar(_file, "SELECT COUNT(*) FROM 售出配件 WHERE 工单编号 = 'GD0002'")))
-        Assert.Equal(0.12, CDbl(ProjectTests.Scalar(_file, "SELECT 员工提成比例 FROM 售出配件 WHERE 内部代码 = 'P004'")))
-        Assert.Equal(40.0, CDbl(ProjectTests.Scalar(_file, "SELECT 网点价一 FROM 售出配件 WHERE 内部代码 = 'P004'")))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 选择配件")))
+        Assert.Equal(4L, CLng(Scalar("SELECT COUNT(*) FROM 售出配件 WHERE 工单编号 = 'GD0002'")))
+        Assert.Equal(0.12, CDbl(Scalar("SELECT 员工提成比例 FROM 售出配件 WHERE 内部代码 = 'P004'")))
+        Assert.Equal(40.0, CDbl(Scalar("SELECT 网点价一 FROM 售出配件 WHERE 内部代码 = 'P004'")))
         ' Closing the picker empties the list.
         Show("选择配件")
         Press("选择配件", "Button全选")
         GlobalProperties.Forms("选择配件").Close()
         Application.DoEvents()
-        Assert.Equal(0L, CLng(ProjectTests.Scalar(_file, "SELECT COUNT(*) FROM 选择配件")))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 选择配件")))
         Assert.Equal("", Errors)
     End Sub
 
@@ -302,7 +275,7 @@ Public Class JobFormTests
         Assert.Equal({"数据删除将无法恢复!"}, Answering(DialogResult.No, Sub() Press("配件设置", "Button删除")))
         Assert.Equal(4, t.Rows.Count)
         Assert.Equal({"数据删除将无法恢复!"}, Answering(DialogResult.Yes, Sub() Press("配件设置", "Button删除")))
-        Assert.Equal(0L, CLng(ProjectTests.Scalar(_file, "SELECT COUNT(*) FROM 配件 WHERE 内部代码 = 'P004'")))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 配件 WHERE 内部代码 = 'P004'")))
         Dim shown = Answering(DialogResult.OK, Sub() Press("配件设置", "Button新增"),
                               Sub()
                                   Press("配件维护", "Button保存")
@@ -316,7 +289,7 @@ Public Class JobFormTests
                                   Press("配件维护", "Button关闭")
                               End Sub)
         Assert.Equal({"请输入内部代码!", "请输入仓库名称!"}, shown)
-        Assert.Equal("风扇电机", ProjectTests.Scalar(_file, "SELECT 产品名称 FROM 配件 WHERE 内部代码 = 'P009'"))
+        Assert.Equal("风扇电机", Scalar("SELECT 产品名称 FROM 配件 WHERE 内部代码 = 'P009'"))
         GlobalProperties.Tables("配件").AddNew()
         GlobalProperties.Forms("配件设置").Close()
         Application.DoEvents()

@@ -1,4 +1,3 @@
-Imports System.Data.Odbc
 Imports Evvivia
 
 ''' <summary>
@@ -6,35 +5,15 @@ Imports Evvivia
 ''' of its ribbon (007), run as a user does them on a copy of the shipped project.
 ''' </summary>
 Public Class JobTablesTests
-    Implements IDisposable
+    Inherits JobTests
 
-    Private ReadOnly _file As String = ProjectTests.CopyProject()
-    Private ReadOnly _form As New frmMain
-
-    Public Sub New()
-        ProjectLoader.OpenProject(_form, _file)
-        _form.Show()
-        Application.DoEvents()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         For Each timer As Timer In _timers
             timer.Dispose()
         Next
         _timers.Clear()
-        For Each f As WinForm.Form In GlobalProperties.Forms
-            f.Close()
-        Next
-        _form.Close()
-        _form.Dispose()
+        MyBase.Dispose()
     End Sub
-
-    Private Function Scalar(ByVal sql As String) As Object
-        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & _file), cmd As New OdbcCommand(sql, cn)
-            cn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     Private Shared ReadOnly _timers As New List(Of Timer)
 

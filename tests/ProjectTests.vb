@@ -19,7 +19,7 @@ Public Class ProjectTests
     Friend Shared Function CopyProject() As String
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvivia-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        For Each f As String In {"维修工单.sql", "关锁.ico", "开锁.ico"}
+        For Each f As String In {"维修工单.sql", "关锁.ico", "开锁.ico", "选择提示.jpg"}
             IO.File.Copy(IO.Path.Combine(ProjectLoader.ProgramPath, "project", f), IO.Path.Combine(folder, f))
         Next
         Return IO.Path.Combine(folder, "维修工单.db")

@@ -274,7 +274,7 @@ Partial Public Module UserCode
     Public Sub Click_4d21cf6b(ByVal e As Evvivia.ControlEventArgs)
 
         With Tables("员工资料")
-            If .Current.DataRow.RowState = Evvivia.DataRowState.Added Then
+            If .Current.DataRow.RowState = Evvivia.DataRowState.Unchanged Then
                 .Position += 1
             Else
                 MessageBox.Show("在未保存之前不允许此项操作!", "提示")

@@ -185,7 +185,7 @@ Partial Public Module UserCode
             MessageBox.Show("请输入密码!", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             Dim sc As Evvivia.SQLCommand = New Evvivia.SQLCommand
-            sc.ConnectionName = "norvavia"
+            sc.ConnectionName = "pridalia"
             ' Doubling single quotes keeps a quote in the user name from ending the SQL literal.
             sc.CommandText = "Select Count(*) From {Users} Where 用户名 = '" & UserName.Replace("'", "''") & "'"
             ' A count above zero means the name is already taken, and nothing is saved.

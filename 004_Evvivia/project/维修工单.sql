@@ -77,8 +77,8 @@ CREATE TABLE 维修工单 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 工单�
   产品品牌 TEXT, 产品种类 TEXT, 处理状态 TEXT, 工程师 TEXT, 派单员 TEXT, 销售人 TEXT, 单据 TEXT, 厂商编号 TEXT,
   特殊说明 TEXT, 服务跟踪 TEXT, 是否超时 TEXT, 飞信通知 TEXT, 实际配件收费 REAL, 上门费用 REAL, 服务费 REAL, 修理费用 REAL);
 INSERT INTO 维修工单 VALUES (1, 'GD0001', '2026-12-01 09:00:00', '2026-12-02 10:00:00', '王先生', '13800000001', '浦东新区张江路1号', '浦东', '张江网点', '保内维修', '不制冷', 'KFR-35GW', '格力', '空调', '满意结单', '李工', '赵敏', '', '单已交', 'M001', '', '已回访', '否', '', 0, 30, 50, 0);
-INSERT INTO 维修工单 VALUES (2, 'GD0002', '2026-12-10 14:30:00', '2026-12-11 09:00:00', '陈女士', '13800000002', '徐汇区漕溪路2号', '徐汇', '徐汇网点', '保外维修', '漏水', 'XQB70', '海尔', '洗衣机', '正在处理', '张工', '赵敏', '', '单未交', 'M002', '', '', '否', '', 120, 30, 80, 40);
-INSERT INTO 维修工单 VALUES (3, 'GD0003', '2026-12-14 08:15:00', '2026-12-15 13:00:00', '刘先生', '13800000003', '闵行区莘庄3号', '闵行', '张江网点', '新装', '安装', 'BCD-215', '美的', '冰箱', '等待调度', '', '赵敏', '', '单未交', '', '', '', '否', '', 0, 0, 0, 0);
+INSERT INTO 维修工单 VALUES (2, 'GD0002', '2026-12-10 14:30:00', '2026-12-11 09:00:00', '陈女士', '13800000002', '徐汇区漕溪路2号', '徐汇', '徐汇网点', '保外维修', '漏水', 'XQB70', '海尔', '洗衣机', '正在处理', '张工', '赵敏', '', '单未交', 'M002', '', '', NULL, '', 120, 30, 80, 40);
+INSERT INTO 维修工单 VALUES (3, 'GD0003', '2026-12-14 08:15:00', '2026-12-15 13:00:00', '刘先生', '13800000003', '闵行区莘庄3号', '闵行', '张江网点', '新装', '安装', 'BCD-215', '美的', '冰箱', '等待调度', '', '赵敏', '', '单未交', '', '', '', NULL, '', 0, 0, 0, 0);
 
 CREATE TABLE 售出配件 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 工单编号 TEXT, 内部代码 TEXT, 厂商编码 TEXT, 产品名称 TEXT,
   产品直供价 REAL, 最低出库价 REAL, 员工价 REAL, 网点价一 REAL, 网点价二 REAL, 零售价 REAL, 员工提成比例 REAL, 数量 REAL);
@@ -95,17 +95,22 @@ INSERT INTO 配件 VALUES (4, 'P004', 'MD-T01', '温控器', '电器件', '美�
 CREATE TABLE 选择配件 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 编号 INTEGER, 内部代码 TEXT, 产品名称 TEXT);
 
 -- Lookup rows: 名称 is the category, 一类/二类/三类 its levels (工程师: 二类 the commission rate;
--- 工程师员工设置: 四类 the QQ number).
+-- 工程师员工设置: 四类 the QQ number). A picker sets a node's value only where a row ends at that node.
 CREATE TABLE 基础信息 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 名称 TEXT, 一类 TEXT, 二类 TEXT, 三类 TEXT, 四类 TEXT, 排序列 INTEGER);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '保内维修', NULL, NULL, 1);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '保内维修', '上门', NULL, 1);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '保外维修', NULL, NULL, 2);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '保外维修', '上门', NULL, 2);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '新装', NULL, NULL, 3);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '新装', '安装', NULL, 3);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('客户需求', '本售结工资', NULL, NULL, 4);
-INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('处理状态', '等待调度', NULL, NULL, 1);
-INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('处理状态', '正在处理', '待件', NULL, 2);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('处理状态', '待件', NULL, NULL, 1);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('处理状态', '换机审批中', NULL, NULL, 2);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('处理状态', '满意结单', NULL, NULL, 3);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('处理状态', '无效工单', NULL, NULL, 4);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('反应问题', '空调', '不制冷', NULL, 1);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('反应问题', '空调', '不制冷', '缺氟', 1);
+INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('反应问题', '洗衣机', '漏水', NULL, 2);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('反应问题', '洗衣机', '漏水', '进水阀', 2);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('反映型号', '格力', 'KFR-35GW', NULL, 1);
 INSERT INTO 基础信息 (名称, 一类, 二类, 三类, 排序列) VALUES ('反映型号', '海尔', 'XQB70', NULL, 2);
@@ -164,7 +169,8 @@ INSERT INTO 网点浏览 (网点) VALUES ('徐汇网点');
 -- 231 Table), Id the object id of the handlers in 002_part (x... where no handler names it). A form's row gives its
 -- caption and size; a control's row its form, place and size (in its Parent, a page 'TabControl1.0' of that form,
 -- else the form), Text (a ComboBox's list, a TabControl's pages, a TreeView's table and
--- the columns of its levels, split by '|'), BindingField (table.column that
+-- the columns of its levels with a filter of its rows (a part with '='), split by '|', or its designed
+-- nodes as <Nodes> XML), BindingField (table.column that
 -- shows the current row of that table; for a Table the data table it shows, as the table formname_name) and the
 -- DropForm a DropDownBox drops down.
 CREATE TABLE SysForm (Id TEXT PRIMARY KEY, Form TEXT, Name TEXT, Type INTEGER, Text TEXT, X INTEGER, Y INTEGER, Width INTEGER,
@@ -615,56 +621,56 @@ INSERT INTO SysForm VALUES ('f65ba46d', '授权', 'Button关闭', 2, '关闭', 1
 INSERT INTO SysForm VALUES ('61e75be8', '临时授权', '临时授权', 229, '临时授权', 0, 0, 320, 80, '', '', '');
 INSERT INTO SysForm VALUES ('803b7ed4', '始终授权', '始终授权', 229, '始终授权', 0, 0, 320, 80, '', '', '');
 INSERT INTO SysForm VALUES ('221eb903', '维修工单列显示', '维修工单列显示', 229, '维修工单列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000237', '维修工单列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000237', '维修工单列显示', 'TreeView1', 16, '<Nodes><Node Name="工单编号" Text="工单编号" /><Node Name="建单时间" Text="建单时间" /><Node Name="预约时间" Text="预约时间" /><Node Name="客户姓名" Text="客户姓名" /><Node Name="客户电话" Text="客户电话" /><Node Name="客户地址" Text="客户地址" /><Node Name="区块" Text="区块" /><Node Name="网点" Text="网点" /><Node Name="客户需求" Text="客户需求" /><Node Name="反应问题" Text="反应问题" /><Node Name="反映型号" Text="反映型号" /><Node Name="产品品牌" Text="产品品牌" /><Node Name="产品种类" Text="产品种类" /><Node Name="处理状态" Text="处理状态" /><Node Name="工程师" Text="工程师" /><Node Name="派单员" Text="派单员" /><Node Name="销售人" Text="销售人" /><Node Name="单据" Text="单据" /><Node Name="厂商编号" Text="厂商编号" /><Node Name="特殊说明" Text="特殊说明" /><Node Name="服务跟踪" Text="服务跟踪" /><Node Name="是否超时" Text="是否超时" /><Node Name="飞信通知" Text="飞信通知" /><Node Name="实际配件收费" Text="实际配件收费" /><Node Name="上门费用" Text="上门费用" /><Node Name="服务费" Text="服务费" /><Node Name="修理费用" Text="修理费用" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000238', '维修工单列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('0a379469', '维修工单列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('01969e26', '维修工单列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('011f577f', '维修工单列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('15dde01f', '维修工单列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000239', '员工资料列显示', '员工资料列显示', 229, '员工资料列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000240', '员工资料列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000240', '员工资料列显示', 'TreeView1', 16, '<Nodes><Node Name="员工工号" Text="员工工号" /><Node Name="员工姓名" Text="员工姓名" /><Node Name="身份证号" Text="身份证号" /><Node Name="员工电话" Text="员工电话" /><Node Name="上海暂住地" Text="上海暂住地" /><Node Name="户籍所在地" Text="户籍所在地" /><Node Name="工商银行开户行" Text="工商银行开户行" /><Node Name="工商银行卡号" Text="工商银行卡号" /><Node Name="配偶姓名" Text="配偶姓名" /><Node Name="配偶电话" Text="配偶电话" /><Node Name="配偶单位电话" Text="配偶单位电话" /><Node Name="配偶工作单位地址" Text="配偶工作单位地址" /><Node Name="配偶工作单位名称" Text="配偶工作单位名称" /><Node Name="燃气上岗证编号" Text="燃气上岗证编号" /><Node Name="所属网点" Text="所属网点" /><Node Name="交通工具" Text="交通工具" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000241', '员工资料列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('1f3790ee', '员工资料列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('0b33db1a', '员工资料列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('04544393', '员工资料列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('316c13cd', '员工资料列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000242', '售出配件列显示', '售出配件列显示', 229, '售出配件列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000243', '售出配件列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000243', '售出配件列显示', 'TreeView1', 16, '<Nodes><Node Name="工单编号" Text="工单编号" /><Node Name="内部代码" Text="内部代码" /><Node Name="厂商编码" Text="厂商编码" /><Node Name="产品名称" Text="产品名称" /><Node Name="产品直供价" Text="产品直供价" /><Node Name="最低出库价" Text="最低出库价" /><Node Name="员工价" Text="员工价" /><Node Name="网点价一" Text="网点价一" /><Node Name="网点价二" Text="网点价二" /><Node Name="零售价" Text="零售价" /><Node Name="员工提成比例" Text="员工提成比例" /><Node Name="数量" Text="数量" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000244', '售出配件列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('4485f960', '售出配件列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('3e33d204', '售出配件列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('4f16adba', '售出配件列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('40517756', '售出配件列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000245', '技术资料列显示', '技术资料列显示', 229, '技术资料列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000246', '技术资料列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000246', '技术资料列显示', 'TreeView1', 16, '<Nodes><Node Name="适用品牌" Text="适用品牌" /><Node Name="文档类别" Text="文档类别" /><Node Name="适用型号" Text="适用型号" /><Node Name="文件来源" Text="文件来源" /><Node Name="发布人员" Text="发布人员" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000247', '技术资料列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('47ebc2b5', '技术资料列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('4dc23c3d', '技术资料列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('cbe2a046', '技术资料列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('46392e95', '技术资料列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000248', '服务费用查询列显示', '服务费用查询列显示', 229, '服务费用查询列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000249', '服务费用查询列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000249', '服务费用查询列显示', 'TreeView1', 16, '<Nodes><Node Name="工单编号" Text="工单编号" /><Node Name="建单时间" Text="建单时间" /><Node Name="客户姓名" Text="客户姓名" /><Node Name="网点" Text="网点" /><Node Name="工程师" Text="工程师" /><Node Name="实际配件收费" Text="实际配件收费" /><Node Name="上门费用" Text="上门费用" /><Node Name="服务费" Text="服务费" /><Node Name="修理费用" Text="修理费用" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000250', '服务费用查询列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('5960d975', '服务费用查询列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('594b12ce', '服务费用查询列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('eb467468', '服务费用查询列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('6bfe61d2', '服务费用查询列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000251', '选择配件列显示', '选择配件列显示', 229, '选择配件列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000252', '选择配件列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000252', '选择配件列显示', 'TreeView1', 16, '<Nodes><Node Name="内部代码" Text="内部代码" /><Node Name="厂商编码" Text="厂商编码" /><Node Name="产品名称" Text="产品名称" /><Node Name="产品属性" Text="产品属性" /><Node Name="适用品牌" Text="适用品牌" /><Node Name="产品种类" Text="产品种类" /><Node Name="产品直供价" Text="产品直供价" /><Node Name="员工价" Text="员工价" /><Node Name="最低出库价" Text="最低出库价" /><Node Name="网点供价一" Text="网点供价一" /><Node Name="网点供价二" Text="网点供价二" /><Node Name="统一零售价" Text="统一零售价" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000253', '选择配件列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('9d04bad3', '选择配件列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('b52843c0', '选择配件列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('f2ee0398', '选择配件列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('9a47508f', '选择配件列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000254', '配件设置列显示', '配件设置列显示', 229, '配件设置列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000255', '配件设置列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000255', '配件设置列显示', 'TreeView1', 16, '<Nodes><Node Name="内部代码" Text="内部代码" /><Node Name="厂商编码" Text="厂商编码" /><Node Name="产品名称" Text="产品名称" /><Node Name="产品属性" Text="产品属性" /><Node Name="适用品牌" Text="适用品牌" /><Node Name="产品种类" Text="产品种类" /><Node Name="产品直供价" Text="产品直供价" /><Node Name="员工价" Text="员工价" /><Node Name="最低出库价" Text="最低出库价" /><Node Name="网点供价一" Text="网点供价一" /><Node Name="网点供价二" Text="网点供价二" /><Node Name="统一零售价" Text="统一零售价" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000256', '配件设置列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('b003e95c', '配件设置列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('e2fc4797', '配件设置列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('f945e0f3', '配件设置列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('cc06ab7b', '配件设置列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000257', '用户管理列显示', '用户管理列显示', 229, '用户管理列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000258', '用户管理列显示', 'TreeView1', 16, '', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000258', '用户管理列显示', 'TreeView1', 16, '<Nodes><Node Name="用户名" Text="用户名" /><Node Name="用户组名" Text="用户组名" /><Node Name="密码" Text="密码" /><Node Name="排序列" Text="排序列" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000259', '用户管理列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('b1443fa0', '用户管理列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('f0d153c6', '用户管理列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
@@ -703,12 +709,12 @@ INSERT INTO SysForm VALUES ('48b46bca', '反映型号列表', 'Button添加', 2,
 INSERT INTO SysForm VALUES ('ff1c6ca9', '单据列表', '单据列表', 229, '单据列表', 0, 0, 220, 260, '', '', '');
 INSERT INTO SysForm VALUES ('babd712d', '单据列表', 'TreeView1', 16, '', 0, 0, 220, 260, '', '', '');
 INSERT INTO SysForm VALUES ('x0000264', '网点列表', '网点列表', 229, '网点列表', 0, 0, 220, 260, '', '', '');
-INSERT INTO SysForm VALUES ('14296325', '网点列表', 'TreeView1', 16, '', 0, 0, 220, 260, '', '', '');
+INSERT INTO SysForm VALUES ('14296325', '网点列表', 'TreeView1', 16, '基础信息|一类|二类|名称 = ''网点''', 0, 0, 220, 260, '', '', '');
 INSERT INTO SysForm VALUES ('x0000265', '产品品牌列表', '产品品牌列表', 229, '产品品牌列表', 0, 0, 220, 260, '', '', '');
-INSERT INTO SysForm VALUES ('94d04292', '产品品牌列表', 'TreeView1', 16, '', 0, 0, 220, 226, '', '', '');
+INSERT INTO SysForm VALUES ('94d04292', '产品品牌列表', 'TreeView1', 16, '基础信息|一类|二类|名称 = ''产品品牌''', 0, 0, 220, 226, '', '', '');
 INSERT INTO SysForm VALUES ('x0000266', '产品品牌列表', 'DropBox1', 30, '', 2, 232, 150, 24, '', '', '');
 INSERT INTO SysForm VALUES ('7fccadf8', '产品品牌列表', 'Button添加', 2, '添加', 156, 231, 62, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000267', '销售人列表', '销售人列表', 229, '销售人列表', 0, 0, 220, 260, '', '', '');
-INSERT INTO SysForm VALUES ('5f91eae1', '销售人列表', 'TreeView1', 16, '', 0, 0, 220, 260, '', '', '');
+INSERT INTO SysForm VALUES ('5f91eae1', '销售人列表', 'TreeView1', 16, '基础信息|一类|名称 = ''销售人''', 0, 0, 220, 260, '', '', '');
 INSERT INTO SysForm VALUES ('x0000268', '工程师列表', '工程师列表', 229, '工程师列表', 0, 0, 220, 260, '', '', '');
-INSERT INTO SysForm VALUES ('ae749022', '工程师列表', 'TreeView1', 16, '', 0, 0, 220, 260, '', '', '');
+INSERT INTO SysForm VALUES ('ae749022', '工程师列表', 'TreeView1', 16, '基础信息|一类|名称 = ''工程师''', 0, 0, 220, 260, '', '', '');

@@ -228,9 +228,11 @@ Friend Module ProjectLoader
                 If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
                 Dim field() As String = r("BindingField").ToString().Split("."c)
                 If field.Length = 2 Then BindField(f, c, field(0), field(1))
-                ' A TreeView's Text names a table and the columns of its levels: the tree shows them at each load.
+                ' A TreeView's Text names a table, the columns of its levels and (a part with "=") the filter of
+                ' its rows: the tree shows them at each load.
                 Dim tree() As String = If(TypeOf c Is WinForm.TreeView, r("Text").ToString().Split("|"c), {})
-                If tree.Length > 1 Then AddHandler f.AfterLoad, Sub() DirectCast(c, WinForm.TreeView).BuildTree(tree(0), String.Join("|", tree.Skip(1)))
+                Dim levels As String = String.Join("|", tree.Skip(1).Where(Function(p) Not p.Contains("=")))
+                If tree.Length > 1 Then AddHandler f.AfterLoad, Sub() DirectCast(c, WinForm.TreeView).BuildTree(tree(0), levels, tree.Skip(1).FirstOrDefault(Function(p) p.Contains("=")))
                 For Each m As MethodInfo In handlers(r("Id").ToString())
                     BindControlEvent(f, c, m)
                 Next
@@ -252,8 +254,9 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' The control of a SysForm row. Text is the caption (the list of a ComboBox, the pages of a
-    ''' TabControl); a Table is the table formname_name over the data table BindingField names,
-    ''' with the events of its part (its SysTable row).
+    ''' TabControl, a TreeView's designed nodes as NodesSettingString XML); a Table is the table
+    ''' formname_name over the data table BindingField names, with the events of its part (its
+    ''' SysTable row).
     ''' </summary>
     Private Function NewControl(ByVal r As System.Data.DataRow, ByVal form As String, ByVal tables As System.Data.DataTable) As WinForm.Control
         Dim name As String = r("Name").ToString(), text As String = r("Text").ToString()
@@ -265,7 +268,7 @@ Friend Module ProjectLoader
             Case ControlTypeEnum.DropDownBox : Return New WinForm.DropDownBox(name) With {.DropFormName = r("DropForm").ToString()}
             Case ControlTypeEnum.PictureBox : Return New WinForm.PictureBox(name)
             Case ControlTypeEnum.TabControl : Return New WinForm.TabControl(name) With {.Pages = text}
-            Case ControlTypeEnum.TreeView : Return New WinForm.TreeView(name)
+            Case ControlTypeEnum.TreeView : Return New WinForm.TreeView(name) With {.NodesSettingString = If(text.StartsWith("<"), text, Nothing)}
             Case ControlTypeEnum.WebBrowser : Return New WinForm.WebBrowser(name)
             Case ControlTypeEnum.Table
                 Dim t As New Table(form & "_" & name, r("BindingField").ToString())

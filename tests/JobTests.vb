@@ -1,0 +1,41 @@
+Imports Evvivia
+
+''' <summary>
+''' The start of a job test, behind the key check: a temp copy of the shipped project opened in the
+''' main window (what the handlers' failures trace is kept); every form and the window closed after.
+''' </summary>
+Public MustInherit Class JobTests
+    Implements IDisposable
+
+    Protected ReadOnly _file As String = ProjectTests.CopyProject()
+    Friend ReadOnly _form As New frmMain
+    Private ReadOnly _errors As New TextWriterTraceListener(New IO.StringWriter())
+
+    Protected Sub New()
+        Trace.Listeners.Add(_errors)
+        ProjectLoader.OpenProject(_form, _file)
+        _form.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        For Each f As WinForm.Form In GlobalProperties.Forms
+            f.Close()
+        Next
+        _form.Close()
+        _form.Dispose()
+        Trace.Listeners.Remove(_errors)
+    End Sub
+
+    ''' <summary>What the handlers' failures wrote (RunUserCode traces them).</summary>
+    Protected ReadOnly Property Errors As String
+        Get
+            Return _errors.Writer.ToString()
+        End Get
+    End Property
+
+    ''' <summary>The first value the SQL gives in the project's database file.</summary>
+    Protected Function Scalar(ByVal sql As String) As Object
+        Return ProjectTests.Scalar(_file, sql)
+    End Function
+End Class
