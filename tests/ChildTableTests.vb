@@ -36,7 +36,7 @@ Public Class ChildTableTests
         added("内部代码") = "P001"
         Assert.Same(child.Current.DataRow.BaseDataRow, added.DataRow.BaseDataRow)
         child.DataTable.Save()
-        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & _file), cmd As New OdbcCommand("SELECT 工单编号 FROM 售出配件 WHERE 内部代码 = 'P001'", cn)
+        Using cn As New OdbcConnection(service.ConnectionString(_file)), cmd As New OdbcCommand("SELECT 工单编号 FROM 售出配件 WHERE 内部代码 = 'P001'", cn)
             cn.Open()
             Assert.Equal("GD0001", cmd.ExecuteScalar())
         End Using

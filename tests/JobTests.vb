@@ -19,7 +19,7 @@ Public MustInherit Class JobTests
     End Sub
 
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
-        For Each f As WinForm.Form In GlobalProperties.Forms
+        For Each f As WinForm.Form In If(GlobalProperties.Forms, Enumerable.Empty(Of WinForm.Form)())
             f.Close()
         Next
         _form.Close()

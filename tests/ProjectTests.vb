@@ -42,7 +42,7 @@ Public Class ProjectTests
 
     ''' <summary>The first value the SQL gives in the project database file.</summary>
     Friend Shared Function Scalar(ByVal file As String, ByVal sql As String) As Object
-        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & file), cmd As New OdbcCommand(sql, cn)
+        Using cn As New OdbcConnection(service.ConnectionString(file)), cmd As New OdbcCommand(sql, cn)
             cn.Open()
             Return cmd.ExecuteScalar()
         End Using

@@ -40,6 +40,10 @@ Partial Public Class FormCollection
         Codes(form.Name) = form
     End Sub
 
+    Friend Sub Clear()
+        Codes.Clear()
+    End Sub
+
     Public Function GetEnumerator() As IEnumerator(Of Evvivia.WinForm.Form) Implements IEnumerable(Of Evvivia.WinForm.Form).GetEnumerator
         Return Codes.Values.GetEnumerator()
     End Function

@@ -45,19 +45,30 @@ Partial Public Module Main
     End Function
 
     ''' <summary>
-    ''' Creates the main window, opens the project in it (fileName, or see ProjectToOpen), asks for
-    ''' the user when the project has users, marks the system ready and runs the message loop.
+    ''' Creates the main window, opens the project in it (fileName, or see ProjectToOpen) with its
+    ''' login and runs the message loop.
     ''' </summary>
     Friend Sub RunMainForm(ByVal fileName As String)
         _mainForm = New frmMain
-        OpenProject(_mainForm, ProjectToOpen(fileName))
-        If CurrentSettings.HasUsers Then
-            Using login As New UserLoginForm
-                If login.ShowDialog() <> DialogResult.OK Then Return
-            End Using
-        End If
-        SystemReady = True
+        If Not OpenWithLogin(_mainForm, ProjectToOpen(fileName)) Then Return
         _isStartupComplete = True
         Application.Run(_mainForm)
     End Sub
+
+    ''' <summary>
+    ''' Opens the project in the main window, asks for the user when the project has users (False
+    ''' when the login is cancelled), marks the system ready and shows the development tabs as the
+    ''' project's lock allows for that user.
+    ''' </summary>
+    Friend Function OpenWithLogin(ByVal form As frmMain, ByVal file As String) As Boolean
+        OpenProject(form, file)
+        If CurrentSettings.HasUsers Then
+            Using login As New UserLoginForm
+                If login.ShowDialog() <> DialogResult.OK Then Return False
+            End Using
+        End If
+        SystemReady = True
+        form.ApplyDevelopLock()
+        Return True
+    End Function
 End Module

@@ -31,7 +31,7 @@ Public Module ProjectConfig
     End Sub
 
     Private Function OpenProjectDatabase() As OdbcConnection
-        Dim connection As New OdbcConnection("Driver=SQLite3;Database=" & GlobalProperties.ProjectFile)
+        Dim connection As OdbcConnection = service.NewConnection()
         connection.Open()
         Return connection
     End Function

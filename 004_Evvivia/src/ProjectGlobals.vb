@@ -274,7 +274,7 @@ Friend Module ProjectGlobals
   ''' <summary>
   ''' How many recent files the application menu shows.
   ''' </summary>
-  Friend RecentFileCount As Integer
+  Friend RecentFileCount As Integer = 6
   Friend TempPath As String
 #End Region
 #End Region

@@ -28,6 +28,7 @@ Friend Module ProjectLoader
     ''' </summary>
     Friend Function ProjectToOpen(ByVal fileName As String) As String
         If fileName <> "" Then Return fileName
+        LoadRecentFiles()
         If RecentFiles IsNot Nothing AndAlso RecentFiles.Count > 0 Then Return RecentFiles(RecentFiles.Count - 1)
         Return IO.Path.Combine(ProgramPath, "project", "维修工单" & FileExtension)
     End Function
@@ -40,7 +41,7 @@ Friend Module ProjectLoader
         If Not IO.File.Exists(file) Then CreateDatabase(file, IO.Path.ChangeExtension(file, ".sql"))
         ProjectFile = file
         ProjectPath = IO.Path.GetDirectoryName(file)
-        Dim connection As New OdbcConnection("Driver=SQLite3;Database=" & file)
+        Dim connection As New OdbcConnection(ConnectionString(file))
         SysConnection = connection
         Dim sys As New DataSet("Sys")
         For Each name As String In {ProjectConfigTableName, DataConfigTableName, RelationTableName, OuterDataSourceTableName, RibbonTableName, ComponentTableName, TableExtendTableName}
@@ -48,14 +49,14 @@ Friend Module ProjectLoader
         Next
         SysDataSet = sys
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
-        CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName")}
+        CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
 
         ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder.
         Dim outer As New Dictionary(Of String, OdbcConnection)(StringComparer.OrdinalIgnoreCase)
         Dim connections As New ConnectionCollection
         For Each r As System.Data.DataRow In sys.Tables(OuterDataSourceTableName).Rows
             Dim cs As String = r("Config").ToString().Replace("{ProjectPath}", ProjectPath)
-            outer(r("Name").ToString()) = New OdbcConnection(cs)
+            outer(r("Name").ToString()) = New OdbcConnection(OdbcText(cs))
             connections.Add(New Connection(r("Name").ToString(), cs))
         Next
         OuterDataConnections = outer
@@ -106,16 +107,50 @@ Friend Module ProjectLoader
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
-        If RecentFiles Is Nothing Then RecentFiles = New List(Of String)
+        LoadRecentFiles()
         RecentFiles.Remove(file)
         RecentFiles.Add(file)
+        My.Settings.RecentFiles = String.Join("|", RecentFiles)
+        My.Settings.Save()
+        form.ListRecentFiles()
+    End Sub
+
+    ''' <summary>
+    ''' The projects opened before (those still there), the last one last, as the user's settings
+    ''' keep them between runs.
+    ''' </summary>
+    Friend Sub LoadRecentFiles()
+        If RecentFiles Is Nothing Then RecentFiles = My.Settings.RecentFiles.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).Where(AddressOf IO.File.Exists).ToList()
+    End Sub
+
+    ''' <summary>
+    ''' 关闭项目: closes the project's forms, takes its pages, child tables and ribbon tabs out of the
+    ''' main window (the built-in tabs stay) and lets go of its database and user.
+    ''' </summary>
+    Friend Sub CloseProject(ByVal form As frmMain)
+        If Not SystemReady Then Return
+        For Each f As WinForm.Form In GlobalProperties.Forms
+            f.Close()
+        Next
+        GlobalProperties.Forms.Clear()
+        Dim pages As New List(Of Control)(form.MainPages.TabPages.Cast(Of Control)())
+        If form.BottomDockTab IsNot Nothing Then pages.AddRange(form.BottomDockTab.TabPages.Cast(Of Control)())
+        For Each page As Control In pages
+            page.Dispose()
+        Next
+        For Each tab As C1.Win.C1Ribbon.RibbonTab In form.RibbonMenuStrip1.Tabs.Where(Function(t) t IsNot form.RibbonTab1 AndAlso Not form.DevelopTabs.Contains(t)).ToList()
+            form.RibbonMenuStrip1.Tabs.Remove(tab)
+        Next
+        GlobalProperties.CurrentTable = Nothing
+        GlobalProperties.User = Nothing
+        SystemReady = False
     End Sub
 
     ''' <summary>
     ''' Makes the SQLite file from the script: statements that end with ";" at the end of a line.
     ''' </summary>
     Private Sub CreateDatabase(ByVal file As String, ByVal script As String)
-        Using connection As New OdbcConnection("Driver=SQLite3;Database=" & file)
+        Using connection As New OdbcConnection(ConnectionString(file))
             connection.Open()
             Dim sql As String = String.Join(vbLf, IO.File.ReadAllLines(script).Where(Function(l) Not l.TrimStart().StartsWith("--")))
             For Each statement As String In sql.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries)

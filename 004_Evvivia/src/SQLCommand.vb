@@ -63,7 +63,7 @@ Public Class SQLCommand
             connection = service.NewConnection()
         ElseIf GlobalProperties.Connections IsNot Nothing Then
             For Each c As Connection In GlobalProperties.Connections
-                If String.Equals(c.Name, _connectionName, StringComparison.OrdinalIgnoreCase) Then connection = New OdbcConnection(c.ConnectionString)
+                If String.Equals(c.Name, _connectionName, StringComparison.OrdinalIgnoreCase) Then connection = New OdbcConnection(OdbcText(c.ConnectionString))
             Next
         End If
         If connection Is Nothing Then Throw New ArgumentException("没有名为 " & _connectionName & " 的数据源")

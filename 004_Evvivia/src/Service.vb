@@ -6,6 +6,24 @@ Friend Module service
     ''' A new, closed connection to the database of the open project; the caller opens and closes it.
     ''' </summary>
     Friend Function NewConnection() As System.Data.Odbc.OdbcConnection
-        Return New System.Data.Odbc.OdbcConnection("Driver=SQLite3;Database=" & GlobalProperties.ProjectFile)
+        Return New System.Data.Odbc.OdbcConnection(ConnectionString(GlobalProperties.ProjectFile))
+    End Function
+
+    ''' <summary>
+    ''' The connection string of a SQLite file, as Mono's ODBC must be given it (see OdbcText).
+    ''' </summary>
+    Friend Function ConnectionString(ByVal file As String) As String
+        Return OdbcText("Driver=SQLite3;Database=" & file)
+    End Function
+
+    ''' <summary>
+    ''' Mono's ODBC hands a connection string on to the SQLite driver with each character cut to one
+    ''' byte, so a file with a non-ASCII name was another file: the database goes as a file: URI.
+    ''' </summary>
+    Friend Function OdbcText(ByVal connectionString As String) As String
+        Dim builder As New System.Data.Odbc.OdbcConnectionStringBuilder(connectionString)
+        If builder.Driver.Trim("{"c, "}"c) <> "SQLite3" OrElse Not builder.ContainsKey("Database") Then Return connectionString
+        builder("Database") = New Uri(IO.Path.GetFullPath(CStr(builder("Database")))).AbsoluteUri
+        Return builder.ConnectionString
     End Function
 End Module

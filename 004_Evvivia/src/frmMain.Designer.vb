@@ -59,6 +59,9 @@ Partial Class frmMain
         Me.RibbonGroup1.Name = "RibbonGroup1"
         Me.RibbonGroup1.Text = "常用"
         Me.RibbonTab1.Groups.Add(Me.RibbonGroup1)
+        Me.RibbonApplicationMenu1.Name = "RibbonApplicationMenu1"
+        Me.RibbonApplicationMenu1.Text = "文件"
+        Me.C1Ribbon1.ApplicationMenu = Me.RibbonApplicationMenu1
         Me.C1Ribbon1.Name = "C1Ribbon1"
         Me.C1Ribbon1.Tabs.Add(Me.RibbonTab1)
         '

@@ -38,6 +38,128 @@ Partial Friend Class frmMain
     Friend StatusMenuStrip1 As New RibbonMenu.StatusBar
 
     ''' <summary>
+    ''' The development tabs, one for each Syscmd module, the commands in the module's order:
+    ''' "tab|group|entry|Module.Command". Each entry runs its command on the current table.
+    ''' </summary>
+    Private Shared ReadOnly DevelopEntries As String() = {
+        "数据表|数据表|新建数据表|Table.AddDataTable", "数据表|数据表|修改表结构|Table.ModiStructure",
+        "数据表|外部数据|新建外部表|Table.AddOuterTable", "数据表|外部数据|修改外部表设置|Table.ModifyOuterTableSetting",
+        "数据表|外部数据|新建外部查询|Table.AddOuterQuery", "数据表|外部数据|修改外部查询设置|Table.ModifyOuterQuerySetting",
+        "数据表|内部查询|新建内部查询|Table.AddInnerQuery", "数据表|内部查询|修改内部查询|Table.ModifyInnerQuery",
+        "数据表|管理|删除数据表|Table.Delete", "数据表|管理|表间关系|Table.ModifyDataRelation", "数据表|管理|获取全部值|Table.GetAllValue",
+        "数据表|管理|状态查看器|Table.StatusViewer", "数据表|管理|刷新|Table.Refresh", "数据表|管理|设置函数字段|Table.SetFunctionColumn",
+        "列|数据列|插入数据列|Column.InsertDataColumn", "列|数据列|追加数据列|Column.AddDataColumn",
+        "列|表达式列|插入表达式列|Column.InsertExpressionColumn", "列|表达式列|追加表达式列|Column.AddExpressionColumn", "列|表达式列|取值代码|Column.EditGetValueCode",
+        "列|修改|删除列|Column.Delete", "列|修改|更改类型|Column.ChangeType", "列|修改|修改列|Column.Modify", "列|修改|重命名|Column.Rename",
+        "列|修改|列属性|Column.ModifyProperty", "列|修改|获取全部值|Column.GetAllValue", "列|位置|列左移|Column.MoveLeft", "列|位置|列右移|Column.MoveRight",
+        "行|行|增加行|Row.AddNew", "行|行|刷新行|Row.Refresh", "行|显示|只显示选定行|Row.HideUnSelectedRows", "行|显示|显示隐藏行|Row.ShowHideRows",
+        "行|位置|上移|Row.MoveUp", "行|位置|下移|Row.MoveDown",
+        "筛选|文本|开头是|Filter.StartsWith", "筛选|文本|开头不是|Filter.NotStartsWith", "筛选|文本|结尾是|Filter.EndsWith", "筛选|文本|结尾不是|Filter.NotEndsWith",
+        "筛选|文本|包含|Filter.Contains", "筛选|文本|不包含|Filter.NotContains", "筛选|文本|类似|Filter.Like",
+        "筛选|重复值|隐藏重复值|Filter.HideSameValues", "筛选|重复值|显示重复值|Filter.ShowRedundantValues", "筛选|空值|为空|Filter.Null", "筛选|空值|非空|Filter.NotNull",
+        "排序|排序|升序|Sort.Ascending",
+        "编辑|附件|插入附件|Edit.InsertFile", "编辑|撤销|撤销|Edit.Undo", "编辑|撤销|重做|Edit.Redo",
+        "项目|代码|VB代码|Project.VBCode", "项目|代码|引用|Project.Refrence", "项目|代码|命令窗口|Project.CommandWindow", "项目|代码|变量|Project.Variable",
+        "项目|设计|主窗体设计|Project.MainFormDesigner", "项目|设计|功能区设计|Project.Redirect", "项目|设计|二维码|Project.QRCode",
+        "项目|设备|加密锁|Project.SetUKey", "项目|设备|端口|Project.SetPortWatcher", "项目|设备|短信|Project.SetSMSWatcher", "项目|更新|检查更新|Project.UpdateEvviVia"}
+
+    ''' <summary>
+    ''' The development tabs, before the project's own.
+    ''' </summary>
+    Friend ReadOnly DevelopTabs As New List(Of RibbonTab)
+
+    ''' <summary>
+    ''' Lays out the window, then gives the Syscmd commands their entries: the application menu's
+    ''' project commands and the development tabs.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        For Each entry As String() In DevelopEntries.Select(Function(e) e.Split("|"c))
+            Dim tab As RibbonTab = DevelopTabs.FirstOrDefault(Function(t) t.Text = entry(0))
+            If tab Is Nothing Then
+                tab = New RibbonTab With {.Name = "Develop" & DevelopTabs.Count, .Text = entry(0)}
+                DevelopTabs.Add(tab)
+                C1Ribbon1.Tabs.Add(tab)
+            End If
+            Dim group As RibbonGroup = tab.Groups(tab.Name & entry(1))
+            If group Is Nothing Then
+                group = New RibbonGroup With {.Name = tab.Name & entry(1), .Text = entry(1)}
+                tab.Groups.Add(group)
+            End If
+            Dim command() As String = entry(3).Split("."c)
+            group.Items.Add(CommandButton(entry(2), GetType(frmMain).Assembly.GetType("Evvivia.Syscmd." & command(0), True).GetMethod(command(1), Type.EmptyTypes)))
+        Next
+        Dim menu As RibbonItemCollection = RibbonApplicationMenu1.LeftPaneItems
+        menu.Add(CommandButton("新建项目", GetType(Syscmd.Project).GetMethod("Create")))
+        menu.Add(CommandButton("打开项目", AddressOf OpenProjectFile))
+        For Each entry As (Text As String, Command As String) In {("保存", "Save"), ("另存为", "SaveAs"), ("导出", "Export"), ("导出为Access", "ExportToAccess"), ("项目属性", "ModifyProperty"), ("刷新", "Refresh")}
+            menu.Add(CommandButton(entry.Text, GetType(Syscmd.Project).GetMethod(entry.Command, Type.EmptyTypes)))
+        Next
+        menu.Add(CommandButton("关闭项目", Sub() CloseProject(Me)))
+        RibbonApplicationMenu1.BottomPaneItems.Add(CommandButton("退出", AddressOf Close))
+        ListRecentFiles()
+    End Sub
+
+    ''' <summary>
+    ''' A button that runs the command; an error it gives is shown to the user.
+    ''' </summary>
+    Private Function CommandButton(ByVal text As String, ByVal command As Reflection.MethodInfo) As RibbonButton
+        Return CommandButton(text, Sub()
+                                       Try
+                                           command.Invoke(Nothing, Nothing)
+                                       Catch ex As Reflection.TargetInvocationException
+                                           Trace.TraceError(command.Name & ": " & ex.InnerException.ToString())
+                                           MessageBox.Show(ex.InnerException.Message, text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                       End Try
+                                   End Sub)
+    End Function
+
+    Private Function CommandButton(ByVal text As String, ByVal command As Action) As RibbonButton
+        Dim button As New RibbonButton With {.Name = text, .Text = text}
+        AddHandler button.Click, Sub() command()
+        Return button
+    End Function
+
+    ''' <summary>
+    ''' The right pane of the application menu lists the last RecentFileCount projects opened, the
+    ''' last first; a click opens one.
+    ''' </summary>
+    Friend Sub ListRecentFiles()
+        RibbonApplicationMenu1.RightPaneItems.Clear()
+        LoadRecentFiles()
+        For Each file As String In Enumerable.Reverse(RecentFiles).Take(RecentFileCount)
+            Dim f As String = file
+            RibbonApplicationMenu1.RightPaneItems.Add(CommandButton(f, Sub() OpenProjectFile(f)))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 打开项目: the project chosen in an open-file dialog opens in place of the current one.
+    ''' </summary>
+    Private Sub OpenProjectFile()
+        Using dialog As New OpenFileDialog With {.Filter = "项目文件|*" & FileExtension}
+            If dialog.ShowDialog(Me) = DialogResult.OK Then OpenProjectFile(dialog.FileName)
+        End Using
+    End Sub
+
+    Private Sub OpenProjectFile(ByVal file As String)
+        CloseProject(Me)
+        OpenWithLogin(Me, file)
+    End Sub
+
+    ''' <summary>
+    ''' With the project's DisableDevelop on, the development tabs are hidden from a logged-in user
+    ''' who is not a developer.
+    ''' </summary>
+    Friend Sub ApplyDevelopLock()
+        Dim locked As Boolean = CurrentSettings.DisableDevelop AndAlso GlobalProperties.User IsNot Nothing AndAlso GlobalProperties.User.Type <> UserTypeEnum.Developer
+        For Each tab As RibbonTab In DevelopTabs
+            tab.Visible = Not locked
+        Next
+        If C1Ribbon1.SelectedTab IsNot Nothing AndAlso Not C1Ribbon1.SelectedTab.Visible Then C1Ribbon1.SelectedTab = C1Ribbon1.Tabs.FirstOrDefault(Function(t) t.Visible)
+    End Sub
+
+    ''' <summary>
     ''' Puts a child table ("Parent.Child") in a page of the bottom dock area, under the main pages.
     ''' </summary>
     Friend Sub AddChildTable(ByVal t As Table)

@@ -79,7 +79,7 @@ Namespace Syscmd
 
         Friend Sub Reload(ByVal dt As DataTable)
             dt.BaseTable.Clear()
-            dt._Adapter.Fill(dt.BaseTable)
+            DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
             dt.Refresh()
         End Sub
 

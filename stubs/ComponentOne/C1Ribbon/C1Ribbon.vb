@@ -1,4 +1,4 @@
-' Stand-in for ComponentOne C1.Win.C1Ribbon (not served by any registry): the ribbon control shows its Tabs
+' Stand-in for ComponentOne C1.Win.C1Ribbon (not served by any registry): the ribbon control shows its application menu and Tabs
 ' as a ToolStrip of tab buttons and, for the selected tab, one captioned group panel per RibbonGroup with the
 ' group's items as ToolStrip items; the status bar shows its left and right pane items in a StatusStrip.
 ' Also the ribbon form and the enums of the library.
@@ -41,6 +41,9 @@ Namespace C1.Win.C1Ribbon
 
         Public ReadOnly Property Tabs As RibbonTabCollection
 
+        ' Shown before the tab buttons.
+        Public Property ApplicationMenu As RibbonApplicationMenu
+
         Public Property SelectedTab As RibbonTab
             Get
                 Return _selected
@@ -55,6 +58,7 @@ Namespace C1.Win.C1Ribbon
         Private Sub Rebuild()
             If _selected Is Nothing OrElse Not Tabs.Contains(_selected) Then _selected = Tabs.FirstOrDefault()
             _tabStrip.Items.Clear()
+            If ApplicationMenu IsNot Nothing Then _tabStrip.Items.Add(ApplicationMenu.ToolItem)
             For Each t In Tabs
                 t.Ribbon = Me
                 t.Groups.OnChange = AddressOf Rebuild

@@ -262,10 +262,30 @@ Namespace C1.Win.C1Ribbon
         End Function
     End Class
 
+    ' The application menu: a drop-down button before the tabs that lists the left pane's items (the commands),
+    ' then the right pane's (e.g. recent files) and the bottom pane's, each part after a separator.
     Public Class RibbonApplicationMenu
         Inherits RibbonItem
 
         Public Property DropDownWidth As Integer = 300
+        Public ReadOnly Property LeftPaneItems As New RibbonItemCollection
+        Public ReadOnly Property RightPaneItems As New RibbonItemCollection
+        Public ReadOnly Property BottomPaneItems As New RibbonItemCollection
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Dim button As New ToolStripDropDownButton With {.ShowDropDownArrow = False}
+            AddHandler button.DropDownOpening, Sub()
+                                                   button.DropDown.Width = DropDownWidth
+                                                   button.DropDownItems.Clear()
+                                                   For Each pane In {LeftPaneItems, RightPaneItems, BottomPaneItems}
+                                                       If pane.Count > 0 AndAlso button.DropDownItems.Count > 0 Then button.DropDownItems.Add(New ToolStripSeparator())
+                                                       For Each it In pane
+                                                           button.DropDownItems.Add(it.ToolItem)
+                                                       Next
+                                                   Next
+                                               End Sub
+            Return button
+        End Function
     End Class
 
     Public Class RibbonSplitButton
@@ -346,12 +366,20 @@ Namespace C1.Win.C1Ribbon
             Return _panel
         End Function
 
+        ' More than two items with no large image stand in columns of two, as small ribbon buttons do.
         Friend Overrides Sub Sync()
             MyBase.Sync()
             If _panel Is Nothing Then Return
             _caption.Text = Text
             _panel.Visible = Visible
-            _panel.Width = Math.Max(_strip.GetPreferredSize(Size.Empty).Width, TextRenderer.MeasureText(If(Text, ""), _caption.Font).Width) + 8
+            Dim stacked = Items.Count > 2 AndAlso Items.All(Function(i) i.LargeImage Is Nothing)
+            _strip.LayoutStyle = If(stacked, ToolStripLayoutStyle.Flow, ToolStripLayoutStyle.HorizontalStackWithOverflow)
+            Dim width = _strip.GetPreferredSize(Size.Empty).Width
+            If stacked Then
+                DirectCast(_strip.LayoutSettings, FlowLayoutSettings).FlowDirection = FlowDirection.TopDown
+                width = Enumerable.Range(0, (Items.Count + 1) \ 2).Sum(Function(c) Items.Skip(c * 2).Take(2).Max(Function(i) i.ToolItem.GetPreferredSize(Size.Empty).Width + i.ToolItem.Margin.Horizontal))
+            End If
+            _panel.Width = Math.Max(width, TextRenderer.MeasureText(If(Text, ""), _caption.Font).Width) + 8
         End Sub
     End Class
 
