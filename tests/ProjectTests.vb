@@ -105,6 +105,26 @@ Public Class ProjectTests
         Assert.Equal(5L, CLng(r("_Identify")))
     End Sub
 
+    ''' <summary>
+    ''' A number and a date save after a row that had NULL there (each parameter has its column's
+    ''' type); a save that fails is shown to the user.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveKeepsValuesAfterANullAndShowsAFailure()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        t.AddNew()("工单编号") = "GD0004"
+        Dim r As Row = t.AddNew()
+        r("工单编号") = "GD0005"
+        r("建单时间") = #12/16/2026 8:30:00 AM#
+        r("上门费用") = 35
+        t.DataTable.Save()
+        Assert.Equal(35.0, CDbl(Scalar("SELECT 上门费用 FROM 维修工单 WHERE 工单编号 = 'GD0005'")))
+        Assert.Equal(#12/16/2026 8:30:00 AM#, CDate(Scalar("SELECT 建单时间 FROM 维修工单 WHERE 工单编号 = 'GD0005'")))
+        Scalar("DROP TABLE 配件")
+        GlobalProperties.DataTables("配件").Find("内部代码 = 'P001'")("统一零售价") = 36
+        Assert.Equal({"ERROR [HY000] [SQLite]no such table: 配件 (1)"}, JobFormTests.Answering(DialogResult.OK, Sub() GlobalProperties.DataTables("配件").Save()))
+    End Sub
+
     <Fact>
     Public Sub GridColumnsKeepTheirColsOnceShown()
         Dim t As Table = GlobalProperties.Tables("维修工单")

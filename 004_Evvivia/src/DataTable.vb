@@ -654,12 +654,16 @@ Public Class DataTable
 
     ''' <summary>
     ''' Writes the given rows of this table to the database through the adapter, which accepts
-    ''' their changes.
+    ''' their changes; a failure is shown to the user and leaves the rows unsaved.
     ''' </summary>
     Friend Sub SaveRows(ByVal rows As System.Data.DataRow())
         If rows.Length = 0 Then Return
-        If _Adapter.InsertCommand Is Nothing Then BuildCommands()
-        _Adapter.Update(rows)
+        Try
+            If _Adapter.InsertCommand Is Nothing Then BuildCommands()
+            _Adapter.Update(rows)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "保存 " & Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     ''' <summary>
@@ -690,7 +694,7 @@ Public Class DataTable
         _Adapter.UpdateCommand = NewCommand("UPDATE " & table & " SET " & String.Join(", ", cols.Select(Function(c) "[" & c.ColumnName & "] = ?")) & where,
                                             connection, cols, DataRowVersion.Current)
         For Each c As DataColumn In keys
-            _Adapter.UpdateCommand.Parameters.Add(New OdbcParameter With {.ParameterName = "k" & c.Ordinal, .SourceColumn = c.ColumnName, .SourceVersion = DataRowVersion.Original})
+            _Adapter.UpdateCommand.Parameters.Add(New OdbcParameter With {.ParameterName = "k" & c.Ordinal, .OdbcType = OdbcTypeOf(c), .SourceColumn = c.ColumnName, .SourceVersion = DataRowVersion.Original})
         Next
         _Adapter.DeleteCommand = NewCommand("DELETE FROM " & table & where, connection, keys, DataRowVersion.Original)
     End Sub
@@ -698,9 +702,23 @@ Public Class DataTable
     Private Shared Function NewCommand(ByVal sql As String, ByVal connection As OdbcConnection, ByVal columns As IEnumerable(Of DataColumn), ByVal version As DataRowVersion) As OdbcCommand
         Dim command As New OdbcCommand(sql, connection)
         For Each c As DataColumn In columns
-            command.Parameters.Add(New OdbcParameter With {.ParameterName = "p" & c.Ordinal, .SourceColumn = c.ColumnName, .SourceVersion = version})
+            command.Parameters.Add(New OdbcParameter With {.ParameterName = "p" & c.Ordinal, .OdbcType = OdbcTypeOf(c), .SourceColumn = c.ColumnName, .SourceVersion = version})
         Next
         Return command
+    End Function
+
+    ''' <summary>
+    ''' The ODBC type of the column's values. A parameter given none keeps the type Mono took from
+    ''' the first value bound to it (NVarChar for a null), and later numbers and dates fail.
+    ''' </summary>
+    Private Shared Function OdbcTypeOf(ByVal c As DataColumn) As OdbcType
+        Select Case System.Type.GetTypeCode(c.DataType)
+            Case TypeCode.Int32 : Return OdbcType.Int
+            Case TypeCode.Double : Return OdbcType.Double
+            Case TypeCode.DateTime : Return OdbcType.DateTime
+            Case TypeCode.Boolean : Return OdbcType.Bit
+        End Select
+        Return OdbcType.NVarChar
     End Function
 
     ''' <summary>
