@@ -37,13 +37,20 @@ Public Class JobFeesTests
         Assert.Empty(GrandTotals(child, "小计,员工提成,网点所得一,网点所得二,总部所得一,总部所得二,总部单材料毛利,销售价格,采购价格,成本价格"))
     End Sub
 
-    ''' <summary>J39: 合计 on 服务费用查询 adds one 总计 row below the orders, summing the visible fee columns.</summary>
+    ''' <summary>
+    ''' J39: 合计 on 服务费用查询 adds one 总计 row below the orders, summing the visible fee columns; with
+    ''' 日常工作窗口 open 001's PositionChanged runs as the rows are shown again and on the 总计 row.
+    ''' </summary>
     <Fact>
     Public Sub J39FeesGrandTotal()
+        JobFormTests.Show("日常工作窗口")
         JobFormTests.Show("服务费用查询")
         JobFormTests.Press("服务费用查询", "Button合计")
         Dim t As Table = GlobalProperties.Tables("维修工单")
         Assert.Equal({"网点", "上门费用", "服务费", "修理费用"}, GrandTotals(t, "配件收费,配件成本,上门费用,远程费用,服务费,折旧费,修理费用,奖罚项一,保外毛利,移装收费,材料收费,材料成本,材料提成,KA带货费,奖罚项二,安装毛利,销售价格,采购价格,旧机折价,销售提成,ZX带货费,奖罚项三,销售毛利,保外工资,保内工资,安装工资,销售工资,带货工资,奖罚项四,薪资总和,增高板费,代收货款,网点结算费"))
+        t.Position = t.Rows.Count - 1
+        Assert.Equal(3, t.Position)
+        Assert.Equal("", Errors)
     End Sub
 
     ''' <summary>J38: 预览 on 服务费用查询 previews the landscape report 服务费用统计报表 of the visible order columns.</summary>

@@ -155,9 +155,9 @@ Partial Public Class FlexGridEx
             Cols.Fixed = Cols.Fixed ' lays the fixed and frozen columns out again over the new columns
             _rowViews = New List(Of DataRowView)
             For Each item As Object In items
-                Dim r As C1.Win.C1FlexGrid.Row = Rows.Add()
                 Dim drv As DataRowView = TryCast(item, DataRowView)
                 _rowViews.Add(drv)
+                Dim r As C1.Win.C1FlexGrid.Row = Rows.Add()
                 If drv IsNot Nothing Then
                     For i As Integer = Cols.Fixed To Columns.Count - 1
                         r(i) = drv(Columns(i).DataPropertyName)
@@ -199,8 +199,8 @@ Partial Public Class FlexGridEx
     Friend Function RowView(ByVal row As Integer) As DataRowView
         Dim i As Integer = row - Rows.Fixed
         If i < 0 OrElse i >= Rows.Count - Rows.Fixed Then Return Nothing
-        ' While ShowRows adds a row, its view is not listed yet.
-        If _rowViews IsNot Nothing Then Return If(i < _rowViews.Count, _rowViews(i), Nothing)
+        ' ShowRows lists a row's view before it adds the row, which may become current as it is added.
+        If _rowViews IsNot Nothing Then Return _rowViews(i)
         Return TryCast(DirectCast(Me, DataGridView).Rows(i).DataBoundItem, DataRowView)
     End Function
 
