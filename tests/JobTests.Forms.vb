@@ -226,6 +226,7 @@ Public Class JobFormTests
     <Fact>
     Public Sub PartsMasterNavigatesAndFilters()
         Dim t As Table = GlobalProperties.Tables("配件设置_Table1")
+        _form.MainPages.SelectedTabIndex = 2 ' 配件, whose grid and 配件设置's follow each other (006, 008)
         Show("配件设置")
         For Each move In {("Button末条", 3), ("Button上一条", 2), ("Button首条", 0), ("Button下一条", 1)}
             Press("配件设置", move.Item1)
@@ -235,6 +236,7 @@ Public Class JobFormTests
         Press("配件设置", "Button末条")
         Assert.Equal(1, t.Position)
         t.Current.Reject()
+        Press("配件设置", "Button末条")
         FormTests.Ctl("配件设置", "TextBox1").Text = "水路"
         Application.DoEvents()
         Assert.Equal({"P002", "P003"}, t.Rows.Select(Function(r) CStr(r("内部代码"))))
@@ -243,6 +245,7 @@ Public Class JobFormTests
         Assert.Equal({"P001"}, t.Rows.Select(Function(r) CStr(r("内部代码"))))
         Press("配件设置", "Button全部")
         Assert.Equal(4, t.Rows.Count)
+        Assert.Equal("", Errors)
     End Sub
 
     ''' <summary>J31: 导出 saves the parts as an Excel file named in the save dialog.</summary>

@@ -206,9 +206,12 @@ Partial Public Class FlexGridEx
 
     ''' <summary>
     ''' Makes the data row at the grid position current, keeping the current column when there is
-    ''' one (else the first shown data column).
+    ''' one (else the first shown data column). A bound grid whose rows are not yet those of its view
+    ''' (another grid over the same view took the change first and ran its handlers) is left as it
+    ''' is: it takes its position when it takes the change.
     ''' </summary>
     Friend Sub SetCurrentRow(ByVal row As Integer)
+        If _rowViews Is Nothing AndAlso Rows.Count - Rows.Fixed <> _view.Count Then Return
         Dim col As DataGridViewColumn = If(MyBase.CurrentCell Is Nothing, Nothing, Columns(MyBase.CurrentCell.ColumnIndex))
         If col Is Nothing Then col = Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.Index < Cols.Fixed).First(Function(c) c.Visible)
         MyBase.CurrentCell = DirectCast(Me, DataGridView).Rows(row - Rows.Fixed).Cells(col.Index)
