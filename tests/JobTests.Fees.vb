@@ -33,8 +33,9 @@ Public Class JobFeesTests
         parent.Position = parent.FindRow("工单编号 = 'GD0002'", 0, True)
         JobFormTests.Show("售出配件")
         JobFormTests.Press("售出配件", "Button合计")
-        ' The sample 售出配件 has none of the listed columns: the 总计 row sums nothing.
-        Assert.Empty(GrandTotals(child, "小计,员工提成,网点所得一,网点所得二,总部所得一,总部所得二,总部单材料毛利,销售价格,采购价格,成本价格"))
+        Dim listed As String = "小计,员工提成,网点所得一,网点所得二,总部所得一,总部所得二,总部单材料毛利,销售价格,采购价格,成本价格"
+        Assert.Equal(listed.Split(","c), GrandTotals(child, listed))
+        Assert.Equal("", Errors)
     End Sub
 
     ''' <summary>

@@ -81,9 +81,11 @@ INSERT INTO 维修工单 VALUES (2, 'GD0002', '2026-12-10 14:30:00', '2026-12-11
 INSERT INTO 维修工单 VALUES (3, 'GD0003', '2026-12-14 08:15:00', '2026-12-15 13:00:00', '刘先生', '13800000003', '闵行区莘庄3号', '闵行', '张江网点', '新装', '安装', 'BCD-215', '美的', '冰箱', '等待调度', '', '赵敏', '', '单未交', '', '', '', NULL, '', 0, 0, 0, 0);
 
 CREATE TABLE 售出配件 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 工单编号 TEXT, 内部代码 TEXT, 厂商编码 TEXT, 产品名称 TEXT,
-  产品直供价 REAL, 最低出库价 REAL, 员工价 REAL, 网点价一 REAL, 网点价二 REAL, 零售价 REAL, 员工提成比例 REAL, 数量 REAL);
-INSERT INTO 售出配件 VALUES (1, 'GD0002', 'P002', 'HE-V01', '进水阀', 20, 25, 28, 30, 32, 45, 0.1, 1);
-INSERT INTO 售出配件 VALUES (2, 'GD0002', 'P003', 'HE-B02', '排水泵', 45, 50, 55, 58, 60, 75, 0.1, 1);
+  产品直供价 REAL, 最低出库价 REAL, 员工价 REAL, 网点价一 REAL, 网点价二 REAL, 零售价 REAL, 员工提成比例 REAL, 数量 REAL,
+  小计 REAL, 员工提成 REAL, 网点所得一 REAL, 网点所得二 REAL, 总部所得一 REAL, 总部所得二 REAL, 总部单材料毛利 REAL,
+  销售价格 REAL, 采购价格 REAL, 成本价格 REAL);
+INSERT INTO 售出配件 VALUES (1, 'GD0002', 'P002', 'HE-V01', '进水阀', 20, 25, 28, 30, 32, 45, 0.1, 1, 45, 4.5, 15, 13, 10, 12, 20.5, 45, 20, 25);
+INSERT INTO 售出配件 VALUES (2, 'GD0002', 'P003', 'HE-B02', '排水泵', 45, 50, 55, 58, 60, 75, 0.1, 1, 75, 7.5, 17, 15, 13, 15, 22.5, 75, 45, 50);
 
 CREATE TABLE 配件 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 内部代码 TEXT, 厂商编码 TEXT, 产品名称 TEXT, 产品属性 TEXT,
   适用品牌 TEXT, 产品种类 TEXT, 产品直供价 REAL, 员工价 REAL, 最低出库价 REAL, 网点供价一 REAL, 网点供价二 REAL, 统一零售价 REAL);
@@ -635,7 +637,7 @@ INSERT INTO SysForm VALUES ('0b33db1a', '员工资料列显示', 'Button全部�
 INSERT INTO SysForm VALUES ('04544393', '员工资料列显示', 'Button移出', 2, '<', 188, 140, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('316c13cd', '员工资料列显示', 'Button全部移出', 2, '<<', 188, 180, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('x0000242', '售出配件列显示', '售出配件列显示', 229, '售出配件列显示', 0, 0, 420, 360, '', '', '');
-INSERT INTO SysForm VALUES ('x0000243', '售出配件列显示', 'TreeView1', 16, '<Nodes><Node Name="工单编号" Text="工单编号" /><Node Name="内部代码" Text="内部代码" /><Node Name="厂商编码" Text="厂商编码" /><Node Name="产品名称" Text="产品名称" /><Node Name="产品直供价" Text="产品直供价" /><Node Name="最低出库价" Text="最低出库价" /><Node Name="员工价" Text="员工价" /><Node Name="网点价一" Text="网点价一" /><Node Name="网点价二" Text="网点价二" /><Node Name="零售价" Text="零售价" /><Node Name="员工提成比例" Text="员工提成比例" /><Node Name="数量" Text="数量" /></Nodes>', 12, 12, 170, 330, '', '', '');
+INSERT INTO SysForm VALUES ('x0000243', '售出配件列显示', 'TreeView1', 16, '<Nodes><Node Name="工单编号" Text="工单编号" /><Node Name="内部代码" Text="内部代码" /><Node Name="厂商编码" Text="厂商编码" /><Node Name="产品名称" Text="产品名称" /><Node Name="产品直供价" Text="产品直供价" /><Node Name="最低出库价" Text="最低出库价" /><Node Name="员工价" Text="员工价" /><Node Name="网点价一" Text="网点价一" /><Node Name="网点价二" Text="网点价二" /><Node Name="零售价" Text="零售价" /><Node Name="员工提成比例" Text="员工提成比例" /><Node Name="数量" Text="数量" /><Node Name="小计" Text="小计" /><Node Name="员工提成" Text="员工提成" /><Node Name="网点所得一" Text="网点所得一" /><Node Name="网点所得二" Text="网点所得二" /><Node Name="总部所得一" Text="总部所得一" /><Node Name="总部所得二" Text="总部所得二" /><Node Name="总部单材料毛利" Text="总部单材料毛利" /><Node Name="销售价格" Text="销售价格" /><Node Name="采购价格" Text="采购价格" /><Node Name="成本价格" Text="成本价格" /></Nodes>', 12, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('x0000244', '售出配件列显示', 'TreeView2', 16, '', 238, 12, 170, 330, '', '', '');
 INSERT INTO SysForm VALUES ('4485f960', '售出配件列显示', 'Button移入', 2, '>', 188, 60, 44, 26, '', '', '');
 INSERT INTO SysForm VALUES ('3e33d204', '售出配件列显示', 'Button全部移入', 2, '>>', 188, 100, 44, 26, '', '', '');
