@@ -33,4 +33,17 @@ Public Class MainWindowTests
         Assert.True(GlobalProperties.SystemReady)
         Assert.Equal("admin", GlobalProperties.User.Name)
     End Sub
+
+    ''' <summary>
+    ''' The main window's Chinese text is drawn with its glyphs (fonts-wqy-zenhei), not as boxes: 一 is one
+    ''' stroke a few pixels high, a box is as high as the line.
+    ''' </summary>
+    <Fact>
+    Public Sub ChineseTextIsDrawnWithItsGlyphs()
+        Using f As New frmMain, font As New Font(f.Font.FontFamily, 24), bmp As New Bitmap(64, 64), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            g.DrawString("一", font, Brushes.Black, 0, 0)
+            Assert.InRange(Enumerable.Range(0, 64).Count(Function(y) Enumerable.Range(0, 64).Any(Function(x) bmp.GetPixel(x, y).R < 128)), 1, 8)
+        End Using
+    End Sub
 End Class
