@@ -155,9 +155,9 @@ Partial Public Class FlexGridEx
             Cols.Fixed = Cols.Fixed ' lays the fixed and frozen columns out again over the new columns
             _rowViews = New List(Of DataRowView)
             For Each item As Object In items
-                Dim r As C1.Win.C1FlexGrid.Row = Rows.Add()
                 Dim drv As DataRowView = TryCast(item, DataRowView)
                 _rowViews.Add(drv)
+                Dim r As C1.Win.C1FlexGrid.Row = Rows.Add()
                 If drv IsNot Nothing Then
                     For i As Integer = Cols.Fixed To Columns.Count - 1
                         r(i) = drv(Columns(i).DataPropertyName)
@@ -199,16 +199,19 @@ Partial Public Class FlexGridEx
     Friend Function RowView(ByVal row As Integer) As DataRowView
         Dim i As Integer = row - Rows.Fixed
         If i < 0 OrElse i >= Rows.Count - Rows.Fixed Then Return Nothing
-        ' While ShowRows adds a row, its view is not listed yet.
-        If _rowViews IsNot Nothing Then Return If(i < _rowViews.Count, _rowViews(i), Nothing)
+        ' ShowRows lists a row's view before it adds the row, which may become current as it is added.
+        If _rowViews IsNot Nothing Then Return _rowViews(i)
         Return TryCast(DirectCast(Me, DataGridView).Rows(i).DataBoundItem, DataRowView)
     End Function
 
     ''' <summary>
     ''' Makes the data row at the grid position current, keeping the current column when there is
-    ''' one (else the first shown data column).
+    ''' one (else the first shown data column). A bound grid whose rows are not yet those of its view
+    ''' (another grid over the same view took the change first and ran its handlers) is left as it
+    ''' is: it takes its position when it takes the change.
     ''' </summary>
     Friend Sub SetCurrentRow(ByVal row As Integer)
+        If _rowViews Is Nothing AndAlso Rows.Count - Rows.Fixed <> _view.Count Then Return
         Dim col As DataGridViewColumn = If(MyBase.CurrentCell Is Nothing, Nothing, Columns(MyBase.CurrentCell.ColumnIndex))
         If col Is Nothing Then col = Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.Index < Cols.Fixed).First(Function(c) c.Visible)
         MyBase.CurrentCell = DirectCast(Me, DataGridView).Rows(row - Rows.Fixed).Cells(col.Index)
