@@ -55,7 +55,7 @@ Public Class ProjectTests
         Assert.Same(GlobalProperties.DataTables("Users"), GlobalProperties.DataTables("users"))
         Assert.Equal(4, GlobalProperties.Tables("users").Rows.Count)
         Assert.Equal(11, _form.MainPages.TabPages.Count)
-        Dim buttons = _form.RibbonMenuStrip1.Tabs.SelectMany(Function(t) t.Groups).SelectMany(Function(g) g.Items).ToList()
+        Dim buttons = _form.RibbonMenuStrip1.Tabs.Except(_form.DevelopTabs).SelectMany(Function(t) t.Groups).SelectMany(Function(g) g.Items).ToList()
         Assert.Equal(20, buttons.Count)
         Assert.Contains(buttons, Function(b) CStr(b.UserData) = "b0b0d81b")
         ' 001's AfterLoad ran when 维修工单 loaded: 售出配件 loads the parts of the loaded orders.
