@@ -229,6 +229,7 @@ Partial Public Class Col
             Else
                 Me._visible = BooleanEnum.F
             End If
+            If Me._Table IsNot Nothing AndAlso Me.Index >= 0 Then Me._Table.Grid.Columns(Me.Index + 1).Visible = value
         End Set
     End Property
     ''' <summary>
@@ -586,11 +587,13 @@ Partial Public Class Col
     ''' <remarks></remarks>
     Public Property Width() As Integer
         Get
+            If Me._Table IsNot Nothing AndAlso Me.Index >= 0 Then Return Me._Table.Grid.Columns(Me.Index + 1).Width
             Return Me._Width
         End Get
         Set(ByVal value As Integer)
             ' Width, PrintWidth and DropForm skip CheckDesignTime and can change in any state.
             Me._Width = value
+            If Me._Table IsNot Nothing AndAlso Me.Index >= 0 Then Me._Table.Grid.Columns(Me.Index + 1).Width = Math.Max(2, value)
         End Set
     End Property
     ''' <summary>

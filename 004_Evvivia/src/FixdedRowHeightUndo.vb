@@ -2,6 +2,15 @@ Partial Public Class FixdedRowHeightUndo
     Implements UndoBase
     Private m_Table As Table
     Private m_FromHeight, m_ToHeight As Integer
+
+    ''' <summary>
+    ''' The record of the table's fixed rows set from one height to another.
+    ''' </summary>
+    Friend Sub New(ByVal table As Table, ByVal fromHeight As Integer, ByVal toHeight As Integer)
+        m_Table = table
+        m_FromHeight = fromHeight
+        m_ToHeight = toHeight
+    End Sub
     ' Gives the fixed rows their earlier height and swaps the two heights for the next call.
     Public Sub Undo() Implements UndoBase.Undo
         For i As Integer = 0 To m_Table.Grid.Rows.Fixed - 1

@@ -123,6 +123,7 @@ Partial Public Class FlexGridEx
         DataSource = view
         For i As Integer = Cols.Fixed To Cols.Count - 1
             Cols(i).UserData = Table.Cols.Add(Columns(i).DataPropertyName)
+            Columns(i).Visible = Table.Cols(Columns(i).DataPropertyName).Visible
         Next
         ApplyExtendLastCol()
     End Sub

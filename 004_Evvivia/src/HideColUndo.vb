@@ -4,6 +4,14 @@ Partial Public Class HideColUndo
     Implements UndoBase
     Private t As Table
     Private Cols As List(Of String)
+
+    ''' <summary>
+    ''' The record of the named columns of the table shown or hidden.
+    ''' </summary>
+    Friend Sub New(ByVal table As Table, ByVal names As List(Of String))
+        t = table
+        Cols = names
+    End Sub
     ' Flips the visibility of the stored columns: hidden columns show again, and Redo hides them.
     Public Sub Undo() Implements UndoBase.Undo
         For Each name As String In Cols

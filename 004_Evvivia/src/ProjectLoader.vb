@@ -207,7 +207,7 @@ Friend Module ProjectLoader
             AddHandler g.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
                                             Dim args As New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex))
                                             RunUserCode(prepareEdit, args)
-                                            e.Cancel = args.Cancel
+                                            If args.Cancel Then e.Cancel = True
                                         End Sub
         End If
         If afterEdit IsNot Nothing Then

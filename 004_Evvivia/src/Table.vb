@@ -166,7 +166,8 @@ Partial Public Class Table
 
     ''' <summary>
     ''' Entering the grid makes this the current table (GlobalProperties.CurrentTable, which Syscmd
-    ''' acts on); each cell edited in it goes on the undo list (Syscmd.Edit.Undo).
+    ''' acts on); each cell edited in it goes on the undo list (Syscmd.Edit.Undo). The cells of a locked
+    ''' row or of a column that does not allow editing are not edited.
     ''' </summary>
     Private Sub WatchGrid()
         AddHandler _foxGrid.Enter, Sub() GlobalProperties.CurrentTable = Me
@@ -175,6 +176,7 @@ Partial Public Class Table
                        Return New KeyValuePair(Of DataRowView, String)(_foxGrid.RowView(row + _foxGrid.Rows.Fixed), _foxGrid.Columns(col).DataPropertyName)
                    End Function
         AddHandler _foxGrid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
+                                               If Rows(e.RowIndex).Locked OrElse (e.ColumnIndex > 0 AndAlso Not Cols(e.ColumnIndex - 1).AllowEdit) Then e.Cancel = True
                                                Dim c = cell(e.RowIndex, e.ColumnIndex)
                                                before = If(c.Key Is Nothing OrElse c.Value = "", Nothing, c.Key(c.Value))
                                            End Sub

@@ -10,10 +10,19 @@ Partial Public Class LockColUndo
     Implements UndoBase
 
     ''' <summary>
-    ''' These are parallel lists: _states(i) is the lock state saved for _cols(i).
+    ''' These are parallel lists: _states(i) is the lock state saved for _cols(i). The table's
+    ''' columns (Col), whose AllowEdit the grid keeps at run time.
     ''' </summary>
-    Private _cols As List(Of DataCol)
+    Private _cols As List(Of Col)
     Private _states As List(Of Boolean)
+
+    ''' <summary>
+    ''' The record of the columns' locks changed, with each one's state (locked) before.
+    ''' </summary>
+    Friend Sub New(ByVal cols As List(Of Col))
+        _cols = cols
+        _states = cols.Select(Function(c) Not c.AllowEdit).ToList()
+    End Sub
 
     ' Swaps each column's lock state (a locked column does not allow editing) with the saved one.
     Public Sub Undo() Implements UndoBase.Undo
@@ -53,6 +62,14 @@ Partial Public Class LockRowUndo
     Private _rows As List(Of System.Data.DataRow)
     Private _states As List(Of Object)
 
+    ''' <summary>
+    ''' The record of the data rows' locks changed, with each one's state before.
+    ''' </summary>
+    Friend Sub New(ByVal rows As List(Of System.Data.DataRow), ByVal states As List(Of Object))
+        _rows = rows
+        _states = states
+    End Sub
+
     ' Swaps the Locked state of the table rows that show these data rows with the saved one.
     Public Sub Undo() Implements UndoBase.Undo
         For i As Integer = 0 To _rows.Count - 1
@@ -85,8 +102,17 @@ End Class
 Partial Public Class LockTableUndo
     Implements UndoBase
 
-    Private _table As DataTable
+    ''' <summary>
+    ''' The table whose grid edits (Table.AllowEdit) were locked or unlocked, and its state (locked)
+    ''' before.
+    ''' </summary>
+    Private _table As Table
     Private _state As Boolean
+
+    Friend Sub New(ByVal table As Table)
+        _table = table
+        _state = Not table.AllowEdit
+    End Sub
 
     Public Sub Undo() Implements UndoBase.Undo
         Dim locked As Boolean = Not _table.AllowEdit

@@ -46,6 +46,19 @@ Namespace Syscmd
             t._undoList.Add(u)
         End Sub
 
-    End Module
+    
+
+        ''' <summary>
+        ''' 锁定表: locks the current table against edits in its grid, or unlocks it when it is locked
+        ''' (Table.AllowEdit, LockTableUndo).
+        ''' </summary>
+        Public Sub LockTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Dim undo As New LockTableUndo(t)
+            t.AllowEdit = Not t.AllowEdit
+            t.AddUndo(undo)
+        End Sub
+End Module
 
 End Namespace

@@ -93,5 +93,35 @@ Partial Public Module Row
         Next
         Filter.ApplyFilter(t, If(values.Count = 0, "1 = 0", "[" & key.ColumnName & "] IN (" & String.Join(", ", values) & ")"))
     End Sub
+
+    ''' <summary>
+    ''' 行高: the height of the header row and the data rows of the current table (RowHeightForm).
+    ''' </summary>
+    Public Sub RowHeight()
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Return
+        Using f As New RowHeightForm(t)
+            f.ShowDialog()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 锁定行: locks the selected rows of the current table (else its current row) against edits in
+    ''' the grid, or unlocks them when the first is locked (Row.Locked, LockRowUndo).
+    ''' </summary>
+    Public Sub Lock()
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Return
+        Dim positions As List(Of Integer) = DirectCast(t.Grid, DataGridView).SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) c.RowIndex).Distinct().OrderBy(Function(i) i).ToList()
+        If positions.Count = 0 AndAlso t.Position >= 0 Then positions.Add(t.Position)
+        Dim rows As List(Of Evvivia.Row) = positions.Select(Function(i) t.Rows(i)).Where(Function(r) r.BaseDataRow IsNot Nothing).ToList()
+        If rows.Count = 0 Then Return
+        Dim locked As Boolean = Not rows(0).Locked
+        Dim undo As New LockRowUndo(rows.Select(Function(r) r.BaseDataRow).ToList(), rows.Select(Function(r) CObj(r.Locked)).ToList())
+        For Each r As Evvivia.Row In rows
+            r.Locked = locked
+        Next
+        t.AddUndo(undo)
+    End Sub
 End Module
 End Namespace

@@ -33,6 +33,15 @@ Namespace C1.Win.C1FlexGrid
         Inherits EventArgs
     End Class
 
+    ' How cells with equal values merge; only columns with AllowMerging merge, down the rows.
+    Public Enum AllowMergingEnum
+        None
+        Free
+        RestrictRows
+        RestrictCols
+        RestrictAll
+    End Enum
+
     Public Class C1FlexGrid
         Inherits DataGridView
 
@@ -168,16 +177,90 @@ Namespace C1.Win.C1FlexGrid
         Public Function GetCellRange(ByVal row As Integer, ByVal col As Integer) As CellRange
             Return New CellRange(Me, row)
         End Function
+
+        Private _allowMerging As AllowMergingEnum
+
+        Public Property AllowMerging As AllowMergingEnum
+            Get
+                Return _allowMerging
+            End Get
+            Set(ByVal value As AllowMergingEnum)
+                _allowMerging = value
+                Invalidate()
+            End Set
+        End Property
+
+        ' Whether the data cell merges with the one below it: both show the same text in a merging column, and
+        ' with RestrictCols/RestrictAll the merging columns on its left merge there too.
+        Private Function MergesDown(ByVal r As Integer, ByVal c As Integer) As Boolean
+            If _allowMerging = AllowMergingEnum.None OrElse c < _cols.Fixed OrElse r < _rows.Fixed OrElse r + 1 >= _rows.Count Then Return False
+            If Not _cols(c).AllowMerging Then Return False
+            If Not String.Equals(Convert.ToString(_rows(r)(c)), Convert.ToString(_rows(r + 1)(c))) Then Return False
+            If _allowMerging = AllowMergingEnum.RestrictCols OrElse _allowMerging = AllowMergingEnum.RestrictAll Then
+                For k As Integer = _cols.Fixed To c - 1
+                    If _cols(k).AllowMerging AndAlso Columns(k).Visible AndAlso Not MergesDown(r, k) Then Return False
+                Next
+            End If
+            Return True
+        End Function
+
+        ' The block of rows the cell is merged into (the cell alone when it merges with none).
+        Public Function GetMergedRange(ByVal row As Integer, ByVal col As Integer) As CellRange
+            Dim top As Integer = row, bottom As Integer = row
+            While top > _rows.Fixed AndAlso MergesDown(top - 1, col)
+                top -= 1
+            End While
+            While MergesDown(bottom, col)
+                bottom += 1
+            End While
+            Return New CellRange(Me, top, bottom)
+        End Function
+
+        ' A merged block is drawn as one cell: its text in the first row, no lines between its rows.
+        Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _allowMerging = AllowMergingEnum.None Then Return
+            Dim range As CellRange = GetMergedRange(e.RowIndex + _rows.Fixed, e.ColumnIndex)
+            If range.TopRow = range.BottomRow Then Return
+            e.PaintBackground(e.CellBounds, False)
+            If range.TopRow = e.RowIndex + _rows.Fixed Then e.PaintContent(e.CellBounds)
+            Using pen As New Pen(GridColor)
+                Dim b As Rectangle = e.CellBounds
+                e.Graphics.DrawLine(pen, b.Right - 1, b.Top, b.Right - 1, b.Bottom - 1)
+                If range.BottomRow = e.RowIndex + _rows.Fixed Then e.Graphics.DrawLine(pen, b.Left, b.Bottom - 1, b.Right - 1, b.Bottom - 1)
+            End Using
+            e.Handled = True
+        End Sub
     End Class
 
     Public Structure CellRange
         Private ReadOnly _grid As C1FlexGrid
         Private ReadOnly _row As Integer
+        Private ReadOnly _bottom As Integer
 
         Friend Sub New(ByVal grid As C1FlexGrid, ByVal row As Integer)
             _grid = grid
             _row = row
+            _bottom = row
         End Sub
+
+        Friend Sub New(ByVal grid As C1FlexGrid, ByVal row As Integer, ByVal bottom As Integer)
+            _grid = grid
+            _row = row
+            _bottom = bottom
+        End Sub
+
+        Public ReadOnly Property TopRow As Integer
+            Get
+                Return _row
+            End Get
+        End Property
+
+        Public ReadOnly Property BottomRow As Integer
+            Get
+                Return _bottom
+            End Get
+        End Property
 
         ' A group row is an outline node row (Row.IsNode), as subtotals create.
         Public ReadOnly Property IsGroupRow As Boolean
@@ -418,6 +501,9 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Public Property UserData As Object
+
+        ' Whether equal cells of this column merge (see C1FlexGrid.AllowMerging).
+        Public Property AllowMerging As Boolean
 
         ' Left/Center/Right/General by Top/Center/Bottom; General puts numbers right and the rest left.
         Public Property TextAlign As TextAlignEnum
