@@ -21,6 +21,22 @@ Partial Friend Class CodeEditorForm2
   Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     Call Syscmd.Project.CommandWindow()
   End Sub
+
+  ''' <summary>
+  ''' Shows the code being edited; its help panel's 命令窗口 button opens the command window.
+  ''' </summary>
+  Private Sub CodeEditorForm2_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+    _RichTextBox = MyCodeEditor1.Editor
+    _RichTextBox.Text = Source
+    AddHandler MyCodeEditor1.Button6.Click, AddressOf Button6_Click
+  End Sub
+
+  ''' <summary>
+  ''' 确定: the code typed is the new source.
+  ''' </summary>
+  Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+    Source = _RichTextBox.Text
+  End Sub
 End Class
 '编辑器
 Friend Class CodeEditor
@@ -35,4 +51,21 @@ Friend Class CodeEditor
   Public Sub New()
     MyBase.New()
   End Sub
+
+  Public Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As UITypeEditorEditStyle
+    Return UITypeEditorEditStyle.Modal
+  End Function
+
+  ''' <summary>
+  ''' Edits an event's code (an EventString) in CodeEditorForm2.
+  ''' </summary>
+  Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
+    _EditorService = If(provider Is Nothing, Nothing, TryCast(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService))
+    _EditorForm = New CodeEditorForm2 With {.SourceCode = Convert.ToString(value)}
+    If context IsNot Nothing AndAlso context.PropertyDescriptor IsNot Nothing Then _EditorForm.Text = context.PropertyDescriptor.DisplayName
+    Dim result As DialogResult = If(_EditorService Is Nothing, _EditorForm.ShowDialog(), _EditorService.ShowDialog(_EditorForm))
+    Dim code As String = _EditorForm.SourceCode
+    _EditorForm.Dispose()
+    Return If(result = DialogResult.OK, New EventString(code), value)
+  End Function
 End Class

@@ -240,6 +240,7 @@ Public Class DataTable
     Private _setting As GridTable
     Friend ReadOnly Property _frdSetting() As GridTable
         Get
+            If _setting Is Nothing Then _setting = New GridTable With {.DataTable = Me}
             Return _setting
         End Get
     End Property

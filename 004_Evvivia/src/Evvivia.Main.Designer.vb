@@ -94,4 +94,23 @@ Partial Friend Class CodeHelpPanel
     Friend WithEvents cmbFunctions As System.Windows.Forms.ComboBox
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button6 As System.Windows.Forms.Button
+
+    Private Sub InitializeComponent()
+        Me.Editor = New Evvivia.MyRichTextBoxEditor()
+        Me.Button6 = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        Me.Editor.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Editor.Font = New System.Drawing.Font("Monospace", 10.0!)
+        Me.Editor.AcceptsTab = True
+        Me.Editor.WordWrap = False
+        Me.Editor.TabIndex = 0
+        Me.Button6.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Button6.Size = New System.Drawing.Size(300, 26)
+        Me.Button6.TabIndex = 1
+        Me.Button6.Text = "命令窗口"
+        Me.Controls.Add(Me.Editor)
+        Me.Controls.Add(Me.Button6)
+        Me.Size = New System.Drawing.Size(300, 200)
+        Me.ResumeLayout(False)
+    End Sub
 End Class

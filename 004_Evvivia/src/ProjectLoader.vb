@@ -104,6 +104,7 @@ Friend Module ProjectLoader
         Next
         BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
         BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
+        ProjectCode.Load()
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
@@ -113,6 +114,7 @@ Friend Module ProjectLoader
         My.Settings.RecentFiles = String.Join("|", RecentFiles)
         My.Settings.Save()
         form.ListRecentFiles()
+        ProjectCode.RaiseProjectEvent("AfterOpenProject", EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -179,6 +181,7 @@ Friend Module ProjectLoader
     ''' Runs a user-code handler; an error in it is reported and does not stop the program.
     ''' </summary>
     Friend Sub RunUserCode(ByVal method As MethodInfo, ByVal e As Object)
+        If ProjectCode.IsReplaced(method) Then Return
         Try
             method.Invoke(Nothing, {e})
         Catch ex As TargetInvocationException
@@ -192,11 +195,11 @@ Friend Module ProjectLoader
     ''' table's style it names), DoubleClick; AfterLoad follows each
     ''' Load of the data table.
     ''' </summary>
-    Private Sub BindTable(ByVal t As Table, ByVal code As Type)
+    Friend Sub BindTable(ByVal t As Table, ByVal code As Type)
         t._assembly = code.Assembly
         Dim dt As DataTable = t.DataTable
         dt._pluginAssembly = code.Assembly
-        dt.LoadedMethod = Handler(code, "AfterLoad")
+        dt.LoadedMethod = If(Handler(code, "AfterLoad"), dt.LoadedMethod)
         dt._isPluginLoaded = True
         Dim g As FlexGridEx = t.Grid
         Dim colAt = Function(i As Integer) DirectCast(g.Cols(i).UserData, Col)

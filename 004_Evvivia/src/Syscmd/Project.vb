@@ -48,7 +48,9 @@ Partial Public Module Project
     ''' 显示用于设计命令行表达式的命令窗口。
     ''' </summary>
     Public Sub CommandWindow()
-
+        If Output._currentForm Is Nothing Then Output._currentForm = New CodeOutputForm
+        Output._currentForm.Show()
+        Output._currentForm.Activate()
     End Sub
 
 
@@ -93,14 +95,21 @@ Partial Public Module Project
     ''' 编辑VB公共代码。
     ''' </summary>
     Public Sub VBCode()
-
+        Using f As New CodeEditorForm
+            f.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
     ''' 设置应用程序引用了其中功能的DLL程序集。
     ''' </summary>
     Public Sub Refrence()
-
+        Using f As New TextInputForm With {.Text = "引用 (每行一个程序集文件)"}
+            f.TextBox1.Text = GetConfigValue(ProjectCode.ReferencesKey, "")
+            If f.ShowDialog() <> DialogResult.OK Then Return
+            SaveConfigValue(ProjectCode.ReferencesKey, f.TextBox1.Text)
+        End Using
+        ProjectCode.Compile()
     End Sub
 
     ''' <summary>

@@ -1,0 +1,238 @@
+Option Compare Text
+Imports System.Data.Odbc
+Imports System.Reflection
+Imports Microsoft.CodeAnalysis
+Imports Microsoft.CodeAnalysis.VisualBasic
+
+''' <summary>
+''' The project's own Visual Basic code, kept in its settings (rows of ProjectConfigTableName): the
+''' shared code (VBCode, the body of a module whose public members event code and the command window
+''' call), the assemblies it is compiled against (References, one file a line, found in the project's
+''' folder, the program's or the framework's) and the event code of the project and of its tables
+''' (Event.Project.AfterOpenProject, Event.维修工单.AfterEdit). Roslyn compiles them in process into
+''' ScriptAssembly when the project opens and after each change; a table's event code is a module
+''' bound to its grid as the loader binds a part's handlers. An error is shown with its place and line;
+''' the project goes on without that code.
+''' </summary>
+Friend Module ProjectCode
+
+    Friend Const SharedCodeKey As String = "VBCode", ReferencesKey As String = "References", EventKeyPrefix As String = "Event."
+
+    ''' <summary>The errors of the last compile of the project's code, each "place 第n行: message".</summary>
+    Friend Errors As New List(Of String)
+
+    ' Assemblies compiled here, by full name (they are loaded from bytes, so found through AssemblyResolve),
+    ' the images they came from, and those a later compile of the project's code took the place of.
+    Private ReadOnly Loaded As New Dictionary(Of String, Assembly)
+    Private ReadOnly Images As New Dictionary(Of Assembly, Byte())
+    Private ReadOnly Replaced As New HashSet(Of Assembly)
+    Private _count As Integer
+
+    Private ReadOnly GlobalImports As String() = {"Microsoft.VisualBasic", "System", "System.Collections", "System.Collections.Generic", "System.Drawing", "System.Linq", "System.Windows.Forms", "Evvivia"}
+
+    ''' <summary>
+    ''' True when the handler is of project code that a later compile replaced: RunUserCode skips it.
+    ''' </summary>
+    Friend Function IsReplaced(ByVal method As MethodInfo) As Boolean
+        Return Replaced.Contains(method.DeclaringType.Assembly)
+    End Function
+
+    ''' <summary>
+    ''' The code pieces as one assembly: each piece a file whose code lines are numbered from 1 in the
+    ''' errors (#ExternalSource), between its header and footer lines. Nothing when it does not compile;
+    ''' errors gets the errors.
+    ''' </summary>
+    Friend Function Build(ByVal pieces As IEnumerable(Of (Place As String, Header As String, Code As String, Footer As String)), ByVal references As IEnumerable(Of String), ByRef errors As List(Of String)) As Assembly
+        Dim trees As New List(Of SyntaxTree)
+        For Each p In pieces
+            Dim text As String = p.Header & vbLf & "#ExternalSource(""" & p.Place & """, 1)" & vbLf & p.Code & vbLf & "#End ExternalSource" & vbLf & p.Footer
+            trees.Add(VisualBasicSyntaxTree.ParseText(text, path:=p.Place))
+        Next
+        _count += 1
+        Dim options As New VisualBasicCompilationOptions(OutputKind.DynamicallyLinkedLibrary, globalImports:=GlobalImport.Parse(GlobalImports), optionStrict:=OptionStrict.Off, optionInfer:=True)
+        Dim compilation As VisualBasicCompilation = VisualBasicCompilation.Create("ProjectCode" & _count, trees, MetadataReferences(references), options)
+        Using image As New IO.MemoryStream
+            Dim result = compilation.Emit(image)
+            errors = result.Diagnostics.Where(Function(d) d.Severity = DiagnosticSeverity.Error).Select(AddressOf Describe).ToList()
+            If Not result.Success Then Return Nothing
+            Dim asm As Assembly = Assembly.Load(image.ToArray())
+            If Loaded.Count = 0 Then AddHandler AppDomain.CurrentDomain.AssemblyResolve, Function(s, e) If(Loaded.ContainsKey(e.Name), Loaded(e.Name), Nothing)
+            Loaded(asm.FullName) = asm
+            Images(asm) = image.ToArray()
+            Return asm
+        End Using
+    End Function
+
+    Private Function Describe(ByVal d As Diagnostic) As String
+        Dim span As FileLinePositionSpan = d.Location.GetMappedLineSpan()
+        Return span.Path & " 第" & (span.StartLinePosition.Line + 1) & "行: " & d.GetMessage()
+    End Function
+
+    ''' <summary>
+    ''' The host, the assemblies it references (framework and stand-ins), the project's code and the
+    ''' files of the project's references.
+    ''' </summary>
+    Private Function MetadataReferences(ByVal files As IEnumerable(Of String)) As List(Of MetadataReference)
+        Dim host As Assembly = GetType(ProjectCode).Assembly
+        Dim paths As New List(Of String) From {host.Location, GetType(Object).Assembly.Location}
+        For Each name As AssemblyName In host.GetReferencedAssemblies()
+            Try
+                paths.Add(Assembly.Load(name).Location)
+            Catch ex As IO.IOException
+            End Try
+        Next
+        Dim frameworkPath As String = IO.Path.GetDirectoryName(GetType(Object).Assembly.Location)
+        For Each file As String In files
+            Dim found As String = {IO.Path.Combine(If(ProjectPath, ""), file), IO.Path.Combine(ProgramPath, file), IO.Path.Combine(frameworkPath, file)}.FirstOrDefault(AddressOf IO.File.Exists)
+            If found Is Nothing Then Throw New IO.FileNotFoundException("找不到引用的程序集: " & file, file)
+            paths.Add(found)
+        Next
+        Dim refs As List(Of MetadataReference) = paths.Where(Function(p) p <> "").Distinct(StringComparer.OrdinalIgnoreCase).Select(Function(p) DirectCast(MetadataReference.CreateFromFile(p), MetadataReference)).ToList()
+        If ScriptAssembly IsNot Nothing AndAlso Images.ContainsKey(ScriptAssembly) Then refs.Add(MetadataReference.CreateFromImage(Images(ScriptAssembly)))
+        Return refs
+    End Function
+
+    ''' <summary>The project's references: the lines of References.</summary>
+    Friend Function References() As String()
+        Return GetConfigValue(ReferencesKey, "").Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Trim()).Where(Function(l) l <> "").ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The objects whose event properties (IsEventProperty) hold event code, by the name their
+    ''' settings are kept under: Project (CurrentSettings) and each table's GridTable.
+    ''' </summary>
+    Friend Function EventObjects() As List(Of (Name As String, Target As Object))
+        Dim list As New List(Of (Name As String, Target As Object)) From {("Project", CurrentSettings)}
+        For Each dt As DataTable In If(GlobalProperties.DataTables, New DataTableCollection)
+            list.Add((dt.Name, dt._frdSetting))
+        Next
+        Return list
+    End Function
+
+    Friend Function EventProperties(ByVal target As Object) As IEnumerable(Of PropertyInfo)
+        Return target.GetType().GetProperties().Where(Function(p) p.PropertyType Is GetType(EventString) AndAlso p.CanRead AndAlso p.GetCustomAttributes(GetType(IsEventPropertyAttribute), True).Length > 0)
+    End Function
+
+    ''' <summary>
+    ''' Reads the project's event code into the event properties and compiles the project's code.
+    ''' </summary>
+    Friend Sub Load()
+        ScriptAssembly = Nothing
+        ReadEvents()
+        Compile()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the project's event code into the event properties.
+    ''' </summary>
+    Friend Sub ReadEvents()
+        Dim saved As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Using connection As OdbcConnection = service.NewConnection(), command As New OdbcCommand("SELECT Name, Config FROM [" & ProjectConfigTableName & "] WHERE Name LIKE ?", connection)
+            command.Parameters.AddWithValue("@Name", EventKeyPrefix & "%")
+            connection.Open()
+            Using reader As OdbcDataReader = command.ExecuteReader()
+                While reader.Read()
+                    saved(reader.GetString(0)) = Convert.ToString(reader.GetValue(1))
+                End While
+            End Using
+        End Using
+        For Each o In EventObjects()
+            For Each p As PropertyInfo In EventProperties(o.Target)
+                Dim text As String = Nothing
+                p.SetValue(o.Target, If(saved.TryGetValue(EventKeyPrefix & o.Name & "." & p.Name, text), New EventString(text), Nothing))
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the event code of the event properties with the project.
+    ''' </summary>
+    Friend Sub SaveEvents()
+        For Each o In EventObjects()
+            For Each p As PropertyInfo In EventProperties(o.Target)
+                Dim code As String = CType(DirectCast(p.GetValue(o.Target), EventString), String)
+                Dim key As String = EventKeyPrefix & o.Name & "." & p.Name
+                If code <> "" OrElse GetConfigValue(key, "") <> "" Then SaveConfigValue(key, code)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Compiles the shared code and the event code into ScriptAssembly and binds each table's event
+    ''' code to its table (the handlers of the code it replaces no longer run). Shows the errors and
+    ''' returns them.
+    ''' </summary>
+    Friend Function Compile() As List(Of String)
+        Dim pieces As New List(Of (Place As String, Header As String, Code As String, Footer As String)) From {("VB代码", "Public Module SharedCode", GetConfigValue(SharedCodeKey, ""), "End Module")}
+        Dim modules As New Dictionary(Of String, String)
+        For Each o In EventObjects()
+            For Each p As PropertyInfo In EventProperties(o.Target)
+                Dim code As String = CType(DirectCast(p.GetValue(o.Target), EventString), String)
+                If code Is Nothing OrElse code.Trim() = "" Then Continue For
+                If Not modules.ContainsKey(o.Name) Then modules(o.Name) = If(o.Name = "Project", "ProjectEvents", "TableEvents" & modules.Count)
+                pieces.Add((o.Name & "." & p.Name, "Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
+            Next
+        Next
+        Dim old As Assembly = ScriptAssembly
+        ScriptAssembly = Nothing
+        Dim asm As Assembly = Nothing
+        Try
+            asm = Build(pieces, References(), Errors)
+        Catch ex As IO.FileNotFoundException
+            Errors = New List(Of String) From {ex.Message}
+        End Try
+        If old IsNot Nothing Then Replaced.Add(old)
+        ScriptAssembly = asm
+        If asm IsNot Nothing Then
+            For Each m In modules.Where(Function(x) x.Key <> "Project" AndAlso GlobalProperties.Tables(x.Key) IsNot Nothing)
+                BindTable(GlobalProperties.Tables(m.Key), asm.GetType(m.Value))
+            Next
+        End If
+        If Errors.Count > 0 Then MessageBox.Show(String.Join(vbCrLf, Errors), "项目代码有错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Return Errors
+    End Function
+
+    ''' <summary>
+    ''' The errors of the shared code given (it is compiled, not kept).
+    ''' </summary>
+    Friend Function Check(ByVal code As String) As List(Of String)
+        Dim errors As List(Of String) = Nothing
+        Build({("VB代码", "Public Module SharedCode", code, "End Module")}, References(), errors)
+        Return errors
+    End Function
+
+    ''' <summary>
+    ''' Raises a project event (a ProjectSettings event): its event code, then the handler of that name
+    ''' in each loaded part.
+    ''' </summary>
+    Friend Sub RaiseProjectEvent(ByVal name As String, ByVal e As Object)
+        Dim methods As New List(Of MethodInfo)
+        If ScriptAssembly IsNot Nothing Then methods.Add(ScriptAssembly.GetType("ProjectEvents")?.GetMethod(name))
+        For Each a As Assembly In AppDomain.CurrentDomain.GetAssemblies().Where(Function(x) Not x.IsDynamic AndAlso Not Loaded.ContainsValue(x))
+            Dim t As Type = If(a.GetName().Name = GetType(ProjectCode).Assembly.GetName().Name, Nothing, a.GetType("UserCode", False))
+            If t IsNot Nothing Then methods.Add(t.GetMethod(name, BindingFlags.Public Or BindingFlags.Static Or BindingFlags.IgnoreCase))
+        Next
+        For Each m As MethodInfo In methods.Where(Function(x) x IsNot Nothing)
+            RunUserCode(m, e)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs what the command window was given against the project's code: the value of an expression,
+    ''' else the statements (the value is then Nothing). A compile error is thrown as an exception
+    ''' whose message lists the errors; an error of the code run is thrown as it is.
+    ''' </summary>
+    Friend Function RunCommand(ByVal code As String) As Object
+        Dim errors As List(Of String) = Nothing
+        Dim asm As Assembly = Nothing
+        If Not code.Trim().Contains(vbLf) Then asm = Build({("命令窗口", "Public Module Command" & vbLf & "Public Function Run() As Object", "Return " & code, "End Function" & vbLf & "End Module")}, References(), errors)
+        If asm Is Nothing Then asm = Build({("命令窗口", "Public Module Command" & vbLf & "Public Function Run() As Object", code, "End Function" & vbLf & "End Module")}, References(), errors)
+        If asm Is Nothing Then Throw New InvalidOperationException(String.Join(vbCrLf, errors))
+        Try
+            Return asm.GetType("Command").GetMethod("Run").Invoke(Nothing, Nothing)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+End Module

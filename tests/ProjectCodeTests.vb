@@ -1,0 +1,77 @@
+Imports Evvivia
+
+''' <summary>
+''' Behind the key check: the project's own VB code (项目|代码: VB代码, 引用, 命令窗口), its event code
+''' and the function columns, on a temp copy of the shipped project.
+''' </summary>
+Public Class ProjectCodeTests
+    Inherits JobTests
+
+    Private Const SharedCode As String = "Public Opened As Boolean" & vbLf & "Public Edited As String" & vbLf &
+        "Public Function Twice(ByVal x As Integer) As Integer" & vbLf & "Return x * 2" & vbLf & "End Function"
+
+    ''' <summary>The modal dialog of that type once it shows.</summary>
+    Friend Shared Function Dialog(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>
+    ''' 项目|VB代码 with the shared code typed (and the event code set by change), then 确定; the
+    ''' messages shown.
+    ''' </summary>
+    Private Function EditCode(ByVal code As String, Optional ByVal change As Action(Of CodeEditorForm) = Nothing) As List(Of String)
+        Return JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "项目", "VB代码"),
+                                      Sub()
+                                          Dim f As CodeEditorForm = Dialog(Of CodeEditorForm)()
+                                          f.txtCode.Text = code
+                                          If change IsNot Nothing Then change(f)
+                                          f.btnOK.PerformClick()
+                                      End Sub)
+    End Function
+
+    ''' <summary>Types the code into the command window (项目|命令窗口) and runs it; what it wrote.</summary>
+    Private Function Command(ByVal code As String) As String
+        CommandMenuTests.ClickEntry(_form, "项目", "命令窗口")
+        Dim f As CodeOutputForm = Dialog(Of CodeOutputForm)()
+        f.Button3.PerformClick()
+        f.MyCodeEditor21.Editor.Text = code
+        f.Button1.PerformClick()
+        Return f.txtOutput.Text.Trim()
+    End Function
+
+    Public Overrides Sub Dispose()
+        Dialog(Of CodeOutputForm)()?.Close()
+        MyBase.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A shared function written in VB代码 is kept with the project and answers in the command window;
+    ''' statements run there too, and an error of the code run is written, not thrown.
+    ''' </summary>
+    <Fact>
+    Public Sub SharedFunctionAnswersInTheCommandWindow()
+        Assert.Empty(EditCode(SharedCode))
+        Assert.Equal(SharedCode, Scalar("SELECT Config FROM SysProject WHERE Name = 'VBCode'"))
+        Assert.Equal("42", Command("Twice(21)"))
+        Assert.Equal("执行完成。", Command("Dim a = Twice(1)" & vbLf & "Edited = a.ToString()"))
+        Assert.Equal("2", Command("Edited"))
+        Assert.StartsWith("错误: ", Command("CInt(""x"")"))
+    End Sub
+
+    ''' <summary>
+    ''' A syntax error is shown with its line, at 确定 and when the project opens (which goes on); in the
+    ''' command window it is written with its line.
+    ''' </summary>
+    <Fact>
+    Public Sub SyntaxErrorsAreReportedWithTheirLine()
+        Dim shown As List(Of String) = EditCode("Public Function Good() As Integer" & vbLf & "Return 1" & vbLf & "End Function" & vbLf & "Public Function Bad(")
+        Assert.Single(shown)
+        Assert.Contains("VB代码 第4行", shown(0))
+        ProjectLoader.CloseProject(_form)
+        shown = JobFormTests.Answering(DialogResult.OK, Sub() ProjectLoader.OpenProject(_form, _file))
+        Assert.Contains("VB代码 第4行", Assert.Single(shown))
+        Assert.NotNull(GlobalProperties.Tables("维修工单"))
+        Assert.StartsWith("错误: 命令窗口 第1行", Command("Good() +"))
+    End Sub
+
+End Class
