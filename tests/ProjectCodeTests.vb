@@ -74,4 +74,31 @@ Public Class ProjectCodeTests
         Assert.StartsWith("错误: 命令窗口 第1行", Command("Good() +"))
     End Sub
 
+    ''' <summary>
+    ''' An AfterEdit written in the table's property sheet (VB代码, 事件代码) runs on the next edit and
+    ''' calls the shared code; AfterOpenProject runs when the project opens.
+    ''' </summary>
+    <Fact>
+    Public Sub EventCodeRunsOnTheNextEditAndOnOpen()
+        Dim g As DataGridView = GlobalProperties.Tables("维修工单").Grid
+        g.Focus()
+        Application.DoEvents()
+        Dim events = Sub(grid As PropertyGrid, name As String, code As String) ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(name).SetValue(grid.SelectedObject, New EventString(code))
+        Assert.Empty(EditCode(SharedCode, Sub(f)
+                                              events(f.PropertyGrid2, "AfterEdit", "Edited = e.Col.Name & "":"" & Twice(2)")
+                                              events(f.PropertyGrid1, "AfterOpenProject", "Opened = True")
+                                          End Sub))
+        Assert.Equal("Edited = e.Col.Name & "":"" & Twice(2)", Scalar("SELECT Config FROM SysProject WHERE Name = 'Event.维修工单.AfterEdit'"))
+        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "工程师").Index)
+        Assert.True(g.BeginEdit(True))
+        g.EditingControl.Text = "孙工"
+        g.EndEdit()
+        Assert.Equal("工程师:4", Command("Edited"))
+        Assert.Equal("False", Command("Opened"))
+        Assert.Equal("", Errors)
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Assert.Equal("True", Command("Opened"))
+    End Sub
+
 End Class

@@ -27,6 +27,7 @@ Friend Module ProjectCode
     Private ReadOnly Images As New Dictionary(Of Assembly, Byte())
     Private ReadOnly Replaced As New HashSet(Of Assembly)
     Private _count As Integer
+    Private _watching As Boolean
 
     Private ReadOnly GlobalImports As String() = {"Microsoft.VisualBasic", "System", "System.Collections", "System.Collections.Generic", "System.Drawing", "System.Linq", "System.Windows.Forms", "Evvivia"}
 
@@ -117,6 +118,11 @@ Friend Module ProjectCode
     ''' Reads the project's event code into the event properties and compiles the project's code.
     ''' </summary>
     Friend Sub Load()
+        If Not _watching Then
+            _watching = True
+            AddHandler GlobalProperties.CurrentTableChanged, Sub(s, e) RaiseProjectEvent("CurrentTableChanged", e)
+            AddHandler GlobalProperties.MainTableChanged, Sub(s, e) RaiseProjectEvent("MainTableChanged", e)
+        End If
         ScriptAssembly = Nothing
         ReadEvents()
         Compile()

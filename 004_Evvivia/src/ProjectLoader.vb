@@ -131,6 +131,9 @@ Friend Module ProjectLoader
     ''' </summary>
     Friend Sub CloseProject(ByVal form As frmMain)
         If Not SystemReady Then Return
+        Dim closing As New BeforeCloseProjectEventArgs
+        ProjectCode.RaiseProjectEvent("BeforeCloseProject", closing)
+        If closing.Cancel Then Return
         For Each f As WinForm.Form In GlobalProperties.Forms
             f.Close()
         Next

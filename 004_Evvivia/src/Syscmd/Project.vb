@@ -146,9 +146,11 @@ Partial Public Module Project
     ''' </summary>
     Public Sub Save()
         If GlobalProperties.DataTables Is Nothing Then Return
+        ProjectCode.RaiseProjectEvent("BeforeSaveProject", EventArgs.Empty)
         For Each dt As DataTable In GlobalProperties.DataTables
             If dt.HasChanges Then dt.Save()
         Next
+        ProjectCode.RaiseProjectEvent("AfterSaveProject", EventArgs.Empty)
     End Sub
 
     ''' <summary>
