@@ -101,4 +101,42 @@ Public Class ProjectCodeTests
         Assert.Equal("True", Command("Opened"))
     End Sub
 
+    ''' <summary>
+    ''' 设置函数字段 and 取值代码 make a column a function column whose values its code fills; a change
+    ''' of the row recalculates it, 获取全部值 saves the values.
+    ''' </summary>
+    <Fact>
+    Public Sub FunctionColumnIsFilledAndRecalculated()
+        Dim t As Table = GlobalProperties.Tables("配件")
+        Dim g As DataGridView = t.Grid
+        _form.MainPages.SelectedTab = DirectCast(g.Parent, C1.Win.C1Command.C1DockingTabPage)
+        g.Focus()
+        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "统一零售价").Index)
+        Application.DoEvents()
+        JobTablesTests.Later(Function()
+                                 Dim f As CheckListForm = Dialog(Of CheckListForm)()
+                                 If f Is Nothing Then Return False
+                                 f.CheckedListBox1.SetItemChecked(f.CheckedListBox1.Items.IndexOf("统一零售价"), True)
+                                 f.Button1.PerformClick()
+                                 Return True
+                             End Function)
+        CommandMenuTests.ClickEntry(_form, "数据表", "设置函数字段")
+        Assert.Equal("统一零售价", Scalar("SELECT Config FROM SysProject WHERE Name = 'FunctionColumns.配件'"))
+        JobTablesTests.Later(Function()
+                                 Dim f As CodeEditorForm2 = Dialog(Of CodeEditorForm2)()
+                                 If f Is Nothing Then Return False
+                                 f.MyCodeEditor1.Editor.Text = "Return e(""产品直供价"") * 2"
+                                 f.Button1.PerformClick()
+                                 Return True
+                             End Function)
+        CommandMenuTests.ClickEntry(_form, "列", "取值代码")
+        Dim column = Function(name As String) t.DataTable.BaseTable.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) CDbl(r(name))).ToArray()
+        Assert.Equal({30.0, 40, 90, 60}, column("统一零售价"))
+        t.DataTable.BaseTable.Rows(0)("产品直供价") = 16
+        Assert.Equal(32.0, t.DataTable.BaseTable.Rows(0)("统一零售价"))
+        CommandMenuTests.ClickEntry(_form, "数据表", "获取全部值")
+        Assert.Equal(32.0, Scalar("SELECT 统一零售价 FROM 配件 WHERE _Identify = 1"))
+        Assert.Equal("", Errors)
+    End Sub
+
 End Class

@@ -40,6 +40,7 @@ Partial Class CodeEditorForm
         Me.txtCode.TabIndex = 0
         Me.C1DockingTabPage1.Controls.Add(Me.txtCode)
         Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainer1.Size = New System.Drawing.Size(744, 454)
         Me.SplitContainer1.SplitterDistance = 370
         Me.PropertyGrid1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PropertyGrid1.TabIndex = 0

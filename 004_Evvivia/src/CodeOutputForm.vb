@@ -21,6 +21,13 @@ Partial Class CodeOutputForm
         txtOutput.AppendText(text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf) & vbCrLf)
     End Sub
 
+    ''' <summary>
+    ''' The help panel's 命令窗口 button has no use in the command window itself.
+    ''' </summary>
+    Private Sub CodeOutputForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        MyCodeEditor21.Button6.Visible = False
+    End Sub
+
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         MyCodeEditor21.Editor.Clear()
     End Sub

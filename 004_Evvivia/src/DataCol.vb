@@ -1377,8 +1377,16 @@ Partial Public Class DataCol
   ''' </summary>
   ''' <remarks></remarks>
   Public Sub Recalc()
+    For Each r As System.Data.DataRow In _Col.Table.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) x.RowState <> System.Data.DataRowState.Deleted).ToList()
+      Recalc(New DataRow(r))
+    Next
   End Sub
+  ''' <summary>
+  ''' The value of the column for the row, from its value code (a column without code keeps its values).
+  ''' </summary>
   Public Sub Recalc(ByVal Row As DataRow)
+    Dim value As Object = Nothing
+    If ProjectCode.ColumnValue(Me, Row, value) Then Row.BaseDataRow(_Col) = If(value, DBNull.Value)
   End Sub
 
 #End Region

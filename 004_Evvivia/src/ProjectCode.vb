@@ -17,6 +17,7 @@ Imports Microsoft.CodeAnalysis.VisualBasic
 Friend Module ProjectCode
 
     Friend Const SharedCodeKey As String = "VBCode", ReferencesKey As String = "References", EventKeyPrefix As String = "Event."
+    Friend Const FunctionColumnsPrefix As String = "FunctionColumns.", ColumnCodePrefix As String = "ColumnCode."
 
     ''' <summary>The errors of the last compile of the project's code, each "place 第n行: message".</summary>
     Friend Errors As New List(Of String)
@@ -28,6 +29,9 @@ Friend Module ProjectCode
     Private ReadOnly Replaced As New HashSet(Of Assembly)
     Private _count As Integer
     Private _watching As Boolean
+    ' The module of each function column's value code ("table.column"), and the tables whose changes recalculate them.
+    Private ReadOnly ColumnModules As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+    Private ReadOnly Watched As New HashSet(Of System.Data.DataTable)
 
     Private ReadOnly GlobalImports As String() = {"Microsoft.VisualBasic", "System", "System.Collections", "System.Collections.Generic", "System.Drawing", "System.Linq", "System.Windows.Forms", "Evvivia"}
 
@@ -46,7 +50,7 @@ Friend Module ProjectCode
     Friend Function Build(ByVal pieces As IEnumerable(Of (Place As String, Header As String, Code As String, Footer As String)), ByVal references As IEnumerable(Of String), ByRef errors As List(Of String)) As Assembly
         Dim trees As New List(Of SyntaxTree)
         For Each p In pieces
-            Dim text As String = p.Header & vbLf & "#ExternalSource(""" & p.Place & """, 1)" & vbLf & p.Code & vbLf & "#End ExternalSource" & vbLf & p.Footer
+            Dim text As String = p.Header & vbLf & "#ExternalSource(""" & p.Place & """, 1)" & vbLf & p.Code & vbLf & vbLf & "#End ExternalSource" & vbLf & p.Footer
             trees.Add(VisualBasicSyntaxTree.ParseText(text, path:=p.Place))
         Next
         _count += 1
@@ -179,6 +183,17 @@ Friend Module ProjectCode
                 pieces.Add((o.Name & "." & p.Name, "Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
             Next
         Next
+        ColumnModules.Clear()
+        For Each dt As DataTable In If(GlobalProperties.DataTables, New DataTableCollection)
+            For Each c As String In FunctionColumns(dt.Name)
+                Dim code As String = GetConfigValue(ColumnCodePrefix & dt.Name & "." & c, "")
+                If code.Trim() = "" Then Continue For
+                ColumnModules(dt.Name & "." & c) = "ColumnCode" & ColumnModules.Count
+                pieces.Add((dt.Name & "." & c, "Public Module " & ColumnModules(dt.Name & "." & c) & vbLf & "Public Function GetValue(ByVal e As DataRow) As Object", code, "End Function" & vbLf & "End Module"))
+            Next
+            Dim table As DataTable = dt
+            If Watched.Add(dt.BaseTable) Then AddHandler dt.BaseTable.ColumnChanged, Sub(s, e) RecalcRow(table, e)
+        Next
         Dim old As Assembly = ScriptAssembly
         ScriptAssembly = Nothing
         Dim asm As Assembly = Nothing
@@ -220,6 +235,43 @@ Friend Module ProjectCode
         Next
         For Each m As MethodInfo In methods.Where(Function(x) x IsNot Nothing)
             RunUserCode(m, e)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The function columns of the table (FunctionColumns.table: the names, split by |).
+    ''' </summary>
+    Friend Function FunctionColumns(ByVal table As String) As List(Of String)
+        Return GetConfigValue(FunctionColumnsPrefix & table, "").Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).ToList()
+    End Function
+
+    ''' <summary>
+    ''' The value the column's value code gives for the row; False when the column has no compiled code.
+    ''' An error of the code is thrown as it is.
+    ''' </summary>
+    Friend Function ColumnValue(ByVal col As DataCol, ByVal row As DataRow, ByRef value As Object) As Boolean
+        Dim name As String = Nothing
+        If ScriptAssembly Is Nothing OrElse Not ColumnModules.TryGetValue(col.DataTable.Name & "." & col.Name, name) Then Return False
+        Try
+            value = ScriptAssembly.GetType(name).GetMethod("GetValue").Invoke(Nothing, {row})
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' A value of a row changed (not one of its function columns): its function columns are
+    ''' calculated again. An error of their code is reported and does not stop the edit.
+    ''' </summary>
+    Private Sub RecalcRow(ByVal table As DataTable, ByVal e As DataColumnChangeEventArgs)
+        If ColumnModules.ContainsKey(table.Name & "." & e.Column.ColumnName) OrElse e.Row.RowState = DataRowState.Detached Then Return
+        For Each key As String In ColumnModules.Keys.Where(Function(k) k.StartsWith(table.Name & ".")).ToList()
+            Try
+                table.DataCols(key.Substring(table.Name.Length + 1)).Recalc(New DataRow(e.Row))
+            Catch ex As Exception
+                Trace.TraceError(key & ": " & ex.ToString())
+            End Try
         Next
     End Sub
 

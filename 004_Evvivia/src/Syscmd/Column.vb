@@ -16,8 +16,23 @@ Public Module Column
     Public Sub AddExpressionColumn()
 
     End Sub
+    ''' <summary>
+    ''' 取值代码: the value code of the current column (the body of a function of the row e that
+    ''' returns the value); the column becomes a function column and its values are calculated.
+    ''' </summary>
     Public Sub EditGetValueCode()
-
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.Grid.CurrentCell.Col < t.Grid.Cols.Fixed Then Return
+        Dim grid As DataGridView = t.Grid
+        Dim name As String = grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName
+        Dim key As String = ProjectCode.ColumnCodePrefix & t.DataTable.Name & "." & name
+        Using f As New CodeEditorForm2 With {.SourceCode = GetConfigValue(key, ""), .Text = "取值代码: " & name}
+            If f.ShowDialog() <> DialogResult.OK Then Return
+            SaveConfigValue(key, f.SourceCode)
+        End Using
+        Dim columns As List(Of String) = ProjectCode.FunctionColumns(t.DataTable.Name)
+        If Not columns.Contains(name) Then SaveConfigValue(ProjectCode.FunctionColumnsPrefix & t.DataTable.Name, String.Join("|", columns.Concat({name})))
+        If ProjectCode.Compile().Count = 0 Then t.DataTable.DataCols(name).Recalc()
     End Sub
     Public Sub Delete()
 
@@ -47,8 +62,15 @@ Public Module Column
     End Sub
     Public Sub ModifyProperty()
     End Sub
+    ''' <summary>
+    ''' 获取全部值: calculates the current column's values again from its value code and saves them.
+    ''' </summary>
     Public Sub GetAllValue()
-
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.Grid.CurrentCell.Col < t.Grid.Cols.Fixed Then Return
+        Dim grid As DataGridView = t.Grid
+        t.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName).Recalc()
+        t.DataTable.Save()
     End Sub
 
     Public Sub MoveLeft()

@@ -54,7 +54,12 @@ Namespace Syscmd
 
         '菜单：数据表|获取全部值
         Public Sub GetAllValue()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            For Each c As String In ProjectCode.FunctionColumns(t.DataTable.Name)
+                t.DataTable.DataCols(c).Recalc()
+            Next
+            t.DataTable.Save()
         End Sub
 
         '菜单：数据表|状态查看器
@@ -85,7 +90,13 @@ Namespace Syscmd
 
         '菜单：数据表|设置函数字段
         Public Sub SetFunctionColumn()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New CheckListForm(t)
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                SaveConfigValue(ProjectCode.FunctionColumnsPrefix & t.DataTable.Name, f._selectedItems)
+            End Using
+            ProjectCode.Compile()
         End Sub
 
     End Module
