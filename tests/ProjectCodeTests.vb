@@ -75,6 +75,24 @@ Public Class ProjectCodeTests
     End Sub
 
     ''' <summary>
+    ''' 引用 lists the assemblies the project's code compiles against: a listed framework assembly's
+    ''' types can be used; one that is not found is reported.
+    ''' </summary>
+    <Fact>
+    Public Sub ReferencesAreCompiledAgainst()
+        Assert.StartsWith("错误: ", Command("System.Numerics.BigInteger.Pow(2, 70)"))
+        Dim references = Function(text As String) JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "项目", "引用"),
+                                                                         Sub()
+                                                                             Dim f As TextInputForm = Dialog(Of TextInputForm)()
+                                                                             f.TextBox1.Text = text
+                                                                             f.Button1.PerformClick()
+                                                                         End Sub)
+        Assert.Empty(references("System.Numerics.dll"))
+        Assert.Equal("1180591620717411303424", Command("System.Numerics.BigInteger.Pow(2, 70)"))
+        Assert.Contains("找不到引用的程序集: Missing.dll", Assert.Single(references("System.Numerics.dll" & vbCrLf & "Missing.dll")))
+    End Sub
+
+    ''' <summary>
     ''' An AfterEdit written in the table's property sheet (VB代码, 事件代码) runs on the next edit and
     ''' calls the shared code; AfterOpenProject runs when the project opens.
     ''' </summary>
