@@ -94,7 +94,8 @@ Public Class ProjectCodeTests
 
     ''' <summary>
     ''' An AfterEdit written in the table's property sheet (VB代码, 事件代码) runs on the next edit and
-    ''' calls the shared code; AfterOpenProject runs when the project opens.
+    ''' calls the shared code; AfterOpenProject runs when the project opens. The event code and the
+    ''' structure export to a file.
     ''' </summary>
     <Fact>
     Public Sub EventCodeRunsOnTheNextEditAndOnOpen()
@@ -114,6 +115,11 @@ Public Class ProjectCodeTests
         Assert.Equal("工程师:4", Command("Edited"))
         Assert.Equal("False", Command("Opened"))
         Assert.Equal("", Errors)
+        Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "code.txt")
+        JobFormTests.Answering(DialogResult.OK, Sub() GlobalProperties.ExportEventCode(), Sub() JobFormTests.SaveAs(file))
+        Assert.Contains("' 维修工单.AfterEdit" & vbLf & "Edited = e.Col.Name", IO.File.ReadAllText(file).Replace(vbCr, ""))
+        JobFormTests.Answering(DialogResult.OK, Sub() GlobalProperties.ExportStructure(), Sub() JobFormTests.SaveAs(file))
+        Assert.Contains(vbTab & "统一零售价" & vbTab & "Double", IO.File.ReadAllText(file))
         ProjectLoader.CloseProject(_form)
         ProjectLoader.OpenProject(_form, _file)
         Assert.Equal("True", Command("Opened"))

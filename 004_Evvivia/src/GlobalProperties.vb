@@ -568,10 +568,35 @@ Public Module GlobalProperties
         RegistryNames.Ol0ll1ll1lO00l00O()
     End Sub
 
+    ''' <summary>
+    ''' Writes the project's structure (each table, its columns and their types) to a file the user chooses.
+    ''' </summary>
     Public Sub ExportStructure()
+        Dim lines As New List(Of String)
+        For Each dt As DataTable In DataTables
+            lines.Add(dt.Name & " (" & dt.Caption & ")")
+            For Each c As DataColumn In dt.BaseTable.Columns
+                lines.Add(vbTab & c.ColumnName & vbTab & c.DataType.Name)
+            Next
+        Next
+        ProjectCode.SaveText("项目结构", lines)
     End Sub
 
+    ''' <summary>
+    ''' Writes the project's code to a file the user chooses: the shared code (Functions) and the event
+    ''' code of the project and of the tables (of objectName only, when given), each under its name.
+    ''' </summary>
     Friend Sub ExportEventCode(Optional ByVal viewType As ViewCodeType = ViewCodeType.All, Optional ByVal objectName As String = "")
+        Dim lines As New List(Of String)
+        If viewType = ViewCodeType.All OrElse viewType = ViewCodeType.Functions Then lines.AddRange({"' VB代码", GetConfigValue(ProjectCode.SharedCodeKey, ""), ""})
+        For Each o In ProjectCode.EventObjects().Where(Function(x) (objectName = "" OrElse x.Name = objectName) AndAlso
+                                                           (viewType = ViewCodeType.All OrElse viewType = If(x.Name = "Project", ViewCodeType.Project, ViewCodeType.DataTable)))
+            For Each p As Reflection.PropertyInfo In ProjectCode.EventProperties(o.Target)
+                Dim code As String = CType(DirectCast(p.GetValue(o.Target), EventString), String)
+                If code <> "" Then lines.AddRange({"' " & o.Name & "." & p.Name, code, ""})
+            Next
+        Next
+        ProjectCode.SaveText("事件代码", lines)
     End Sub
 
     ''' <summary>

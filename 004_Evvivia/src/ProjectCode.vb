@@ -239,6 +239,15 @@ Friend Module ProjectCode
     End Sub
 
     ''' <summary>
+    ''' Writes the lines to a text file the user chooses.
+    ''' </summary>
+    Friend Sub SaveText(ByVal title As String, ByVal lines As IEnumerable(Of String))
+        Using dialog As New SaveFileDialog With {.Title = title, .Filter = "文本文件|*.txt"}
+            If dialog.ShowDialog() = DialogResult.OK Then IO.File.WriteAllLines(dialog.FileName, lines, System.Text.Encoding.UTF8)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The function columns of the table (FunctionColumns.table: the names, split by |).
     ''' </summary>
     Friend Function FunctionColumns(ByVal table As String) As List(Of String)
