@@ -59,14 +59,14 @@ Public Class ProjectCodeTests
     End Sub
 
     ''' <summary>
-    ''' A syntax error is shown with its line, at 确定 and when the project opens (which goes on); in the
+    ''' A syntax error is shown with its line, at 检查代码, at 确定 and when the project opens (which goes on); in the
     ''' command window it is written with its line.
     ''' </summary>
     <Fact>
     Public Sub SyntaxErrorsAreReportedWithTheirLine()
-        Dim shown As List(Of String) = EditCode("Public Function Good() As Integer" & vbLf & "Return 1" & vbLf & "End Function" & vbLf & "Public Function Bad(")
-        Assert.Single(shown)
-        Assert.Contains("VB代码 第4行", shown(0))
+        Dim shown As List(Of String) = EditCode("Public Function Good() As Integer" & vbLf & "Return 1" & vbLf & "End Function" & vbLf & "Public Function Bad(", Sub(f) f.Button1.PerformClick())
+        Assert.Equal(2, shown.Count)
+        Assert.All(shown, Sub(m) Assert.Contains("VB代码 第4行", m))
         ProjectLoader.CloseProject(_form)
         shown = JobFormTests.Answering(DialogResult.OK, Sub() ProjectLoader.OpenProject(_form, _file))
         Assert.Contains("VB代码 第4行", Assert.Single(shown))

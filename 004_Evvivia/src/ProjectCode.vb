@@ -47,7 +47,7 @@ Friend Module ProjectCode
     ''' errors (#ExternalSource), between its header and footer lines. Nothing when it does not compile;
     ''' errors gets the errors.
     ''' </summary>
-    Friend Function Build(ByVal pieces As IEnumerable(Of (Place As String, Header As String, Code As String, Footer As String)), ByVal references As IEnumerable(Of String), ByRef errors As List(Of String)) As Assembly
+    Friend Function Build(ByVal pieces As IEnumerable(Of (Place As String, Header As String, Code As String, Footer As String)), ByVal references As IEnumerable(Of String), ByRef errors As List(Of String), Optional ByVal withProjectCode As Boolean = True) As Assembly
         Dim trees As New List(Of SyntaxTree)
         For Each p In pieces
             Dim text As String = p.Header & vbLf & "#ExternalSource(""" & p.Place & """, 1)" & vbLf & p.Code & vbLf & vbLf & "#End ExternalSource" & vbLf & p.Footer
@@ -55,7 +55,7 @@ Friend Module ProjectCode
         Next
         _count += 1
         Dim options As New VisualBasicCompilationOptions(OutputKind.DynamicallyLinkedLibrary, globalImports:=GlobalImport.Parse(GlobalImports), optionStrict:=OptionStrict.Off, optionInfer:=True)
-        Dim compilation As VisualBasicCompilation = VisualBasicCompilation.Create("ProjectCode" & _count, trees, MetadataReferences(references), options)
+        Dim compilation As VisualBasicCompilation = VisualBasicCompilation.Create("ProjectCode" & _count, trees, MetadataReferences(references, withProjectCode), options)
         Using image As New IO.MemoryStream
             Dim result = compilation.Emit(image)
             errors = result.Diagnostics.Where(Function(d) d.Severity = DiagnosticSeverity.Error).Select(AddressOf Describe).ToList()
@@ -74,10 +74,10 @@ Friend Module ProjectCode
     End Function
 
     ''' <summary>
-    ''' The host, the assemblies it references (framework and stand-ins), the project's code and the
-    ''' files of the project's references.
+    ''' The host, the assemblies it references (framework and stand-ins), the project's code (with
+    ''' withProjectCode) and the files of the project's references.
     ''' </summary>
-    Private Function MetadataReferences(ByVal files As IEnumerable(Of String)) As List(Of MetadataReference)
+    Private Function MetadataReferences(ByVal files As IEnumerable(Of String), ByVal withProjectCode As Boolean) As List(Of MetadataReference)
         Dim host As Assembly = GetType(ProjectCode).Assembly
         Dim paths As New List(Of String) From {host.Location, GetType(Object).Assembly.Location}
         For Each name As AssemblyName In host.GetReferencedAssemblies()
@@ -93,7 +93,7 @@ Friend Module ProjectCode
             paths.Add(found)
         Next
         Dim refs As List(Of MetadataReference) = paths.Where(Function(p) p <> "").Distinct(StringComparer.OrdinalIgnoreCase).Select(Function(p) DirectCast(MetadataReference.CreateFromFile(p), MetadataReference)).ToList()
-        If ScriptAssembly IsNot Nothing AndAlso Images.ContainsKey(ScriptAssembly) Then refs.Add(MetadataReference.CreateFromImage(Images(ScriptAssembly)))
+        If withProjectCode AndAlso ScriptAssembly IsNot Nothing AndAlso Images.ContainsKey(ScriptAssembly) Then refs.Add(MetadataReference.CreateFromImage(Images(ScriptAssembly)))
         Return refs
     End Function
 
@@ -218,7 +218,11 @@ Friend Module ProjectCode
     ''' </summary>
     Friend Function Check(ByVal code As String) As List(Of String)
         Dim errors As List(Of String) = Nothing
-        Build({("VB代码", "Public Module SharedCode", code, "End Module")}, References(), errors)
+        Try
+            Build({("VB代码", "Public Module SharedCode", code, "End Module")}, References(), errors, False)
+        Catch ex As IO.FileNotFoundException
+            errors = New List(Of String) From {ex.Message}
+        End Try
         Return errors
     End Function
 
