@@ -6,6 +6,20 @@ Public Class BeforeShowContextMenuEventArgs
     Private m_HitType As HitTypeEnum
     Private m_Cancel As Boolean
     Private m_ContextMenu As RibbonMenu.ContextMenu
+
+    Friend Sub New(ByVal table As Table, ByVal hitType As HitTypeEnum)
+        m_Table = table
+        m_HitType = hitType
+    End Sub
+
+    ''' <summary>
+    ''' The menu a handler set, for the grid to show.
+    ''' </summary>
+    Friend ReadOnly Property Menu As RibbonMenu.ContextMenu
+        Get
+            Return m_ContextMenu
+        End Get
+    End Property
 #Region "对象公开属性"
     Public ReadOnly Property Table() As Table
         Get

@@ -8,6 +8,10 @@ Public Class ContextCommandEventArgs
     ''' </summary>
     Private _command As RibbonMenu.ContextCommand
 
+    Friend Sub New(ByVal command As RibbonMenu.ContextCommand)
+        _command = command
+    End Sub
+
     ''' <summary>
     ''' 取得单击的命令。
     ''' </summary>

@@ -48,7 +48,7 @@ Friend Module ProjectGlobals
   Private _AloneViews As List(Of DataViewBindingSource)
   Private _OuterDataConnections As Dictionary(Of String, System.Data.Odbc.OdbcConnection)
   Private _OuterConnectionSettings As Dictionary(Of String, OuterConnectionSetting)
-  Private _C1ContextMenus As Dictionary(Of String, C1ContextMenu)
+  Private _C1ContextMenus As New Dictionary(Of String, C1ContextMenu)(StringComparer.OrdinalIgnoreCase)
 
   ''' <summary>
   ''' Keyed by name. Views with no key go into AloneViews instead.

@@ -102,8 +102,8 @@ Friend Module ProjectLoader
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
-        BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
         BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
+        BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
@@ -132,18 +132,26 @@ Friend Module ProjectLoader
         For Each f As WinForm.Form In GlobalProperties.Forms
             f.Close()
         Next
-        GlobalProperties.Forms.Clear()
         Dim pages As New List(Of Control)(form.MainPages.TabPages.Cast(Of Control)())
         If form.BottomDockTab IsNot Nothing Then pages.AddRange(form.BottomDockTab.TabPages.Cast(Of Control)())
+        ' The grids' handlers still run (and find the forms) while their pages go.
         For Each page As Control In pages
             page.Dispose()
         Next
-        For Each tab As C1.Win.C1Ribbon.RibbonTab In form.RibbonMenuStrip1.Tabs.Where(Function(t) t IsNot form.RibbonTab1 AndAlso Not form.DevelopTabs.Contains(t)).ToList()
-            form.RibbonMenuStrip1.Tabs.Remove(tab)
-        Next
+        GlobalProperties.Forms.Clear()
+        RemoveProjectTabs(form)
         GlobalProperties.CurrentTable = Nothing
         GlobalProperties.User = Nothing
         SystemReady = False
+    End Sub
+
+    ''' <summary>
+    ''' Takes the project's tabs out of the ribbon; the built-in tabs stay.
+    ''' </summary>
+    Private Sub RemoveProjectTabs(ByVal form As frmMain)
+        For Each tab As C1.Win.C1Ribbon.RibbonTab In form.RibbonMenuStrip1.Tabs.Where(Function(t) t IsNot form.RibbonTab1 AndAlso Not form.DevelopTabs.Contains(t)).ToList()
+            form.RibbonMenuStrip1.Tabs.Remove(tab)
+        Next
     End Sub
 
     ''' <summary>
@@ -237,6 +245,20 @@ Friend Module ProjectLoader
                                              If Not style.BackColor.IsEmpty Then e.CellStyle.BackColor = style.BackColor
                                              If Not style.ForeColor.IsEmpty Then e.CellStyle.ForeColor = style.ForeColor
                                          End Sub
+        End If
+        ' BeforeShowContextMenu picks the menu (ContextMenus) a right-click on the grid shows, or cancels it.
+        Dim beforeShowContextMenu As MethodInfo = Handler(code, "BeforeShowContextMenu")
+        If beforeShowContextMenu IsNot Nothing Then
+            g.ContextMenuStrip = New ContextMenuStrip
+            AddHandler g.ContextMenuStrip.Opening, Sub(s As Object, e As System.ComponentModel.CancelEventArgs)
+                                                       Dim at As Point = g.PointToClient(Control.MousePosition)
+                                                       Dim hit As DataGridViewHitTestType = g.HitTest(at.X, at.Y).Type
+                                                       Dim args As New BeforeShowContextMenuEventArgs(t, If(hit = DataGridViewHitTestType.Cell, HitTypeEnum.Cell, If(hit = DataGridViewHitTestType.ColumnHeader, HitTypeEnum.ColumnHeader, If(hit = DataGridViewHitTestType.RowHeader, HitTypeEnum.RowHeader, HitTypeEnum.None))))
+                                                       RunUserCode(beforeShowContextMenu, args)
+                                                       Dim menu As C1ContextMenu = Nothing
+                                                       e.Cancel = args.Cancel OrElse args.Menu Is Nothing OrElse Not C1ContextMenus.TryGetValue(args.Menu.Name, menu)
+                                                       If Not e.Cancel Then C1ContextMenu.Fill(g.ContextMenuStrip.Items, menu.CommandLinks)
+                                                   End Sub
         End If
         If doubleClick IsNot Nothing Then
             AddHandler g.DoubleClick, Sub() RunUserCode(doubleClick, New RowColEventArgs(t, t.Current, If(g.CurrentCell.Col < g.Cols.Fixed, Nothing, colAt(g.CurrentCell.Col))))
@@ -386,13 +408,23 @@ Friend Module ProjectLoader
     End Sub
 
     ''' <summary>
-    ''' Builds the ribbon rows (Type a RibbonItemTypeEnum: tabs, their groups, the groups' buttons, in
-    ''' the order of Sort) into the main window's ribbon; a button's click runs Click_ and its id, the mouse entering a group MouseEnter_ and its id.
+    ''' The ribbon rows the ribbon was built from (SysRibbon) and the ribbon's part.
+    ''' </summary>
+    Friend RibbonRows As System.Data.DataTable
+    Friend RibbonCode As Type
+
+    ''' <summary>
+    ''' Builds the ribbon rows (Type a RibbonItemTypeEnum: tabs, their groups, the groups' items of
+    ''' their kind, in the order of Sort) into the main window's ribbon, and the context menus
+    ''' (ContextMenus: a ContextMenu row, its commands and command menus); a click runs Click_ and
+    ''' the item's id, the mouse entering a group MouseEnter_ and its id.
     ''' </summary>
     Private Sub BuildRibbon(ByVal form As frmMain, ByVal rows As System.Data.DataTable, ByVal code As Type)
+        RibbonRows = rows
+        RibbonCode = code
         Dim children = Function(parent As String) rows.Select("[Parent] = '" & parent & "'", "Sort")
         Dim first As C1.Win.C1Ribbon.RibbonTab = Nothing
-        For Each tabRow As System.Data.DataRow In children("")
+        For Each tabRow As System.Data.DataRow In children("").Where(Function(r) CInt(r("Type")) = RibbonItemTypeEnum.Tab)
             Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString()}
             For Each groupRow As System.Data.DataRow In children(tabRow("Id").ToString())
                 Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = groupRow("Name").ToString(), .Text = groupRow("Text").ToString()}
@@ -400,11 +432,7 @@ Friend Module ProjectLoader
                 Dim groupWrapper As New RibbonMenu.Group(group)
                 If mouseEnter IsNot Nothing Then AddHandler group.MouseEnter, Sub() RunUserCode(mouseEnter, New RibbonGroupEventArgs(groupWrapper))
                 For Each itemRow As System.Data.DataRow In children(groupRow("Id").ToString())
-                    Dim button As New C1.Win.C1Ribbon.RibbonButton With {.Name = itemRow("Name").ToString(), .Text = itemRow("Text").ToString(), .UserData = itemRow("Id").ToString()}
-                    Dim click As MethodInfo = Handler(code, "Click_" & itemRow("Id").ToString())
-                    Dim wrapper As New RibbonMenu.Button With {._nativeItem = button, .RibbonButton = button}
-                    If click IsNot Nothing Then AddHandler button.Click, Sub() RunUserCode(click, New RibbonButtonEventArgs(wrapper))
-                    group.Items.Add(button)
+                    group.Items.Add(NewRibbonItem(form, itemRow, children, code))
                 Next
                 tab.Groups.Add(group)
             Next
@@ -412,6 +440,151 @@ Friend Module ProjectLoader
             If first Is Nothing Then first = tab
         Next
         If first IsNot Nothing Then form.RibbonMenuStrip1.SelectedTab = first
+        C1ContextMenus.Clear()
+        For Each menuRow As System.Data.DataRow In children("").Where(Function(r) CInt(r("Type")) = RibbonItemTypeEnum.ContextMenu)
+            Dim menu As New C1ContextMenu With {.Name = menuRow("Name").ToString(), .Text = menuRow("Text").ToString()}
+            AddContextLinks(menu.CommandLinks, menuRow, children, code)
+            C1ContextMenus(menu.Name) = menu
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Builds the project's tabs again from the rows (the designer's); the built-in tabs stay.
+    ''' </summary>
+    Friend Sub RebuildRibbon(ByVal form As frmMain, ByVal rows As System.Data.DataTable)
+        RemoveProjectTabs(form)
+        BuildRibbon(form, rows, RibbonCode)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the designed rows into SysRibbon in place of the old ones and builds the ribbon from them.
+    ''' </summary>
+    Friend Sub SaveRibbon(ByVal form As frmMain, ByVal rows As System.Data.DataTable)
+        Using connection As New OdbcConnection(ConnectionString(ProjectFile))
+            connection.Open()
+            Using transaction As OdbcTransaction = connection.BeginTransaction()
+                Using delete As New OdbcCommand("DELETE FROM [" & RibbonTableName & "]", connection, transaction)
+                    delete.ExecuteNonQuery()
+                End Using
+                For Each r As System.Data.DataRow In rows.Select()
+                    Using insert As New OdbcCommand("INSERT INTO [" & RibbonTableName & "] (Id, Parent, Type, Name, Text, Sort) VALUES (?, ?, ?, ?, ?, ?)", connection, transaction)
+                        For Each column As String In {"Id", "Parent", "Type", "Name", "Text", "Sort"}
+                            insert.Parameters.AddWithValue(column, r(column))
+                        Next
+                        insert.ExecuteNonQuery()
+                    End Using
+                Next
+                transaction.Commit()
+            End Using
+        End Using
+        Dim saved As System.Data.DataTable = RibbonRows
+        saved.Clear()
+        For Each r As System.Data.DataRow In rows.Select()
+            saved.ImportRow(r)
+        Next
+        saved.AcceptChanges()
+        RebuildRibbon(form, saved)
+    End Sub
+
+    ''' <summary>
+    ''' The ribbon item of a row, of its kind: a combo box lists its rows' texts, a menu or split
+    ''' button drops its rows down, the built-in lists (menus) hold the project's paper sizes, forms
+    ''' (a click shows one) or table pages (a click selects one); a click runs Click_ and the item's
+    ''' id, or with none in the part the command's action (CommandHandler).
+    ''' </summary>
+    Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
+        Dim id As String = row("Id").ToString()
+        Dim item As C1.Win.C1Ribbon.RibbonItem
+        Dim list As New Dictionary(Of String, Action)
+        Select Case CType(CInt(row("Type")), RibbonItemTypeEnum)
+            Case RibbonItemTypeEnum.CheckBox : item = New C1.Win.C1Ribbon.RibbonCheckBox
+            Case RibbonItemTypeEnum.ColorPicker : item = New C1.Win.C1Ribbon.RibbonColorPicker
+            Case RibbonItemTypeEnum.ComboBox : item = New C1.Win.C1Ribbon.RibbonComboBox
+            Case RibbonItemTypeEnum.TextBox : item = New C1.Win.C1Ribbon.RibbonTextBox
+            Case RibbonItemTypeEnum.FontComboBox : item = New C1.Win.C1Ribbon.RibbonFontComboBox
+            Case RibbonItemTypeEnum.Label : item = New C1.Win.C1Ribbon.RibbonLabel
+            Case RibbonItemTypeEnum.MenuButton : item = New C1.Win.C1Ribbon.RibbonMenu
+            Case RibbonItemTypeEnum.Separator : item = New C1.Win.C1Ribbon.RibbonSeparator
+            Case RibbonItemTypeEnum.SplitButton : item = New C1.Win.C1Ribbon.RibbonSplitButton
+            Case RibbonItemTypeEnum.ToggleButton : item = New C1.Win.C1Ribbon.RibbonToggleButton
+            Case RibbonItemTypeEnum.DatePicker : item = New C1.Win.C1Ribbon.RibbonDatePicker
+            Case RibbonItemTypeEnum.NumericBox : item = New C1.Win.C1Ribbon.RibbonNumericBox
+            Case RibbonItemTypeEnum.ProgressBar : item = New C1.Win.C1Ribbon.RibbonProgressBar
+            Case RibbonItemTypeEnum.PaperList, RibbonItemTypeEnum.WindowList, RibbonItemTypeEnum.TableViewList, RibbonItemTypeEnum.GroupTableList,
+                 RibbonItemTypeEnum.CrossTableList, RibbonItemTypeEnum.SubtotalModeList, RibbonItemTypeEnum.ExcelReportList, RibbonItemTypeEnum.CodeReportList
+                item = New C1.Win.C1Ribbon.RibbonMenu
+                Select Case CType(CInt(row("Type")), RibbonItemTypeEnum)
+                    Case RibbonItemTypeEnum.PaperList
+                        For Each paper As String In [Enum].GetNames(GetType(System.Drawing.Printing.PaperKind)).Where(Function(p) p <> "Custom")
+                            list(paper) = Nothing
+                        Next
+                    Case RibbonItemTypeEnum.WindowList
+                        For Each f As WinForm.Form In GlobalProperties.Forms
+                            Dim shown As WinForm.Form = f
+                            list(f.Name) = Sub() shown.Show()
+                        Next
+                    Case RibbonItemTypeEnum.TableViewList
+                        For Each page As C1.Win.C1Command.C1DockingTabPage In form.MainPages.TabPages
+                            Dim selected As C1.Win.C1Command.C1DockingTabPage = page
+                            list(page.Text) = Sub() form.MainPages.SelectedTab = selected
+                        Next
+                End Select
+            Case Else : item = New C1.Win.C1Ribbon.RibbonButton
+        End Select
+        item.Name = row("Name").ToString()
+        item.Text = row("Text").ToString()
+        item.UserData = id
+        Dim items As C1.Win.C1Ribbon.RibbonItemCollection = If(TryCast(item, C1.Win.C1Ribbon.RibbonComboBox)?.Items, If(TryCast(item, C1.Win.C1Ribbon.RibbonMenu)?.Items, TryCast(item, C1.Win.C1Ribbon.RibbonSplitButton)?.Items))
+        If items IsNot Nothing Then
+            For Each entry As KeyValuePair(Of String, Action) In list
+                Dim listItem As New C1.Win.C1Ribbon.RibbonButton With {.Name = entry.Key, .Text = entry.Key}
+                Dim run As Action = entry.Value
+                If run IsNot Nothing Then AddHandler listItem.Click, Sub() run()
+                items.Add(listItem)
+            Next
+            For Each childRow As System.Data.DataRow In children(id)
+                items.Add(NewRibbonItem(form, childRow, children, code))
+            Next
+        End If
+        If list.Count = 0 AndAlso Not TypeOf item Is C1.Win.C1Ribbon.RibbonMenu Then
+            Dim click As MethodInfo = Handler(code, "Click_" & id)
+            Dim wrapper As New RibbonMenu.Button With {._nativeItem = item, .RibbonButton = TryCast(item, C1.Win.C1Ribbon.RibbonButton)}
+            If click IsNot Nothing Then
+                AddHandler item.Click, Sub() RunUserCode(click, New RibbonButtonEventArgs(wrapper))
+            Else
+                Dim commandHandler As New CommandHandler(item)
+            End If
+        End If
+        Return item
+    End Function
+
+    ''' <summary>
+    ''' The links of a context menu's rows: a command (its click runs Click_ and its id, or with none
+    ''' the command's action), a command menu with its own rows, a separator line before the next link.
+    ''' </summary>
+    Private Sub AddContextLinks(ByVal links As C1.Win.C1Command.C1CommandLinks, ByVal parent As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type)
+        Dim beginGroup As Boolean
+        For Each r As System.Data.DataRow In children(parent("Id").ToString())
+            If CInt(r("Type")) = RibbonItemTypeEnum.Separator Then beginGroup = True : Continue For
+            Dim isMenu As Boolean = CInt(r("Type")) = RibbonItemTypeEnum.ContextCommandMenu
+            Dim command As C1.Win.C1Command.C1Command = If(isMenu, New C1.Win.C1Command.C1CommandMenu, New C1.Win.C1Command.C1Command)
+            command.Name = r("Name").ToString()
+            command.Text = r("Text").ToString()
+            Dim link As New C1.Win.C1Command.C1CommandLink With {.Command = command, .BeginGroup = beginGroup}
+            beginGroup = False
+            If isMenu Then
+                AddContextLinks(DirectCast(command, C1.Win.C1Command.C1CommandMenu).CommandLinks, r, children, code)
+            Else
+                Dim click As MethodInfo = Handler(code, "Click_" & r("Id").ToString())
+                Dim wrapper As New RibbonMenu.ContextCommand With {.Link = link}
+                If click IsNot Nothing Then
+                    AddHandler command.Click, Sub() RunUserCode(click, New ContextCommandEventArgs(wrapper))
+                Else
+                    Dim commandHandler As New CommandHandler(command)
+                End If
+            End If
+            links.Add(link)
+        Next
     End Sub
 
 End Module

@@ -7,6 +7,13 @@ Namespace RibbonMenu
 
         Private ht As System.Collections.Generic.Dictionary(Of String, C1ContextMenu)
 
+        ''' <summary>
+        ''' The project's context menus by name (ProjectLoader builds them from SysRibbon).
+        ''' </summary>
+        Friend Sub New()
+            ht = ProjectGlobals.C1ContextMenus
+        End Sub
+
         Default Public ReadOnly Property Items(ByVal index As Integer) As ContextMenu
             Get
                 ' Values are copied into a new array on every lookup, so a loop over all indexes

@@ -71,7 +71,9 @@ Partial Public Module Project
     ''' 进入功能区设计模式。
     ''' </summary>
     Public Sub Redirect()
-
+        Using designer As New RibbonItemsForm(False) With {.DataTable = RibbonRows.Copy()}
+            designer.ShowDialog(_mainForm)
+        End Using
     End Sub
 
     ''' <summary>

@@ -40,6 +40,13 @@ Namespace C1.Win.C1Command
         Public Property Checked As Boolean
         Public Property CheckAutoToggle As Boolean
         Public Property Image As Image
+
+        Public Event Click As EventHandler
+
+        ' Raises Click, as a click on a link to the command does.
+        Public Sub PerformClick()
+            RaiseEvent Click(Me, EventArgs.Empty)
+        End Sub
     End Class
 
     Public Class C1CommandControl

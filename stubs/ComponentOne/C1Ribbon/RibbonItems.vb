@@ -175,8 +175,18 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonComboBox
         Inherits RibbonItem
 
+        ' The list: the Text of each item, shown again each time the list drops down.
+        Public ReadOnly Property Items As New RibbonItemCollection
+
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return New ToolStripComboBox()
+            Dim box As New ToolStripComboBox()
+            Dim fill = Sub()
+                           box.Items.Clear()
+                           box.Items.AddRange(Items.Select(Function(i) CObj(i.Text)).ToArray())
+                       End Sub
+            fill()
+            AddHandler box.DropDown, Sub() fill()
+            Return box
         End Function
     End Class
 
@@ -217,8 +227,37 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonProgressBar
         Inherits RibbonItem
 
+        Private ReadOnly _bar As New ToolStripProgressBar()
+
+        Public Property Minimum As Integer
+            Get
+                Return _bar.Minimum
+            End Get
+            Set(value As Integer)
+                _bar.Minimum = value
+            End Set
+        End Property
+
+        Public Property Maximum As Integer
+            Get
+                Return _bar.Maximum
+            End Get
+            Set(value As Integer)
+                _bar.Maximum = value
+            End Set
+        End Property
+
+        Public Property Value As Integer
+            Get
+                Return _bar.Value
+            End Get
+            Set(value As Integer)
+                _bar.Value = value
+            End Set
+        End Property
+
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return New ToolStripProgressBar()
+            Return _bar
         End Function
     End Class
 
@@ -288,12 +327,38 @@ Namespace C1.Win.C1Ribbon
         End Function
     End Class
 
+    ' A button with an arrow that drops down its Items; a click on the button part raises Click.
     Public Class RibbonSplitButton
         Inherits RibbonItem
+
+        Public ReadOnly Property Items As New RibbonItemCollection
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return DropDownOf(New ToolStripSplitButton(), Items)
+        End Function
+
+        ' The drop-down lists the items' tool items as it opens.
+        Friend Shared Function DropDownOf(button As ToolStripDropDownItem, items As RibbonItemCollection) As ToolStripItem
+            AddHandler button.DropDownOpening, Sub()
+                                                   button.DropDownItems.Clear()
+                                                   For Each it In items
+                                                       button.DropDownItems.Add(it.ToolItem)
+                                                   Next
+                                               End Sub
+            button.DropDownItems.Add(New ToolStripSeparator())
+            Return button
+        End Function
     End Class
 
+    ' A menu button: a click drops down its Items.
     Public Class RibbonMenu
         Inherits RibbonItem
+
+        Public ReadOnly Property Items As New RibbonItemCollection
+
+        Friend Overrides Function CreateToolItem() As ToolStripItem
+            Return RibbonSplitButton.DropDownOf(New ToolStripDropDownButton(), Items)
+        End Function
     End Class
 
     Public Class RibbonColorPicker
