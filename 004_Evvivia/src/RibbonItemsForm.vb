@@ -147,7 +147,8 @@ Partial Friend Class RibbonItemsForm
         End If
         PropertyGrid1.SelectedObject = item
         PropertyGrid2.SelectedObject = item
-        txtCode.Clear()
+        Dim selected As GridItem = PropertyGrid2.SelectedGridItem
+        ShowHandler(If(selected Is Nothing OrElse selected.PropertyDescriptor Is Nothing, Nothing, selected.PropertyDescriptor.Name))
     End Sub
 
     ''' <summary>
@@ -170,8 +171,13 @@ Partial Friend Class RibbonItemsForm
     ''' The code of the event chosen: the handler of the ribbon's part that runs it.
     ''' </summary>
     Private Sub PropertyGrid2_SelectedGridItemChanged(ByVal sender As Object, ByVal e As SelectedGridItemChangedEventArgs) Handles PropertyGrid2.SelectedGridItemChanged
-        If selectedRow Is Nothing OrElse e.NewSelection Is Nothing OrElse e.NewSelection.PropertyDescriptor Is Nothing OrElse RibbonCode Is Nothing Then Return
-        Dim handler As String = e.NewSelection.PropertyDescriptor.Name & "_" & selectedRow("Id").ToString()
+        ShowHandler(If(e.NewSelection Is Nothing OrElse e.NewSelection.PropertyDescriptor Is Nothing, Nothing, e.NewSelection.PropertyDescriptor.Name))
+    End Sub
+
+    Private Sub ShowHandler(ByVal eventName As String)
+        txtCode.Clear()
+        If selectedRow Is Nothing OrElse eventName Is Nothing OrElse RibbonCode Is Nothing Then Return
+        Dim handler As String = eventName & "_" & selectedRow("Id").ToString()
         Dim part As String = RibbonCode.Assembly.GetName().Name
         txtCode.Text = If(RibbonCode.GetMethod(handler, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.IgnoreCase) IsNot Nothing,
                           part & " 的 UserCode." & handler & " 处理此事件。",
