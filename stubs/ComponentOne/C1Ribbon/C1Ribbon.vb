@@ -27,13 +27,13 @@ Namespace C1.Win.C1Ribbon
         Inherits Control
 
         Private ReadOnly _tabStrip As New ToolStrip With {.GripStyle = ToolStripGripStyle.Hidden, .Dock = DockStyle.Top}
-        Private ReadOnly _body As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False, .Padding = New Padding(2)}
+        Private ReadOnly _body As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False, .Padding = New Padding(2), .AutoScroll = True}
         Private _selected As RibbonTab
 
         Public Sub New()
             Tabs = New RibbonTabCollection With {.OnChange = AddressOf Rebuild}
             Dock = DockStyle.Top
-            Height = 130
+            Height = 130 + SystemInformation.HorizontalScrollBarHeight
             Controls.Add(_body)
             Controls.Add(_tabStrip)
             AddHandler _body.SizeChanged, Sub() FitGroups()
@@ -77,9 +77,10 @@ Namespace C1.Win.C1Ribbon
             _body.ResumeLayout()
         End Sub
 
+        ' The groups leave room for the scroll bar that a tab wider than the window shows.
         Private Sub FitGroups()
             For Each c As Control In _body.Controls
-                c.Height = Math.Max(40, _body.ClientSize.Height - _body.Padding.Vertical - c.Margin.Vertical)
+                c.Height = Math.Max(40, _body.Height - SystemInformation.HorizontalScrollBarHeight - _body.Padding.Vertical - c.Margin.Vertical)
             Next
         End Sub
     End Class
