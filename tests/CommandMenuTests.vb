@@ -25,7 +25,7 @@ Public Class CommandMenuTests
     End Sub
 
     ''' <summary>
-    ''' 筛选|包含 asks for the text and keeps the rows of the current table whose current column holds
+    ''' 筛选|包含 asks for the text (TextFilterForm) and keeps the rows of the current table whose current column holds
     ''' it; 数据表|刷新 reads the table again from the file.
     ''' </summary>
     <Fact>
@@ -36,10 +36,10 @@ Public Class CommandMenuTests
         Application.DoEvents()
         g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "客户姓名").Index)
         JobTablesTests.Later(Function()
-                                 Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                                 Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) TypeOf f Is TextFilterForm)
                                  If box Is Nothing Then Return False
-                                 ProjectTests.AllControls(box).OfType(Of TextBox)().First().Text = "先生"
-                                 box.AcceptButton.PerformClick()
+                                 box.Controls("TextBox1").Text = "先生"
+                                 DirectCast(box.Controls("Button1"), Button).PerformClick()
                                  Return True
                              End Function)
         ClickEntry(_form, "筛选", "包含")

@@ -11,4 +11,27 @@ Partial Class DateRangeForm
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents C1DateEdit2 As C1.Win.C1Input.C1DateEdit
     Friend WithEvents Label2 As System.Windows.Forms.Label
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Text = "从:", .Location = New System.Drawing.Point(12, 18), .Size = New System.Drawing.Size(40, 18)}
+        Me.C1DateEdit1 = New C1.Win.C1Input.C1DateEdit With {.Name = "C1DateEdit1", .Location = New System.Drawing.Point(52, 15), .Size = New System.Drawing.Size(220, 21), .TabIndex = 0}
+        Me.Label2 = New System.Windows.Forms.Label With {.Name = "Label2", .Text = "到:", .Location = New System.Drawing.Point(12, 51), .Size = New System.Drawing.Size(40, 18)}
+        Me.C1DateEdit2 = New C1.Win.C1Input.C1DateEdit With {.Name = "C1DateEdit2", .Location = New System.Drawing.Point(52, 48), .Size = New System.Drawing.Size(220, 21), .TabIndex = 1}
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "确定", .Location = New System.Drawing.Point(116, 84), .Size = New System.Drawing.Size(75, 25), .TabIndex = 2}
+        Me.Button2 = New System.Windows.Forms.Button With {.Name = "Button2", .Text = "取消", .Location = New System.Drawing.Point(197, 84), .Size = New System.Drawing.Size(75, 25), .TabIndex = 3, .DialogResult = System.Windows.Forms.DialogResult.Cancel}
+        Me.SuspendLayout()
+        Me.Controls.AddRange({Me.Label1, Me.C1DateEdit1, Me.Label2, Me.C1DateEdit2, Me.Button1, Me.Button2})
+        Me.AcceptButton = Me.Button1
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(284, 121)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Name = "DateRangeForm"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

@@ -12,4 +12,26 @@ Partial Class TextFilterForm
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Location = New System.Drawing.Point(12, 15), .Size = New System.Drawing.Size(260, 18)}
+        Me.TextBox1 = New System.Windows.Forms.TextBox With {.Name = "TextBox1", .Location = New System.Drawing.Point(12, 38), .Size = New System.Drawing.Size(260, 21), .TabIndex = 0}
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "确定", .Location = New System.Drawing.Point(116, 72), .Size = New System.Drawing.Size(75, 25), .TabIndex = 1}
+        Me.Button2 = New System.Windows.Forms.Button With {.Name = "Button2", .Text = "取消", .Location = New System.Drawing.Point(197, 72), .Size = New System.Drawing.Size(75, 25), .TabIndex = 2, .DialogResult = System.Windows.Forms.DialogResult.Cancel}
+        Me.SuspendLayout()
+        Me.Controls.AddRange({Me.Label1, Me.TextBox1, Me.Button1, Me.Button2})
+        Me.AcceptButton = Me.Button1
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(284, 109)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Name = "TextFilterForm"
+        Me.Text = "文本筛选"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

@@ -6,6 +6,18 @@ Option Compare Text
 ''' <remarks></remarks>
 Public Class FilterEventArgs
 
+    Friend Sub New(ByVal table As Table, ByVal filter As String)
+        _Table = table
+        _Filter = filter
+    End Sub
+
+    ''' <summary>Whether a handler set Cancel (the filter is then not set).</summary>
+    Friend ReadOnly Property Canceled As Boolean
+        Get
+            Return _Cancel
+        End Get
+    End Property
+
     ''' <summary>
     ''' Only a getter exists, so a handler can read the table but cannot replace it.
     ''' </summary>

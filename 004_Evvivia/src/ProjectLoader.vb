@@ -171,7 +171,7 @@ Friend Module ProjectLoader
         Return asm.GetType("UserCode", True)
     End Function
 
-    Private Function Handler(ByVal code As Type, ByVal name As String) As MethodInfo
+    Friend Function Handler(ByVal code As Type, ByVal name As String) As MethodInfo
         Return code.GetMethod(name, BindingFlags.Public Or BindingFlags.Static Or BindingFlags.IgnoreCase)
     End Function
 

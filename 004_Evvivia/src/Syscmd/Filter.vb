@@ -118,19 +118,148 @@ Namespace Syscmd
 
 #End Region
 
+#Region "日期、数值、值列表、区间和高级筛选"
+
+        ''' <summary>当天 (日期等于): the rows of that day.</summary>
+        Public Sub DateEquals()
+            Ask(Function(t, c) New DateFilterForm(t, c, DateFilterForm.DateCompareOperator.等于))
+        End Sub
+
+        ''' <summary>非当天 (日期不等于)。</summary>
+        Public Sub DateNotEquals()
+            Ask(Function(t, c) New DateFilterForm(t, c, DateFilterForm.DateCompareOperator.不等于))
+        End Sub
+
+        ''' <summary>早于。</summary>
+        Public Sub Before()
+            Ask(Function(t, c) New DateFilterForm(t, c, DateFilterForm.DateCompareOperator.早于))
+        End Sub
+
+        ''' <summary>不早于。</summary>
+        Public Sub NotBefore()
+            Ask(Function(t, c) New DateFilterForm(t, c, DateFilterForm.DateCompareOperator.不早于))
+        End Sub
+
+        ''' <summary>晚于。</summary>
+        Public Sub After()
+            Ask(Function(t, c) New DateFilterForm(t, c, DateFilterForm.DateCompareOperator.晚于))
+        End Sub
+
+        ''' <summary>不晚于。</summary>
+        Public Sub NotAfter()
+            Ask(Function(t, c) New DateFilterForm(t, c, DateFilterForm.DateCompareOperator.不晚于))
+        End Sub
+
+        ''' <summary>等于 (数值)。</summary>
+        Public Sub NumberEquals()
+            Ask(Function(t, c) New NumericFilterForm(t, c, NumericFilterForm.NumericCompareOperator.等于))
+        End Sub
+
+        ''' <summary>不等于 (数值)。</summary>
+        Public Sub NumberNotEquals()
+            Ask(Function(t, c) New NumericFilterForm(t, c, NumericFilterForm.NumericCompareOperator.不等于))
+        End Sub
+
+        ''' <summary>大于。</summary>
+        Public Sub Greater()
+            Ask(Function(t, c) New NumericFilterForm(t, c, NumericFilterForm.NumericCompareOperator.大于))
+        End Sub
+
+        ''' <summary>不大于。</summary>
+        Public Sub NotGreater()
+            Ask(Function(t, c) New NumericFilterForm(t, c, NumericFilterForm.NumericCompareOperator.不大于))
+        End Sub
+
+        ''' <summary>小于。</summary>
+        Public Sub Less()
+            Ask(Function(t, c) New NumericFilterForm(t, c, NumericFilterForm.NumericCompareOperator.小于))
+        End Sub
+
+        ''' <summary>不小于。</summary>
+        Public Sub NotLess()
+            Ask(Function(t, c) New NumericFilterForm(t, c, NumericFilterForm.NumericCompareOperator.不小于))
+        End Sub
+
+        ''' <summary>日期介于: the rows from the first day to the last.</summary>
+        Public Sub DateBetween()
+            Ask(Function(t, c) New DateRangeForm(t, c, True))
+        End Sub
+
+        ''' <summary>日期不介于。</summary>
+        Public Sub DateNotBetween()
+            Ask(Function(t, c) New DateRangeForm(t, c, False))
+        End Sub
+
+        ''' <summary>介于 (数值)。</summary>
+        Public Sub NumberBetween()
+            Ask(Function(t, c) New NumericRangeForm(t, c, True))
+        End Sub
+
+        ''' <summary>不介于 (数值)。</summary>
+        Public Sub NumberNotBetween()
+            Ask(Function(t, c) New NumericRangeForm(t, c, False))
+        End Sub
+
+        ''' <summary>选择值: the rows whose value is one of those picked or typed (CheckListForm).</summary>
+        Public Sub SelectValues()
+            Ask(Function(t, c) New CheckListForm(t))
+        End Sub
+
+        ''' <summary>勾选值: the rows whose value is one of those ticked (CheckListForm2).</summary>
+        Public Sub CheckValues()
+            Ask(Function(t, c) New CheckListForm2(t, c))
+        End Sub
+
+        ''' <summary>高级筛选: several conditions on the columns, and the filters kept.</summary>
+        Public Sub Advanced()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmFilterAdvanced(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>取消筛选: all rows shown again.</summary>
+        Public Sub ShowAll()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing Then ApplyFilter(t, "")
+        End Sub
+
+        ''' <summary>
+        ''' Shows the dialog made for the current table and column, when there is a current column.
+        ''' </summary>
+        Private Sub Ask(ByVal dialog As Func(Of Evvivia.Table, Evvivia.Col, Form))
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            Dim c As Evvivia.Col = CurrentCol(t)
+            If c Is Nothing Then Return
+            Using f As Form = dialog(t, c)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+#End Region
+
 #Region "筛选的实现"
 
         ''' <summary>
-        ''' Asks for the text and filters the current table on the current column with the operator.
-        ''' Values are compared as text; the negative operators also keep empty cells.
+        ''' Asks for the text in a TextFilterForm (the current cell's text given first), which filters
+        ''' the current table on the current column with the operator.
         ''' </summary>
         Friend Sub FilterString(ByVal op As TextFilterForm.TextCompareOperator)
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             Dim c As Evvivia.Col = CurrentCol(t)
             If c Is Nothing Then Return
             Dim cell As FlexGridEx.GridCell = t.Grid.CurrentCell
-            Dim v As String = InputBox(c.Caption, op.ToString(), If(cell.Row >= t.Grid.Rows.Fixed, CStr(t.Grid.Rows(cell.Row)(cell.Col)), ""))
-            If v = "" Then Return
+            Using f As New TextFilterForm(t, c, op, If(cell.Row >= t.Grid.Rows.Fixed, Convert.ToString(t.Grid.Rows(cell.Row)(cell.Col)), ""))
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The filter that keeps the rows whose value in the column compares with the text v by the
+        ''' operator. Values are compared as text; the negative operators also keep empty cells.
+        ''' </summary>
+        Friend Function TextFilter(ByVal c As Evvivia.Col, ByVal op As TextFilterForm.TextCompareOperator, ByVal v As String) As String
             Dim field As String = "Convert(" & FieldName(c) & ", 'System.String')"
             Dim expr As String
             Select Case op
@@ -150,8 +279,8 @@ Namespace Syscmd
                      TextFilterForm.TextCompareOperator.不包含, TextFilterForm.TextCompareOperator.不类似
                     expr = "NOT (" & expr & ") OR " & FieldName(c) & " IS NULL"
             End Select
-            ApplyFilter(t, expr)
-        End Sub
+            Return expr
+        End Function
 
         ''' <summary>
         ''' Mode 0 keeps the rows whose value in the current column occurs only once, mode 1 the
@@ -193,16 +322,41 @@ Namespace Syscmd
         End Function
 
         ''' <summary>
-        ''' Applies the filter to the view the table's grid shows; an expression the view rejects is
-        ''' reported and the old filter kept.
+        ''' Applies the filter to the view the table's grid shows, between the BeforeFilter (which may
+        ''' change the filter or cancel) and AfterFilter handlers of the table's code; an expression
+        ''' the view rejects is reported and the old filter kept. Whether the filter was applied.
         ''' </summary>
-        Friend Sub ApplyFilter(ByVal t As Evvivia.Table, ByVal filter As String)
+        Friend Function ApplyFilter(ByVal t As Evvivia.Table, ByVal filter As String) As Boolean
+            Dim e As New FilterEventArgs(t, filter)
+            Dim before As Reflection.MethodInfo = TableHandler(t, "BeforeFilter"), after As Reflection.MethodInfo = TableHandler(t, "AfterFilter")
+            If before IsNot Nothing Then ProjectLoader.RunUserCode(before, e)
+            If e.Canceled Then Return False
             Try
-                t.DataTable.BaseTable.DefaultView.RowFilter = filter
+                Dim check As New DataView(t.View.Table) With {.RowFilter = e.Filter}
+                t.Filter = e.Filter
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "筛选", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return False
             End Try
-        End Sub
+            If after IsNot Nothing Then ProjectLoader.RunUserCode(after, New FilterEventArgs(t, e.Filter))
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' The handler of the event in the code of the table's part (bound by name as ProjectLoader
+        ''' binds the table's events); Nothing when the table has no part or the part no handler.
+        ''' </summary>
+        Friend Function TableHandler(ByVal t As Evvivia.Table, ByVal name As String) As Reflection.MethodInfo
+            If t._assembly Is Nothing Then Return Nothing
+            Return ProjectLoader.Handler(t._assembly.GetType("UserCode", True), name)
+        End Function
+
+        ''' <summary>
+        ''' The column's caption, or its name when it has none, as the dialogs show it.
+        ''' </summary>
+        Friend Function Title(ByVal c As Evvivia.Col) As String
+            Return If(String.IsNullOrEmpty(c.Caption), c.Name, c.Caption)
+        End Function
 
         Friend Function FieldName(ByVal c As Evvivia.Col) As String
             Return "[" & c.DataCol.Name.Replace("\", "\\").Replace("]", "\]") & "]"
@@ -221,7 +375,7 @@ Namespace Syscmd
         ''' <summary>
         ''' The text for inside a LIKE pattern: wildcard and bracket characters are bracketed.
         ''' </summary>
-        Private Function LikeText(ByVal text As String) As String
+        Friend Function LikeText(ByVal text As String) As String
             Dim sb As New System.Text.StringBuilder
             For Each ch As Char In text
                 Select Case ch

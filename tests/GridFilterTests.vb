@@ -1,0 +1,121 @@
+Imports Evvivia
+
+''' <summary>
+''' Behind the key check: the grid's filter dialogs, find and replace and sort from the 筛选, 编辑 and
+''' 排序 tabs, on 维修工单 of a temp copy of the shipped project (GD0001 王先生, GD0002 陈女士,
+''' GD0003 刘先生).
+''' </summary>
+Public Class GridFilterTests
+    Inherits JobTests
+
+    Private ReadOnly _table As Table = GlobalProperties.Tables("维修工单")
+
+    ''' <summary>Makes the cell of the column in the row current, as a click does.</summary>
+    Private Sub Cell(ByVal column As String, Optional ByVal row As Integer = 0)
+        Dim g As DataGridView = _table.Grid
+        g.Focus()
+        Application.DoEvents()
+        g.CurrentCell = g.Rows(row).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = column).Index)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the entry and fills its dialog of type T like a user (message boxes answered OK); the
+    ''' messages shown.
+    ''' </summary>
+    Private Function Dialog(Of T As Form)(ByVal tab As String, ByVal entry As String, ByVal fill As Action(Of T)) As List(Of String)
+        Return JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, tab, entry), Sub() fill(Application.OpenForms.OfType(Of T)().First()))
+    End Function
+
+    ''' <summary>The 工单编号 of the rows shown.</summary>
+    Private Function Shown() As String
+        Return String.Join(" ", _table.Rows.Cast(Of Row)().Select(Function(r) CStr(r("工单编号"))))
+    End Function
+
+    <Fact>
+    Public Sub FilterDialogsFilterTheCurrentColumnAndRefuseEmptyOrWrongValues()
+        Cell("客户姓名")
+        Assert.Equal({"请输入筛选内容。"}, Dialog(Of TextFilterForm)("筛选", "开头是", Sub(f)
+                                                                                  f.TextBox1.Text = ""
+                                                                                  f.Button1.PerformClick()
+                                                                                  f.TextBox1.Text = "王"
+                                                                                  f.Button1.PerformClick()
+                                                                              End Sub))
+        Assert.Equal("GD0001", Shown())
+        CommandMenuTests.ClickEntry(_form, "筛选", "取消筛选")
+        Assert.Equal("GD0001 GD0002 GD0003", Shown())
+
+        Cell("建单时间")
+        Assert.Equal({"请输入日期。"}, Dialog(Of DateFilterForm)("筛选", "早于", Sub(f)
+                                                                             f.C1DateEdit1.Text = "abc"
+                                                                             f.Button1.PerformClick()
+                                                                             f.C1DateEdit1.Text = "2026-12-10"
+                                                                             f.Button1.PerformClick()
+                                                                         End Sub))
+        Assert.Equal("GD0001", Shown())
+        Cell("建单时间")
+        Assert.Equal({"起始日期不能晚于结束日期。"}, Dialog(Of DateRangeForm)("筛选", "日期介于", Sub(f)
+                                                                                         f.C1DateEdit1.Text = "2026-12-14"
+                                                                                         f.C1DateEdit2.Text = "2026-12-10"
+                                                                                         f.Button1.PerformClick()
+                                                                                         f.C1DateEdit1.Text = "2026-12-10"
+                                                                                         f.C1DateEdit2.Text = "2026-12-14"
+                                                                                         f.Button1.PerformClick()
+                                                                                     End Sub))
+        Assert.Equal("GD0002 GD0003", Shown())
+
+        Cell("服务费")
+        Dialog(Of NumericFilterForm)("筛选", "大于", Sub(f)
+                                                     f.C1NumericEdit1.Text = "40"
+                                                     f.Button1.PerformClick()
+                                                 End Sub)
+        Assert.Equal("GD0001 GD0002", Shown())
+        Cell("服务费")
+        Dialog(Of NumericRangeForm)("筛选", "不介于", Sub(f)
+                                                         f.C1NumericEdit1.Text = "10"
+                                                         f.C1NumericEdit2.Text = "60"
+                                                         f.Button1.PerformClick()
+                                                     End Sub)
+        Assert.Equal("GD0002 GD0003", Shown())
+
+        CommandMenuTests.ClickEntry(_form, "筛选", "取消筛选")
+        Cell("工程师")
+        Assert.Equal({"请勾选筛选的值。"}, Dialog(Of CheckListForm2)("筛选", "勾选值", Sub(f)
+                                                                                f.Button1.PerformClick()
+                                                                                f.CheckBox1.Checked = True
+                                                                                f.CheckedListBox1.SetItemChecked(f.CheckedListBox1.Items.IndexOf("李工"), False)
+                                                                                f.Button1.PerformClick()
+                                                                            End Sub))
+        Assert.Equal("GD0002", Shown())
+        CommandMenuTests.ClickEntry(_form, "筛选", "取消筛选")
+        Cell("处理状态")
+        Dialog(Of CheckListForm)("筛选", "选择值", Sub(f)
+                                                   f.CheckedListBox1.SetItemChecked(f.CheckedListBox1.Items.IndexOf("满意结单"), True)
+                                                   f.TextBox1.Text &= ",等待调度"
+                                                   f.Button1.PerformClick()
+                                               End Sub)
+        Assert.Equal("GD0001 GD0003", Shown())
+
+        Dim kept As Object() = Nothing
+        Assert.Equal({"没有列""费用""。", "列""服务费""的值""多""不对。"}, Dialog(Of frmFilterAdvanced)("筛选", "高级筛选", Sub(f)
+            Dim g As DataGridView = f.C1FlexGrid1
+            Dim fill = Sub(row As Integer, values As String())
+                           For i As Integer = 0 To 2
+                               g.Rows(row).Cells(i).Value = values(i)
+                           Next
+                       End Sub
+            fill(0, {"费用", ">", "10"})
+            f.btnOK.PerformClick()
+            f.btnClear.PerformClick()
+            fill(0, {"服务费", ">", "多"})
+            f.btnOK.PerformClick()
+            g.Rows(0).Cells(2).Value = "10"
+            fill(1, {"产品品牌", "包含", "海"})
+            f.btnSave.PerformClick()
+            kept = f.ListBox1.Items.Cast(Of Object)().ToArray()
+            f.btnOK.PerformClick()
+        End Sub))
+        Assert.Equal("GD0002", Shown())
+        Assert.Equal({"([服务费] > 10) AND (Convert([产品品牌], 'System.String') LIKE '*海*')"}, kept)
+        Assert.Equal("", Errors)
+    End Sub
+End Class
