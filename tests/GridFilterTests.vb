@@ -118,4 +118,26 @@ Public Class GridFilterTests
         Assert.Equal({"([服务费] > 10) AND (Convert([产品品牌], 'System.String') LIKE '*海*')"}, kept)
         Assert.Equal("", Errors)
     End Sub
+
+    <Fact>
+    Public Sub FindReplaceFindsTheNextMatchReplacesItAndAll()
+        Cell("客户姓名", 1)
+        Dim found As New List(Of Integer)
+        Dim shown As List(Of String) = Dialog(Of FindReplaceForm)("编辑", "查找替换", Sub(f)
+            f.FindNext.PerformClick()
+            f.ContentFind.Text = "先生"
+            f.FindNext.PerformClick()
+            found.Add(_table.Position)
+            f.ContentReplace.Text = "女士"
+            f.cmdReplace.PerformClick()
+            found.Add(_table.Position)
+            f.cmdReplaceAll.PerformClick()
+            f.FindNext.PerformClick()
+            f.Button2.PerformClick()
+        End Sub)
+        Assert.Equal({"请输入查找内容。", "已替换 1 处。", "找不到""先生""。"}, shown)
+        Assert.Equal({2, 0}, found)
+        Assert.Equal({"王女士", "陈女士", "刘女士"}, _table.Rows.Cast(Of Row)().Select(Function(r) CStr(r("客户姓名"))))
+    End Sub
+
 End Class

@@ -15,6 +15,18 @@ Namespace Syscmd
         End Sub
 
         ''' <summary>
+        ''' 查找替换: finds and replaces in the current table (FindReplaceForm).
+        ''' </summary>
+        Public Sub FindReplace()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New FindReplaceForm(t)
+                f.IsReplaceWindow = True
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
         ''' The changes Undo took back in each table, last one last, for Redo; the table's undo list
         ''' (Table._undoList) holds the changes that can be undone.
         ''' </summary>
