@@ -140,4 +140,58 @@ Public Class GridFilterTests
         Assert.Equal({"王女士", "陈女士", "刘女士"}, _table.Rows.Cast(Of Row)().Select(Function(r) CStr(r("客户姓名"))))
     End Sub
 
+    ''' <summary>
+    ''' The table's code (its part's BeforeFilter/AfterFilter, BeforeSort/AfterSort) sees the filter
+    ''' and the sort, may change them or cancel: here the tests' own UserCode stands in for 维修工单's.
+    ''' </summary>
+    <Fact>
+    Public Sub SortAndFiltersRaiseTheirEventsToTheTablesCode()
+        Dim part As Reflection.Assembly = _table._assembly
+        _table._assembly = GetType(GridFilterTests).Assembly
+        Try
+            Global.UserCode.Seen.Clear()
+            Cell("客户姓名")
+            CommandMenuTests.ClickEntry(_form, "排序", "升序")
+            Assert.Equal("[客户姓名] DESC", _table.View.Sort)
+            Cell("客户姓名")
+            CommandMenuTests.ClickEntry(_form, "筛选", "为空")
+            Assert.Equal(3, _table.Rows.Count)
+            CommandMenuTests.ClickEntry(_form, "筛选", "非空")
+            Assert.Equal({"BeforeSort [客户姓名] ASC", "AfterSort [客户姓名] DESC", "BeforeFilter [客户姓名] IS NULL",
+                          "BeforeFilter [客户姓名] IS NOT NULL", "AfterFilter [客户姓名] IS NOT NULL"}, Global.UserCode.Seen)
+            Assert.All(Global.UserCode.Tables, Sub(t) Assert.Same(_table, t))
+        Finally
+            _table._assembly = part
+        End Try
+    End Sub
 End Class
+
+Namespace Global
+    ''' <summary>
+    ''' The table code of SortAndFiltersRaiseTheirEventsToTheTablesCode: sorts descending instead,
+    ''' and cancels a filter on empty cells.
+    ''' </summary>
+    Public Module UserCode
+        Friend ReadOnly Seen As New List(Of String), Tables As New List(Of Evvivia.Table)
+
+        Public Sub BeforeSort(ByVal e As Evvivia.SortEventArgs)
+            Seen.Add("BeforeSort " & e.Sort)
+            Tables.Add(e.Table)
+            e.Sort = e.Sort.Replace("ASC", "DESC")
+        End Sub
+
+        Public Sub AfterSort(ByVal e As Evvivia.SortEventArgs)
+            Seen.Add("AfterSort " & e.Sort)
+        End Sub
+
+        Public Sub BeforeFilter(ByVal e As Evvivia.FilterEventArgs)
+            Seen.Add("BeforeFilter " & e.Filter)
+            Tables.Add(e.Table)
+            e.Cancel = e.Filter.EndsWith(" IS NULL")
+        End Sub
+
+        Public Sub AfterFilter(ByVal e As Evvivia.FilterEventArgs)
+            Seen.Add("AfterFilter " & e.Filter)
+        End Sub
+    End Module
+End Namespace

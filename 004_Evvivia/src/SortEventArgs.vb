@@ -6,6 +6,11 @@ Option Compare Text
 ''' <remarks></remarks>
 Public Class SortEventArgs
 
+    Friend Sub New(ByVal table As Table, ByVal sort As String)
+        _Table = table
+        _Sort = sort
+    End Sub
+
     Private _Table As Table
     ''' <summary>
     ''' 获取触发事件的表

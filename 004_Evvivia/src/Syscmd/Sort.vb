@@ -26,13 +26,19 @@ Namespace Syscmd
 #End Region
 
         ''' <summary>
-        ''' Sorts the current table on the current column, descending when asked.
+        ''' Sorts the current table on the current column, descending when asked, between the
+        ''' BeforeSort (which may change the sort or cancel) and AfterSort handlers of the table's code.
         ''' </summary>
         Private Sub Sort(ByVal descending As Boolean)
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             Dim c As Evvivia.Col = Filter.CurrentCol(t)
             If c Is Nothing Then Return
-            t.DataTable.BaseTable.DefaultView.Sort = Filter.FieldName(c) & If(descending, " DESC", " ASC")
+            Dim e As New SortEventArgs(t, Filter.FieldName(c) & If(descending, " DESC", " ASC"))
+            Dim before As Reflection.MethodInfo = Filter.TableHandler(t, "BeforeSort"), after As Reflection.MethodInfo = Filter.TableHandler(t, "AfterSort")
+            If before IsNot Nothing Then ProjectLoader.RunUserCode(before, e)
+            If e.Cancel Then Return
+            t.View.Sort = e.Sort
+            If after IsNot Nothing Then ProjectLoader.RunUserCode(after, New SortEventArgs(t, e.Sort))
         End Sub
 
     End Module
