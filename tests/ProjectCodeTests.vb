@@ -138,7 +138,7 @@ Public Class ProjectCodeTests
         g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "统一零售价").Index)
         Application.DoEvents()
         JobTablesTests.Later(Function()
-                                 Dim f As CheckListForm = Dialog(Of CheckListForm)()
+                                 Dim f As frmTableColumnSlector = Dialog(Of frmTableColumnSlector)()
                                  If f Is Nothing Then Return False
                                  f.CheckedListBox1.SetItemChecked(f.CheckedListBox1.Items.IndexOf("统一零售价"), True)
                                  f.Button1.PerformClick()

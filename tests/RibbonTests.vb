@@ -160,19 +160,3 @@ Public Class RibbonTests
     End Sub
 End Class
 
-Namespace Global
-    ''' <summary>
-    ''' The test's own user code, named as a part's: RibbonTests makes its copy of the project run it.
-    ''' </summary>
-    Public Module UserCode
-        Public Clicked As String
-
-        Public Sub BeforeShowContextMenu(ByVal e As BeforeShowContextMenuEventArgs)
-            e.ContextMenu = GlobalProperties.ContextMenus("表格菜单")
-        End Sub
-
-        Public Sub Click_cc000001(ByVal e As ContextCommandEventArgs)
-            Clicked = e.Command.Text
-        End Sub
-    End Module
-End Namespace

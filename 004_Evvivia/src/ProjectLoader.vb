@@ -111,18 +111,23 @@ Friend Module ProjectLoader
         LoadRecentFiles()
         RecentFiles.Remove(file)
         RecentFiles.Add(file)
-        My.Settings.RecentFiles = String.Join("|", RecentFiles)
-        My.Settings.Save()
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(RecentFilesFile))
+        IO.File.WriteAllLines(RecentFilesFile, RecentFiles)
         form.ListRecentFiles()
         ProjectCode.RaiseProjectEvent("AfterOpenProject", EventArgs.Empty)
     End Sub
 
     ''' <summary>
-    ''' The projects opened before (those still there), the last one last, as the user's settings
-    ''' keep them between runs.
+    ''' The file that keeps the projects opened between runs, in the user's application data.
+    ''' </summary>
+    Private ReadOnly Property RecentFilesFile As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Evvivia", "RecentFiles.txt")
+
+    ''' <summary>
+    ''' The projects opened before (those still there), the last one last, as RecentFilesFile keeps
+    ''' them.
     ''' </summary>
     Friend Sub LoadRecentFiles()
-        If RecentFiles Is Nothing Then RecentFiles = My.Settings.RecentFiles.Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).Where(AddressOf IO.File.Exists).ToList()
+        If RecentFiles Is Nothing Then RecentFiles = If(IO.File.Exists(RecentFilesFile), IO.File.ReadAllLines(RecentFilesFile), {}).Where(AddressOf IO.File.Exists).ToList()
     End Sub
 
     ''' <summary>
@@ -184,7 +189,7 @@ Friend Module ProjectLoader
         Return asm.GetType("UserCode", True)
     End Function
 
-    Private Function Handler(ByVal code As Type, ByVal name As String) As MethodInfo
+    Friend Function Handler(ByVal code As Type, ByVal name As String) As MethodInfo
         Return code.GetMethod(name, BindingFlags.Public Or BindingFlags.Static Or BindingFlags.IgnoreCase)
     End Function
 

@@ -92,9 +92,9 @@ Namespace Syscmd
         Public Sub SetFunctionColumn()
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             If t Is Nothing Then Return
-            Using f As New CheckListForm(t)
+            Using f As New frmTableColumnSlector(t)
                 If f.ShowDialog() <> DialogResult.OK Then Return
-                SaveConfigValue(ProjectCode.FunctionColumnsPrefix & t.DataTable.Name, f._selectedItems)
+                SaveConfigValue(ProjectCode.FunctionColumnsPrefix & t.DataTable.Name, f.Cols)
             End Using
             ProjectCode.Compile()
         End Sub
