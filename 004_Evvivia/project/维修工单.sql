@@ -39,6 +39,10 @@ INSERT INTO SysTableExtend VALUES ('维修工单', '待件', '#C0E0FF', 'Navy');
 INSERT INTO SysTableExtend VALUES ('维修工单', '待换机', '#E0C0FF', 'Purple');
 INSERT INTO SysTableExtend VALUES ('维修工单', '超时', '#E0E0E0', 'Red');
 
+-- Column settings (Syscmd.Column): an expression column's expression, type (SQLite declaration) and
+-- place among the columns, a column's caption.
+CREATE TABLE SysExpression (TableName TEXT, Name TEXT, Expression TEXT, DataType TEXT, Caption TEXT, Sort INTEGER);
+
 -- Outer data sources: Config is the connection string, {ProjectPath} the project's folder.
 CREATE TABLE SysOuterSource (Name TEXT PRIMARY KEY, Config TEXT);
 INSERT INTO SysOuterSource VALUES ('pridalia', 'Driver=SQLite3;Database={ProjectPath}/维修工单.db');

@@ -27,4 +27,25 @@ Partial Class frmStructure
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents btnPrint As System.Windows.Forms.Button
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.C1FlexGrid1 = New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "C1FlexGrid1", .Location = New System.Drawing.Point(12, 12), .Size = New System.Drawing.Size(400, 300), .ReadOnly = True, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False, .TabIndex = 0}
+        Me.btnAdd = New System.Windows.Forms.Button With {.Name = "btnAdd", .Text = "追加列", .Location = New System.Drawing.Point(425, 12), .TabIndex = 1}
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "插入列", .Location = New System.Drawing.Point(425, 44), .TabIndex = 2}
+        Me.btnRename = New System.Windows.Forms.Button With {.Name = "btnRename", .Text = "修改列", .Location = New System.Drawing.Point(425, 76), .TabIndex = 3}
+        Me.btnDelete = New System.Windows.Forms.Button With {.Name = "btnDelete", .Text = "删除列", .Location = New System.Drawing.Point(425, 108), .TabIndex = 4}
+        Me.Button2 = New System.Windows.Forms.Button With {.Name = "Button2", .Text = "确定", .Location = New System.Drawing.Point(425, 257), .TabIndex = 5}
+        Me.Button3 = New System.Windows.Forms.Button With {.Name = "Button3", .Text = "取消", .Location = New System.Drawing.Point(425, 289), .TabIndex = 6, .DialogResult = DialogResult.Cancel}
+        Me.SuspendLayout()
+        Me.Controls.AddRange({Me.C1FlexGrid1, Me.btnAdd, Me.Button1, Me.btnRename, Me.btnDelete, Me.Button2, Me.Button3})
+        Me.CancelButton = Me.Button3
+        Me.ClientSize = New System.Drawing.Size(512, 324)
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.Name = "frmStructure"
+        Me.Text = "修改表结构"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class

@@ -15,7 +15,12 @@ Partial Public Module Row
         SelectedRowsFilter(1)
     End Sub
 
+    ''' <summary>
+    ''' Shows the rows a filter hid: the current table's filter is cleared.
+    ''' </summary>
     Public Sub ShowHideRows()
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t IsNot Nothing Then t.Filter = ""
     End Sub
 
     Public Sub MoveUp()

@@ -6,13 +6,32 @@ Namespace Syscmd
     Partial Public Module Table
 
         '菜单：数据表|新建数据表
+        ''' <summary>
+        ''' A new table (named and captioned in NewTableForm) with its key column _Identify in the
+        ''' database and SysTable, after the others; it opens as a new page.
+        ''' </summary>
         Public Sub AddDataTable()
-
+            Using f As New NewTableForm With {.TableNames = ExistingTableNames()}
+                f.ShowDialog()
+                If Not f.Accepted Then Return
+                Dim name As String = f.txtName.Text.Trim()
+                RunCommands(Command("CREATE TABLE [" & name & "] (_Identify INTEGER PRIMARY KEY AUTOINCREMENT)"),
+                            Command("INSERT INTO [" & DataConfigTableName & "] (Name, Caption, Assembly, Sort) SELECT ?, ?, '', IFNULL(MAX(Sort), 0) + 1 FROM [" & DataConfigTableName & "]", name, If(f.txtCaption.Text.Trim() = "", name, f.txtCaption.Text.Trim())))
+                Reopen(name)
+            End Using
         End Sub
 
         '菜单：数据表|修改表结构
+        ''' <summary>
+        ''' frmStructure over the current table: its columns added, inserted, deleted, renamed and
+        ''' retyped in the database.
+        ''' </summary>
         Public Sub ModiStructure()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmStructure With {.TableName = t.DataTable.Name}
+                f.ShowDialog()
+            End Using
         End Sub
 
         '菜单：数据表|新建外部表
@@ -44,12 +63,31 @@ Namespace Syscmd
 
         End Sub
 
+        ''' <summary>
+        ''' Removes the current table, when the user confirms, from the database, SysTable, its
+        ''' relations and column expressions, and the window.
+        ''' </summary>
         Public Sub Delete()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Dim name As String = t.DataTable.Name
+            If MessageBox.Show("确定要删除数据表""" & name & """吗？", "删除数据表", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+            RunCommands(Command("DROP TABLE [" & name & "]"),
+                        Command("DELETE FROM [" & DataConfigTableName & "] WHERE Name = ?", name),
+                        Command("DELETE FROM [" & RelationTableName & "] WHERE ParentTable = ? OR ChildTable = ?", name, name),
+                        Command("DELETE FROM [" & ColumnExpressionTableName & "] WHERE TableName = ?", name))
+            Reopen(Nothing)
         End Sub
 
+        ''' <summary>
+        ''' RelationsForm: the relations of the project, each a parent and a child column (with
+        ''' cascade update and delete) defined in TableRelationForm; the child table shows under its
+        ''' parent.
+        ''' </summary>
         Public Sub ModifyDataRelation()
-
+            Using f As New RelationsForm
+                f.ShowDialog()
+            End Using
         End Sub
 
         '菜单：数据表|获取全部值
@@ -58,8 +96,21 @@ Namespace Syscmd
         End Sub
 
         '菜单：数据表|状态查看器
+        ''' <summary>
+        ''' The current table's state (rows loaded, shown, added, changed, deleted, filter, sort,
+        ''' columns) in a message box.
+        ''' </summary>
         Public Sub StatusViewer()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Dim dt As System.Data.DataTable = t.DataTable.BaseTable
+            Dim count = Function(state As DataViewRowState) dt.Select("", "", state).Length
+            MessageBox.Show(String.Join(vbCrLf, {
+                "数据表：" & t._name, "标题：" & t.DataTable.Caption,
+                "已加载行数：" & dt.Rows.Count, "显示行数：" & t.Rows.Count,
+                "新增行数：" & count(DataViewRowState.Added), "修改行数：" & count(DataViewRowState.ModifiedCurrent), "删除行数：" & count(DataViewRowState.Deleted),
+                "未保存修改：" & If(t.DataTable.HasChanges, "是", "否"),
+                "筛选：" & t.Filter, "排序：" & t.View.Sort, "列数：" & dt.Columns.Count}), "状态查看器", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Sub
 
         '菜单：数据表|刷新
@@ -81,6 +132,93 @@ Namespace Syscmd
             dt.BaseTable.Clear()
             DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
             dt.Refresh()
+        End Sub
+
+        ''' <summary>
+        ''' The names SysTable lists and those of the tables in the database, which a new table
+        ''' may not take.
+        ''' </summary>
+        Friend Function ExistingTableNames() As List(Of String)
+            Dim names As New System.Data.DataTable
+            DataTable.FillTable(Command("SELECT Name FROM [" & DataConfigTableName & "] UNION SELECT name FROM sqlite_master WHERE type = 'table'"), names)
+            Return names.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r(0).ToString()).ToList()
+        End Function
+
+        ''' <summary>
+        ''' A command on a new connection to the project's database, its values as parameters.
+        ''' </summary>
+        Friend Function Command(ByVal sql As String, ByVal ParamArray values As Object()) As OdbcCommand
+            Dim c As New OdbcCommand(sql, NewConnection())
+            For Each v As Object In values
+                c.Parameters.Add(New OdbcParameter With {.Value = If(v, DBNull.Value)})
+            Next
+            Return c
+        End Function
+
+        ''' <summary>
+        ''' Runs the commands on one connection in one transaction: all are done or none.
+        ''' </summary>
+        Friend Sub RunCommands(ByVal ParamArray commands As OdbcCommand())
+            Using connection As OdbcConnection = NewConnection()
+                connection.Open()
+                Using transaction As OdbcTransaction = connection.BeginTransaction()
+                    For Each c As OdbcCommand In commands
+                        c.Connection = connection
+                        c.Transaction = transaction
+                        c.ExecuteNonQuery()
+                    Next
+                    transaction.Commit()
+                End Using
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The columns of the table in the database, in order: name and declaration (the key's
+        ''' with its PRIMARY KEY AUTOINCREMENT).
+        ''' </summary>
+        Friend Function DatabaseColumns(ByVal table As String) As List(Of String())
+            Dim info As New System.Data.DataTable
+            DataTable.FillTable(Command("SELECT name, type, pk FROM pragma_table_info(?)", table), info)
+            Return info.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) {r(0).ToString(),
+                If(Convert.ToInt32(r(2)) = 1 AndAlso r(1).ToString() = "INTEGER", "INTEGER PRIMARY KEY AUTOINCREMENT", r(1).ToString())}).ToList()
+        End Function
+
+        ''' <summary>
+        ''' Makes the table anew with the columns given (name, declaration, and the expression over
+        ''' the old table that fills it, Nothing for none), copies the rows, drops the old table and
+        ''' gives the new one its name; with the other commands, in one transaction.
+        ''' </summary>
+        Friend Sub RebuildTable(ByVal table As String, ByVal columns As List(Of String()), ByVal ParamArray others As OdbcCommand())
+            Dim temp As String = TemporaryTableName & "_" & Guid.NewGuid().ToString("N")
+            Dim filled As List(Of String()) = columns.Where(Function(c) c(2) IsNot Nothing).ToList()
+            Dim commands As New List(Of OdbcCommand) From {
+                Command("CREATE TABLE [" & temp & "] (" & String.Join(", ", columns.Select(Function(c) "[" & c(0) & "] " & c(1))) & ")"),
+                Command("INSERT INTO [" & temp & "] (" & String.Join(", ", filled.Select(Function(c) "[" & c(0) & "]")) & ") SELECT " & String.Join(", ", filled.Select(Function(c) c(2))) & " FROM [" & table & "]"),
+                Command("DROP TABLE [" & table & "]"),
+                Command("ALTER TABLE [" & temp & "] RENAME TO [" & table & "]")}
+            commands.AddRange(others)
+            RunCommands(commands.ToArray())
+        End Sub
+
+        ''' <summary>
+        ''' The main window follows a change of the project's tables: the changed rows are saved,
+        ''' the project opens again in place for the same user, and the page of the table (when
+        ''' given) is shown and current.
+        ''' </summary>
+        Friend Sub Reopen(ByVal table As String)
+            Dim form As frmMain = Application.OpenForms.OfType(Of frmMain)().First()
+            For Each dt As DataTable In GlobalProperties.DataTables
+                dt.Save()
+            Next
+            Dim user As UserInfo = GlobalProperties.User
+            ProjectLoader.CloseProject(form)
+            ProjectLoader.OpenProject(form, ProjectFile)
+            GlobalProperties.User = user
+            SystemReady = True
+            form.ApplyDevelopLock()
+            If table Is Nothing OrElse GlobalProperties.Tables(table) Is Nothing Then Return
+            form.MainPages.SelectedTab = form.MainPages.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().First(Function(p) p.Name = table)
+            GlobalProperties.CurrentTable = GlobalProperties.Tables(table)
         End Sub
 
         '菜单：数据表|设置函数字段
