@@ -25,11 +25,12 @@ Public Class TableTests
         grid.CurrentCell = grid.Rows(0).Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = column).Index)
     End Sub
 
-    ''' <summary>A table 库存 (名称, 数量 as text) with two rows in the project, opened again.</summary>
+    ''' <summary>A table 库存 (名称, 数量 as text) with two rows and 出库 (名称) with three in the project, opened again.</summary>
     Private Sub MakeStockTable()
         For Each sql As String In {"CREATE TABLE 库存 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 名称 TEXT, 数量 TEXT)",
                                    "INSERT INTO 库存 (名称, 数量) VALUES ('螺丝', '12')", "INSERT INTO 库存 (名称, 数量) VALUES ('垫片', '3')",
-                                   "INSERT INTO SysTable VALUES ('库存', '库存', '', 99)"}
+                                   "INSERT INTO SysTable VALUES ('库存', '库存', '', 99)", "CREATE TABLE 出库 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 名称 TEXT)",
+                                   "INSERT INTO 出库 (名称) VALUES ('螺丝'), ('螺丝'), ('垫片')", "INSERT INTO SysTable VALUES ('出库', '出库', '', 100)"}
             Scalar(sql)
         Next
         ProjectLoader.CloseProject(_form)
@@ -148,6 +149,36 @@ Public Class TableTests
         Assert.Equal("[统一零售价] - [产品直供价]", col.Expression)
         Assert.Equal(20.0, CDbl(GlobalProperties.DataTables("配件").BaseTable.Select("内部代码 = 'P001'")(0)("毛利")))
         Assert.Equal(Headers("配件").ToList().IndexOf("产品直供价") - 1, Headers("配件").ToList().IndexOf("毛利"))
+    End Sub
+
+    <Fact>
+    Public Sub RelationCascadesKeyChangeAndShowsChildUnderParent()
+        MakeStockTable()
+        Dim refused As List(Of String) = Nothing
+        OnDialog(Of RelationsForm)(Sub(f)
+                                       OnDialog(Of TableRelationForm)(Sub(r)
+                                                                          r.cmbParentTable.SelectedItem = "库存"
+                                                                          r.cmbChildTable.SelectedItem = "出库"
+                                                                          Dim pair As System.Data.DataTable = DirectCast(r.grdCols.DataSource, System.Data.DataTable)
+                                                                          pair.Rows(0).ItemArray = {"名称", "名称"}
+                                                                          r.CascateUpdate.Checked = True
+                                                                          r.cmRelationTable.Text = "售出配件"
+                                                                          refused = JobFormTests.Answering(DialogResult.OK, Sub() r.btnAccept.PerformClick())
+                                                                          r.cmRelationTable.Text = "出库"
+                                                                          r.btnAccept.PerformClick()
+                                                                      End Sub)
+                                       f.btnAdd.PerformClick()
+                                       f.btnClose.PerformClick()
+                                   End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "表间关系")
+        Assert.Equal({"关系名""售出配件""已被使用。"}, refused)
+        Assert.True(CBool(Scalar("SELECT CascadeUpdate FROM SysRelation WHERE Name = '出库' AND ParentColumn = '名称'")))
+        Assert.Contains(_form.BottomDockTab.TabPages.Cast(Of ChildTableTabPage)(), Function(p) p.Table._name = "库存.出库")
+        Dim stock As System.Data.DataTable = GlobalProperties.DataTables("库存").BaseTable
+        stock.Select("名称 = '螺丝'")(0)("名称") = "螺钉"
+        GlobalProperties.DataTables("库存").Save()
+        GlobalProperties.DataTables("出库").Save()
+        Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM 出库 WHERE 名称 = '螺钉'")))
     End Sub
 
     <Fact>

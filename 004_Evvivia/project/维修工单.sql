@@ -27,8 +27,8 @@ INSERT INTO SysTable VALUES ('选择配件_Table1', '配件', '003_My', 0);
 INSERT INTO SysTable VALUES ('配件设置_Table1', '配件', '008_part', 0);
 
 -- Parent/child tables: 售出配件 rows belong to the 维修工单 row of the same 工单编号.
-CREATE TABLE SysRelation (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT);
-INSERT INTO SysRelation VALUES ('售出配件', '维修工单', '工单编号', '售出配件', '工单编号');
+CREATE TABLE SysRelation (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT, CascadeUpdate BIT, CascadeDelete BIT);
+INSERT INTO SysRelation VALUES ('售出配件', '维修工单', '工单编号', '售出配件', '工单编号', 0, 0);
 
 -- Cell styles of the tables (DrawCell names them): colours as HTML names or #RRGGBB.
 CREATE TABLE SysTableExtend (TableName TEXT, Name TEXT, BackColor TEXT, ForeColor TEXT);

@@ -64,7 +64,7 @@ Friend Class DataTypePair
     ''' The type of a SQLite declaration, the reverse of Declaration (TEXT for an unknown one).
     ''' </summary>
     Friend Shared Function FromDeclaration(ByVal text As String) As ColumnDataTypeEnum
-        Dim t As String = text.Split("("c)(0).Trim().ToUpperInvariant()
+        Dim t As String = text.Split("("c, " "c)(0).Trim().ToUpperInvariant()
         For Each p As DataTypePair In All
             If Declaration(p.DataType, 0).Split("("c)(0) = t Then Return p.DataType
         Next

@@ -58,7 +58,7 @@ Partial Class ExpressionBuilderForm2
         Me.Button18 = New System.Windows.Forms.Button With {.Name = "Button18", .Text = ")", .Location = New System.Drawing.Point(220, 220), .Size = New System.Drawing.Size(46, 25)}
         Me.Button19 = New System.Windows.Forms.Button With {.Name = "Button19", .Text = "LIKE", .Location = New System.Drawing.Point(270, 220), .Size = New System.Drawing.Size(46, 25)}
         Me.Button20 = New System.Windows.Forms.Button With {.Name = "Button20", .Text = "IN", .Location = New System.Drawing.Point(320, 220), .Size = New System.Drawing.Size(46, 25)}
-        Me.Button21 = New System.Windows.Forms.Button With {.Name = "Button21", .Text = "IS NULL", .Location = New System.Drawing.Point(370, 220), .Size = New System.Drawing.Size(46, 25)}
+        Me.Button21 = New System.Windows.Forms.Button With {.Name = "Button21", .Text = "NULL", .Location = New System.Drawing.Point(370, 220), .Size = New System.Drawing.Size(46, 25)}
         Me.Button22 = New System.Windows.Forms.Button With {.Name = "Button22", .Text = "''", .Location = New System.Drawing.Point(420, 220), .Size = New System.Drawing.Size(46, 25)}
         Me.Button23 = New System.Windows.Forms.Button With {.Name = "Button23", .Text = "##", .Location = New System.Drawing.Point(470, 220), .Size = New System.Drawing.Size(46, 25)}
         Me.Button24 = New System.Windows.Forms.Button With {.Name = "Button24", .Text = "[]", .Location = New System.Drawing.Point(520, 220), .Size = New System.Drawing.Size(46, 25)}

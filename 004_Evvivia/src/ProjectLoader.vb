@@ -76,8 +76,9 @@ Friend Module ProjectLoader
             ProjectGlobals.TableNames.Add(name)
         Next
         For Each r As System.Data.DataRow In sys.Tables(RelationTableName).Rows
-            data.Relations.Add(r("Name").ToString(), data.Tables(r("ParentTable").ToString()).Columns(r("ParentColumn").ToString()),
+            Dim rel As System.Data.DataRelation = data.Relations.Add(r("Name").ToString(), data.Tables(r("ParentTable").ToString()).Columns(r("ParentColumn").ToString()),
                                data.Tables(r("ChildTable").ToString()).Columns(r("ChildColumn").ToString()), False)
+            Syscmd.Table.Cascade(rel, r("CascadeUpdate") IsNot DBNull.Value AndAlso CBool(r("CascadeUpdate")), r("CascadeDelete") IsNot DBNull.Value AndAlso CBool(r("CascadeDelete")))
         Next
         ' Column settings (Syscmd.Column): the expression columns in their places, the captions.
         Dim columnSettings As New System.Data.DataTable

@@ -20,6 +20,7 @@ Partial Friend Class frmStructure
         columns = Syscmd.Table.DatabaseColumns(TableName).Select(Function(c) {c(0), c(1), "[" & c(0) & "]", If(table.Columns(c(0)).Caption = c(0), "", table.Columns(c(0)).Caption), c(0)}).ToList()
         Text = "修改表结构 - " & TableName
         C1FlexGrid1.Cols.Fixed = 0
+        C1FlexGrid1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         ShowColumns(0)
     End Sub
 

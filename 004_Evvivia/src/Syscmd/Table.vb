@@ -85,8 +85,10 @@ Namespace Syscmd
         ''' parent.
         ''' </summary>
         Public Sub ModifyDataRelation()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             Using f As New RelationsForm
                 f.ShowDialog()
+                If f.Changed Then Reopen(If(t Is Nothing, Nothing, t.DataTable.Name))
             End Using
         End Sub
 
@@ -132,6 +134,28 @@ Namespace Syscmd
             dt.BaseTable.Clear()
             DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
             dt.Refresh()
+        End Sub
+
+        ''' <summary>
+        ''' The relation's cascades (kept in SysRelation): a changed parent key goes to its child
+        ''' rows, a deleted parent row takes its child rows with it.
+        ''' </summary>
+        Friend Sub Cascade(ByVal relation As System.Data.DataRelation, ByVal update As Boolean, ByVal delete As Boolean)
+            If update Then
+                AddHandler relation.ParentTable.ColumnChanging, Sub(s As Object, e As DataColumnChangeEventArgs)
+                                                                    If e.Column IsNot relation.ParentColumns(0) OrElse e.Row.RowState = DataRowState.Detached OrElse Object.Equals(e.Row(e.Column), e.ProposedValue) Then Return
+                                                                    For Each child As System.Data.DataRow In e.Row.GetChildRows(relation)
+                                                                        child(relation.ChildColumns(0)) = e.ProposedValue
+                                                                    Next
+                                                                End Sub
+            End If
+            If delete Then
+                AddHandler relation.ParentTable.RowDeleting, Sub(s As Object, e As DataRowChangeEventArgs)
+                                                                 For Each child As System.Data.DataRow In e.Row.GetChildRows(relation)
+                                                                     child.Delete()
+                                                                 Next
+                                                             End Sub
+            End If
         End Sub
 
         ''' <summary>
