@@ -182,6 +182,31 @@ Public Class TableTests
     End Sub
 
     <Fact>
+    Public Sub ColumnPropertiesAreKeptAndInForce()
+        MakeStockTable()
+        UseColumn("库存", "名称")
+        Dim refused As List(Of String) = Nothing
+        OnDialog(Of frmDataColumnProperty)(Sub(f)
+                                               f.Properties.AllowEdit = False
+                                               Dim map As System.Data.DataTable = DirectCast(f.DataMapGrid.DataSource, System.Data.DataTable)
+                                               map.Rows.Add("螺丝", "螺丝钉")
+                                               map.Rows.Add("螺丝", "螺栓")
+                                               refused = JobFormTests.Answering(DialogResult.OK, Sub() f.btnAccept.PerformClick())
+                                               map.Rows(1).Delete()
+                                               f.btnAccept.PerformClick()
+                                           End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "列属性")
+        Assert.Equal({"数据映射中有重复的值。"}, refused)
+        Assert.Equal("AllowEdit=False" & vbLf & "DataMap=螺丝" & vbTab & "螺丝钉", Scalar("SELECT Setting FROM SysExpression WHERE TableName = '库存' AND Name = '名称'"))
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Dim grid As DataGridView = GlobalProperties.Tables("库存").Grid
+        Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "名称")
+        Assert.True(col.ReadOnly)
+        Assert.Equal("螺丝钉", grid.Rows(0).Cells(col.Index).FormattedValue)
+    End Sub
+
+    <Fact>
     Public Sub DeletedTableIsGoneAfterReopen()
         MakeStockTable()
         GlobalProperties.CurrentTable = GlobalProperties.Tables("库存")

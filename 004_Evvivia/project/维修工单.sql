@@ -40,8 +40,8 @@ INSERT INTO SysTableExtend VALUES ('维修工单', '待换机', '#E0C0FF', 'Purp
 INSERT INTO SysTableExtend VALUES ('维修工单', '超时', '#E0E0E0', 'Red');
 
 -- Column settings (Syscmd.Column): an expression column's expression, type (SQLite declaration) and
--- place among the columns, a column's caption.
-CREATE TABLE SysExpression (TableName TEXT, Name TEXT, Expression TEXT, DataType TEXT, Caption TEXT, Sort INTEGER);
+-- place among the columns, a column's caption and its properties (Setting: lines name=value, DataMap=value<TAB>text).
+CREATE TABLE SysExpression (TableName TEXT, Name TEXT, Expression TEXT, DataType TEXT, Caption TEXT, Sort INTEGER, Setting TEXT);
 
 -- Outer data sources: Config is the connection string, {ProjectPath} the project's folder.
 CREATE TABLE SysOuterSource (Name TEXT PRIMARY KEY, Config TEXT);

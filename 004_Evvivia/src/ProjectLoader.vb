@@ -80,14 +80,19 @@ Friend Module ProjectLoader
                                data.Tables(r("ChildTable").ToString()).Columns(r("ChildColumn").ToString()), False)
             Syscmd.Table.Cascade(rel, r("CascadeUpdate") IsNot DBNull.Value AndAlso CBool(r("CascadeUpdate")), r("CascadeDelete") IsNot DBNull.Value AndAlso CBool(r("CascadeDelete")))
         Next
-        ' Column settings (Syscmd.Column): the expression columns in their places, the captions.
+        ' Column settings (Syscmd.Column): the expression columns in their places, captions, properties.
         Dim columnSettings As New System.Data.DataTable
-        DataTable.FillTable(New OdbcCommand("SELECT TableName, Name, Expression, DataType, Caption, Sort FROM [" & ColumnExpressionTableName & "] ORDER BY Sort", connection), columnSettings)
+        DataTable.FillTable(New OdbcCommand("SELECT TableName, Name, Expression, DataType, Caption, Sort, Setting FROM [" & ColumnExpressionTableName & "] ORDER BY Sort", connection), columnSettings)
         For Each r As System.Data.DataRow In columnSettings.Rows
             If Not data.Tables.Contains(r("TableName").ToString()) Then Continue For
             Dim columns As System.Data.DataColumnCollection = data.Tables(r("TableName").ToString()).Columns
             If Not IsDBNull(r("Expression")) Then columns.Add(r("Name").ToString(), DataTypePair.ValueType(DataTypePair.FromDeclaration(r("DataType").ToString())), r("Expression").ToString()).SetOrdinal(Math.Min(CInt(r("Sort")), columns.Count - 1))
-            If columns.Contains(r("Name").ToString()) AndAlso Not IsDBNull(r("Caption")) Then columns(r("Name").ToString()).Caption = r("Caption").ToString()
+            If Not columns.Contains(r("Name").ToString()) Then Continue For
+            Dim column As System.Data.DataColumn = columns(r("Name").ToString())
+            If Not IsDBNull(r("Caption")) Then column.Caption = r("Caption").ToString()
+            If IsDBNull(r("Setting")) Then Continue For
+            column.ExtendedProperties("ColumnProperties") = Syscmd.Column.ReadSettings(r("Setting").ToString(), column.Caption)
+            column.ExtendedProperties("DataMap") = Syscmd.Column.ReadDataMap(r("Setting").ToString())
         Next
         DbDataset = data
         GlobalProperties.DataTables = tables
@@ -101,9 +106,7 @@ Friend Module ProjectLoader
             t.Grid.Dock = DockStyle.Fill
             Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = t._name, .Text = r("Caption").ToString()}
             page.Controls.Add(t.Grid)
-            For Each c As DataGridViewColumn In t.Grid.Columns
-                If c.DataPropertyName <> "" Then c.HeaderText = data.Tables(t._tableName).Columns(c.DataPropertyName).Caption
-            Next
+            Syscmd.Column.ApplySettings(t)
             form.MainPages.TabPages.Add(page)
         Next
         ' The child table of each relation, "Parent.Child", in the bottom dock area under the parent.

@@ -104,16 +104,11 @@ Partial Friend Class frmStructure
         Dim others As New List(Of OdbcCommand)
         Dim kept As List(Of String) = columns.Select(Function(c) c(4)).ToList()
         For Each old As String() In Syscmd.Table.DatabaseColumns(TableName).Where(Function(c) Not kept.Contains(c(0)))
-            others.AddRange(Syscmd.Column.Settings(TableName, old(0), Nothing, Nothing, "", 0))
+            others.Add(Syscmd.Column.DropSettings(TableName, old(0)))
             others.Add(Syscmd.Table.Command("DELETE FROM [" & RelationTableName & "] WHERE (ParentTable = ? AND ParentColumn = ?) OR (ChildTable = ? AND ChildColumn = ?)", TableName, old(0), TableName, old(0)))
         Next
         For Each c As String() In columns
-            If c(4) IsNot Nothing AndAlso c(4) <> c(0) Then
-                For Each side As String In {"Parent", "Child"}
-                    others.Add(Syscmd.Table.Command("UPDATE [" & RelationTableName & "] SET " & side & "Column = ? WHERE " & side & "Table = ? AND " & side & "Column = ?", c(0), TableName, c(4)))
-                Next
-                others.AddRange(Syscmd.Column.Settings(TableName, c(4), Nothing, Nothing, "", 0))
-            End If
+            If c(4) IsNot Nothing AndAlso c(4) <> c(0) Then others.AddRange(Syscmd.Column.RenameSettings(TableName, c(4), c(0)))
             others.AddRange(Syscmd.Column.Settings(TableName, c(0), Nothing, Nothing, c(3), 0))
         Next
         Syscmd.Table.RebuildTable(TableName, columns.Select(Function(c) {c(0), c(1), c(2)}).ToList(), others.ToArray())

@@ -66,16 +66,26 @@ Public Module Column
     End Sub
 
     ''' <summary>
-    ''' The commands that keep a column's settings in SysExpression: an expression column's
-    ''' expression, type and place, a column's caption (a data column without one has no row).
+    ''' The commands that keep a column's settings in its SysExpression row (made when missing):
+    ''' an expression column's expression, type and place, a column's caption.
     ''' </summary>
     Friend Function Settings(ByVal table As String, ByVal name As String, ByVal expression As String, ByVal declaration As String, ByVal caption As String, ByVal sort As Integer) As OdbcCommand()
-        Dim commands As New List(Of OdbcCommand) From {Syscmd.Table.Command("DELETE FROM [" & ColumnExpressionTableName & "] WHERE TableName = ? AND Name = ?", table, name)}
-        If expression IsNot Nothing OrElse (caption <> "" AndAlso caption <> name) Then
-            commands.Add(Syscmd.Table.Command("INSERT INTO [" & ColumnExpressionTableName & "] (TableName, Name, Expression, DataType, Caption, Sort) VALUES (?, ?, ?, ?, ?, ?)",
-                                               table, name, expression, declaration, If(caption = "", Nothing, caption), sort))
-        End If
-        Return commands.ToArray()
+        Return {Syscmd.Table.Command("INSERT INTO [" & ColumnExpressionTableName & "] (TableName, Name) SELECT ?, ? WHERE NOT EXISTS (SELECT 1 FROM [" & ColumnExpressionTableName & "] WHERE TableName = ? AND Name = ?)", table, name, table, name),
+                Syscmd.Table.Command("UPDATE [" & ColumnExpressionTableName & "] SET Expression = ?, DataType = ?, Caption = ?, Sort = ? WHERE TableName = ? AND Name = ?",
+                                     expression, declaration, If(caption = "" OrElse caption = name, Nothing, caption), sort, table, name)}
+    End Function
+
+    Friend Function DropSettings(ByVal table As String, ByVal name As String) As OdbcCommand
+        Return Syscmd.Table.Command("DELETE FROM [" & ColumnExpressionTableName & "] WHERE TableName = ? AND Name = ?", table, name)
+    End Function
+
+    ''' <summary>
+    ''' A renamed column keeps its settings and its relations.
+    ''' </summary>
+    Friend Function RenameSettings(ByVal table As String, ByVal oldName As String, ByVal newName As String) As OdbcCommand()
+        Return {Syscmd.Table.Command("UPDATE [" & ColumnExpressionTableName & "] SET Name = ? WHERE TableName = ? AND Name = ?", newName, table, oldName),
+                Syscmd.Table.Command("UPDATE [" & RelationTableName & "] SET ParentColumn = ? WHERE ParentTable = ? AND ParentColumn = ?", newName, table, oldName),
+                Syscmd.Table.Command("UPDATE [" & RelationTableName & "] SET ChildColumn = ? WHERE ChildTable = ? AND ChildColumn = ?", newName, table, oldName)}
     End Function
 
     ''' <summary>
@@ -91,7 +101,7 @@ Public Module Column
             If f.ShowDialog() <> DialogResult.OK Then Return
             Dim sort As Integer = If(name IsNot Nothing, columns(name).Ordinal, If(insert AndAlso current <> "", columns(current).Ordinal, columns.Count))
             Dim commands As New List(Of OdbcCommand)
-            If name IsNot Nothing Then commands.AddRange(Settings(t.DataTable.Name, name, Nothing, Nothing, "", 0))
+            If name IsNot Nothing AndAlso name <> f.ColName Then commands.AddRange(RenameSettings(t.DataTable.Name, name, f.ColName))
             commands.AddRange(Settings(t.DataTable.Name, f.ColName, f.Expression, DataTypePair.Declaration(f.DataType, f.DataLength), f.ColCaption, sort))
             Syscmd.Table.RunCommands(commands.ToArray())
         End Using
@@ -113,7 +123,7 @@ Public Module Column
         Dim at As Integer = columns.FindIndex(Function(c) c(0) = current)
         If at >= 0 AndAlso columns(at)(1).Contains("PRIMARY KEY") Then Throw New InvalidOperationException("不能删除主键列""" & current & """。")
         If MessageBox.Show("确定要删除列""" & current & """吗？", "删除列", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
-        Dim columnSettings As OdbcCommand() = Settings(table, current, Nothing, Nothing, "", 0)
+        Dim columnSettings As OdbcCommand() = {DropSettings(table, current)}
         If at < 0 Then
             Syscmd.Table.RunCommands(columnSettings)
         Else
@@ -146,12 +156,7 @@ Public Module Column
             If f.ShowDialog() <> DialogResult.OK Then Return
             columns(at) = {f.ColName, DataTypePair.Declaration(f.DataType, f.DataLength), If(f.DataType = f.OldDataType, columns(at)(2), Cast(columns(at)(2), f.DataType))}
             Dim others As New List(Of OdbcCommand)
-            If f.ColName <> current Then
-                For Each side As String In {"Parent", "Child"}
-                    others.Add(Syscmd.Table.Command("UPDATE [" & RelationTableName & "] SET " & side & "Column = ? WHERE " & side & "Table = ? AND " & side & "Column = ?", f.ColName, table, current))
-                Next
-                others.AddRange(Settings(table, current, Nothing, Nothing, "", 0))
-            End If
+            If f.ColName <> current Then others.AddRange(RenameSettings(table, current, f.ColName))
             others.AddRange(Settings(table, f.ColName, Nothing, Nothing, f.ColCaption, 0))
             Syscmd.Table.RebuildTable(table, columns, others.ToArray())
         End Using
@@ -189,8 +194,100 @@ Public Module Column
         Modify()
 
     End Sub
+    ''' <summary>
+    ''' frmDataColumnProperty over the current column of the current table: its settings
+    ''' (ColumnProperties) and data map, kept in its SysExpression row and in force at once and
+    ''' after a reopen (ApplySettings).
+    ''' </summary>
     Public Sub ModifyProperty()
+        Dim current As String = Nothing
+        Dim t As Evvivia.Table = CurrentColumn(current)
+        If t Is Nothing OrElse current = "" Then Return
+        Dim table As String = t.DataTable.Name
+        Using f As New frmDataColumnProperty(t.DataTable, current)
+            If f.ShowDialog() <> DialogResult.OK Then Return
+            Dim setting As String = WriteSettings(f.Properties, f.MapRows)
+            Syscmd.Table.RunCommands(Syscmd.Table.Command("INSERT INTO [" & ColumnExpressionTableName & "] (TableName, Name) SELECT ?, ? WHERE NOT EXISTS (SELECT 1 FROM [" & ColumnExpressionTableName & "] WHERE TableName = ? AND Name = ?)", table, current, table, current),
+                                     Syscmd.Table.Command("UPDATE [" & ColumnExpressionTableName & "] SET Setting = ? WHERE TableName = ? AND Name = ?", setting, table, current))
+        End Using
+        Syscmd.Table.Reopen(table)
     End Sub
+
+    ''' <summary>
+    ''' The settings as text: a line "name=value" for each property not at its default, then a
+    ''' line "DataMap=value<TAB>text" for each row of the data map.
+    ''' </summary>
+    Friend Function WriteSettings(ByVal settings As ColumnProperties, ByVal map As IEnumerable(Of KeyValuePair(Of String, String))) As String
+        Dim lines As New List(Of String)
+        If settings IsNot Nothing Then
+            For Each p As System.ComponentModel.PropertyDescriptor In System.ComponentModel.TypeDescriptor.GetProperties(settings)
+                Dim v As Object = p.GetValue(settings)
+                If p.IsReadOnly OrElse p.Name = "Caption" OrElse v Is Nothing OrElse Not p.ShouldSerializeValue(settings) OrElse (p.PropertyType.IsValueType AndAlso v.Equals(Activator.CreateInstance(p.PropertyType)) AndAlso p.Attributes(GetType(System.ComponentModel.DefaultValueAttribute)) Is Nothing) OrElse Not p.Converter.CanConvertFrom(GetType(String)) Then Continue For
+                lines.Add(p.Name & "=" & p.Converter.ConvertToInvariantString(v).Replace(vbLf, " "))
+            Next
+        End If
+        For Each pair As KeyValuePair(Of String, String) In If(map, {})
+            lines.Add("DataMap=" & pair.Key & vbTab & pair.Value)
+        Next
+        Return String.Join(vbLf, lines)
+    End Function
+
+    ''' <summary>
+    ''' The settings the text holds (defaults for the rest), with the caption.
+    ''' </summary>
+    Friend Function ReadSettings(ByVal text As String, ByVal caption As String) As ColumnProperties
+        Dim settings As New ColumnProperties(caption)
+        Dim properties As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(settings)
+        For Each p As System.ComponentModel.PropertyDescriptor In properties
+            If Not p.IsReadOnly AndAlso p.CanResetValue(settings) AndAlso p.Name <> "Caption" Then p.ResetValue(settings)
+        Next
+        For Each line As String In If(text, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Dim i As Integer = line.IndexOf("="c)
+            Dim p As System.ComponentModel.PropertyDescriptor = If(i > 0, properties(line.Substring(0, i)), Nothing)
+            If p IsNot Nothing Then p.SetValue(settings, p.Converter.ConvertFromInvariantString(line.Substring(i + 1)))
+        Next
+        Return settings
+    End Function
+
+    ''' <summary>
+    ''' The data map the settings text holds: each value with the text shown for it.
+    ''' </summary>
+    Friend Function ReadDataMap(ByVal text As String) As Dictionary(Of String, String)
+        Dim map As New Dictionary(Of String, String)
+        For Each line As String In If(text, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.StartsWith("DataMap="))
+            Dim pair() As String = line.Substring(8).Split({vbTab}, 2, StringSplitOptions.None)
+            map(pair(0)) = If(pair.Length > 1, pair(1), "")
+        Next
+        Return map
+    End Function
+
+    ''' <summary>
+    ''' Puts the columns' settings in force in the table's grid: caption, editing, default value,
+    ''' decimals and thousands separator of numbers, and the text the data map shows for a value.
+    ''' </summary>
+    Friend Sub ApplySettings(ByVal t As Evvivia.Table)
+        Dim dt As System.Data.DataTable = t.DataTable.BaseTable
+        For Each c As DataGridViewColumn In t.Grid.Columns
+            If c.DataPropertyName = "" OrElse Not dt.Columns.Contains(c.DataPropertyName) Then Continue For
+            Dim dc As System.Data.DataColumn = dt.Columns(c.DataPropertyName)
+            c.HeaderText = dc.Caption
+            Dim settings As ColumnProperties = TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties)
+            If settings Is Nothing Then Continue For
+            c.ReadOnly = Not settings.AllowEdit
+            If settings.DefaultValue <> "" Then dc.DefaultValue = Convert.ChangeType(settings.DefaultValue, dc.DataType, Globalization.CultureInfo.InvariantCulture)
+            If (settings.Decimals > 0 OrElse settings.ThousandSeparator) AndAlso dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then c.DefaultCellStyle.Format = If(settings.ThousandSeparator, "N", "F") & settings.Decimals
+        Next
+        AddHandler t.Grid.CellFormatting, Sub(s As Object, e As DataGridViewCellFormattingEventArgs)
+                                              Dim name As String = t.Grid.Columns(e.ColumnIndex).DataPropertyName
+                                              Dim map As Dictionary(Of String, String) = If(name = "" OrElse Not dt.Columns.Contains(name), Nothing, TryCast(dt.Columns(name).ExtendedProperties("DataMap"), Dictionary(Of String, String)))
+                                              Dim text As String = Nothing
+                                              If map IsNot Nothing AndAlso e.Value IsNot Nothing AndAlso map.TryGetValue(Convert.ToString(e.Value, Globalization.CultureInfo.InvariantCulture), text) Then
+                                                  e.Value = text
+                                                  e.FormattingApplied = True
+                                              End If
+                                          End Sub
+    End Sub
+
     Public Sub GetAllValue()
 
     End Sub
