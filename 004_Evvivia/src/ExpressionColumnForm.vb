@@ -51,7 +51,8 @@ Friend Class ExpressionColumnForm
     End Sub
 
     ''' <summary>
-    ''' Accepts a name that is given and not taken and an expression the table can compute.
+    ''' Accepts a name that is given and not taken and an expression the table (with its relations)
+    ''' can compute.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         Dim name As String = txtName.Text.Trim()
@@ -65,7 +66,7 @@ Friend Class ExpressionColumnForm
             Return
         End If
         Try
-            Dim test As System.Data.DataTable = table.BaseTable.Clone()
+            Dim test As System.Data.DataTable = If(table.BaseTable.DataSet Is Nothing, table.BaseTable.Clone(), table.BaseTable.DataSet.Clone().Tables(table.BaseTable.TableName))
             If mEditMode Then test.Columns.Remove(mName)
             test.Columns.Add(name, DataTypePair.ValueType(type), txtExpression.Text.Trim())
         Catch ex As Exception
