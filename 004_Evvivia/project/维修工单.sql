@@ -27,8 +27,8 @@ INSERT INTO SysTable VALUES ('选择配件_Table1', '配件', '003_My', 0);
 INSERT INTO SysTable VALUES ('配件设置_Table1', '配件', '008_part', 0);
 
 -- Parent/child tables: 售出配件 rows belong to the 维修工单 row of the same 工单编号.
-CREATE TABLE SysRelation (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT);
-INSERT INTO SysRelation VALUES ('售出配件', '维修工单', '工单编号', '售出配件', '工单编号');
+CREATE TABLE SysRelation (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT, CascadeUpdate BIT, CascadeDelete BIT);
+INSERT INTO SysRelation VALUES ('售出配件', '维修工单', '工单编号', '售出配件', '工单编号', 0, 0);
 
 -- Cell styles of the tables (DrawCell names them): colours as HTML names or #RRGGBB.
 CREATE TABLE SysTableExtend (TableName TEXT, Name TEXT, BackColor TEXT, ForeColor TEXT);
@@ -38,6 +38,10 @@ INSERT INTO SysTableExtend VALUES ('维修工单', '168小时', '#FF8080', 'Whit
 INSERT INTO SysTableExtend VALUES ('维修工单', '待件', '#C0E0FF', 'Navy');
 INSERT INTO SysTableExtend VALUES ('维修工单', '待换机', '#E0C0FF', 'Purple');
 INSERT INTO SysTableExtend VALUES ('维修工单', '超时', '#E0E0E0', 'Red');
+
+-- Column settings (Syscmd.Column): an expression column's expression, type (SQLite declaration) and
+-- place among the columns, a column's caption and its properties (Setting: lines name=value, DataMap=value<TAB>text).
+CREATE TABLE SysExpression (TableName TEXT, Name TEXT, Expression TEXT, DataType TEXT, Caption TEXT, Sort INTEGER, Setting TEXT);
 
 -- Outer data sources: Config is the connection string, {ProjectPath} the project's folder.
 CREATE TABLE SysOuterSource (Name TEXT PRIMARY KEY, Config TEXT);

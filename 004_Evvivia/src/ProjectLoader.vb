@@ -76,8 +76,23 @@ Friend Module ProjectLoader
             ProjectGlobals.TableNames.Add(name)
         Next
         For Each r As System.Data.DataRow In sys.Tables(RelationTableName).Rows
-            data.Relations.Add(r("Name").ToString(), data.Tables(r("ParentTable").ToString()).Columns(r("ParentColumn").ToString()),
+            Dim rel As System.Data.DataRelation = data.Relations.Add(r("Name").ToString(), data.Tables(r("ParentTable").ToString()).Columns(r("ParentColumn").ToString()),
                                data.Tables(r("ChildTable").ToString()).Columns(r("ChildColumn").ToString()), False)
+            Syscmd.Table.Cascade(rel, r("CascadeUpdate") IsNot DBNull.Value AndAlso CBool(r("CascadeUpdate")), r("CascadeDelete") IsNot DBNull.Value AndAlso CBool(r("CascadeDelete")))
+        Next
+        ' Column settings (Syscmd.Column): the expression columns in their places, captions, properties.
+        Dim columnSettings As New System.Data.DataTable
+        DataTable.FillTable(New OdbcCommand("SELECT TableName, Name, Expression, DataType, Caption, Sort, Setting FROM [" & ColumnExpressionTableName & "] ORDER BY Sort", connection), columnSettings)
+        For Each r As System.Data.DataRow In columnSettings.Rows
+            If Not data.Tables.Contains(r("TableName").ToString()) Then Continue For
+            Dim columns As System.Data.DataColumnCollection = data.Tables(r("TableName").ToString()).Columns
+            If Not IsDBNull(r("Expression")) Then columns.Add(r("Name").ToString(), DataTypePair.ValueType(DataTypePair.FromDeclaration(r("DataType").ToString())), r("Expression").ToString()).SetOrdinal(Math.Min(CInt(r("Sort")), columns.Count - 1))
+            If Not columns.Contains(r("Name").ToString()) Then Continue For
+            Dim column As System.Data.DataColumn = columns(r("Name").ToString())
+            If Not IsDBNull(r("Caption")) Then column.Caption = r("Caption").ToString()
+            If IsDBNull(r("Setting")) Then Continue For
+            column.ExtendedProperties("ColumnProperties") = Syscmd.Column.ReadSettings(r("Setting").ToString(), column.Caption)
+            column.ExtendedProperties("DataMap") = Syscmd.Column.ReadDataMap(r("Setting").ToString())
         Next
         DbDataset = data
         GlobalProperties.DataTables = tables
@@ -91,6 +106,7 @@ Friend Module ProjectLoader
             t.Grid.Dock = DockStyle.Fill
             Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = t._name, .Text = r("Caption").ToString()}
             page.Controls.Add(t.Grid)
+            Syscmd.Column.ApplySettings(t)
             form.MainPages.TabPages.Add(page)
         Next
         ' The child table of each relation, "Parent.Child", in the bottom dock area under the parent.
