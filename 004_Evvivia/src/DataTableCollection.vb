@@ -17,6 +17,10 @@ Public Class DataTableCollection
         _tables.Add(table.Name, table)
     End Sub
 
+    Friend Sub Remove(ByVal name As String)
+        _tables.Remove(name)
+    End Sub
+
     Default Public ReadOnly Property Item(ByVal name As String) As DataTable
         Get
             ' Uses the dictionary's own comparer. A missing name throws KeyNotFoundException.

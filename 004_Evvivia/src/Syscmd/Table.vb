@@ -88,5 +88,16 @@ Namespace Syscmd
 
         End Sub
 
+        ''' <summary>
+        ''' 分组统计: a group table of the current table's rows (frmGroupTableBuilder), shown as a page.
+        ''' </summary>
+        Public Sub GroupTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmGroupTableBuilder(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
     End Module
 End Namespace
