@@ -142,4 +142,72 @@ Public Class StatisticsTests
         Assert.Contains("配件", shown(1))
         Assert.Equal(count, _form.MainPages.TabPages.Count)
     End Sub
+
+    ''' <summary>
+    ''' 交叉统计 of 网点 (rows) by 处理状态 (columns), count of 工单编号, with 合计 column and row and the
+    ''' 占比 row: each cell is the number of rows with both values (0 where there are none).
+    ''' </summary>
+    <Fact>
+    Public Sub CrossTableBranchByState()
+        AddOrder("浦东网点", #12/3/2026#, 45, "正在处理")
+        Answer("frmCrossTableBuilder", Sub(f)
+                                           Fill(f, "HGroupGrid", {"网点", "", ""})
+                                           Fill(f, "VGroupGrid", {"处理状态", ""})
+                                           Fill(f, "TotalGrid", {"工单编号", "计数", ""})
+                                           For Each c As String In {"chkHorizontalTotal", "chkVerticalTotal", "chkVerticalProportion"}
+                                               Find(Of CheckBox)(f, c).Checked = True
+                                           Next
+                                           Find(Of TextBox)(f, "txtName").Text = "网点状态"
+                                           Find(Of Button)(f, "btnOk").PerformClick()
+                                       End Sub)
+        Click("交叉统计")
+        Dim source = _t.DataTable.BaseTable.Rows.Cast(Of System.Data.DataRow)().ToList()
+        Dim states As String() = source.Select(Function(r) CStr(r("处理状态"))).Distinct().ToArray()
+        Dim result As System.Data.DataTable = GlobalProperties.Tables("网点状态").DataTable.BaseTable
+        Assert.Equal(1 + states.Length + 1, result.Columns.Count)
+        For Each branch As String In source.Select(Function(r) CStr(r("网点"))).Distinct()
+            Dim row As System.Data.DataRow = ResultRow("网点状态", "网点", branch)
+            For Each state As String In states
+                Assert.Equal(source.Where(Function(r) r("网点").Equals(branch) AndAlso r("处理状态").Equals(state)).Count(), CInt(row(state)))
+            Next
+            Assert.Equal(source.Where(Function(r) r("网点").Equals(branch)).Count(), CInt(row("合计")))
+        Next
+        Assert.Equal(0, CInt(ResultRow("网点状态", "网点", "张江网点")("正在处理")))
+        Assert.Equal(4, CInt(ResultRow("网点状态", "网点", "合计")("合计")))
+        Assert.Equal(50.0, ResultRow("网点状态", "网点", "占比")("正在处理"))
+        Assert.Equal("", Errors)
+    End Sub
+
+    ''' <summary>
+    ''' Two totals, rows ordered by the first (largest first), 合计 and a captioned 占比 column; kept
+    ''' by name with the project and built again from it.
+    ''' </summary>
+    <Fact>
+    Public Sub CrossTableOrderedByTotalIsKept()
+        AddOrder("浦东网点", #12/3/2026#, 45, "正在处理")
+        AddOrder("徐汇网点", #12/4/2026#, 100, "满意结单")
+        Answer("frmCrossTableBuilder", Sub(f)
+                                           Fill(f, "HGroupGrid", {"网点", "", ""})
+                                           Fill(f, "VGroupGrid", {"处理状态", ""})
+                                           Fill(f, "TotalGrid", {"上门费用", "求和", ""}, {"工单编号", "计数", "单数"})
+                                           For Each c As String In {"chkHorizontalTotal", "chkOrderByTotal", "chkHorizontalProportion"}
+                                               Find(Of CheckBox)(f, c).Checked = True
+                                           Next
+                                           Find(Of TextBox)(f, "txtHorizontalProportionCaption").Text = "比重"
+                                           Find(Of TextBox)(f, "txtName").Text = "网点费用"
+                                           Find(Of Button)(f, "btnSave").PerformClick()
+                                           Find(Of Button)(f, "btnOk").PerformClick()
+                                       End Sub)
+        Click("交叉统计")
+        Dim rows = GlobalProperties.Tables("网点费用").DataTable.BaseTable.Rows.Cast(Of System.Data.DataRow)().ToList()
+        Assert.Equal({"徐汇网点", "浦东网点", "张江网点"}, rows.Select(Function(r) CStr(r("网点"))).ToArray())
+        Assert.Equal(130.0, rows(0)("合计_上门费用_合计"))
+        Assert.Equal(2.0, rows(0)("合计_单数"))
+        Assert.Equal(100.0, rows(0)("满意结单_上门费用_合计"))
+        Assert.Equal(Math.Round(100 * 130 / 205.0, 2), rows(0)("比重_上门费用_合计"))
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM SysProject WHERE Name = 'CrossTable|维修工单|网点费用'")))
+        CrossTableSettings.Open(_form, _t, "网点费用")
+        Assert.Equal(rows.Count, GlobalProperties.Tables("网点费用").DataTable.BaseTable.Rows.Count)
+        Assert.Equal(63.41, ResultRow("网点费用", "网点", "徐汇网点")("比重_上门费用_合计"))
+    End Sub
 End Class

@@ -75,10 +75,13 @@ Public Class GroupOn
     ''' The row's value to group on: the column's value, or the part of its date.
     ''' </summary>
     Friend Function Value(ByVal row As System.Data.DataRow) As Object
-        Dim v As Object = row(_Name)
-        If _DateGroup = DateGroupEnum.None OrElse Not IsDate(v) Then Return v
+        Return DateValue(row(_Name), _DateGroup)
+    End Function
+
+    Friend Shared Function DateValue(ByVal v As Object, ByVal dateGroup As DateGroupEnum) As Object
+        If dateGroup = DateGroupEnum.None OrElse Not IsDate(v) Then Return v
         Dim d As Date = CDate(v)
-        Select Case _DateGroup
+        Select Case dateGroup
             Case DateGroupEnum.Year : Return d.Year
             Case DateGroupEnum.Quarter : Return (d.Month + 2) \ 3
             Case DateGroupEnum.Month : Return d.Month

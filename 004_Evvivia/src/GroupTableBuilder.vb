@@ -161,18 +161,8 @@ Public Class GroupTableBuilder
     ''' at the end when asked.
     ''' </summary>
     Public Function Build() As fxDataSource
-        Dim source As System.Data.DataTable = GlobalProperties.DataTables(_tablename).BaseTable
-        Dim rows As System.Data.DataRow() = source.Select(If(_selectstring, ""))
-        If Ser Then
-            ' 服务器计算: all the table's rows in the database that meet the condition, loaded or not.
-            source = New System.Data.DataTable
-            Using command As New Odbc.OdbcCommand("SELECT * FROM [" & _tablename & "]" & If(_selectstring <> "", " WHERE " & _selectstring, ""), service.NewConnection())
-                command.CommandTimeout = _commandTimeOut
-                DataTable.FillTable(command, source)
-                command.Connection.Dispose()
-            End Using
-            rows = source.Select()
-        End If
+        Dim rows As System.Data.DataRow() = Nothing
+        Dim source As System.Data.DataTable = SourceRows(_tablename, _selectstring, Ser, _commandTimeOut, rows)
         Dim result As New fxDataSource With {.grp = Me, .TableName = _tablename}
         For Each g As GroupOn In _groups
             result.Columns.Add(g.ColumnName, g.ColumnType(source)).Caption = If(g.Caption <> "", g.Caption, g.ColumnName)
@@ -207,15 +197,15 @@ Public Class GroupTableBuilder
             Dim keys As Object() = sets(i).Keys
             Dim extras As New List(Of Object)
             For j As Integer = 0 To TL.Count - 1
-                If _grandProportion Then extras.Add(Ratio(values(i)(j), grand(j), False))
-                If level Then extras.Add(Ratio(values(i)(j), firstLevel(Convert.ToString(keys(0)))(j), False))
+                If _grandProportion Then extras.Add(Ratio(values(i)(j), grand(j), False, _decimals))
+                If level Then extras.Add(Ratio(values(i)(j), firstLevel(Convert.ToString(keys(0)))(j), False, _decimals))
                 If _circleGrowth Then
                     Dim before As Object = If(i > 0 AndAlso same(keys, sets(i - 1).Keys, keys.Length - 1), values(i - 1)(j), DBNull.Value)
-                    extras.Add(Ratio(values(i)(j), before, True))
+                    extras.Add(Ratio(values(i)(j), before, True, _decimals))
                 End If
                 If samePeriod Then
                     Dim k As Integer = sets.FindIndex(Function(x) same(keys, x.Keys, yearGroup) AndAlso IsNumeric(x.Keys(yearGroup)) AndAlso IsNumeric(keys(yearGroup)) AndAlso CInt(x.Keys(yearGroup)) = CInt(keys(yearGroup)) - 1)
-                    extras.Add(Ratio(values(i)(j), If(k >= 0, values(k)(j), DBNull.Value), True))
+                    extras.Add(Ratio(values(i)(j), If(k >= 0, values(k)(j), DBNull.Value), True, _decimals))
                 End If
             Next
             result.Rows.Add(keys.Concat(values(i)).Concat(extras).ToArray())
@@ -226,6 +216,26 @@ Public Class GroupTableBuilder
         If _verticalTotal Then AddTotalRow(result, 0, "合计", DBNull.Value, grand, grand)
         result.AcceptChanges()
         Return result
+    End Function
+
+    ''' <summary>
+    ''' The data table's rows that meet the condition, and the table they are in; 服务器计算 (from
+    ''' server) takes them from the database, all of the table's rows there, loaded or not.
+    ''' </summary>
+    Friend Shared Function SourceRows(ByVal tableName As String, ByVal filter As String, ByVal fromServer As Boolean, ByVal timeout As Integer, ByRef rows As System.Data.DataRow()) As System.Data.DataTable
+        Dim source As System.Data.DataTable = GlobalProperties.DataTables(tableName).BaseTable
+        If Not fromServer Then
+            rows = source.Select(If(filter, ""))
+            Return source
+        End If
+        source = New System.Data.DataTable
+        Using command As New Odbc.OdbcCommand("SELECT * FROM [" & tableName & "]" & If(filter <> "", " WHERE " & filter, ""), service.NewConnection())
+            command.CommandTimeout = timeout
+            DataTable.FillTable(command, source)
+            command.Connection.Dispose()
+        End Using
+        rows = source.Select()
+        Return source
     End Function
 
     ''' <summary>
@@ -245,7 +255,7 @@ Public Class GroupTableBuilder
         If level < _groups.Count AndAlso result.Columns(level).DataType Is GetType(String) Then r(level) = text
         For j As Integer = 0 To TL.Count - 1
             r(TotalColumns(j)) = totals(j)
-            If _grandProportion Then r(TotalColumns(j) & "_占比") = Ratio(totals(j), grand(j), False)
+            If _grandProportion Then r(TotalColumns(j) & "_占比") = Ratio(totals(j), grand(j), False, _decimals)
         Next
         result.Rows.Add(r)
     End Sub
@@ -254,9 +264,9 @@ Public Class GroupTableBuilder
     ''' The value in percent of the whole (or, for a growth, its change in percent of the value
     ''' before); DBNull when either is not a number or the whole is 0.
     ''' </summary>
-    Private Function Ratio(ByVal value As Object, ByVal whole As Object, ByVal growth As Boolean) As Object
+    Friend Shared Function Ratio(ByVal value As Object, ByVal whole As Object, ByVal growth As Boolean, ByVal decimals As Integer) As Object
         If Not IsNumeric(value) OrElse Not IsNumeric(whole) OrElse CDbl(whole) = 0 Then Return DBNull.Value
-        Return Math.Round(100 * (CDbl(value) - If(growth, CDbl(whole), 0)) / CDbl(whole), _decimals)
+        Return Math.Round(100 * (CDbl(value) - If(growth, CDbl(whole), 0)) / CDbl(whole), decimals)
     End Function
 
     ''' <summary>

@@ -99,5 +99,16 @@ Namespace Syscmd
             End Using
         End Sub
 
+        ''' <summary>
+        ''' 交叉统计: a cross table of the current table's rows (frmCrossTableBuilder), shown as a page.
+        ''' </summary>
+        Public Sub CrossTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmCrossTableBuilder(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
     End Module
 End Namespace
