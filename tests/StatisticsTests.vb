@@ -210,4 +210,51 @@ Public Class StatisticsTests
         Assert.Equal(rows.Count, GlobalProperties.Tables("网点费用").DataTable.BaseTable.Rows.Count)
         Assert.Equal(63.41, ResultRow("网点费用", "网点", "徐汇网点")("比重_上门费用_合计"))
     End Sub
+
+    ''' <summary>
+    ''' 图表 of 维修工单 (with a row of our own): 上门费用 and 服务费 stacked by 客户姓名; 保存图片 writes
+    ''' the chart as a PNG of the chart's size, in which the areas of the two series' bars stand as
+    ''' their sums over the rows.
+    ''' </summary>
+    <Fact>
+    Public Sub ChartIsDrawnAndSavedAsImage()
+        AddOrder("浦东网点", #12/3/2026#, 45, "正在处理")
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "chart24-" & Guid.NewGuid().ToString("N") & ".png")
+        Dim size As Size
+        Answer("ChartOptionsForm", Sub(f)
+                                       Find(Of ComboBox)(f, "lstX").Text = "客户姓名"
+                                       Find(Of ComboBox)(f, "lstY").Text = "上门费用,服务费"
+                                       Find(Of CheckBox)(f, "chkStacked").Checked = True
+                                       Find(Of Button)(f, "Button1").PerformClick()
+                                   End Sub)
+        Answer("frmChart", Sub(f)
+                               size = Find(Of C1.Win.C1Chart.C1Chart)(f, "C1Chart1").Size
+                               JobTablesTests.Later(Function()
+                                                        Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x.Text = "保存图片")
+                                                        If d Is Nothing Then Return False
+                                                        ProjectTests.AllControls(d).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                                        ProjectTests.AllControls(d).OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                                                        Return True
+                                                    End Function)
+                               Find(Of Button)(f, "btnSave").PerformClick()
+                               f.Close()
+                           End Sub)
+        Click("图表")
+        Dim rows = _t.DataTable.BaseTable.Rows.Cast(Of System.Data.DataRow)()
+        Dim sum = Function(column As String) rows.Sum(Function(r) If(IsDBNull(r(column)), 0, CDbl(r(column))))
+        Using image As New Bitmap(file)
+            Assert.Equal(size, image.Size)
+            Dim first As Integer = 0, second As Integer = 0
+            For x As Integer = 0 To image.Width - 1
+                For y As Integer = 0 To image.Height - 1
+                    Dim c As Integer = image.GetPixel(x, y).ToArgb()
+                    If c = Color.SteelBlue.ToArgb() Then first += 1
+                    If c = Color.DarkOrange.ToArgb() Then second += 1
+                Next
+            Next
+            Assert.InRange(first / second, sum("上门费用") / sum("服务费") - 0.05, sum("上门费用") / sum("服务费") + 0.05)
+        End Using
+        IO.File.Delete(file)
+        Assert.Equal("", Errors)
+    End Sub
 End Class

@@ -18,7 +18,7 @@ Friend Class AggregateSelectForm
     Dim source As System.Data.DataTable = table.DataTable.BaseTable
     For Each c As Col In table.Cols
       Dim t As Type = source.Columns(c.Name).DataType
-      If Not numeric OrElse {GetType(Double), GetType(Decimal), GetType(Single), GetType(Integer), GetType(Long), GetType(Short)}.Contains(t) Then CList.Items.Add(c.Name)
+      If Not numeric OrElse Not c.Name.StartsWith("_") AndAlso {GetType(Double), GetType(Decimal), GetType(Single), GetType(Integer), GetType(Long), GetType(Short)}.Contains(t) Then CList.Items.Add(c.Name)
     Next
     Text = "选择统计列(" & frmGroupTableBuilder.Aggregates(aggregate - 1) & ")"
   End Sub

@@ -104,4 +104,68 @@ Partial Class ChartOptionsForm
   Friend WithEvents Label32 As System.Windows.Forms.Label
   Friend WithEvents MarkForeColor As System.Windows.Forms.Label
   Friend WithEvents Label35 As System.Windows.Forms.Label
+
+  <System.Diagnostics.DebuggerStepThrough()> _
+  Private Sub InitializeComponent()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox1", .Text = "数据", .Location = New System.Drawing.Point(12, 12), .Size = New System.Drawing.Size(260, 112), .TabIndex = 0}
+        Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Text = "X轴列:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.lstX = New System.Windows.Forms.ComboBox With {.Name = "lstX", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New System.Drawing.Point(80, 22), .Size = New System.Drawing.Size(165, 21), .TabIndex = 0}
+        Me.Label2 = New System.Windows.Forms.Label With {.Name = "Label2", .Text = "Y轴列:", .Location = New System.Drawing.Point(10, 54), .AutoSize = True}
+        Me.lstY = New RoleComboBox With {.Name = "lstY", .Location = New System.Drawing.Point(80, 51), .Size = New System.Drawing.Size(165, 21), .TabIndex = 1}
+        Me.Label23 = New System.Windows.Forms.Label With {.Name = "Label23", .Text = "Y2轴列:", .Location = New System.Drawing.Point(10, 83), .AutoSize = True}
+        Me.lstY2 = New RoleComboBox With {.Name = "lstY2", .Location = New System.Drawing.Point(80, 80), .Size = New System.Drawing.Size(165, 21), .TabIndex = 2}
+        Me.GroupBox1.Controls.AddRange({Me.Label1, Me.lstX, Me.Label2, Me.lstY, Me.Label23, Me.lstY2})
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox2", .Text = "Y轴图表", .Location = New System.Drawing.Point(12, 132), .Size = New System.Drawing.Size(260, 112), .TabIndex = 1}
+        Me.Label3 = New System.Windows.Forms.Label With {.Name = "Label3", .Text = "类型:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.lstYType = New System.Windows.Forms.ComboBox With {.Name = "lstYType", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New System.Drawing.Point(80, 22), .Size = New System.Drawing.Size(165, 21), .TabIndex = 0}
+        Me.chkStacked = New System.Windows.Forms.CheckBox With {.Name = "chkStacked", .Text = "堆积", .Location = New System.Drawing.Point(12, 52), .AutoSize = True, .TabIndex = 1}
+        Me.chkLabel = New System.Windows.Forms.CheckBox With {.Name = "chkLabel", .Text = "显示数值", .Location = New System.Drawing.Point(120, 52), .AutoSize = True, .TabIndex = 2}
+        Me.Label4 = New System.Windows.Forms.Label With {.Name = "Label4", .Text = "柱宽(%):", .Location = New System.Drawing.Point(10, 83), .AutoSize = True}
+        Me.BarClusterWidth = New System.Windows.Forms.NumericUpDown With {.Name = "BarClusterWidth", .Minimum = 10, .Maximum = 100, .Value = 60, .Location = New System.Drawing.Point(80, 80), .Size = New System.Drawing.Size(60, 21), .TabIndex = 3}
+        Me.GroupBox2.Controls.AddRange({Me.Label3, Me.lstYType, Me.chkStacked, Me.chkLabel, Me.Label4, Me.BarClusterWidth})
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox4", .Text = "Y2轴图表", .Location = New System.Drawing.Point(12, 252), .Size = New System.Drawing.Size(260, 112), .TabIndex = 2}
+        Me.Label21 = New System.Windows.Forms.Label With {.Name = "Label21", .Text = "类型:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.lstY2Type = New System.Windows.Forms.ComboBox With {.Name = "lstY2Type", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New System.Drawing.Point(80, 22), .Size = New System.Drawing.Size(165, 21), .TabIndex = 0}
+        Me.chkStacked2 = New System.Windows.Forms.CheckBox With {.Name = "chkStacked2", .Text = "堆积", .Location = New System.Drawing.Point(12, 52), .AutoSize = True, .TabIndex = 1}
+        Me.chkLabel2 = New System.Windows.Forms.CheckBox With {.Name = "chkLabel2", .Text = "显示数值", .Location = New System.Drawing.Point(120, 52), .AutoSize = True, .TabIndex = 2}
+        Me.Label24 = New System.Windows.Forms.Label With {.Name = "Label24", .Text = "柱宽(%):", .Location = New System.Drawing.Point(10, 83), .AutoSize = True}
+        Me.BarClusterWidth2 = New System.Windows.Forms.NumericUpDown With {.Name = "BarClusterWidth2", .Minimum = 10, .Maximum = 100, .Value = 60, .Location = New System.Drawing.Point(80, 80), .Size = New System.Drawing.Size(60, 21), .TabIndex = 3}
+        Me.GroupBox4.Controls.AddRange({Me.Label21, Me.lstY2Type, Me.chkStacked2, Me.chkLabel2, Me.Label24, Me.BarClusterWidth2})
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox3", .Text = "标题与坐标轴", .Location = New System.Drawing.Point(285, 12), .Size = New System.Drawing.Size(260, 232), .TabIndex = 3}
+        Me.Label27 = New System.Windows.Forms.Label With {.Name = "Label27", .Text = "标题:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.HeaderText = New System.Windows.Forms.TextBox With {.Name = "HeaderText", .Location = New System.Drawing.Point(90, 22), .Size = New System.Drawing.Size(155, 21), .TabIndex = 0}
+        Me.Label28 = New System.Windows.Forms.Label With {.Name = "Label28", .Text = "脚注:", .Location = New System.Drawing.Point(10, 54), .AutoSize = True}
+        Me.FooterText = New System.Windows.Forms.TextBox With {.Name = "FooterText", .Location = New System.Drawing.Point(90, 51), .Size = New System.Drawing.Size(155, 21), .TabIndex = 1}
+        Me.Label6 = New System.Windows.Forms.Label With {.Name = "Label6", .Text = "X轴标题:", .Location = New System.Drawing.Point(10, 83), .AutoSize = True}
+        Me.AxisXText = New System.Windows.Forms.TextBox With {.Name = "AxisXText", .Location = New System.Drawing.Point(90, 80), .Size = New System.Drawing.Size(155, 21), .TabIndex = 2}
+        Me.Label29 = New System.Windows.Forms.Label With {.Name = "Label29", .Text = "Y轴标题:", .Location = New System.Drawing.Point(10, 112), .AutoSize = True}
+        Me.AxisYText = New System.Windows.Forms.TextBox With {.Name = "AxisYText", .Location = New System.Drawing.Point(90, 109), .Size = New System.Drawing.Size(155, 21), .TabIndex = 3}
+        Me.Label22 = New System.Windows.Forms.Label With {.Name = "Label22", .Text = "Y2轴标题:", .Location = New System.Drawing.Point(10, 141), .AutoSize = True}
+        Me.AxisY2Text = New System.Windows.Forms.TextBox With {.Name = "AxisY2Text", .Location = New System.Drawing.Point(90, 138), .Size = New System.Drawing.Size(155, 21), .TabIndex = 4}
+        Me.Label5 = New System.Windows.Forms.Label With {.Name = "Label5", .Text = "X轴标签角度:", .Location = New System.Drawing.Point(10, 170), .AutoSize = True}
+        Me.AnnoRotation = New System.Windows.Forms.NumericUpDown With {.Name = "AnnoRotation", .Minimum = -90, .Maximum = 90, .Location = New System.Drawing.Point(110, 167), .Size = New System.Drawing.Size(60, 21), .TabIndex = 5}
+        Me.Label11 = New System.Windows.Forms.Label With {.Name = "Label11", .Text = "Y轴数值格式:", .Location = New System.Drawing.Point(10, 199), .AutoSize = True}
+        Me.AnnoFormatString = New System.Windows.Forms.TextBox With {.Name = "AnnoFormatString", .Location = New System.Drawing.Point(110, 196), .Size = New System.Drawing.Size(135, 21), .TabIndex = 6}
+        Me.GroupBox3.Controls.AddRange({Me.Label27, Me.HeaderText, Me.Label28, Me.FooterText, Me.Label6, Me.AxisXText, Me.Label29, Me.AxisYText, Me.Label22, Me.AxisY2Text, Me.Label5, Me.AnnoRotation, Me.Label11, Me.AnnoFormatString})
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox5", .Text = "图例", .Location = New System.Drawing.Point(285, 252), .Size = New System.Drawing.Size(260, 112), .TabIndex = 4}
+        Me.chkLegendVisible = New System.Windows.Forms.CheckBox With {.Name = "chkLegendVisible", .Text = "显示图例", .Location = New System.Drawing.Point(12, 22), .AutoSize = True, .TabIndex = 0}
+        Me.Label25 = New System.Windows.Forms.Label With {.Name = "Label25", .Text = "位置:", .Location = New System.Drawing.Point(10, 53), .AutoSize = True}
+        Me.lstLegendCompass = New System.Windows.Forms.ComboBox With {.Name = "lstLegendCompass", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New System.Drawing.Point(90, 50), .Size = New System.Drawing.Size(155, 21), .TabIndex = 1}
+        Me.Label26 = New System.Windows.Forms.Label With {.Name = "Label26", .Text = "图例标题:", .Location = New System.Drawing.Point(10, 82), .AutoSize = True}
+        Me.LegendText = New System.Windows.Forms.TextBox With {.Name = "LegendText", .Location = New System.Drawing.Point(90, 79), .Size = New System.Drawing.Size(155, 21), .TabIndex = 2}
+        Me.GroupBox5.Controls.AddRange({Me.chkLegendVisible, Me.Label25, Me.lstLegendCompass, Me.Label26, Me.LegendText})
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "确定", .Location = New System.Drawing.Point(470, 375), .Size = New System.Drawing.Size(75, 25), .TabIndex = 5}
+        Me.SuspendLayout()
+        Me.Controls.AddRange({Me.GroupBox1, Me.GroupBox2, Me.GroupBox4, Me.GroupBox3, Me.GroupBox5, Me.Button1})
+        Me.AcceptButton = Me.Button1
+        Me.ClientSize = New System.Drawing.Size(557, 412)
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.StartPosition = FormStartPosition.CenterParent
+        Me.Name = "ChartOptionsForm"
+        Me.Text = "图表设置"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+  End Sub
 End Class

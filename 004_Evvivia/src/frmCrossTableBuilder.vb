@@ -11,6 +11,7 @@ Public Partial Class frmCrossTableBuilder
     ''' </summary>
     Friend Sub New(ByVal table As Table)
         InitializeComponent()
+        menuGrid = HGroupGrid
         currentTable = table
         Dim names As Object() = table.Cols.Select(Function(c) CObj(c.Name)).ToArray()
         frmGroupTableBuilder.SetColumns(HGroupGrid, {frmGroupTableBuilder.ComboColumn("Name", "分组列", names), frmGroupTableBuilder.ComboColumn("DateGroup", "日期分组", frmGroupTableBuilder.DateGroups), frmGroupTableBuilder.TextColumn("Caption", "标题")})
@@ -19,8 +20,18 @@ Public Partial Class frmCrossTableBuilder
         txtName.Text = table._name & "_交叉统计"
     End Sub
 
+    ''' <summary>
+    ''' The grid the context menu acts on: the one last entered or clicked (Mono gives the menu no
+    ''' SourceControl).
+    ''' </summary>
+    Private menuGrid As DataGridView
+
+    Private Sub Grid_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles HGroupGrid.Enter, HGroupGrid.MouseDown, VGroupGrid.Enter, VGroupGrid.MouseDown, TotalGrid.Enter, TotalGrid.MouseDown
+        menuGrid = DirectCast(sender, DataGridView)
+    End Sub
+
     Private Sub MenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InsertMenuItem.Click, DeleteMenuItem.Click, MoveUpMenuItem.Click, MoveDownMenuItem.Click
-        Dim grid As DataGridView = If(TypeOf ContextMenuStrip1.SourceControl Is DataGridView, DirectCast(ContextMenuStrip1.SourceControl, DataGridView), HGroupGrid)
+        Dim grid As DataGridView = If(TypeOf ContextMenuStrip1.SourceControl Is DataGridView, DirectCast(ContextMenuStrip1.SourceControl, DataGridView), menuGrid)
         frmGroupTableBuilder.EditRows(grid, DirectCast(sender, ToolStripItem), Function()
                                                                                   If grid IsNot TotalGrid Then Return {New Object(grid.Columns.Count - 1) {}}
                                                                                   Using f As New AggregateSelectForm(currentTable, AggregateEnum.Sum)

@@ -17,6 +17,7 @@ Partial Public Class frmGroupTableBuilder
     ''' </summary>
     Friend Sub New(ByVal table As Table)
         InitializeComponent()
+        menuGrid = GroupGrid
         _SrcTable = table
         Dim names As Object() = table.Cols.Select(Function(c) CObj(c.Name)).ToArray()
         SetColumns(GroupGrid, {ComboColumn("Name", "分组列", names), ComboColumn("DateGroup", "日期分组", DateGroups), TextColumn("Caption", "标题")})
@@ -73,8 +74,18 @@ Partial Public Class frmGroupTableBuilder
         End Select
     End Sub
 
+    ''' <summary>
+    ''' The grid the context menu acts on: the one last entered or clicked (Mono gives the menu no
+    ''' SourceControl).
+    ''' </summary>
+    Private menuGrid As DataGridView
+
+    Private Sub Grid_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles GroupGrid.Enter, GroupGrid.MouseDown, TotalGrid.Enter, TotalGrid.MouseDown
+        menuGrid = DirectCast(sender, DataGridView)
+    End Sub
+
     Private Sub MenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InsertMenuItem.Click, DeleteMenuItem.Click, MoveUpMenuItem.Click, MoveDownMenuItem.Click
-        Dim grid As DataGridView = If(TypeOf ContextMenuStrip1.SourceControl Is DataGridView, DirectCast(ContextMenuStrip1.SourceControl, DataGridView), GroupGrid)
+        Dim grid As DataGridView = If(TypeOf ContextMenuStrip1.SourceControl Is DataGridView, DirectCast(ContextMenuStrip1.SourceControl, DataGridView), menuGrid)
         EditRows(grid, DirectCast(sender, ToolStripItem), Function()
                                                              If grid IsNot TotalGrid Then Return {New Object() {Nothing, "", ""}}
                                                              Using f As New AggregateSelectForm(_SrcTable, AggregateEnum.Sum)

@@ -110,5 +110,16 @@ Namespace Syscmd
             End Using
         End Sub
 
+        ''' <summary>
+        ''' 图表: a chart of the current table's rows (ChartOptionsForm, then frmChart).
+        ''' </summary>
+        Public Sub Chart()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmChart(t)
+                If f.EditOptions() Then f.ShowDialog()
+            End Using
+        End Sub
+
     End Module
 End Namespace
