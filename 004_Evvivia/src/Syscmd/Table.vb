@@ -261,5 +261,38 @@ Namespace Syscmd
             ProjectCode.Compile()
         End Sub
 
+        ''' <summary>
+        ''' 分组统计: a group table of the current table's rows (frmGroupTableBuilder), shown as a page.
+        ''' </summary>
+        Public Sub GroupTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmGroupTableBuilder(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' 交叉统计: a cross table of the current table's rows (frmCrossTableBuilder), shown as a page.
+        ''' </summary>
+        Public Sub CrossTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmCrossTableBuilder(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' 图表: a chart of the current table's rows (ChartOptionsForm, then frmChart).
+        ''' </summary>
+        Public Sub Chart()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmChart(t)
+                If f.EditOptions() Then f.ShowDialog()
+            End Using
+        End Sub
+
     End Module
 End Namespace
