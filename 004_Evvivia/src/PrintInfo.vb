@@ -16,8 +16,7 @@ Public Class PrintInfo
     Private Const DefaultTitle As String = "[TableCaption]"
     ''' <summary>
     ''' DefaultValue attributes in this class only tell the designer which values need not be saved.
-    ''' They never assign a field, and every field starts at its type default of False, 0 or
-    ''' Nothing.
+    ''' The constructor (New(table)) sets each field to the value its DefaultValue names.
     ''' </summary>
     Private _title As String
     Private _subTitle As String
@@ -42,6 +41,7 @@ Public Class PrintInfo
     Private _repeatFixedRows As Boolean
     Private _pageColumns As Integer
     Private _waterMark As String
+    Private _waterMarkFont As System.Drawing.Font
     Private _repeatFixedCols As Boolean
     Private _printFixedCols As Boolean
     Private _excuteDrawCell As Boolean
@@ -66,6 +66,36 @@ Public Class PrintInfo
     Private _directPrintFooter As Boolean
     Private _directPrintHeader As Boolean
     Private _directPageHeaderFont As System.Drawing.Font
+    ''' <summary>
+    ''' The page settings of the table's printing, kept here: a PageSettings built anew on every read
+    ''' lost what was set on it, and without a printer it cannot be read at all.
+    ''' </summary>
+    Private _printerName As String
+    Private _paperSource As String = ""
+    Private _paperRawKind As Integer = 9
+    Private _paperWidth As Double = 827
+    Private _paperHeight As Double = 1169
+    Private _leftMargin As Double = 25.4
+    Private _topMargin As Double = 25.4
+    Private _rightMargin As Double = 25.4
+    Private _bottomMargin As Double = 25.4
+    Private _landScape As Boolean
+
+    ''' <summary>
+    ''' The print settings of the table, starting at the values their DefaultValue attributes name.
+    ''' </summary>
+    Friend Sub New(ByVal table As Table)
+        _table = table
+        _title = DefaultTitle : _subTitle = "" : _pageHeader = "" : _pageFooter = DefaultPageFooter : _waterMark = ""
+        _spaceAfterPagerHeader = 3 : _spaceBeforePagerFooter = 3 : _spaceAfterTitle = 3 : _spaceAfterSubtitle = 3
+        _pageHeaderFont = New System.Drawing.Font("宋体", 9) : _pageFooterFont = New System.Drawing.Font("宋体", 9)
+        _titleFont = New System.Drawing.Font("宋体", 16, System.Drawing.FontStyle.Bold) : _subtitleFont = New System.Drawing.Font("宋体", 12)
+        _directPageHeaderFont = New System.Drawing.Font("宋体", 9) : _waterMarkFont = New System.Drawing.Font("宋体", 48)
+        _pageColumns = 1 : _directPageHeader = "" : _directPageFooter = ""
+        _repeatFixedRows = True : _repeatFixedCols = True : _printFixedCols = True : _excuteDrawCell = True : _wrapMemo = True
+        _extendMemoRow = True : _onlyPrintTitleOnFirstPage = True : _adjustFontSize = True : _enableStyle = True
+        _printTitle = True : _printHeader = True : _printFooter = True : _directHighLight = True : _directPrintHeader = True : _directPrintFooter = True
+    End Sub
 
     ''' <summary>
     ''' 获取所在的表
@@ -90,12 +120,10 @@ Public Class PrintInfo
     ''' <remarks></remarks>
     Public Property PrinterName() As String
         Get
-            ' The printer name goes through the object returned by PrinterSettings, not through a
-            ' field of this class.
-            Return Me.PrinterSettings.PrinterName
+            Return Me._printerName
         End Get
         Set(ByVal value As String)
-            Me.PrinterSettings.PrinterName = value
+            Me._printerName = value
         End Set
     End Property
 
@@ -148,23 +176,11 @@ Public Class PrintInfo
     ''' <remarks></remarks>
     Public Property PaperSource() As String
         Get
-            ' The getter returns the ToString form of the paper source, and the setter matches
-            ' against that same form.
-            Return Me.PageSettings.PaperSource.ToString
+            ' The name of the printer's paper source (tray); empty for the printer's default.
+            Return Me._paperSource
         End Get
         Set(ByVal value As String)
-            ' The candidates are the printer's PaperSources, and Option Compare Text makes the
-            ' match case-insensitive. If nothing matches, nothing changes and no error is raised.
-            For Each PS As System.Drawing.Printing.PaperSource In Me.PrinterSettings.PaperSources
-                If value = PS.ToString Then
-
-                    Me.PageSettings.PaperSource = PS
-                    ' Return stops at the first match, so a later source with the same text is
-                    ' never chosen.
-                    Return
-                End If
-            Next
-
+            Me._paperSource = value
         End Set
     End Property
 
@@ -176,16 +192,12 @@ Public Class PrintInfo
     <DefaultValue(9)> _
     Public Property PaperRawKind() As Integer
         Get
-            ' The raw kind number is the value stored. DefaultValue(9) marks 9 as the designer
+            ' The raw kind number is the value stored. DefaultValue(9) marks 9 (A4) as the designer
             ' default.
-            Return Me.PageSettings.PaperSize.RawKind()
+            Return Me._paperRawKind
         End Get
         Set(ByVal value As Integer)
-            ' PaperSize dimensions are in hundredths of an inch. 210 by 297 is only the size used
-            ' for construction, and RawKind is then set from the value.
-            Dim size As New System.Drawing.Printing.PaperSize("", 210, 297)
-            size.RawKind = value
-            Me.PageSettings.PaperSize = size
+            Me._paperRawKind = value
         End Set
     End Property
 
@@ -198,15 +210,11 @@ Public Class PrintInfo
     <OnlyForDesigner(True)> _
     Public Property PaperKind() As Integer
         Get
-            Return Me.PageSettings.PaperSize.RawKind
-
+            Return Me.PaperRawKind
         End Get
         Set(ByVal value As Integer)
-            ' Uses the same steps as PaperRawKind, so both properties set the paper in the same
-            ' way.
-            Dim size As New System.Drawing.Printing.PaperSize("", 210, 297)
-            size.RawKind = value
-            Me.PageSettings.PaperSize = size
+            ' The same value as PaperRawKind.
+            Me.PaperRawKind = value
         End Set
     End Property
 
@@ -217,15 +225,11 @@ Public Class PrintInfo
     ''' <remarks></remarks>
     Public Property PaperWidth() As Double
         Get
-            ' PaperSize.Width is an Integer in hundredths of an inch, so the read widens it to
-            ' Double without change.
-            Return Me.PageSettings.PaperSize.Width
+            ' In hundredths of an inch, as PaperSize.Width; the page's width for a custom paper.
+            Return Me._paperWidth
         End Get
         Set(ByVal value As Double)
-            ' Assigning a Double to the Integer width rounds to the nearest whole number, with
-            ' ties going to the even number: 826.5 becomes 826 and 827.5 becomes 828. PaperSize
-            ' accepts a new width only when its Kind is Custom.
-            Me.PageSettings.PaperSize.Width = value
+            Me._paperWidth = value
         End Set
     End Property
 
@@ -236,12 +240,10 @@ Public Class PrintInfo
     ''' <remarks></remarks>
     Public Property PaperHeight() As Double
         Get
-            Return Me.PageSettings.PaperSize.Height
+            Return Me._paperHeight
         End Get
         Set(ByVal value As Double)
-
-            ' The same rounding and the same Custom-only rule as PaperWidth apply to the height.
-            Me.PageSettings.PaperSize.Height = value
+            Me._paperHeight = value
         End Set
     End Property
 
@@ -256,12 +258,11 @@ Public Class PrintInfo
     <DefaultValue(25.4)> _
     Public Property LeftMargin() As Double
         Get
-            ' Margins are Integers in hundredths of an inch, widened to Double on read.
-            Return Me.PageSettings.Margins.Left
+            ' Margins are in millimetres.
+            Return Me._leftMargin
         End Get
         Set(ByVal value As Double)
-            ' The Double is rounded to an Integer on write, so 25.4 is stored as 25.
-            Me.PageSettings.Margins.Left = value
+            Me._leftMargin = value
 
         End Set
     End Property
@@ -275,12 +276,10 @@ Public Class PrintInfo
     Public Property TopMargin() As Double
 
         Get
-            Return Me.PageSettings.Margins.Top
+            Return Me._topMargin
         End Get
         Set(ByVal value As Double)
-
-            ' Rounded to a whole number in the same way as the left margin.
-            Me.PageSettings.Margins.Top = value
+            Me._topMargin = value
         End Set
     End Property
 
@@ -292,12 +291,10 @@ Public Class PrintInfo
     <DefaultValue(25.4)> _
     Public Property RightMargin() As Double
         Get
-            Return Me.PageSettings.Margins.Right
+            Return Me._rightMargin
         End Get
         Set(ByVal value As Double)
-
-            ' Rounded to a whole number in the same way as the left margin.
-            Me.PageSettings.Margins.Right = value
+            Me._rightMargin = value
         End Set
     End Property
 
@@ -309,12 +306,10 @@ Public Class PrintInfo
     <DefaultValue(25.4)> _
     Public Property BottomMargin() As Double
         Get
-            Return Me.PageSettings.Margins.Bottom
+            Return Me._bottomMargin
         End Get
         Set(ByVal value As Double)
-
-            ' Rounded to a whole number in the same way as the left margin.
-            Me.PageSettings.Margins.Bottom = value
+            Me._bottomMargin = value
         End Set
     End Property
 
@@ -328,13 +323,10 @@ Public Class PrintInfo
     <DefaultValue(False)> _
     Public Property LandScape() As Boolean
         Get
-            ' Orientation is read from and written to the object returned by PageSettings, not to
-            ' a field of this class.
-            Return Me.PageSettings.Landscape
+            Return Me._landScape
         End Get
         Set(ByVal value As Boolean)
-
-            Me.PageSettings.Landscape = value
+            Me._landScape = value
         End Set
     End Property
 
@@ -610,6 +602,18 @@ Public Class PrintInfo
         End Get
         Set(ByVal value As String)
             Me._waterMark = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' 获取或设置水印的字体
+    ''' </summary>
+    Public Property WaterMarkFont() As System.Drawing.Font
+        Get
+            Return Me._waterMarkFont
+        End Get
+        Set(ByVal value As System.Drawing.Font)
+            Me._waterMarkFont = value
         End Set
     End Property
 #End Region
@@ -999,9 +1003,11 @@ Public Class PrintInfo
     ''' <value></value>
     ''' <remarks></remarks>
     <DefaultValue(True)> _
-    Public WriteOnly Property DirectPrintFooter() As Boolean
+    Public Property DirectPrintFooter() As Boolean
+        Get
+            Return Me._directPrintFooter
+        End Get
         Set(ByVal value As Boolean)
-            ' Write-only, so the stored flag cannot be read through this class.
             Me._directPrintFooter = value
         End Set
     End Property

@@ -510,6 +510,16 @@ Partial Public Class Table
     End Property
 
     ''' <summary>
+    ''' The table's print settings (page, titles, header and footer, watermark), made on first use.
+    ''' </summary>
+    Public ReadOnly Property PrintInfo() As PrintInfo
+        Get
+            If _printInfo Is Nothing Then _printInfo = New PrintInfo(Me)
+            Return _printInfo
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Writes the column captions into the first HeaderRows rows of the report table, one report
     ''' column per column (per visible column with visibleOnly).
     ''' </summary>

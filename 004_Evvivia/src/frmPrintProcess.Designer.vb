@@ -17,4 +17,21 @@ Partial Class frmPrintProcess
 
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Text = "正在准备打印...", .Location = New System.Drawing.Point(15, 18), .Size = New System.Drawing.Size(290, 20), .TabIndex = 0}
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "取消", .Location = New System.Drawing.Point(230, 48), .Size = New System.Drawing.Size(75, 25), .TabIndex = 1}
+        Me.SuspendLayout()
+        Me.Controls.AddRange({Me.Label1, Me.Button1})
+        Me.CancelButton = Me.Button1
+        Me.ClientSize = New System.Drawing.Size(320, 85)
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.ControlBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.Name = "frmPrintProcess"
+        Me.Text = "打印"
+        Me.ResumeLayout(False)
+    End Sub
 End Class

@@ -11,7 +11,14 @@ Friend Class frmPrintProcess
 
     Friend WriteOnly Property Message() As String
         Set(ByVal value As String)
+            Label1.Text = value
         End Set
     End Property
+
+    ''' <summary>取消: the work that shows this form stops when it is closed.</summary>
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Cancelled = True
+        Close()
+    End Sub
 
 End Class

@@ -5,6 +5,10 @@ Public Class SheetCollection
     Implements IEnumerable(Of Sheet)
     Private Sheets As XLSheetCollection
 
+    Friend Sub New(ByVal sheets As XLSheetCollection)
+        Me.Sheets = sheets
+    End Sub
+
     ''' <summary>
     ''' Each lookup returns a new Sheet wrapper, whether by index or by name.
     ''' </summary>

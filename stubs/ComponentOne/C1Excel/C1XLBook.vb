@@ -1,6 +1,6 @@
 ' Stand-in for ComponentOne C1.C1Excel (not served by any registry): the workbook, its sheet list, styles and the
-' picture-shape type. The workbook lives in an NPOI workbook (NuGet NPOI 2.4.1); Save writes it as .xlsx, whatever the
-' file name says.
+' picture-shape type. The workbook lives in an NPOI workbook (NuGet NPOI 2.4.1); Save writes a new book as .xlsx,
+' whatever the file name says, and a loaded book in the format it was read in.
 Imports System.ComponentModel
 Imports System.IO
 Imports NPOI.SS.UserModel
@@ -45,6 +45,16 @@ Namespace C1.C1Excel
                 f.IsItalic = value.Italic
             End Set
         End Property
+
+        ' Reads an .xls or .xlsx file in place of the book's sheets.
+        Public Sub Load(fileName As String)
+            Using fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                Workbook = WorkbookFactory.Create(fs)
+            End Using
+            Styles.Clear()
+            _dateStyles.Clear()
+            _sheets.Reload()
+        End Sub
 
         Public Sub Save(fileName As String)
             Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)

@@ -163,6 +163,12 @@ Namespace C1.C1Excel
             End Get
         End Property
 
+        ' Moves the rows from index on one row down, leaving an empty row at index.
+        Public Sub Insert(index As Integer)
+            Dim sh = _sheet.Sheet
+            If sh.PhysicalNumberOfRows > 0 AndAlso index <= sh.LastRowNum Then sh.ShiftRows(index, sh.LastRowNum, 1, True, False)
+        End Sub
+
         ' Rows up to the last one that exists in the sheet.
         Public ReadOnly Property Count As Integer
             Get

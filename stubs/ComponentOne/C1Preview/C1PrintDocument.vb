@@ -6,8 +6,19 @@ Imports System.Drawing.Printing
 
 Namespace C1.C1Preview
 
+    ' The page of the document: orientation, paper size (A4 when not set) and margins (3/4 inch when not set).
     Public Class C1PageSettings
         Public Property Landscape As Boolean
+        Public Property Width As Unit
+        Public Property Height As Unit
+        Public Property LeftMargin As Unit
+        Public Property TopMargin As Unit
+        Public Property RightMargin As Unit
+        Public Property BottomMargin As Unit
+
+        Friend Shared Function Size(u As Unit, otherwise As Single) As Single
+            Return If(u.Fixed, u.Hundredths, otherwise)
+        End Function
     End Class
 
     Public Class PageLayout
@@ -61,10 +72,18 @@ Namespace C1.C1Preview
             End Using
         End Sub
 
+        ' Prints the pages on the printer of DocumentPrinterSettings (InvalidPrinterException when there is none).
+        Public Sub Print()
+            _pd.Print()
+        End Sub
+
         Friend Function RenderPages() As List(Of Bitmap)
-            Dim land = Landscape(826)
-            Dim size = If(land, New Size(1169, 827), New Size(827, 1169))
-            Dim m As New RectangleF(75, 75, size.Width - 150, size.Height - 150)
+            Dim p = PageLayout.PageSettings
+            Dim pw = C1PageSettings.Size(p.Width, 827), ph = C1PageSettings.Size(p.Height, 1169)
+            Dim ml = C1PageSettings.Size(p.LeftMargin, 75), mt = C1PageSettings.Size(p.TopMargin, 75)
+            Dim land = Landscape(pw - ml - C1PageSettings.Size(p.RightMargin, 75))
+            Dim size = If(land, New Size(CInt(ph), CInt(pw)), New Size(CInt(pw), CInt(ph)))
+            Dim m As New RectangleF(ml, mt, size.Width - ml - C1PageSettings.Size(p.RightMargin, 75), size.Height - mt - C1PageSettings.Size(p.BottomMargin, 75))
             Dim pages As New List(Of Bitmap)
             _flow = Nothing
             _pageIndex = 0
@@ -93,6 +112,9 @@ Namespace C1.C1Preview
             _flow = Nothing
             _pageIndex = 0
             Dim ps = _pd.DefaultPageSettings
+            Dim p = PageLayout.PageSettings
+            ps.Margins = New Margins(CInt(C1PageSettings.Size(p.LeftMargin, ps.Margins.Left)), CInt(C1PageSettings.Size(p.RightMargin, ps.Margins.Right)),
+                                     CInt(C1PageSettings.Size(p.TopMargin, ps.Margins.Top)), CInt(C1PageSettings.Size(p.BottomMargin, ps.Margins.Bottom)))
             ps.Landscape = Landscape(ps.PaperSize.Width - ps.Margins.Left - ps.Margins.Right)
             If Not String.IsNullOrEmpty(PaperSource) Then
                 For Each src As PaperSource In _pd.PrinterSettings.PaperSources

@@ -218,6 +218,10 @@ Namespace C1.C1Preview
         ' Page number and count while a page is drawn, for the [PageNo] and [PageCount] fields of a text.
         Friend Shared PageNo, PageCount As Integer
 
+        Friend Shared Function Expand(text As String) As String
+            Return If(text, "").Replace("[PageNo]", PageNo.ToString()).Replace("[PageCount]", PageCount.ToString())
+        End Function
+
         Public ReadOnly Property Style As New Style
         Public Property Width As Unit
 
@@ -250,7 +254,7 @@ Namespace C1.C1Preview
         Public Property Text As String = ""
 
         Private Function Expanded() As String
-            Return If(Text, "").Replace("[PageNo]", PageNo.ToString()).Replace("[PageCount]", PageCount.ToString())
+            Return Expand(Text)
         End Function
 
         Friend Overrides Function Measure(g As Graphics, width As Single) As Single
@@ -455,7 +459,7 @@ Namespace C1.C1Preview
             For c = 0 To w.Length - 1
                 Dim rc As New RectangleF(x, y, w(c), h)
                 Using sf = Style.Format(ColStyle(c).AlignOr(Style.TextAlignHorz), True)
-                    g.DrawString(Cells.TextAt(r, c), CellFont(c), Brushes.Black, CellStyle.Spacing.Deflate(rc), sf)
+                    g.DrawString(Expand(Cells.TextAt(r, c)), CellFont(c), Brushes.Black, CellStyle.Spacing.Deflate(rc), sf)
                 End Using
                 Style.GridLines.Draw(g, rc)
                 x += w(c)
@@ -478,6 +482,7 @@ Namespace C1.C1Preview
                 DrawRow(g, i, r.Left, y, w, h(i))
                 y += h(i)
             Next
+            Style.Borders.Draw(g, r)
         End Sub
 
         Friend Overrides Sub Flow(f As Flow, x As Single, width As Single)
