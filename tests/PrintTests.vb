@@ -101,6 +101,32 @@ Public Class PrintTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' 保存视图 with 打印设置 keeps the table's print settings with the view; 视图 brings them back after
+    ''' they were changed.
+    ''' </summary>
+    <Fact>
+    Public Sub ViewKeepsThePrintSettings()
+        _t.PrintInfo.LandScape = True
+        _t.PrintInfo.TitleFont = New Font(_t.PrintInfo.TitleFont.FontFamily, 20)
+        GridTestsAnswer("GridOptionsForm", Sub(f)
+                                               Find(Of ComboBox)(f, "ComboBox1").Text = "横向"
+                                               Find(Of Button)(f, "btnOK").PerformClick()
+                                           End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "保存视图")
+        _t.PrintInfo.LandScape = False
+        _t.PrintInfo.TitleFont = New Font(_t.PrintInfo.TitleFont.FontFamily, 9)
+        GridTestsAnswer("NameListForm", Sub(f)
+                                            Find(Of ListBox)(f, "ListBox1").SelectedIndex = 0
+                                            Find(Of Button)(f, "btnOk").PerformClick()
+                                        End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "视图")
+        Assert.True(_t.PrintInfo.LandScape)
+        Assert.Equal(20.0F, _t.PrintInfo.TitleFont.SizeInPoints)
+        Assert.Equal("||第[PageNo]页，共[PageCount]页", _t.PrintInfo.PageFooter)
+        Assert.Equal("", Errors)
+    End Sub
+
     Private Shared Sub GridTestsAnswer(ByVal name As String, ByVal fill As Action(Of Form))
         JobTablesTests.Later(Function()
                                  Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Name = name)

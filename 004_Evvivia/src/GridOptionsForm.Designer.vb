@@ -43,7 +43,7 @@ Partial Class GridOptionsForm
     Me.chkRowHeight = New System.Windows.Forms.CheckBox With {.Name = "chkRowHeight", .Text = "行高", .Checked = True, .Location = New System.Drawing.Point(185, 50), .AutoSize = True, .TabIndex = 5}
     Me.chkMerge = New System.Windows.Forms.CheckBox With {.Name = "chkMerge", .Text = "合并", .Checked = True, .Location = New System.Drawing.Point(15, 78), .AutoSize = True, .TabIndex = 6}
     Me.chkSubtotal = New System.Windows.Forms.CheckBox With {.Name = "chkSubtotal", .Text = "分类汇总", .Checked = True, .Location = New System.Drawing.Point(100, 78), .AutoSize = True, .TabIndex = 7}
-    Me.ChkPrintInfo = New System.Windows.Forms.CheckBox With {.Name = "ChkPrintInfo", .Text = "打印设置", .Enabled = False, .Location = New System.Drawing.Point(185, 78), .AutoSize = True, .TabIndex = 8}
+    Me.ChkPrintInfo = New System.Windows.Forms.CheckBox With {.Name = "ChkPrintInfo", .Text = "打印设置", .Checked = True, .Location = New System.Drawing.Point(185, 78), .AutoSize = True, .TabIndex = 8}
     Me.GroupBox1.Controls.AddRange({Me.chkSort, Me.chkFilter, Me.ChkColPosition, Me.chkColWidth, Me.ChkColVisible, Me.chkRowHeight, Me.chkMerge, Me.chkSubtotal, Me.ChkPrintInfo})
     Me.btnOK = New System.Windows.Forms.Button With {.Name = "btnOK", .Text = "确定", .Location = New System.Drawing.Point(135, 190), .Size = New System.Drawing.Size(75, 25), .TabIndex = 3}
     Me.btnCancel = New System.Windows.Forms.Button With {.Name = "btnCancel", .Text = "取消", .Location = New System.Drawing.Point(215, 190), .Size = New System.Drawing.Size(75, 25), .DialogResult = DialogResult.Cancel, .TabIndex = 4}

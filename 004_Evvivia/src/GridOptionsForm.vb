@@ -32,6 +32,7 @@ Friend Class GridOptionsForm
     If Not chkColWidth.Checked Then v.ColumnWidth = Nothing
     If Not ChkColVisible.Checked Then v.ColumnVisible = Nothing
     If Not chkRowHeight.Checked Then v.RowHeight = Nothing
+    If Not ChkPrintInfo.Checked Then v.PrintInfo = Nothing
     v.AllowMerge = chkMerge.Checked
     v.Subtotal = chkSubtotal.Checked
     TableViewSettings.Save(dt, ExtendTablePropertyTypeEnum.TableView, name, v.ToText())

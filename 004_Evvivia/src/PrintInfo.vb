@@ -98,6 +98,32 @@ Public Class PrintInfo
     End Sub
 
     ''' <summary>
+    ''' The settings as one line of text (kept in a table view): "name=value" for each property that
+    ''' can be read and set, fonts as their converter writes them.
+    ''' </summary>
+    Friend Function ToText() As String
+        Dim font = TypeDescriptor.GetConverter(GetType(System.Drawing.Font))
+        Return String.Join(ChrW(1), GetType(PrintInfo).GetProperties().Where(Function(p) p.CanRead AndAlso p.CanWrite).
+            Select(Function(p) p.Name & "=" & If(TypeOf p.GetValue(Me) Is System.Drawing.Font, font.ConvertToInvariantString(p.GetValue(Me)),
+                                                   Convert.ToString(p.GetValue(Me), Globalization.CultureInfo.InvariantCulture))))
+    End Function
+
+    ''' <summary>
+    ''' Takes the settings of a text ToText wrote.
+    ''' </summary>
+    Friend Sub FromText(ByVal text As String)
+        Dim font = TypeDescriptor.GetConverter(GetType(System.Drawing.Font))
+        For Each part As String In text.Split(ChrW(1))
+            Dim i As Integer = part.IndexOf("="c)
+            Dim p = If(i > 0, GetType(PrintInfo).GetProperty(part.Substring(0, i)), Nothing)
+            If p Is Nothing OrElse Not p.CanWrite Then Continue For
+            Dim value As String = part.Substring(i + 1)
+            p.SetValue(Me, If(p.PropertyType Is GetType(System.Drawing.Font), font.ConvertFromInvariantString(value),
+                              Convert.ChangeType(value, p.PropertyType, Globalization.CultureInfo.InvariantCulture)))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' 获取所在的表
     ''' </summary>
     ''' <value></value>

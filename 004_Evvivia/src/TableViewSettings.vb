@@ -169,7 +169,7 @@ Friend Class TableViewSettings
     Private _allowMerge As Boolean
 
     ''' <summary>
-    ''' This String is unrelated to the PrintInfo class, and only the text is stored here.
+    ''' The table's PrintInfo as its ToText wrote it.
     ''' </summary>
     Private _printInfo As String
 
@@ -184,7 +184,7 @@ Friend Class TableViewSettings
     ''' <summary>
     ''' The view of the table as it is shown now, every part in: sort and filter of its view, column
     ''' order with the frozen count ("frozen|name,name,..."), widths and shown state ("name=value,..."),
-    ''' row heights ("header;default;row,row,..."), the subtotal groups and the merging.
+    ''' row heights ("header;default;row,row,..."), the subtotal groups, the merging and the print settings.
     ''' </summary>
     Friend Shared Function Capture(ByVal table As Table) As TableViewSettings
         Dim v As New TableViewSettings With {._table = table, ._viewSetting = TableViewSettingEnum.Custom, ._subtotal = True, ._allowMerge = True}
@@ -202,6 +202,7 @@ Friend Class TableViewSettings
         v._mergeMode = table.MergeMode
         v._mergeCols = String.Join(",", table.MergeCols)
         v._mergeSort = table.MergeSort
+        v._printInfo = table.PrintInfo.ToText()
         Return v
     End Function
 
@@ -293,6 +294,7 @@ Friend Class TableViewSettings
             t.MergeSort = _mergeSort
         End If
         t.ApplyMerge()
+        If _printInfo IsNot Nothing Then t.PrintInfo.FromText(_printInfo)
     End Sub
 
     ''' <summary>
