@@ -50,6 +50,7 @@ Friend Module ProjectLoader
         SysDataSet = sys
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
+        ReadSettings(CurrentSettings, sys.Tables(ProjectConfigTableName))
 
         ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder.
         Dim outer As New Dictionary(Of String, OdbcConnection)(StringComparer.OrdinalIgnoreCase)
@@ -102,8 +103,9 @@ Friend Module ProjectLoader
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
-        BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
-        BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
+        ' A new project (Syscmd.Project.Create) has no parts for its ribbon and forms yet.
+        If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
+        If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
@@ -113,6 +115,7 @@ Friend Module ProjectLoader
         My.Settings.RecentFiles = String.Join("|", RecentFiles)
         My.Settings.Save()
         form.ListRecentFiles()
+        Syscmd.Project.ApplySettings(form)
     End Sub
 
     ''' <summary>

@@ -43,4 +43,52 @@ Partial Class PropertyPagesForm
   Friend WithEvents PropertyGrid7 As System.Windows.Forms.PropertyGrid
   Friend WithEvents txtCode7 As System.Windows.Forms.RichTextBox
   Friend WithEvents Button1 As System.Windows.Forms.Button
+
+  Public Sub New()
+    InitializeComponent()
+  End Sub
+
+  <System.Diagnostics.DebuggerStepThrough()> _
+  Private Sub InitializeComponent()
+    Me.C1DockingTab1 = New C1.Win.C1Command.C1DockingTab()
+    Me.C1DockingTabPage1 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.PropertyGrid1 = New System.Windows.Forms.PropertyGrid()
+    Me.btnOK = New System.Windows.Forms.Button()
+    Me.btnCancel = New System.Windows.Forms.Button()
+    Me.Button1 = New System.Windows.Forms.Button()
+    Me.SuspendLayout()
+    Me.PropertyGrid1.Name = "PropertyGrid1"
+    Me.PropertyGrid1.Dock = System.Windows.Forms.DockStyle.Fill
+    Me.C1DockingTabPage1.Name = "C1DockingTabPage1"
+    Me.C1DockingTabPage1.Text = "项目属性"
+    Me.C1DockingTabPage1.Controls.Add(Me.PropertyGrid1)
+    Me.C1DockingTab1.Name = "C1DockingTab1"
+    Me.C1DockingTab1.Location = New System.Drawing.Point(8, 8)
+    Me.C1DockingTab1.Size = New System.Drawing.Size(464, 440)
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage1)
+    Me.btnOK.Name = "btnOK"
+    Me.btnOK.Text = "确定"
+    Me.btnOK.Location = New System.Drawing.Point(220, 458)
+    Me.btnOK.Size = New System.Drawing.Size(80, 26)
+    Me.btnCancel.Name = "btnCancel"
+    Me.btnCancel.Text = "取消"
+    Me.btnCancel.Location = New System.Drawing.Point(306, 458)
+    Me.btnCancel.Size = New System.Drawing.Size(80, 26)
+    Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+    Me.Button1.Name = "Button1"
+    Me.Button1.Text = "应用"
+    Me.Button1.Location = New System.Drawing.Point(392, 458)
+    Me.Button1.Size = New System.Drawing.Size(80, 26)
+    Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.C1DockingTab1, Me.btnOK, Me.btnCancel, Me.Button1})
+    Me.AcceptButton = Me.btnOK
+    Me.CancelButton = Me.btnCancel
+    Me.ClientSize = New System.Drawing.Size(480, 494)
+    Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+    Me.MaximizeBox = False
+    Me.MinimizeBox = False
+    Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+    Me.Name = "PropertyPagesForm"
+    Me.Text = "项目属性"
+    Me.ResumeLayout(False)
+  End Sub
 End Class

@@ -10,19 +10,38 @@ Friend Class PropertyPagesForm
   ''' <summary>
   ''' Settings reach the project only here; editing the property grids alone changes nothing.
   ''' </summary>
-  Private Sub ApplyButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub ApplyButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
     ApplySettings()
   End Sub
 
   ''' <summary>
-  ''' Makes the edited settings the project's settings.
+  ''' The grid edits a copy of the project's settings.
+  ''' </summary>
+  Private Sub PropertyPagesForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    panel = DirectCast(GetType(Object).GetMethod("MemberwiseClone", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(CurrentSettings, Nothing), ProjectSettings)
+    PropertyGrid1.SelectedObject = panel
+    loaded = True
+  End Sub
+
+  Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    If modified Then ApplySettings()
+    DialogResult = DialogResult.OK
+  End Sub
+
+  ''' <summary>
+  ''' Makes the edited settings the project's settings, keeps them with the project and puts them
+  ''' in force in the main window.
   ''' </summary>
   Private Sub ApplySettings()
     ProjectGlobals.CurrentSettings = panel
+    SaveSettings(panel)
+    Syscmd.Project.ApplySettings(_mainForm)
+    panel = DirectCast(GetType(Object).GetMethod("MemberwiseClone", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(panel, Nothing), ProjectSettings)
+    PropertyGrid1.SelectedObject = panel
     modified = False
   End Sub
 
-  Private Sub PropertyGrid_PropertyValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs)
+  Private Sub PropertyGrid_PropertyValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged
     ' Only flags a pending change; the value is not applied until ApplySettings runs.
     modified = True
   End Sub

@@ -10,24 +10,43 @@ Partial Friend Class ReorderableGridControl
     Private cm As CurrencyManager
 
     ''' <summary>
-    ''' There is no Handles clause, so this runs only if wired up with AddHandler.
+    ''' Shows the rows of the table in the grid, to be edited, moved (when allowReorder) and deleted.
+    ''' </summary>
+    Friend Sub Bind(ByVal table As System.Data.DataTable, ByVal allowReorder As Boolean)
+        _sourceTable = table
+        _allowReorder = allowReorder
+        C1FlexGrid1.DataSource = table
+        cm = DirectCast(C1FlexGrid1.BindingContext(table), CurrencyManager)
+        AddHandler MoveUpMenuItem.Click, AddressOf MoveUpMenuItem_Click
+        AddHandler MoveDownMenuItem.Click, AddressOf MoveDownMenuItem_Click
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the current row.
+    ''' </summary>
+    Friend Sub DeleteRow() Handles DeleteMenuItem.Click
+        If cm IsNot Nothing AndAlso cm.Position >= 0 AndAlso cm.Position < cm.Count Then cm.RemoveAt(cm.Position)
+    End Sub
+
+    ''' <summary>
+    ''' Joined with AddHandler when the grid is bound.
     ''' </summary>
     Private Sub MoveUpMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         MoveUpRow()
     End Sub
 
     ''' <summary>
-    ''' Like the move-up handler, this receives clicks only through an explicit AddHandler.
+    ''' Like the move-up handler, joined with AddHandler when the grid is bound.
     ''' </summary>
     Private Sub MoveDownMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         MoveDownRow()
     End Sub
 
-    Private Sub MoveUpRow()
+    Friend Sub MoveUpRow()
         MoveRow(-1)
     End Sub
 
-    Private Sub MoveDownRow()
+    Friend Sub MoveDownRow()
         MoveRow(1)
     End Sub
 

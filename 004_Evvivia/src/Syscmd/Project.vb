@@ -13,35 +13,155 @@ Partial Public Module Project
     ''' 新建一个项目。
     ''' </summary>
     Public Sub Create()
-
+        Using f As New ProjectEditorForm
+            If f.ShowDialog() <> DialogResult.OK Then Return
+            If IO.File.Exists(f.FileName) Then Throw New Exception("项目文件已经存在: " & f.FileName)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(f.FileName))
+            Using cn As New System.Data.Odbc.OdbcConnection(service.ConnectionString(f.FileName))
+                cn.Open()
+                Dim run = Sub(sql As String, values As Object())
+                              Using command As New System.Data.Odbc.OdbcCommand(sql, cn)
+                                  For Each v As Object In values
+                                      command.Parameters.AddWithValue("?", v)
+                                  Next
+                                  command.ExecuteNonQuery()
+                              End Using
+                          End Sub
+                For Each table As String In SystemTables
+                    run("CREATE TABLE " & table, {})
+                Next
+                run("INSERT INTO [" & ProjectConfigTableName & "] (Name, Config) VALUES ('ApplicationName', ?)", {f.txtName.Text})
+                Dim sort As Integer = 0
+                For Each t As KeyValuePair(Of String, System.Data.DataTable) In f.NewTables
+                    run("CREATE TABLE [" & t.Key & "] (_Identify INTEGER PRIMARY KEY AUTOINCREMENT" & String.Concat(t.Value.Rows.Cast(Of System.Data.DataRow)().Where(Function(r) Not r.IsNull(0)).Select(Function(r) ", [" & r(0).ToString() & "] " & ColumnSqlType(r(1).ToString()))) & ")", {})
+                    sort += 1
+                    run("INSERT INTO [" & DataConfigTableName & "] (Name, Caption, Assembly, Sort) VALUES (?, ?, '', ?)", {t.Key, t.Key, sort})
+                Next
+            End Using
+            _mainForm.OpenProjectFile(f.FileName)
+        End Using
     End Sub
+
+    ''' <summary>
+    ''' The system tables of a new project (names as SystemNames gives them), as the loader reads them.
+    ''' </summary>
+    Private ReadOnly Property SystemTables() As String()
+        Get
+            Return {"[" & ProjectConfigTableName & "] (Name TEXT PRIMARY KEY, Config TEXT)", "[" & DataConfigTableName & "] (Name TEXT PRIMARY KEY, Caption TEXT, Assembly TEXT, Sort INTEGER)",
+                "[" & RelationTableName & "] (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT)",
+                "[" & TableExtendTableName & "] (TableName TEXT, Name TEXT, BackColor TEXT, ForeColor TEXT)", "[" & OuterDataSourceTableName & "] (Name TEXT PRIMARY KEY, Config TEXT)",
+                "[" & RibbonTableName & "] (Id TEXT PRIMARY KEY, Parent TEXT, Type INTEGER, Name TEXT, Text TEXT, Sort INTEGER)",
+                "[" & ComponentTableName & "] (Id TEXT PRIMARY KEY, Form TEXT, Name TEXT, Type INTEGER, Text TEXT, X INTEGER, Y INTEGER, Width INTEGER, Height INTEGER, BindingField TEXT, DropForm TEXT, Parent TEXT)"}
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The column type of the database for a type the project editor offers.
+    ''' </summary>
+    Private Function ColumnSqlType(ByVal type As String) As String
+        Select Case type
+            Case "整数型" : Return "INTEGER"
+            Case "小数型" : Return "REAL"
+            Case "日期型" : Return "DATETIME"
+            Case "逻辑型" : Return "BOOLEAN"
+            Case Else : Return "TEXT"
+        End Select
+    End Function
 
     ''' <summary>
     ''' 修改当前项目属性。
     ''' </summary>
     Public Sub ModifyProperty()
+        Using f As New PropertyPagesForm
+            f.ShowDialog()
+        End Using
+    End Sub
 
+    ''' <summary>
+    ''' Puts the project's settings in force in the main window: its title, the captions of the
+    ''' table pages, the window's size, the developer lock; and makes the backup when it is due.
+    ''' </summary>
+    Friend Sub ApplySettings(ByVal form As frmMain)
+        Dim s As ProjectSettings = CurrentSettings
+        If s.ApplicationName <> "" Then form.Text = s.ApplicationName
+        form.MainPages.TabPosition = s.TabPosition
+        form.MainPages.TabAlign = s.TabAlign
+        If s.MaxForm Then
+            form.WindowState = FormWindowState.Maximized
+        ElseIf s.FormWidth > 0 AndAlso s.FormHeight > 0 Then
+            form.WindowState = FormWindowState.Normal
+            form.Size = New Size(s.FormWidth, s.FormHeight)
+        End If
+        form.ApplyDevelopLock()
+        Backup()
+    End Sub
+
+    ''' <summary>
+    ''' The scheduled backup: when a period is set and it has passed since the last backup, the
+    ''' project file is copied into the backup folder (name and time) and the time is kept.
+    ''' </summary>
+    Private Sub Backup()
+        Dim s As ProjectSettings = CurrentSettings
+        If s.BackPeriod = PeriodEnum.None OrElse s.BackupPath = "" Then Return
+        Dim due As Date = If(s.BackPeriod = PeriodEnum.Day, s.LastBackUpdate.AddDays(1), If(s.BackPeriod = PeriodEnum.Week, s.LastBackUpdate.AddDays(7), s.LastBackUpdate.AddMonths(1)))
+        If due > Now Then Return
+        IO.Directory.CreateDirectory(s.BackupPath)
+        IO.File.Copy(ProjectFile, IO.Path.Combine(s.BackupPath, IO.Path.GetFileNameWithoutExtension(ProjectFile) & Now.ToString("_yyyyMMddHHmmss") & FileExtension), True)
+        s.LastBackUpdate = Now
+        SaveConfigValue("LastBackUpdate", s.LastBackUpdate.ToString("o"))
     End Sub
 
     ''' <summary>
     ''' 将当前项目另存为一个新的项目。
     ''' </summary>
     Public Sub SaveAs()
-
+        Using f As New FolderNameForm
+            If f.ShowDialog() <> DialogResult.OK Then Return
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(f.FileName))
+            IO.File.Copy(ProjectFile, f.FileName)
+            _mainForm.OpenProjectFile(f.FileName)
+        End Using
     End Sub
 
     ''' <summary>
     ''' 将Project保存为另一种格式。
     ''' </summary>
     Public Sub Export()
+        Dim names As New System.Data.DataTable
+        Using cn As System.Data.Odbc.OdbcConnection = service.NewConnection(), da As New System.Data.Odbc.OdbcDataAdapter("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite_%'", cn)
+            da.Fill(names)
+        End Using
+        ExportTables("Access 数据库|*.mdb|Access 2007 数据库|*.accdb", names.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r(0).ToString()))
+    End Sub
 
+    ''' <summary>
+    ''' Writes the tables with their rows, as the project's database holds them, into a new database
+    ''' file the user names (ADOXBuilder).
+    ''' </summary>
+    Private Sub ExportTables(ByVal filter As String, ByVal tables As IEnumerable(Of String))
+        Using d As New SaveFileDialog With {.Filter = filter, .FileName = IO.Path.GetFileNameWithoutExtension(ProjectFile)}
+            If d.ShowDialog() <> DialogResult.OK Then Return
+            If IO.File.Exists(d.FileName) Then IO.File.Delete(d.FileName)
+            Dim builder As New ADOXBuilder(d.FileName)
+            Try
+                For Each name As String In tables
+                    Dim table As New System.Data.DataTable(name)
+                    Using cn As System.Data.Odbc.OdbcConnection = service.NewConnection()
+                        DataTable.FillTable(New System.Data.Odbc.OdbcCommand("SELECT * FROM [" & name & "]", cn), table)
+                    End Using
+                    builder.AddTable(table)
+                Next
+            Finally
+                builder.Close()
+            End Try
+        End Using
     End Sub
 
     ''' <summary>
     ''' 将项目导出为Access项目。
     ''' </summary>
     Public Sub ExportToAccess()
-
+        ExportTables("Access 数据库|*.mdb", ProjectGlobals.TableNames)
     End Sub
 
     ''' <summary>
@@ -86,7 +206,34 @@ Partial Public Module Project
     ''' 编辑自定义变量。
     ''' </summary>
     Public Sub Variable()
-
+        Using f As New FlexGridForm
+            Dim vars As New System.Data.DataTable("Vars")
+            vars.Columns.Add("名称", GetType(String))
+            vars.Columns.Add("值", GetType(String))
+            Dim known As System.Data.DataTable = GlobalProperties.Vars.VariableTable.BaseTable
+            If known IsNot Nothing Then
+                For Each r As System.Data.DataRow In known.Rows
+                    vars.Rows.Add(r("Name"), Convert.ToString(r("Value")))
+                Next
+            End If
+            f.Text = "自定义变量"
+            f.C1FlexGrid1.DataSource = vars
+            If f.ShowDialog() <> DialogResult.OK Then Return
+            If known IsNot Nothing Then
+                For Each r As System.Data.DataRow In known.Rows.Cast(Of System.Data.DataRow)().ToList()
+                    If vars.Select("名称 = '" & r("Name").ToString().Replace("'", "''") & "'").Length = 0 Then
+                        DeleteConfigValue(VariablePrefix & r("Name").ToString())
+                        r.Delete()
+                    End If
+                Next
+                known.AcceptChanges()
+            End If
+            For Each r As System.Data.DataRow In vars.Rows
+                If r.IsNull("名称") Then Continue For
+                GlobalProperties.Vars(r("名称").ToString()) = r("值")
+                SaveConfigValue(VariablePrefix & r("名称").ToString(), Convert.ToString(r("值")))
+            Next
+        End Using
     End Sub
 
     ''' <summary>
@@ -123,6 +270,15 @@ Partial Public Module Project
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub QRCode()
+        Dim f As New WinForm.Form("二维码", "演示二维码控件", 320, 354)
+        Dim text As New WinForm.TextBox("TextBox1")
+        text.BaseControl.Bounds = New Rectangle(10, 10, 300, 24)
+        Dim code As New WinForm.BarCode("BarCode1") With {.Symbology = Neodynamic.WinControls.BarcodeProfessional.Symbology.QRCode, .Code = "Evvivia"}
+        code.BaseControl.Bounds = New Rectangle(10, 44, 300, 300)
+        text.Text = code.Code
+        AddHandler text.BaseControl.TextChanged, Sub() code.Code = If(text.Text = "", " ", text.Text)
+        f.Build({text, code})
+        f.Show()
     End Sub
     ''' <summary>
     ''' 检查系统更新
@@ -179,7 +335,28 @@ Partial Public Module Project
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub SetUKey()
+        Dim name As String = IssueName()
+        If name = "" Then Throw New Exception("错误100")
+        SaveConfigValue("IssueName", name)
+    End Sub
 
+    ''' <summary>
+    ''' 用户管理: the project's users (table Users) listed; each added or edited (name, password,
+    ''' group, developer or not) in UserEditForm, or deleted.
+    ''' </summary>
+    Public Sub Users()
+        Using f As New ListManagerForm
+            f.ShowDialog()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 用户来源: the project's users taken from another table (frmSetUserDataTable).
+    ''' </summary>
+    Public Sub UserTable()
+        Using f As New frmSetUserDataTable
+            f.ShowDialog()
+        End Using
     End Sub
 
 End Module

@@ -13,9 +13,23 @@ Namespace WinForm
         ''' </summary>
         Private control1 As BarcodeEngine
 
+        Friend Sub New(ByVal name As String)
+            control1 = New BarcodeEngine()
+            Attach(name, control1)
+        End Sub
+
+        Friend Sub New()
+            Me.New("BarCode")
+        End Sub
+
+        ''' <summary>
+        ''' The symbol as the control draws it.
+        ''' </summary>
         Public ReadOnly Property Image() As Image
             Get
-
+                Dim bmp As New Bitmap(control1.Width, control1.Height)
+                control1.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                Return bmp
             End Get
         End Property
 
