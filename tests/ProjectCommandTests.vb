@@ -192,4 +192,50 @@ Public Class ProjectCommandTests
         Assert.Equal("维修工单 W-0001", result.Text)
         Assert.Equal(ZXing.BarcodeFormat.QR_CODE, result.BarcodeFormat)
     End Sub
+
+    ''' <summary>
+    ''' 增加用户: a developer added (after the two passwords given differ once) logs in, a wrong
+    ''' password refused, and with the developer lock on still sees the development tabs; 删除用户
+    ''' deletes the current user of the Users page after yes.
+    ''' </summary>
+    <Fact>
+    Public Sub UserAddedLogsInAsDeveloperAndIsDeleted()
+        Dim shown = JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "项目", "增加用户"),
+                                           Sub()
+                                               Dim f As UserEditForm = Application.OpenForms.OfType(Of UserEditForm)().First()
+                                               f.txtName.Text = "钱工"
+                                               f.txtPassword1.Text = "456"
+                                               f.txtPassword2.Text = "465"
+                                               f.cmbGroups.Text = "工程师"
+                                               f.cmbRoles.SelectedIndex = 2
+                                               f.btnOk.PerformClick()
+                                               f.txtPassword2.Text = "456"
+                                               f.btnOk.PerformClick()
+                                           End Sub)
+        Assert.Equal({"两次输入的密码不一致。"}, shown)
+        Assert.Equal(2L, CLng(Scalar("SELECT 用户类型 FROM Users WHERE 用户名 = '钱工' AND 密码 = '456' AND 用户组名 = '工程师'")))
+        ProjectLoader.CloseProject(_form)
+        ProjectConfig.SaveConfigValue("DisableDevelop", "True")
+        Dim refused As String = Nothing
+        OnDialog(Of UserLoginForm)(Sub(login)
+                                       login.lstUsers.Text = "钱工"
+                                       login.txtPassWord.Text = "123"
+                                       login.btnOK.PerformClick()
+                                       refused = login.logtip.Text
+                                       login.txtPassWord.Text = "456"
+                                       login.btnOK.PerformClick()
+                                   End Sub)
+        Assert.True(Main.OpenWithLogin(_form, _file))
+        Assert.Equal("用户名或密码错误", refused)
+        Assert.Equal(UserTypeEnum.Developer, GlobalProperties.User.Type)
+        Assert.All(_form.DevelopTabs, Sub(tab) Assert.True(tab.Visible))
+
+        Dim t As Table = GlobalProperties.Tables("Users")
+        _form.MainPages.SelectedTab = _form.MainPages.TabPages("Users")
+        Application.DoEvents()
+        t.Grid.Focus()
+        t.Position = t.Rows.Cast(Of Row)().ToList().FindIndex(Function(r) CStr(r("用户名")) = "钱工")
+        Assert.Equal({"确定要删除用户钱工吗？"}, JobFormTests.Answering(DialogResult.Yes, Sub() CommandMenuTests.ClickEntry(_form, "项目", "删除用户")))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Users WHERE 用户名 = '钱工'")))
+    End Sub
 End Class

@@ -62,7 +62,7 @@ Partial Friend Class frmMain
         "项目|代码|VB代码|Project.VBCode", "项目|代码|引用|Project.Refrence", "项目|代码|命令窗口|Project.CommandWindow", "项目|代码|变量|Project.Variable",
         "项目|设计|主窗体设计|Project.MainFormDesigner", "项目|设计|功能区设计|Project.Redirect", "项目|设计|二维码|Project.QRCode",
         "项目|设备|加密锁|Project.SetUKey", "项目|设备|端口|Project.SetPortWatcher", "项目|设备|短信|Project.SetSMSWatcher", "项目|更新|检查更新|Project.UpdateEvviVia",
-        "项目|用户|用户管理|Project.Users", "项目|用户|用户来源|Project.UserTable"}
+        "项目|用户|增加用户|Project.AddUser", "项目|用户|修改用户|Project.EditUser", "项目|用户|删除用户|Project.DeleteUser", "项目|用户|用户来源|Project.UserTable"}
 
     ''' <summary>
     ''' The development tabs, before the project's own.

@@ -341,14 +341,46 @@ Partial Public Module Project
     End Sub
 
     ''' <summary>
-    ''' 用户管理: the project's users (table Users) listed; each added or edited (name, password,
-    ''' group, developer or not) in UserEditForm, or deleted.
+    ''' 增加用户: a new user of the project (table Users: name, password, group, developer or not),
+    ''' given in UserEditForm, who can then log in.
     ''' </summary>
-    Public Sub Users()
-        Using f As New ListManagerForm
-            f.ShowDialog()
+    Public Sub AddUser()
+        EditUser(Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' 修改用户: the current user of the table Users (the current row where the current table shows
+    ''' that table) edited in UserEditForm.
+    ''' </summary>
+    Public Sub EditUser()
+        EditUser(CurrentUserRow())
+    End Sub
+
+    ''' <summary>
+    ''' 删除用户: the current user of the table Users deleted, after the user says yes.
+    ''' </summary>
+    Public Sub DeleteUser()
+        Dim row As System.Data.DataRow = CurrentUserRow()
+        If MessageBox.Show("确定要删除用户" & row("用户名").ToString() & "吗？", "删除用户", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+        row.Delete()
+        GlobalProperties.DataTables("Users").Save()
+    End Sub
+
+    Private Sub EditUser(ByVal row As System.Data.DataRow)
+        Dim users As DataTable = GlobalProperties.DataTables("Users")
+        Using f As New UserEditForm(users.BaseTable, row)
+            If f.ShowDialog() = DialogResult.OK Then users.Save()
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The row of the table Users that is current in the current table.
+    ''' </summary>
+    Private Function CurrentUserRow() As System.Data.DataRow
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.DataTable IsNot GlobalProperties.DataTables("Users") OrElse t.Current Is Nothing Then Throw New Exception("请先在用户表中选择一个用户。")
+        Return t.Current.BaseDataRow
+    End Function
 
     ''' <summary>
     ''' 用户来源: the project's users taken from another table (frmSetUserDataTable).
