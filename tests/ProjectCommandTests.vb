@@ -238,4 +238,24 @@ Public Class ProjectCommandTests
         Assert.Equal({"确定要删除用户钱工吗？"}, JobFormTests.Answering(DialogResult.Yes, Sub() CommandMenuTests.ClickEntry(_form, "项目", "删除用户")))
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Users WHERE 用户名 = '钱工'")))
     End Sub
+
+    ''' <summary>
+    ''' 用户来源: the users of another table of the project take the place of the project's users;
+    ''' the login then lists them.
+    ''' </summary>
+    <Fact>
+    Public Sub UsersAreTakenFromAnotherTable()
+        Using cn As New Odbc.OdbcConnection(service.ConnectionString(_file)), cmd As New Odbc.OdbcCommand("CREATE TABLE 账号 (用户名 TEXT, 密码 TEXT, 用户组名 TEXT); INSERT INTO 账号 VALUES ('孙工', '789', '工程师')", cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        OnDialog(Of frmSetUserDataTable)(Sub(f)
+                                             f.cmbDataTable.SelectedItem = "账号"
+                                             f.CheckBox1.Checked = True
+                                             f.btnOK.PerformClick()
+                                         End Sub)
+        CommandMenuTests.ClickEntry(_form, "项目", "用户来源")
+        Assert.Equal({"孙工"}, Engine.GetUserView().Cast(Of DataRowView)().Select(Function(r) CStr(r("Username"))))
+        Assert.Equal("789", Scalar("SELECT 密码 FROM Users WHERE 用户组名 = '工程师'"))
+    End Sub
 End Class
