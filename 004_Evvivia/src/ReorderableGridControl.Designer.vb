@@ -41,6 +41,7 @@ Partial Class ReorderableGridControl
         Me.C1FlexGrid1.Name = "C1FlexGrid1"
         Me.C1FlexGrid1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.C1FlexGrid1.ContextMenuStrip = Me.ContextMenuStrip1
+        Me.C1FlexGrid1.AllowUserToAddRows = True
         Me.Description.Name = "Description"
         Me.Description.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer1.Name = "SplitContainer1"

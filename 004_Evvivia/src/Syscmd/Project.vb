@@ -273,7 +273,7 @@ Partial Public Module Project
         Dim f As New WinForm.Form("二维码", "演示二维码控件", 320, 354)
         Dim text As New WinForm.TextBox("TextBox1")
         text.BaseControl.Bounds = New Rectangle(10, 10, 300, 24)
-        Dim code As New WinForm.BarCode("BarCode1") With {.Symbology = Neodynamic.WinControls.BarcodeProfessional.Symbology.QRCode, .Code = "Evvivia"}
+        Dim code As New WinForm.BarCode("BarCode1") With {.Symbology = Neodynamic.WinControls.BarcodeProfessional.Symbology.QRCode, .QRCodeModuleSize = 2, .Code = "Evvivia"}
         code.BaseControl.Bounds = New Rectangle(10, 44, 300, 300)
         text.Text = code.Code
         AddHandler text.BaseControl.TextChanged, Sub() code.Code = If(text.Text = "", " ", text.Text)
