@@ -18,10 +18,17 @@ Friend Class PropertyPagesForm
   ''' The grid edits a copy of the project's settings.
   ''' </summary>
   Private Sub PropertyPagesForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-    panel = DirectCast(GetType(Object).GetMethod("MemberwiseClone", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(CurrentSettings, Nothing), ProjectSettings)
+    panel = CopyOf(CurrentSettings)
     PropertyGrid1.SelectedObject = panel
     loaded = True
   End Sub
+
+  ''' <summary>
+  ''' A copy of the settings (member by member) for the grid to edit.
+  ''' </summary>
+  Private Shared Function CopyOf(ByVal settings As ProjectSettings) As ProjectSettings
+    Return DirectCast(GetType(Object).GetMethod("MemberwiseClone", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(settings, Nothing), ProjectSettings)
+  End Function
 
   Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
     If modified Then ApplySettings()
@@ -36,7 +43,7 @@ Friend Class PropertyPagesForm
     ProjectGlobals.CurrentSettings = panel
     SaveSettings(panel)
     Syscmd.Project.ApplySettings(_mainForm)
-    panel = DirectCast(GetType(Object).GetMethod("MemberwiseClone", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(panel, Nothing), ProjectSettings)
+    panel = CopyOf(panel)
     PropertyGrid1.SelectedObject = panel
     modified = False
   End Sub
