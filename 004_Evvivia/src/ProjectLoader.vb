@@ -50,6 +50,7 @@ Friend Module ProjectLoader
         SysDataSet = sys
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
+        ReadSettings(CurrentSettings, sys.Tables(ProjectConfigTableName))
 
         ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder.
         Dim outer As New Dictionary(Of String, OdbcConnection)(StringComparer.OrdinalIgnoreCase)
@@ -118,8 +119,9 @@ Friend Module ProjectLoader
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
-        BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
-        BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
+        ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
+        If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
+        If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
         ProjectCode.Load()
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
@@ -130,6 +132,7 @@ Friend Module ProjectLoader
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(RecentFilesFile))
         IO.File.WriteAllLines(RecentFilesFile, RecentFiles)
         form.ListRecentFiles()
+        Syscmd.Project.ApplySettings(form)
         ProjectCode.RaiseProjectEvent("AfterOpenProject", EventArgs.Empty)
     End Sub
 
