@@ -60,7 +60,7 @@ Public Class ProjectCommandTests
         Assert.Equal(file, GlobalProperties.ProjectFile)
         Assert.Equal({"表A", "表B", "表C"}, _form.MainPages.TabPages.Cast(Of Control)().Select(Function(p) p.Text))
         Assert.Equal(GetType(Integer), GlobalProperties.DataTables("表A").BaseTable.Columns("数量").DataType)
-        Assert.Equal(7L, CLng(ProjectTests.Scalar(file, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'Sys%'")))
+        Assert.Equal(8L, CLng(ProjectTests.Scalar(file, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'Sys%'")))
         Assert.Equal("新项目", _form.Text)
     End Sub
 

@@ -48,8 +48,9 @@ Partial Public Module Project
     Private ReadOnly Property SystemTables() As String()
         Get
             Return {"[" & ProjectConfigTableName & "] (Name TEXT PRIMARY KEY, Config TEXT)", "[" & DataConfigTableName & "] (Name TEXT PRIMARY KEY, Caption TEXT, Assembly TEXT, Sort INTEGER)",
-                "[" & RelationTableName & "] (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT)",
+                "[" & RelationTableName & "] (Name TEXT PRIMARY KEY, ParentTable TEXT, ParentColumn TEXT, ChildTable TEXT, ChildColumn TEXT, CascadeUpdate BIT, CascadeDelete BIT)",
                 "[" & TableExtendTableName & "] (TableName TEXT, Name TEXT, BackColor TEXT, ForeColor TEXT)", "[" & OuterDataSourceTableName & "] (Name TEXT PRIMARY KEY, Config TEXT)",
+                "[" & ColumnExpressionTableName & "] (TableName TEXT, Name TEXT, Expression TEXT, DataType TEXT, Caption TEXT, Sort INTEGER, Setting TEXT)",
                 "[" & RibbonTableName & "] (Id TEXT PRIMARY KEY, Parent TEXT, Type INTEGER, Name TEXT, Text TEXT, Sort INTEGER)",
                 "[" & ComponentTableName & "] (Id TEXT PRIMARY KEY, Form TEXT, Name TEXT, Type INTEGER, Text TEXT, X INTEGER, Y INTEGER, Width INTEGER, Height INTEGER, BindingField TEXT, DropForm TEXT, Parent TEXT)"}
         End Get
