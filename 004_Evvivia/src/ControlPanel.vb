@@ -55,16 +55,16 @@ Partial Friend Class ControlPanel
 
     <System.ComponentModel.Browsable(False)> Public ReadOnly Property DisplayName() As String
         Get
-
+            Return Me.Name
         End Get
     End Property
 
     Public Property Key() As String
         Get
-
+            Return Me._key
         End Get
         Set(ByVal Value As String)
-
+            Me._key = Value
         End Set
     End Property
 
@@ -117,6 +117,7 @@ Partial Friend Class ControlPanel
             End If
             ' The repaint is queued before handlers run, so handlers that read Selected see
             ' the same state the next paint uses.
+            Me.BorderStyle = If(Value, BorderStyle.FixedSingle, BorderStyle.None)
             Me.Invalidate()
             RaiseEvent SelectedChanged(Me, EventArgs.Empty)
         End Set
@@ -143,25 +144,32 @@ Partial Friend Class ControlPanel
 
     Public Property ControlType() As ControlTypeEnum
         Get
-
+            Return Me._controlType
         End Get
         Set(ByVal Value As ControlTypeEnum)
-
+            Me._controlType = Value
         End Set
     End Property
 
     Public ReadOnly Property IsContainer() As Boolean
         Get
-
+            Return Me._controlType = ControlTypeEnum.TabControl
         End Get
     End Property
 
     Public Property ChildControl() As System.Windows.Forms.Control
         Get
-
+            Return Me.Controls.Cast(Of System.Windows.Forms.Control)().FirstOrDefault(Function(c) c IsNot Me.FocusLabel)
         End Get
         Set(ByVal Value As System.Windows.Forms.Control)
-
+            ' The control fills the panel; a press on it selects the panel and a drag moves it.
+            Value.Dock = DockStyle.Fill
+            Me.Controls.Add(Value)
+            Value.BringToFront()
+            AddHandler Value.MouseDown, AddressOf ChildMouseDown
+            AddHandler Value.MouseMove, AddressOf ChildMouseMove
+            AddHandler Value.MouseUp, AddressOf ChildMouseUp
+            AddHandler Value.Click, AddressOf ChildControlClickEventHandler
         End Set
     End Property
 
@@ -197,7 +205,55 @@ Partial Friend Class ControlPanel
 #Region "事件处理"
 
     Public Sub ChildControlClickEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+        Me.FocusLabel.Focus()
+    End Sub
 
+    ''' <summary>
+    ''' A left press selects the control (with Ctrl, adds it to the selection) and starts a move.
+    ''' </summary>
+    Private Sub ChildMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Return
+        Me.Selected = True
+        Me.mousePosBeforeMove = DirectCast(sender, System.Windows.Forms.Control).PointToScreen(e.Location)
+        Me.locationBeforeMove = Me.Location
+        Me.childMoving = True
+    End Sub
+
+    Private Sub ChildMouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If Not Me.childMoving Then Return
+        Dim p As Point = DirectCast(sender, System.Windows.Forms.Control).PointToScreen(e.Location)
+        Me.Location = Me.locationBeforeMove + New Size(p.X - Me.mousePosBeforeMove.X, p.Y - Me.mousePosBeforeMove.Y)
+    End Sub
+
+    ''' <summary>
+    ''' The end of a move: the surface keeps the place the control had, for 撤销.
+    ''' </summary>
+    Private Sub ChildMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If Not Me.childMoving Then Return
+        Me.childMoving = False
+        If Me.Location <> Me.locationBeforeMove Then DirectCast(Me.FindForm(), PixelPickerForm).Moved(New ItemLocation With {.Item = Me, .Location = Me.locationBeforeMove})
+    End Sub
+
+    ''' <summary>
+    ''' The control's place and size go to its SysForm row as they change.
+    ''' </summary>
+    Protected Overrides Sub OnLocationChanged(ByVal e As EventArgs)
+        MyBase.OnLocationChanged(e)
+        If Me._dataRow Is Nothing Then Return
+        Me._dataRow("X") = Me.Left
+        Me._dataRow("Y") = Me.Top
+    End Sub
+
+    Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+        MyBase.OnSizeChanged(e)
+        If Me._dataRow Is Nothing Then Return
+        Me._dataRow("Width") = Me.Width
+        Me._dataRow("Height") = Me.Height
+    End Sub
+
+    Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+        MyBase.OnTextChanged(e)
+        If Me.ChildControl IsNot Nothing Then Me.ChildControl.Text = Me.Text
     End Sub
 
 #End Region

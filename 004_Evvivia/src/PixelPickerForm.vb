@@ -67,4 +67,254 @@ Partial Friend Class PixelPickerForm
         Friend _color As Integer
     End Structure
 
+    ''' <summary>
+    ''' All the SysForm rows the designer holds; this form's are the row _dataRow and the control
+    ''' rows that name it.
+    ''' </summary>
+    Private _rows As System.Data.DataTable
+
+    ''' <summary>
+    ''' The design surface of the form of formRow: a ControlPanel for each of its control rows, in
+    ''' its place (in a page of a TabControl when Parent names one).
+    ''' </summary>
+    Friend Sub New(ByVal rows As System.Data.DataTable, ByVal formRow As System.Data.DataRow)
+        InitializeComponent()
+        _rows = rows
+        _dataRow = New DataRow(formRow)
+        _controlPanels = New List(Of ControlPanel)
+        _selectedPanels = New List(Of ControlPanel)
+        _propertyDefinitions = New Dictionary(Of String, PropertyBase)
+        Me.Text = formRow("Name").ToString()
+        Me.ClientSize = New Size(CInt(formRow("Width")), CInt(formRow("Height")))
+        For Each r As System.Data.DataRow In ControlRows(rows, Me.Text).ToList()
+            AddPanel(r)
+        Next
+    End Sub
+
+    Private Shared Function ControlRows(ByVal rows As System.Data.DataTable, ByVal form As String) As IEnumerable(Of System.Data.DataRow)
+        Return rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso CInt(r("Type")) <> ControlTypeEnum.Form AndAlso r("Form").ToString() = form)
+    End Function
+
+    ''' <summary>
+    ''' An id no row has yet, eight hex digits like the project's.
+    ''' </summary>
+    Private Shared Function NewId(ByVal rows As System.Data.DataTable) As String
+        Dim id As String
+        Do
+            id = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Loop While rows.Rows.Cast(Of System.Data.DataRow)().Any(Function(r) r.RowState <> DataRowState.Deleted AndAlso r("Id").ToString() = id)
+        Return id
+    End Function
+
+    ''' <summary>
+    ''' The row of a new form (Type 229), named 窗体 and the first number no form has.
+    ''' </summary>
+    Friend Shared Function NewForm(ByVal rows As System.Data.DataTable) As System.Data.DataRow
+        Dim n As Integer = 1
+        While rows.Rows.Cast(Of System.Data.DataRow)().Any(Function(r) r.RowState <> DataRowState.Deleted AndAlso r("Form").ToString() = "窗体" & n)
+            n += 1
+        End While
+        Return rows.Rows.Add(NewId(rows), "窗体" & n, "窗体" & n, CInt(ControlTypeEnum.Form), "窗体" & n, 0, 0, 400, 300, "", "", "")
+    End Function
+
+    ''' <summary>
+    ''' The control seen on the surface for a row: the WinForms control of its kind, or a box that
+    ''' names the kind.
+    ''' </summary>
+    Private Shared Function DesignControl(ByVal kind As ControlTypeEnum, ByVal text As String) As System.Windows.Forms.Control
+        Select Case kind
+            Case ControlTypeEnum.Label : Return New System.Windows.Forms.Label()
+            Case ControlTypeEnum.TextBox : Return New System.Windows.Forms.TextBox With {.ReadOnly = True, .BackColor = SystemColors.Window}
+            Case ControlTypeEnum.Button : Return New System.Windows.Forms.Button()
+            Case ControlTypeEnum.CheckBox : Return New System.Windows.Forms.CheckBox()
+            Case ControlTypeEnum.ComboBox, ControlTypeEnum.NumericComboBox, ControlTypeEnum.DropDownBox, ControlTypeEnum.DateTimePicker
+                Return New System.Windows.Forms.Label With {.BorderStyle = BorderStyle.Fixed3D, .BackColor = SystemColors.Window, .TextAlign = ContentAlignment.MiddleRight, .Text = "▼"}
+            Case ControlTypeEnum.TabControl
+                Dim tab As New System.Windows.Forms.TabControl
+                For Each page As String In text.Split("|"c)
+                    tab.TabPages.Add(page)
+                Next
+                Return tab
+            Case ControlTypeEnum.TreeView : Return New System.Windows.Forms.TreeView()
+        End Select
+        Return New System.Windows.Forms.Label With {.BorderStyle = BorderStyle.FixedSingle, .Text = kind.ToString(), .TextAlign = ContentAlignment.MiddleCenter}
+    End Function
+
+    Private Function AddPanel(ByVal r As System.Data.DataRow) As ControlPanel
+        Dim kind As ControlTypeEnum = CType(CInt(r("Type")), ControlTypeEnum)
+        Dim p As New ControlPanel With {.ControlType = kind, .Key = r("Id").ToString(), .Name = r("Name").ToString()}
+        p.ChildControl = DesignControl(kind, r("Text").ToString())
+        If p.ChildControl.Text = "" AndAlso kind <> ControlTypeEnum.TreeView Then p.Text = r("Text").ToString()
+        p.Bounds = New Rectangle(CInt(r("X")), CInt(r("Y")), CInt(r("Width")), CInt(r("Height")))
+        p.DataRow = New DataRow(r)
+        Dim parent() As String = r("Parent").ToString().Split("."c)
+        Dim holder As ControlPanel = If(parent.Length = 2, _controlPanels.FirstOrDefault(Function(c) c.Name = parent(0) AndAlso c.IsContainer), Nothing)
+        If holder Is Nothing Then Me.Controls.Add(p) Else DirectCast(holder.ChildControl, System.Windows.Forms.TabControl).TabPages(CInt(parent(1))).Controls.Add(p)
+        p.BringToFront()
+        _controlPanels.Add(p)
+        AddHandler p.SelectedChanged, AddressOf PanelSelectedChanged
+        Return p
+    End Function
+
+    ''' <summary>
+    ''' Adds a control of the kind (bound to field, "table.column", when given) below the others,
+    ''' named by its kind and the first number free on the form, and selects it; 撤销 takes it off.
+    ''' </summary>
+    Friend Function AddControl(ByVal kind As ControlTypeEnum, ByVal field As String) As IUndoBase
+        Dim n As Integer = 1
+        While _controlPanels.Any(Function(c) c.Name = kind.ToString() & n)
+            n += 1
+        End While
+        Dim name As String = kind.ToString() & n
+        Dim big As Boolean = {ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.Table, ControlTypeEnum.PictureBox, ControlTypeEnum.WebBrowser}.Contains(kind)
+        Dim y As Integer = _controlPanels.Where(Function(c) c.Parent Is Me).Select(Function(c) c.Bottom + 6).DefaultIfEmpty(12).Max()
+        Dim text As String = If({ControlTypeEnum.Label, ControlTypeEnum.Button, ControlTypeEnum.CheckBox}.Contains(kind), name, If(kind = ControlTypeEnum.TabControl, "TabPage1|TabPage2", ""))
+        Dim r As System.Data.DataRow = _rows.Rows.Add(NewId(_rows), Me.Text, name, CInt(kind), text, 12, y, If(big, 240, 120), If(big, 160, 24), field, "", "")
+        Dim p As ControlPanel = AddPanel(r)
+        Me.SelectOnly(p)
+        Return New ItemUndo(p)
+    End Function
+
+    ''' <summary>
+    ''' The controls still on the surface, in the order they were placed.
+    ''' </summary>
+    Friend ReadOnly Property Panels() As List(Of ControlPanel)
+        Get
+            Return _controlPanels.Where(Function(c) c.Parent IsNot Nothing).ToList()
+        End Get
+    End Property
+
+    Friend Sub SelectOnly(ByVal p As ControlPanel)
+        For Each c As ControlPanel In _selectedPanels.ToList()
+            If c IsNot p Then c.Selected = False
+        Next
+        p.Selected = True
+    End Sub
+
+    ''' <summary>
+    ''' A control selected alone (without Ctrl) leaves the others; the property grid shows the sheets
+    ''' of the selected ones.
+    ''' </summary>
+    Private Sub PanelSelectedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim p As ControlPanel = DirectCast(sender, ControlPanel)
+        If p.Selected Then
+            If (Control.ModifierKeys And Keys.Control) = 0 Then
+                For Each c As ControlPanel In _selectedPanels.ToList()
+                    c.Selected = False
+                Next
+            End If
+            _selectedPanels.Add(p)
+        Else
+            _selectedPanels.Remove(p)
+        End If
+        ShowSheets()
+    End Sub
+
+    ''' <summary>
+    ''' The property sheet of a control: the sheet of its kind (ControlPropertyBase for the others)
+    ''' acting on its panel, with its name, text and bound field.
+    ''' </summary>
+    Friend Function Sheet(ByVal p As ControlPanel) As ControlPropertyBase
+        If Not _propertyDefinitions.ContainsKey(p.Key) Then
+            Dim s As ControlPropertyBase
+            Select Case p.ControlType
+                Case ControlTypeEnum.TextBox : s = New TextBoxProperty With {.BindingField = p.DataRow("BindingField")}
+                Case ControlTypeEnum.Label : s = New LabelProperty With {.Text = p.Text, .BindingField = p.DataRow("BindingField")}
+                Case ControlTypeEnum.Button : s = New ButtonProperty
+                Case Else : s = New ControlPropertyBase
+            End Select
+            s.ChildCtl = p
+            s._Holder = p
+            s.Name = p.Name
+            _propertyDefinitions(p.Key) = s
+        End If
+        Return DirectCast(_propertyDefinitions(p.Key), ControlPropertyBase)
+    End Function
+
+    Friend Sub ShowSheets()
+        Dim grid As PropertyGrid = DirectCast(Me.MdiParent, frmMdi).ControlPropertyGrid
+        grid.SelectedObjects = _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray()
+    End Sub
+
+    ''' <summary>
+    ''' After an edit in the property grid: the name, text and bound field of the selected
+    ''' controls' sheets go to the controls and their rows (place and size act on them already).
+    ''' </summary>
+    Friend Sub ApplySheets()
+        For Each p As ControlPanel In _selectedPanels
+            Dim s As ControlPropertyBase = Sheet(p)
+            Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
+            If s.Name <> "" Then
+                p.Name = s.Name
+                p.DataRow("Name") = s.Name
+            End If
+            If props("BindingField") IsNot Nothing Then p.DataRow("BindingField") = If(props("BindingField").GetValue(s), "")
+            If props("Text") IsNot Nothing Then
+                p.Text = CStr(props("Text").GetValue(s))
+                p.DataRow("Text") = p.Text
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A control was moved by the mouse: 撤销 puts it back.
+    ''' </summary>
+    Friend Sub Moved(ByVal before As ItemLocation)
+        DirectCast(Me.MdiParent, frmMdi).Record(before)
+    End Sub
+
+    ''' <summary>
+    ''' 删除: takes the selected controls off the form.
+    ''' </summary>
+    Friend Sub DeleteSelected()
+        For Each p As ControlPanel In _selectedPanels.ToList()
+            p.Selected = False
+            p.Parent.Controls.Remove(p)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The align and same-size commands: each selected control after the first takes the first's
+    ''' edge, width, height or font; the spacing commands share the room between the outermost
+    ''' controls evenly.
+    ''' </summary>
+    Friend Sub Arrange(ByVal command As String)
+        If _selectedPanels.Count < 2 Then Return
+        Dim first As ControlPanel = _selectedPanels(0)
+        For Each p As ControlPanel In _selectedPanels.Skip(1)
+            Select Case command
+                Case "CommandAlignLeft" : p.Left = first.Left
+                Case "CommandAlignRight" : p.Left = first.Right - p.Width
+                Case "CommandAlignTop" : p.Top = first.Top
+                Case "CommandAlignBottom" : p.Top = first.Bottom - p.Height
+                Case "CommandSameWidth" : p.Width = first.Width
+                Case "CommandSameHeight" : p.Height = first.Height
+                Case "CommandSameSize" : p.Size = first.Size
+                Case "CommandSameFont" : p.ChildControl.Font = first.ChildControl.Font
+            End Select
+        Next
+        Dim horizontal As Boolean = command = "CommandSameHorizontalSpace"
+        If Not horizontal AndAlso command <> "CommandSameVerticalSpace" Then Return
+        Dim ordered As List(Of ControlPanel) = _selectedPanels.OrderBy(Function(p) If(horizontal, p.Left, p.Top)).ToList()
+        Dim room As Integer = If(horizontal, ordered.Last().Right - ordered(0).Left - ordered.Sum(Function(p) p.Width), ordered.Last().Bottom - ordered(0).Top - ordered.Sum(Function(p) p.Height))
+        Dim at As Integer = If(horizontal, ordered(0).Left, ordered(0).Top)
+        For i As Integer = 0 To ordered.Count - 1
+            If horizontal Then ordered(i).Left = at + room * i \ (ordered.Count - 1) Else ordered(i).Top = at + room * i \ (ordered.Count - 1)
+            at += If(horizontal, ordered(i).Width, ordered(i).Height)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 保存: the form's rows (its own, then its controls' in their order) take the place of its
+    ''' rows in SysForm, and the run-time form is built from them again.
+    ''' </summary>
+    Friend Sub Save()
+        Dim live As List(Of System.Data.DataRow) = Me.Panels.Select(Function(p) p.DataRow.BaseDataRow).ToList()
+        For Each r As System.Data.DataRow In ControlRows(_rows, Me.Text).Where(Function(x) Not live.Contains(x)).ToList()
+            r.Delete()
+        Next
+        ProjectLoader.SaveForm(_dataRow.BaseDataRow, live)
+    End Sub
+
+
 End Class

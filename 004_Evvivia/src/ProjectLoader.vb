@@ -250,41 +250,95 @@ Friend Module ProjectLoader
     ''' event's name and the object's id (Click_29947540, AfterLoad_7014d13b).
     ''' </summary>
     Private Sub BuildForms(ByVal rows As System.Data.DataTable, ByVal code As Type, ByVal tables As System.Data.DataTable)
+        For Each formRow As System.Data.DataRow In rows.Select("Type = 229")
+            GlobalProperties.Forms.Add(BuildForm(formRow, rows, code, tables))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Builds the form of one Type 229 row of the SysForm rows (see BuildForms).
+    ''' </summary>
+    Private Function BuildForm(ByVal formRow As System.Data.DataRow, ByVal rows As System.Data.DataTable, ByVal code As Type, ByVal tables As System.Data.DataTable) As WinForm.Form
         Dim handlers As ILookup(Of String, MethodInfo) = code.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(m) m.Name.Contains("_")) _
             .ToLookup(Function(m) m.Name.Substring(m.Name.LastIndexOf("_"c) + 1), StringComparer.OrdinalIgnoreCase)
-        For Each formRow As System.Data.DataRow In rows.Select("Type = 229")
-            Dim name As String = formRow("Name").ToString()
-            Dim f As New WinForm.Form(name, formRow("Text").ToString(), CInt(formRow("Width")), CInt(formRow("Height")))
-            Dim controls As New List(Of WinForm.Control)
-            For Each r As System.Data.DataRow In rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) CInt(x("Type")) <> 229 AndAlso x("Form").ToString() = name)
-                Dim c As WinForm.Control = NewControl(r, name, tables)
-                c.BaseControl.Bounds = New Rectangle(CInt(r("X")), CInt(r("Y")), CInt(r("Width")), CInt(r("Height")))
-                Dim parent() As String = r("Parent").ToString().Split("."c)
-                If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
-                Dim field() As String = r("BindingField").ToString().Split("."c)
-                If field.Length = 2 Then BindField(f, c, field(0), field(1))
-                ' A TreeView's Text names a table, the columns of its levels and (a part with "=") the filter of
-                ' its rows: the tree shows them at each load.
-                Dim tree() As String = If(TypeOf c Is WinForm.TreeView, r("Text").ToString().Split("|"c), {})
-                Dim levels As String = String.Join("|", tree.Skip(1).Where(Function(p) Not p.Contains("=")))
-                If tree.Length > 1 Then AddHandler f.AfterLoad, Sub() DirectCast(c, WinForm.TreeView).BuildTree(tree(0), levels, tree.Skip(1).FirstOrDefault(Function(p) p.Contains("=")))
-                For Each m As MethodInfo In handlers(r("Id").ToString())
-                    BindControlEvent(f, c, m)
-                Next
-                controls.Add(c)
+        Dim name As String = formRow("Name").ToString()
+        Dim f As New WinForm.Form(name, formRow("Text").ToString(), CInt(formRow("Width")), CInt(formRow("Height")))
+        Dim controls As New List(Of WinForm.Control)
+        For Each r As System.Data.DataRow In rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) CInt(x("Type")) <> 229 AndAlso x("Form").ToString() = name)
+            Dim c As WinForm.Control = NewControl(r, name, tables)
+            c.BaseControl.Bounds = New Rectangle(CInt(r("X")), CInt(r("Y")), CInt(r("Width")), CInt(r("Height")))
+            Dim parent() As String = r("Parent").ToString().Split("."c)
+            If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
+            Dim field() As String = r("BindingField").ToString().Split("."c)
+            If field.Length = 2 Then BindField(f, c, field(0), field(1))
+            ' A TreeView's Text names a table, the columns of its levels and (a part with "=") the filter of
+            ' its rows: the tree shows them at each load.
+            Dim tree() As String = If(TypeOf c Is WinForm.TreeView, r("Text").ToString().Split("|"c), {})
+            Dim levels As String = String.Join("|", tree.Skip(1).Where(Function(p) Not p.Contains("=")))
+            If tree.Length > 1 Then AddHandler f.AfterLoad, Sub() DirectCast(c, WinForm.TreeView).BuildTree(tree(0), levels, tree.Skip(1).FirstOrDefault(Function(p) p.Contains("=")))
+            For Each m As MethodInfo In handlers(r("Id").ToString())
+                BindControlEvent(f, c, m)
             Next
-            f.Build(controls)
-            For Each m As MethodInfo In handlers(formRow("Id").ToString())
-                Dim method As MethodInfo = m
-                Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
-                    Case "AfterLoad" : AddHandler f.AfterLoad, Sub(e) RunUserCode(method, e)
-                    Case "BeforeClose" : AddHandler f.BeforeClose, Sub(e) RunUserCode(method, e)
-                    Case "AfterClose" : AddHandler f.AfterClose, Sub(e) RunUserCode(method, e)
-                    Case "Click" : AddHandler f.Pane.Click, Sub() RunUserCode(method, New ControlEventArgs(f.Pane, f))
-                End Select
-            Next
-            GlobalProperties.Forms.Add(f)
+            controls.Add(c)
         Next
+        f.Build(controls)
+        For Each m As MethodInfo In handlers(formRow("Id").ToString())
+            Dim method As MethodInfo = m
+            Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+                Case "AfterLoad" : AddHandler f.AfterLoad, Sub(e) RunUserCode(method, e)
+                Case "BeforeClose" : AddHandler f.BeforeClose, Sub(e) RunUserCode(method, e)
+                Case "AfterClose" : AddHandler f.AfterClose, Sub(e) RunUserCode(method, e)
+                Case "Click" : AddHandler f.Pane.Click, Sub() RunUserCode(method, New ControlEventArgs(f.Pane, f))
+            End Select
+        Next
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' The project's SysForm rows as the file holds them, for the form designer.
+    ''' </summary>
+    Friend Function FormRows() As System.Data.DataTable
+        Dim rows As New System.Data.DataTable(ComponentTableName)
+        Using connection As New OdbcConnection(ConnectionString(ProjectFile))
+            DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & ComponentTableName & "]", connection), rows)
+        End Using
+        Return rows
+    End Function
+
+    ''' <summary>
+    ''' The form designer's 保存: the rows of the form (its own row, then its controls') take the
+    ''' place of its rows in the file, and the form is built again from the file's rows into Forms
+    ''' (an open one is closed first).
+    ''' </summary>
+    Friend Sub SaveForm(ByVal formRow As System.Data.DataRow, ByVal controls As IEnumerable(Of System.Data.DataRow))
+        Dim name As String = formRow("Name").ToString()
+        Dim columns() As String = {"Id", "Form", "Name", "Type", "Text", "X", "Y", "Width", "Height", "BindingField", "DropForm", "Parent"}
+        Dim sys As New DataSet("Sys")
+        Using connection As New OdbcConnection(ConnectionString(ProjectFile))
+            connection.Open()
+            Dim delete As New OdbcCommand("DELETE FROM [" & ComponentTableName & "] WHERE Form = ?", connection)
+            delete.Parameters.AddWithValue("@Form", name)
+            delete.ExecuteNonQuery()
+            For Each r As System.Data.DataRow In {formRow}.Concat(controls)
+                Dim insert As New OdbcCommand("INSERT INTO [" & ComponentTableName & "] (" & String.Join(", ", columns) & ") VALUES (" & String.Join(", ", columns.Select(Function(c) "?")) & ")", connection)
+                For Each c As String In columns
+                    insert.Parameters.AddWithValue("@" & c, r(c))
+                Next
+                insert.ExecuteNonQuery()
+            Next
+            For Each t As String In {ProjectConfigTableName, DataConfigTableName, ComponentTableName}
+                DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & t & "]", connection), sys.Tables.Add(t))
+            Next
+        End Using
+        Dim old As WinForm.Form = GlobalProperties.Forms.FirstOrDefault(Function(f) f.Name = name)
+        If old IsNot Nothing Then old.Close()
+        For Each t As Table In GlobalProperties.Tables.Where(Function(x) x._name.StartsWith(name & "_")).ToList()
+            GlobalProperties.Tables.Remove(t._name)
+        Next
+        Dim rows As System.Data.DataTable = sys.Tables(ComponentTableName)
+        Dim part As String = sys.Tables(ProjectConfigTableName).Select("Name = 'FormsAssembly'").Select(Function(r) r("Config").ToString()).First()
+        GlobalProperties.Forms.Add(BuildForm(rows.Rows.Cast(Of System.Data.DataRow)().First(Function(r) CInt(r("Type")) = ControlTypeEnum.Form AndAlso r("Name").ToString() = name),
+                                             rows, LoadPart(part), sys.Tables(DataConfigTableName)))
     End Sub
 
     ''' <summary>

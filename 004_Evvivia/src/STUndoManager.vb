@@ -129,6 +129,10 @@ Partial Friend Class ItemUndo
 
     Private item As ControlPanel
 
+    Friend Sub New(ByVal item As ControlPanel)
+        Me.item = item
+    End Sub
+
     Public Sub Undo() Implements IUndoBase.Undo
         ' The item was added: take it off its container again.
         item.Parent.Controls.Remove(item)
@@ -185,9 +189,17 @@ End Class
 ''' field unchanged.
 ''' </summary>
 Friend Class ItemLocation
+    Implements IUndoBase
 
     Public Item As ControlPanel
     Public Location As System.Drawing.Point
+
+    ''' <summary>
+    ''' Puts the item back where it was before the move.
+    ''' </summary>
+    Public Sub Undo() Implements IUndoBase.Undo
+        Item.Location = Location
+    End Sub
 
 End Class
 

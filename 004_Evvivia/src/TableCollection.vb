@@ -21,6 +21,10 @@ Partial Public Class TableCollection
         Codes.Add(table._name, table)
     End Sub
 
+    Friend Sub Remove(ByVal name As String)
+        Codes.Remove(name)
+    End Sub
+
     ''' <summary>
     ''' The table of that name; Nothing when there is none.
     ''' </summary>

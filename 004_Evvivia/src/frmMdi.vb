@@ -14,22 +14,120 @@ Partial Friend Class frmMdi
     Private _undoRecord As IUndoBase
     Private _removeOnUndo As Boolean
 
-    Private Sub Command_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs)
-        OOlO()
+    Private Sub Command_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles CommandSave.Click, CommandDelete.Click, CommandUndo.Click,
+            CommandAlignLeft.Click, CommandAlignRight.Click, CommandAlignTop.Click, CommandAlignBottom.Click, CommandSameWidth.Click, CommandSameHeight.Click,
+            CommandSameSize.Click, CommandSameVerticalSpace.Click, CommandSameHorizontalSpace.Click, CommandSameFont.Click, CommandExit.Click
+        OOlO(DirectCast(sender, C1Command))
     End Sub
-
 
     ''' <summary>
-    ''' Undoes the one recorded step; it is then gone.
+    ''' The designer's commands on the form in front (the active surface): 保存, 删除, 撤销 (the one
+    ''' recorded step, which is then gone), the align and same-size commands, 退出.
     ''' </summary>
-    Private Sub OOlO()
-        If _undoRecord Is Nothing Then Return
-        _undoRecord.Undo()
-        _undoRecord = Nothing
+    Private Sub OOlO(ByVal command As C1Command)
+        Dim surface As PixelPickerForm = TryCast(Me.ActiveMdiChild, PixelPickerForm)
+        If command Is CommandExit Then
+            Me.Close()
+            Return
+        End If
+        If surface Is Nothing Then Return
+        Select Case command.Name
+            Case "CommandUndo"
+                If _undoRecord Is Nothing Then Return
+                _undoRecord.Undo()
+                _undoRecord = Nothing
+            Case "CommandSave"
+                surface.Save()
+            Case "CommandDelete"
+                surface.DeleteSelected()
+                _undoRecord = Nothing
+            Case Else
+                surface.Arrange(command.Name)
+                _undoRecord = Nothing
+        End Select
+        surface.ShowSheets()
     End Sub
 
-    Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ControlPropertyGrid.PropertyValueChanged
         _undoRecord = Nothing '有新操作记录时，都应删除以前的
+        TryCast(Me.ActiveMdiChild, PixelPickerForm)?.ApplySheets()
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the step 撤销 takes back.
+    ''' </summary>
+    Friend Sub Record(ByVal undo As IUndoBase)
+        _undoRecord = undo
+    End Sub
+
+    ''' <summary>
+    ''' The project's SysForm rows, its forms in the form list (new forms first), the control kinds
+    ''' in the toolbox and the tables with their fields in the field tree.
+    ''' </summary>
+    Private Sub frmMdi_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        _rows = ProjectLoader.FormRows()
+        objList.Items.Add(NewFormItem)
+        For Each r As System.Data.DataRow In _rows.Select("Type = " & CInt(ControlTypeEnum.Form), "Name")
+            objList.Items.Add(r("Name").ToString())
+        Next
+        For Each kind As ControlTypeEnum In {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.ComboBox,
+                                             ControlTypeEnum.NumericComboBox, ControlTypeEnum.DateTimePicker, ControlTypeEnum.DropDownBox, ControlTypeEnum.PictureBox,
+                                             ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.WebBrowser, ControlTypeEnum.Table}
+            ControlTree.Nodes.Add(kind.ToString(), kind.ToString()).Tag = kind
+        Next
+        For Each t As DataTable In If(GlobalProperties.DataTables, New DataTableCollection)
+            Dim node As TreeNode = FieldTree.Nodes.Add(t.Name, t.Name)
+            For Each c As DataCol In t.DataCols
+                node.Nodes.Add(c.Name, c.Name)
+            Next
+        Next
+        _isLoaded = True
+    End Sub
+
+    Private Const NewFormItem As String = "(新建窗体)"
+
+    ''' <summary>
+    ''' The SysForm rows being designed.
+    ''' </summary>
+    Private _rows As System.Data.DataTable
+
+    ''' <summary>
+    ''' The form chosen in the list comes to the front (opened on a surface the first time); 新建窗体
+    ''' makes a new form and lists it.
+    ''' </summary>
+    Private Sub objList_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles objList.SelectedIndexChanged
+        If objList.SelectedIndex < 0 Then Return
+        If objList.SelectedIndex = 0 Then
+            Dim row As System.Data.DataRow = PixelPickerForm.NewForm(_rows)
+            objList.Items.Add(row("Name").ToString())
+            objList.SelectedIndex = objList.Items.Count - 1
+            Return
+        End If
+        Dim name As String = objList.Text
+        Dim surface As PixelPickerForm = Me.MdiChildren.OfType(Of PixelPickerForm)().FirstOrDefault(Function(f) f.Text = name)
+        If surface Is Nothing Then
+            surface = New PixelPickerForm(_rows, _rows.Rows.Cast(Of System.Data.DataRow)().First(Function(r) r.RowState <> System.Data.DataRowState.Deleted AndAlso CInt(r("Type")) = ControlTypeEnum.Form AndAlso r("Name").ToString() = name))
+            surface.MdiParent = Me
+            surface.Show()
+        End If
+        surface.Activate()
+    End Sub
+
+    ''' <summary>
+    ''' A control kind double-clicked in the toolbox is added to the form in front.
+    ''' </summary>
+    Private Sub ControlTree_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles ControlTree.NodeMouseDoubleClick
+        Dim surface As PixelPickerForm = TryCast(Me.ActiveMdiChild, PixelPickerForm)
+        If surface IsNot Nothing Then Record(surface.AddControl(CType(e.Node.Tag, ControlTypeEnum), ""))
+    End Sub
+
+    ''' <summary>
+    ''' A field double-clicked in the field tree is added to the form in front as a text box bound
+    ''' to it.
+    ''' </summary>
+    Private Sub FieldTree_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles FieldTree.NodeMouseDoubleClick
+        Dim surface As PixelPickerForm = TryCast(Me.ActiveMdiChild, PixelPickerForm)
+        If surface IsNot Nothing AndAlso e.Node.Parent IsNot Nothing Then Record(surface.AddControl(ControlTypeEnum.TextBox, e.Node.Parent.Text & "." & e.Node.Text))
     End Sub
 
 

@@ -29,6 +29,8 @@ Namespace C1.Win.C1Command
         Inherits EventArgs
     End Class
 
+    Public Delegate Sub ClickEventHandler(sender As Object, e As ClickEventArgs)
+
     Public Class C1Command
         Inherits Component
 
@@ -40,10 +42,20 @@ Namespace C1.Win.C1Command
         Public Property Checked As Boolean
         Public Property CheckAutoToggle As Boolean
         Public Property Image As Image
+
+        Public Event Click As ClickEventHandler
+
+        ' Runs the command as a click on one of its links does.
+        Public Sub PerformClick()
+            If Enabled Then RaiseEvent Click(Me, New ClickEventArgs())
+        End Sub
     End Class
 
+    ' A command that shows a control (a box, a list) in the tool bar in place of a button.
     Public Class C1CommandControl
         Inherits C1Command
+
+        Public Property Control As Control
     End Class
 
     Public Class C1CommandMenu
@@ -90,12 +102,61 @@ Namespace C1.Win.C1Command
         Inherits Panel
     End Class
 
+    ' The tool bar: a button for each link (the hosted control of a C1CommandControl), shown as a ToolStrip.
     Public Class C1ToolBar
-        Inherits Control
+        Inherits ToolStrip
+
+        Public Sub New()
+            MyBase.New(New ToolStripItem() {})
+        End Sub
+
+        Public ReadOnly Property CommandLinks As New C1CommandLinks
+
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            Items.Clear()
+            For Each l As C1CommandLink In CommandLinks
+                If l.BeginGroup Then Items.Add(New ToolStripSeparator())
+                Dim host As C1CommandControl = TryCast(l.Command, C1CommandControl)
+                Items.Add(If(host Is Nothing, LinkItem(l.Command, False), New ToolStripControlHost(host.Control) With {.Name = host.Name}))
+            Next
+        End Sub
+
+        ' A button (or a menu item) that runs the command; a C1CommandMenu drops down its own links.
+        Friend Shared Function LinkItem(command As C1Command, inMenu As Boolean) As ToolStripItem
+            Dim item As ToolStripItem
+            Dim menu As C1CommandMenu = TryCast(command, C1CommandMenu)
+            If menu IsNot Nothing Then
+                Dim drop As ToolStripDropDownItem = If(inMenu, CType(New ToolStripMenuItem(menu.Text), ToolStripDropDownItem), New ToolStripDropDownButton(menu.Text))
+                For Each l As C1CommandLink In menu.CommandLinks
+                    If l.BeginGroup Then drop.DropDownItems.Add(New ToolStripSeparator())
+                    drop.DropDownItems.Add(LinkItem(l.Command, True))
+                Next
+                item = drop
+            Else
+                item = If(inMenu, CType(New ToolStripMenuItem(command.Text), ToolStripItem), New ToolStripButton(command.Text))
+                AddHandler item.Click, Sub() command.PerformClick()
+            End If
+            item.Name = command.Name
+            item.Enabled = command.Enabled
+            item.ToolTipText = command.TooltipText
+            Return item
+        End Function
     End Class
 
+    ' The main menu: a menu for each link, shown as a MenuStrip.
     Public Class C1MainMenu
-        Inherits Control
+        Inherits MenuStrip
+
+        Public ReadOnly Property CommandLinks As New C1CommandLinks
+
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            Items.Clear()
+            For Each l As C1CommandLink In CommandLinks
+                Items.Add(C1ToolBar.LinkItem(l.Command, True))
+            Next
+        End Sub
     End Class
 
 End Namespace

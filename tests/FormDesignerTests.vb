@@ -1,0 +1,57 @@
+Imports Evvivia
+Imports System.Reflection
+
+''' <summary>
+''' The form designer (项目|主窗体设计): forms designed on their SysForm rows, saved and built again
+''' for the run time.
+''' </summary>
+Public Class FormDesignerTests
+    Inherits JobTests
+
+    ''' <summary>The designer 主窗体设计 opens, with the form chosen in its form list in front.</summary>
+    Private Function OpenDesigner(ByVal formItem As String) As frmMdi
+        CommandMenuTests.ClickEntry(_form, "项目", "主窗体设计")
+        Dim d As frmMdi = Application.OpenForms.OfType(Of frmMdi)().Last()
+        d.objList.SelectedItem = formItem
+        Application.DoEvents()
+        Return d
+    End Function
+
+    Private Shared Sub DoubleClick(ByVal tree As TreeView, ByVal node As TreeNode)
+        GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 2, 0, 0)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks the command's button on the designer's tool bar.</summary>
+    Private Shared Sub Command(ByVal d As frmMdi, ByVal name As String)
+        d.C1ToolBar1.Items(name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Drags the control of the surface in front by (dx, dy) with the left button.</summary>
+    Private Shared Function Drag(ByVal d As frmMdi, ByVal name As String, ByVal dx As Integer, ByVal dy As Integer) As ControlPanel
+        Dim p As ControlPanel = DirectCast(d.ActiveMdiChild, PixelPickerForm).Panels.First(Function(c) c.Name = name)
+        JobFormTests.Raise(p.ChildControl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        JobFormTests.Raise(p.ChildControl, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 2 + dx, 2 + dy, 0))
+        JobFormTests.Raise(p.ChildControl, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2 + dx, 2 + dy, 0))
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub NewFormWithABoundTextBoxAndAButtonIsSavedAndOpensAtRunTime()
+        Dim d As frmMdi = OpenDesigner("(新建窗体)")
+        Assert.Equal("窗体1", d.ActiveMdiChild.Text)
+        DoubleClick(d.FieldTree, d.FieldTree.Nodes("维修工单").Nodes("客户姓名"))
+        DoubleClick(d.ControlTree, d.ControlTree.Nodes("Button"))
+        Command(d, "CommandSave")
+        Assert.Equal(3, CInt(Scalar("SELECT COUNT(*) FROM SysForm WHERE Form = '窗体1'")))
+        Assert.Equal("维修工单.客户姓名", Scalar("SELECT BindingField FROM SysForm WHERE Form = '窗体1' AND Name = 'TextBox1'"))
+        d.Close()
+        Dim f As WinForm.Form = GlobalProperties.Forms("窗体1")
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal(GlobalProperties.Tables("维修工单").Current("客户姓名"), DirectCast(f.Controls("TextBox1"), WinForm.Control).BaseControl.Text)
+        Assert.Equal("Button1", DirectCast(f.Controls("Button1"), WinForm.Control).BaseControl.Text)
+        Assert.Equal("", Errors)
+    End Sub
+End Class
