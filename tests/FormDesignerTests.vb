@@ -54,4 +54,40 @@ Public Class FormDesignerTests
         Assert.Equal("Button1", DirectCast(f.Controls("Button1"), WinForm.Control).BaseControl.Text)
         Assert.Equal("", Errors)
     End Sub
+
+    ''' <summary>
+    ''' A control of a project form (in a page of its TabControl) dragged and saved is in its new
+    ''' place at run time and when the designer opens the form again.
+    ''' </summary>
+    <Fact>
+    Public Sub MovedControlKeepsItsPlaceAfterReopen()
+        Dim d As frmMdi = OpenDesigner("日常工作窗口")
+        Assert.Equal(New Point(122, 62), Drag(d, "TextBox18", 30, 20).Location)
+        Command(d, "CommandSave")
+        d.Close()
+        Assert.Equal(122, CInt(Scalar("SELECT X FROM SysForm WHERE Id = 'x0000007'")))
+        Assert.Equal(New Point(122, 62), DirectCast(GlobalProperties.Forms("日常工作窗口").Controls("TextBox18"), WinForm.Control).BaseControl.Location)
+        d = OpenDesigner("日常工作窗口")
+        Dim p As ControlPanel = DirectCast(d.ActiveMdiChild, PixelPickerForm).Panels.First(Function(c) c.Name = "TextBox18")
+        Assert.Equal(New Point(122, 62), p.Location)
+        Assert.Equal("受理", p.Parent.Text)
+        Assert.Equal("", Errors)
+        d.Close()
+    End Sub
+
+    ''' <summary>撤销 puts a dragged control back, row and all; a second 撤销 has nothing left to take back.</summary>
+    <Fact>
+    Public Sub UndoTakesAMoveBack()
+        Dim d As frmMdi = OpenDesigner("日常工作窗口")
+        Dim p As ControlPanel = Drag(d, "TextBox18", 30, 20)
+        Command(d, "CommandUndo")
+        Assert.Equal(New Point(92, 42), p.Location)
+        Assert.Equal(92, CInt(p.DataRow("X")))
+        Drag(d, "TextBox18", 10, 0)
+        Drag(d, "TextBox18", 10, 0)
+        Command(d, "CommandUndo")
+        Command(d, "CommandUndo")
+        Assert.Equal(New Point(102, 42), p.Location)
+        d.Close()
+    End Sub
 End Class
