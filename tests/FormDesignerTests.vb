@@ -90,4 +90,26 @@ Public Class FormDesignerTests
         Assert.Equal(New Point(102, 42), p.Location)
         d.Close()
     End Sub
+
+    ''' <summary>
+    ''' The layout and binding members of a form's control act on its WinForms control: place and
+    ''' size, read-only, tip, the table, row and column it is bound to, its container.
+    ''' </summary>
+    <Fact>
+    Public Sub ControlMembersActOnTheControl()
+        Dim c As WinForm.Control = DirectCast(GlobalProperties.Forms("日常工作窗口").Controls("TextBox18"), WinForm.Control)
+        c.Location = New Point(100, 50)
+        c.Width = 200
+        Assert.Equal(New Rectangle(100, 50, 200, c.Height), c.BaseControl.Bounds)
+        Assert.Equal(150, c.Left + c.Top)
+        c.ReadOnly = BooleanEnum.True
+        Assert.True(DirectCast(c.BaseControl, TextBox).ReadOnly)
+        c.ToolTip = "姓名"
+        Assert.Equal("姓名", c.ToolTip)
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        Assert.Same(t, c.BindTable)
+        Assert.Equal("客户姓名", c.BindCol.Name)
+        Assert.Equal(t.Current("客户姓名"), c.BindRow("客户姓名"))
+        Assert.Equal("TabControl1", DirectCast(c.Parent, WinForm.Control).Name)
+    End Sub
 End Class

@@ -22,16 +22,24 @@ Namespace WinForm
         ''' directly.
         ''' </summary>
         Friend _Form As Form
+        Private _bindingField As String
+        Private _printable As Boolean = True
+        Private _newPage As Boolean
+        ''' <summary>
+        ''' One error provider serves every control, like the tip window.
+        ''' </summary>
+        Private Shared _errors As ErrorProvider
 
         ''' <summary>
-        ''' Overridable, so derived controls such as BarCode replace it. The base keeps no binding,
-        ''' so its getter returns Nothing.
+        ''' Overridable, so derived controls such as BarCode replace it. The base keeps the
+        ''' "table.column" the control is bound to.
         ''' </summary>
         Public Overridable Property BindingField() As String
             Get
+                Return _bindingField
             End Get
             Set(ByVal Value As String)
-
+                _bindingField = Value
             End Set
         End Property
 
@@ -41,9 +49,12 @@ Namespace WinForm
         ''' </summary>
         Public Overridable Property [ReadOnly]() As BooleanEnum
             Get
+                Dim box As TextBoxBase = TryCast(_baseControl, TextBoxBase)
+                Return If(box Is Nothing OrElse Not box.ReadOnly, BooleanEnum.False, BooleanEnum.True)
             End Get
             Set(ByVal Value As BooleanEnum)
-
+                Dim box As TextBoxBase = TryCast(_baseControl, TextBoxBase)
+                If box IsNot Nothing Then box.ReadOnly = Value = BooleanEnum.True
             End Set
         End Property
 
@@ -82,6 +93,8 @@ Namespace WinForm
                 Return Me._name
             End Get
             Set(ByVal Value As String)
+                _name = Value
+                _baseControl.Name = Value
             End Set
         End Property
 
@@ -114,8 +127,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Left() As Integer
             Get
+                Return _baseControl.Left
             End Get
             Set(ByVal Value As Integer)
+                _baseControl.Left = Value
             End Set
         End Property
 
@@ -124,8 +139,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Top() As Integer
             Get
+                Return _baseControl.Top
             End Get
             Set(ByVal Value As Integer)
+                _baseControl.Top = Value
             End Set
         End Property
 
@@ -134,10 +151,10 @@ Namespace WinForm
         ''' </summary>
         Public Overridable Property Width() As Integer
             Get
-
+                Return _baseControl.Width
             End Get
             Set(ByVal Value As Integer)
-
+                _baseControl.Width = Value
             End Set
         End Property
 
@@ -146,10 +163,10 @@ Namespace WinForm
         ''' </summary>
         Public Overridable Property Height() As Integer
             Get
-
+                Return _baseControl.Height
             End Get
             Set(ByVal Value As Integer)
-
+                _baseControl.Height = Value
             End Set
         End Property
 
@@ -158,10 +175,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Anchor() As System.Windows.Forms.AnchorStyles
             Get
-
+                Return _baseControl.Anchor
             End Get
             Set(ByVal Value As System.Windows.Forms.AnchorStyles)
-
+                _baseControl.Anchor = Value
             End Set
         End Property
 
@@ -170,10 +187,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Dock() As System.Windows.Forms.DockStyle
             Get
-
+                Return _baseControl.Dock
             End Get
             Set(ByVal Value As System.Windows.Forms.DockStyle)
-
+                _baseControl.Dock = Value
             End Set
         End Property
 
@@ -182,9 +199,10 @@ Namespace WinForm
         ''' </summary>
         Public Overridable Property BackColor() As Color
             Get
-
+                Return _baseControl.BackColor
             End Get
             Set(ByVal Value As Color)
+                _baseControl.BackColor = Value
             End Set
         End Property
 
@@ -193,10 +211,10 @@ Namespace WinForm
         ''' </summary>
         Public Overridable Property ForeColor() As Color
             Get
-
+                Return _baseControl.ForeColor
             End Get
             Set(ByVal Value As Color)
-
+                _baseControl.ForeColor = Value
             End Set
         End Property
 
@@ -205,10 +223,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Font() As Font
             Get
-
+                Return _baseControl.Font
             End Get
             Set(ByVal Value As Font)
-
+                _baseControl.Font = Value
             End Set
         End Property
 
@@ -217,8 +235,10 @@ Namespace WinForm
         ''' </summary>
         Public Property TabIndex() As Integer
             Get
+                Return _baseControl.TabIndex
             End Get
             Set(ByVal Value As Integer)
+                _baseControl.TabIndex = Value
             End Set
         End Property
 
@@ -227,8 +247,10 @@ Namespace WinForm
         ''' </summary>
         Public Property TabStop() As Boolean
             Get
+                Return _baseControl.TabStop
             End Get
             Set(ByVal Value As Boolean)
+                _baseControl.TabStop = Value
             End Set
         End Property
 
@@ -237,8 +259,10 @@ Namespace WinForm
         ''' </summary>
         Public Property CausesValidation() As Boolean
             Get
+                Return _baseControl.CausesValidation
             End Get
             Set(ByVal Value As Boolean)
+                _baseControl.CausesValidation = Value
             End Set
         End Property
 
@@ -247,15 +271,19 @@ Namespace WinForm
         ''' </summary>
         Public Property TopMost() As Boolean
             Get
+                Return _baseControl.Parent IsNot Nothing AndAlso _baseControl.Parent.Controls.GetChildIndex(_baseControl) = 0
             End Get
             Set(ByVal Value As Boolean)
+                If Value Then _baseControl.BringToFront()
             End Set
         End Property
 
         Public Property BackMost() As Boolean
             Get
+                Return _baseControl.Parent IsNot Nothing AndAlso _baseControl.Parent.Controls.GetChildIndex(_baseControl) = _baseControl.Parent.Controls.Count - 1
             End Get
             Set(ByVal Value As Boolean)
+                If Value Then _baseControl.SendToBack()
             End Set
         End Property
 
@@ -264,15 +292,19 @@ Namespace WinForm
         ''' </summary>
         Public Property Printable() As Boolean
             Get
+                Return _printable
             End Get
             Set(ByVal Value As Boolean)
+                _printable = Value
             End Set
         End Property
 
         Public Property NewPage() As Boolean
             Get
+                Return _newPage
             End Get
             Set(ByVal Value As Boolean)
+                _newPage = Value
             End Set
         End Property
 
@@ -281,8 +313,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Location() As Point
             Get
+                Return _baseControl.Location
             End Get
             Set(ByVal Value As Point)
+                _baseControl.Location = Value
             End Set
         End Property
 
@@ -291,8 +325,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Size() As Size
             Get
+                Return _baseControl.Size
             End Get
             Set(ByVal Value As Size)
+                _baseControl.Size = Value
             End Set
         End Property
 
@@ -301,6 +337,7 @@ Namespace WinForm
         ''' </summary>
         Public ReadOnly Property Focused() As Boolean
             Get
+                Return _baseControl.Focused
             End Get
         End Property
 
@@ -309,8 +346,10 @@ Namespace WinForm
         ''' </summary>
         Public Property Cursor() As Cursor
             Get
+                Return _baseControl.Cursor
             End Get
             Set(ByVal Value As Cursor)
+                _baseControl.Cursor = Value
             End Set
         End Property
 
@@ -319,8 +358,11 @@ Namespace WinForm
         ''' </summary>
         Public Property CursorType() As CursorEnum
             Get
+                Dim p As Reflection.PropertyInfo = GetType(Cursors).GetProperties().FirstOrDefault(Function(c) c.GetValue(Nothing) Is _baseControl.Cursor)
+                Return If(p Is Nothing, CursorEnum.Default, CType([Enum].Parse(GetType(CursorEnum), p.Name), CursorEnum))
             End Get
             Set(ByVal Value As CursorEnum)
+                _baseControl.Cursor = DirectCast(GetType(Cursors).GetProperty(Value.ToString()).GetValue(Nothing), Cursor)
             End Set
         End Property
 
@@ -329,8 +371,11 @@ Namespace WinForm
         ''' </summary>
         Public Property ToolTip() As String
             Get
+                Return ToolTipText
             End Get
             Set(ByVal Value As String)
+                If _tip Is Nothing Then _tip = New System.Windows.Forms.ToolTip()
+                _tip.SetToolTip(_baseControl, Value)
             End Set
         End Property
 
@@ -339,8 +384,11 @@ Namespace WinForm
         ''' </summary>
         Public Property [Error]() As String
             Get
+                Return If(_errors Is Nothing, "", _errors.GetError(_baseControl))
             End Get
             Set(ByVal Value As String)
+                If _errors Is Nothing Then _errors = New ErrorProvider()
+                _errors.SetError(_baseControl, Value)
             End Set
         End Property
 
@@ -350,6 +398,7 @@ Namespace WinForm
         ''' </summary>
         Friend ReadOnly Property ToolTipText() As String
             Get
+                Return If(_tip Is Nothing, "", _tip.GetToolTip(_baseControl))
             End Get
         End Property
 
@@ -358,6 +407,8 @@ Namespace WinForm
         ''' </summary>
         Public ReadOnly Property BindTable() As Evvivia.Table
             Get
+                Dim field() As String = If(BindingField, "").Split("."c)
+                Return If(field.Length = 2, GlobalProperties.Tables(field(0)), Nothing)
             End Get
         End Property
 
@@ -366,6 +417,7 @@ Namespace WinForm
         ''' </summary>
         Public ReadOnly Property BindRow() As Row
             Get
+                Return If(BindTable Is Nothing, Nothing, BindTable.Current)
             End Get
         End Property
 
@@ -374,6 +426,7 @@ Namespace WinForm
         ''' </summary>
         Public ReadOnly Property BindCol() As Col
             Get
+                Return If(BindTable Is Nothing, Nothing, BindTable.Cols(BindingField.Split("."c)(1)))
             End Get
         End Property
 
@@ -382,10 +435,10 @@ Namespace WinForm
         ''' </summary>
         Public Property ImeMode() As BooleanEnum
             Get
-
+                Return If(_baseControl.ImeMode = Windows.Forms.ImeMode.On, BooleanEnum.True, If(_baseControl.ImeMode = Windows.Forms.ImeMode.Off, BooleanEnum.False, BooleanEnum.Default))
             End Get
             Set(ByVal Value As BooleanEnum)
-
+                _baseControl.ImeMode = If(Value = BooleanEnum.True, Windows.Forms.ImeMode.On, If(Value = BooleanEnum.False, Windows.Forms.ImeMode.Off, Windows.Forms.ImeMode.NoControl))
             End Set
         End Property
 
@@ -423,6 +476,12 @@ Namespace WinForm
         ''' </summary>
         Public ReadOnly Property Parent() As Object
             Get
+                Dim p As System.Windows.Forms.Control = _baseControl.Parent
+                While p IsNot Nothing
+                    If TypeOf p.Tag Is Control Then Return p.Tag
+                    p = p.Parent
+                End While
+                Return _Form
             End Get
         End Property
 
