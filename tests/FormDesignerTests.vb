@@ -112,4 +112,28 @@ Public Class FormDesignerTests
         Assert.Equal(t.Current("客户姓名"), c.BindRow("客户姓名"))
         Assert.Equal("TabControl1", DirectCast(c.Parent, WinForm.Control).Name)
     End Sub
+
+    ''' <summary>
+    ''' A frame drawn on the form selects the controls it touches; 左对齐 gives them the first's left
+    ''' edge; 删除 takes them off and 保存 drops their rows.
+    ''' </summary>
+    <Fact>
+    Public Sub FrameSelectsControlsToAlignAndDelete()
+        Dim d As frmMdi = OpenDesigner("(新建窗体)")
+        DoubleClick(d.ControlTree, d.ControlTree.Nodes("Button"))
+        DoubleClick(d.ControlTree, d.ControlTree.Nodes("Label"))
+        Drag(d, "Label1", 40, 0)
+        Dim s As PixelPickerForm = DirectCast(d.ActiveMdiChild, PixelPickerForm)
+        JobFormTests.Raise(s, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 300, 200, 0))
+        JobFormTests.Raise(s, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0))
+        JobFormTests.Raise(s, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(2, d.ControlPropertyGrid.SelectedObjects.Length)
+        Command(d, "CommandAlignLeft")
+        Assert.Equal({12, 12}, s.Panels.Select(Function(p) p.Left))
+        Command(d, "CommandDelete")
+        Assert.Empty(s.Panels)
+        Command(d, "CommandSave")
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM SysForm WHERE Form = '窗体1'")))
+        d.Close()
+    End Sub
 End Class

@@ -198,6 +198,7 @@ Partial Friend Class PixelPickerForm
     Private Sub PanelSelectedChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim p As ControlPanel = DirectCast(sender, ControlPanel)
         If p.Selected Then
+            If _selectedPanels.Contains(p) Then Return
             If (Control.ModifierKeys And Keys.Control) = 0 Then
                 For Each c As ControlPanel In _selectedPanels.ToList()
                     c.Selected = False
@@ -231,16 +232,62 @@ Partial Friend Class PixelPickerForm
         Return DirectCast(_propertyDefinitions(p.Key), ControlPropertyBase)
     End Function
 
+    ''' <summary>
+    ''' The grid shows the selected controls' sheets, or the form's when none is selected.
+    ''' </summary>
     Friend Sub ShowSheets()
         Dim grid As PropertyGrid = DirectCast(Me.MdiParent, frmMdi).ControlPropertyGrid
-        grid.SelectedObjects = _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray()
+        If _formProperty Is Nothing Then _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
+        grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
     End Sub
+
+    ''' <summary>
+    ''' A press on the form's empty part leaves the selection and starts a frame; the controls the
+    ''' frame touches when the button is let go are selected.
+    ''' </summary>
+    Private Sub PixelPickerForm_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
+        If e.Button <> MouseButtons.Left Then Return
+        For Each c As ControlPanel In _selectedPanels.ToList()
+            c.Selected = False
+        Next
+        _isMouseDown = True
+        clickLocation = e.Location
+        _selectionRect = New Rectangle(e.Location, Size.Empty)
+    End Sub
+
+    Private Sub PixelPickerForm_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
+        If Not _isMouseDown Then Return
+        _selectionRect = Rectangle.FromLTRB(Math.Min(clickLocation.X, e.X), Math.Min(clickLocation.Y, e.Y), Math.Max(clickLocation.X, e.X), Math.Max(clickLocation.Y, e.Y))
+        Me.Invalidate()
+    End Sub
+
+    Private Sub PixelPickerForm_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
+        If Not _isMouseDown Then Return
+        _isMouseDown = False
+        Me.Invalidate()
+        For Each c As ControlPanel In Me.Panels.Where(Function(p) p.Parent Is Me AndAlso p.Bounds.IntersectsWith(_selectionRect))
+            _selectedPanels.Add(c)
+            c.Selected = True
+        Next
+        ShowSheets()
+    End Sub
+
+    Private Sub PixelPickerForm_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
+        If _isMouseDown Then ControlPaint.DrawFocusRectangle(e.Graphics, _selectionRect)
+    End Sub
+
 
     ''' <summary>
     ''' After an edit in the property grid: the name, text and bound field of the selected
     ''' controls' sheets go to the controls and their rows (place and size act on them already).
     ''' </summary>
     Friend Sub ApplySheets()
+        If _selectedPanels.Count = 0 AndAlso _formProperty IsNot Nothing Then
+            _dataRow("Text") = _formProperty.Text
+            _dataRow("Width") = _formProperty.Width
+            _dataRow("Height") = _formProperty.Height
+            Me.ClientSize = New Size(_formProperty.Width, _formProperty.Height)
+        End If
         For Each p As ControlPanel In _selectedPanels
             Dim s As ControlPropertyBase = Sheet(p)
             Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
