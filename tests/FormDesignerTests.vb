@@ -136,4 +136,26 @@ Public Class FormDesignerTests
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM SysForm WHERE Form = '窗体1'")))
         d.Close()
     End Sub
+
+    ''' <summary>
+    ''' A drop-down box's sheet offers the project's forms as its drop form; the field and the drop
+    ''' form set in the property grid are saved and the run-time box is built with them.
+    ''' </summary>
+    <Fact>
+    Public Sub DropDownBoxGetsItsFieldAndDropFormFromThePropertyGrid()
+        Dim d As frmMdi = OpenDesigner("(新建窗体)")
+        DoubleClick(d.ControlTree, d.ControlTree.Nodes("DropDownBox"))
+        Dim sheet As DropDownBoxProperty = DirectCast(d.ControlPropertyGrid.SelectedObject, DropDownBoxProperty)
+        Dim forms = ComponentModel.TypeDescriptor.GetProperties(sheet)("DropFormName").Converter.GetStandardValues().Cast(Of String)()
+        Assert.Contains("客户需求列表", forms)
+        sheet.BindingField = "维修工单.客户需求"
+        sheet.DropFormName = "客户需求列表"
+        JobFormTests.Raise(d.ControlPropertyGrid, "OnPropertyValueChanged", New PropertyValueChangedEventArgs(d.ControlPropertyGrid.SelectedGridItem, ""))
+        Command(d, "CommandSave")
+        d.Close()
+        Assert.Equal("客户需求列表", Scalar("SELECT DropForm FROM SysForm WHERE Form = '窗体1' AND Name = 'DropDownBox1'"))
+        Dim box As WinForm.DropDownBox = DirectCast(GlobalProperties.Forms("窗体1").Controls("DropDownBox1"), WinForm.DropDownBox)
+        Assert.Equal("客户需求列表", box.DropFormName)
+        Assert.Equal("维修工单.客户需求", box.BindingField)
+    End Sub
 End Class

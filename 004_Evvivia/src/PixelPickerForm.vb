@@ -222,6 +222,7 @@ Partial Friend Class PixelPickerForm
                 Case ControlTypeEnum.TextBox : s = New TextBoxProperty With {.BindingField = p.DataRow("BindingField")}
                 Case ControlTypeEnum.Label : s = New LabelProperty With {.Text = p.Text, .BindingField = p.DataRow("BindingField")}
                 Case ControlTypeEnum.Button : s = New ButtonProperty
+                Case ControlTypeEnum.DropDownBox : s = New DropDownBoxProperty With {.BindingField = p.DataRow("BindingField"), .DropFormName = p.DataRow("DropForm")}
                 Case Else : s = New ControlPropertyBase
             End Select
             s.ChildCtl = p
@@ -296,6 +297,7 @@ Partial Friend Class PixelPickerForm
                 p.DataRow("Name") = s.Name
             End If
             If props("BindingField") IsNot Nothing Then p.DataRow("BindingField") = If(props("BindingField").GetValue(s), "")
+            If props("DropFormName") IsNot Nothing Then p.DataRow("DropForm") = If(props("DropFormName").GetValue(s), "")
             If props("Text") IsNot Nothing Then
                 p.Text = CStr(props("Text").GetValue(s))
                 p.DataRow("Text") = p.Text
