@@ -158,4 +158,27 @@ Public Class FormDesignerTests
         Assert.Equal("客户需求列表", box.DropFormName)
         Assert.Equal("维修工单.客户需求", box.BindingField)
     End Sub
+
+    ''' <summary>
+    ''' With Tab顺序 on, the controls clicked come first, in the order clicked; the run-time form
+    ''' tabs through them in that order.
+    ''' </summary>
+    <Fact>
+    Public Sub TabOrderFollowsTheClicks()
+        Dim d As frmMdi = OpenDesigner("(新建窗体)")
+        For Each kind As String In {"Button", "Label", "TextBox"}
+            DoubleClick(d.ControlTree, d.ControlTree.Nodes(kind))
+        Next
+        Command(d, "CommandSetTabIndex")
+        Dim s As PixelPickerForm = DirectCast(d.ActiveMdiChild, PixelPickerForm)
+        For Each name As String In {"TextBox1", "Button1"}
+            JobFormTests.Raise(s.Panels.First(Function(p) p.Name = name).ChildControl, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Next
+        Assert.Equal({"TextBox1:0", "Button1:1", "Label1:2"}, s.Panels.Select(Function(p) p.Name & ":" & p.TabIndexBox.Text))
+        Command(d, "CommandSetTabIndex")
+        Command(d, "CommandSave")
+        d.Close()
+        Dim f As WinForm.Form = GlobalProperties.Forms("窗体1")
+        Assert.Equal({0, 1, 2}, {"TextBox1", "Button1", "Label1"}.Select(Function(n) DirectCast(f.Controls(n), WinForm.Control).TabIndex))
+    End Sub
 End Class

@@ -159,7 +159,7 @@ Partial Friend Class ControlPanel
 
     Public Property ChildControl() As System.Windows.Forms.Control
         Get
-            Return Me.Controls.Cast(Of System.Windows.Forms.Control)().FirstOrDefault(Function(c) c IsNot Me.FocusLabel)
+            Return Me.Controls.Cast(Of System.Windows.Forms.Control)().FirstOrDefault(Function(c) c IsNot Me.FocusLabel AndAlso Not TypeOf c Is TabIndexBox)
         End Get
         Set(ByVal Value As System.Windows.Forms.Control)
             ' The control fills the panel; a press on it selects the panel and a drag moves it.
@@ -213,6 +213,10 @@ Partial Friend Class ControlPanel
     ''' </summary>
     Private Sub ChildMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
         If e.Button <> MouseButtons.Left Then Return
+        If Me.TabIndexBox IsNot Nothing Then
+            DirectCast(Me.FindForm(), PixelPickerForm).NextTabIndex(Me)
+            Return
+        End If
         Me.Selected = True
         Me.mousePosBeforeMove = DirectCast(sender, System.Windows.Forms.Control).PointToScreen(e.Location)
         Me.locationBeforeMove = Me.Location

@@ -91,7 +91,17 @@ End Class
 Friend Class ContainerHolder
 End Class
 
+''' <summary>
+''' The tab order number shown on a control of the form designer while Tab顺序 is on.
+''' </summary>
 Friend Class TabIndexBox
+    Inherits System.Windows.Forms.Label
+
+    Friend Sub New()
+        Me.AutoSize = True
+        Me.BackColor = Color.Navy
+        Me.ForeColor = Color.White
+    End Sub
 End Class
 
 Friend Class PainterHost

@@ -47,10 +47,41 @@ Partial Friend Class PixelPickerForm
     ' number reached is kept as the highest tab order.
     Public Sub StartSetTabOrder() Implements InterfaceTabindexHandler.StartSetTabOrder
         _maxTabIndex = 0
+        _controlPanels = Me.Panels
+        For Each p As ControlPanel In Me.Panels
+            Dim panel As ControlPanel = p
+            p.TabIndexBox = New TabIndexBox
+            AddHandler p.TabIndexBox.MouseDown, Sub() NextTabIndex(panel)
+            p.Controls.Add(p.TabIndexBox)
+            p.TabIndexBox.BringToFront()
+        Next
+        ShowTabOrder()
     End Sub
 
     Public Sub StopSetTabOrder() Implements InterfaceTabindexHandler.StopSetTabOrder
         _maxTabOrder = _maxTabIndex
+        For Each p As ControlPanel In Me.Panels
+            p.TabIndexBox.Dispose()
+            p.TabIndexBox = Nothing
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' While the tab order is set, the control clicked comes next after those clicked before; the
+    ''' order of the controls is the order of their rows, which the run-time form follows.
+    ''' </summary>
+    Friend Sub NextTabIndex(ByVal p As ControlPanel)
+        _controlPanels.Remove(p)
+        _controlPanels.Insert(_maxTabIndex, p)
+        _maxTabIndex += 1
+        ShowTabOrder()
+    End Sub
+
+    Private Sub ShowTabOrder()
+        Dim panels As List(Of ControlPanel) = Me.Panels
+        For i As Integer = 0 To panels.Count - 1
+            panels(i).TabIndexBox.Text = CStr(i)
+        Next
     End Sub
 
     Public ReadOnly Property DisplayName() As String

@@ -266,6 +266,7 @@ Friend Module ProjectLoader
         Dim controls As New List(Of WinForm.Control)
         For Each r As System.Data.DataRow In rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) CInt(x("Type")) <> 229 AndAlso x("Form").ToString() = name)
             Dim c As WinForm.Control = NewControl(r, name, tables)
+            c.TabIndex = controls.Count
             c.BaseControl.Bounds = New Rectangle(CInt(r("X")), CInt(r("Y")), CInt(r("Width")), CInt(r("Height")))
             Dim parent() As String = r("Parent").ToString().Split("."c)
             If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
