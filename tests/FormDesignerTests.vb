@@ -8,6 +8,14 @@ Imports System.Reflection
 Public Class FormDesignerTests
     Inherits JobTests
 
+    ''' <summary>A designer a failed test left open is closed with the main window.</summary>
+    Public Overrides Sub Dispose()
+        For Each d As frmMdi In Application.OpenForms.OfType(Of frmMdi)().ToList()
+            d.Close()
+        Next
+        MyBase.Dispose()
+    End Sub
+
     ''' <summary>The designer 主窗体设计 opens, with the form chosen in its form list in front.</summary>
     Private Function OpenDesigner(ByVal formItem As String) As frmMdi
         CommandMenuTests.ClickEntry(_form, "项目", "主窗体设计")
@@ -180,5 +188,27 @@ Public Class FormDesignerTests
         d.Close()
         Dim f As WinForm.Form = GlobalProperties.Forms("窗体1")
         Assert.Equal({0, 1, 2}, {"TextBox1", "Button1", "Label1"}.Select(Function(n) DirectCast(f.Controls(n), WinForm.Control).TabIndex))
+    End Sub
+
+    ''' <summary>
+    ''' 复制 copies the selected control beside it and 撤销 takes the copy off again; 预览 shows the
+    ''' form as designed so far without saving it.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyUndoAndPreviewWithoutSaving()
+        Dim d As frmMdi = OpenDesigner("(新建窗体)")
+        DoubleClick(d.ControlTree, d.ControlTree.Nodes("Button"))
+        d.CommandDouble.PerformClick()
+        Dim s As PixelPickerForm = DirectCast(d.ActiveMdiChild, PixelPickerForm)
+        Assert.Equal({"Button1:12,12", "Button2:22,22"}, s.Panels.Select(Function(p) p.Name & ":" & p.Left & "," & p.Top))
+        Command(d, "CommandUndo")
+        Assert.Equal({"Button1"}, s.Panels.Select(Function(p) p.Name))
+        d.CommandDouble.PerformClick()
+        Command(d, "CommandPreview")
+        Dim shown As Form = Application.OpenForms.Cast(Of Form)().Last()
+        Assert.Equal({"Button1", "Button2"}, ProjectTests.AllControls(shown).OfType(Of Button)().Select(Function(b) b.Name).OrderBy(Function(t) t))
+        shown.Close()
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SysForm WHERE Form = '窗体1'")))
+        d.Close()
     End Sub
 End Class

@@ -193,7 +193,7 @@ Partial Friend Class PixelPickerForm
     ''' </summary>
     Friend Function AddControl(ByVal kind As ControlTypeEnum, ByVal field As String) As IUndoBase
         Dim n As Integer = 1
-        While _controlPanels.Any(Function(c) c.Name = kind.ToString() & n)
+        While Me.Panels.Any(Function(c) c.Name = kind.ToString() & n)
             n += 1
         End While
         Dim name As String = kind.ToString() & n
@@ -383,6 +383,48 @@ Partial Friend Class PixelPickerForm
             at += If(horizontal, ordered(i).Width, ordered(i).Height)
         Next
     End Sub
+
+    ''' <summary>
+    ''' 预览: the form as the run time builds it from the rows designed so far (not saved), in its
+    ''' own window.
+    ''' </summary>
+    Friend Sub Preview()
+        Dim rows As System.Data.DataTable = _rows.Clone()
+        rows.ImportRow(_dataRow.BaseDataRow)
+        For Each p As ControlPanel In Me.Panels
+            rows.ImportRow(p.DataRow.BaseDataRow)
+        Next
+        ProjectLoader.DesignedForm(rows.Rows(0), rows).Show()
+    End Sub
+
+    ''' <summary>
+    ''' 复制: a copy of each selected control (a new id and name, the same kind, text, size and
+    ''' binding) a little below and to the right of it; the copies are selected.
+    ''' </summary>
+    Friend Function Duplicate() As IUndoBase
+        Dim copies As New List(Of ControlPanel)
+        For Each p As ControlPanel In _selectedPanels.ToList()
+            Dim n As Integer = 1
+            While Me.Panels.Any(Function(c) c.Name = p.ControlType.ToString() & n)
+                n += 1
+            End While
+            Dim r As System.Data.DataRow = _rows.Rows.Add(p.DataRow.BaseDataRow.ItemArray)
+            r("Id") = NewId(_rows)
+            r("Name") = p.ControlType.ToString() & n
+            r("X") = p.Left + 10
+            r("Y") = p.Top + 10
+            copies.Add(AddPanel(r))
+        Next
+        For Each c As ControlPanel In _selectedPanels.ToList()
+            c.Selected = False
+        Next
+        For Each c As ControlPanel In copies
+            _selectedPanels.Add(c)
+            c.Selected = True
+        Next
+        ShowSheets()
+        Return If(copies.Count = 1, New ItemUndo(copies(0)), Nothing)
+    End Function
 
     ''' <summary>
     ''' 保存: the form's rows (its own, then its controls' in their order) take the place of its

@@ -327,7 +327,21 @@ Friend Module ProjectLoader
                 Next
                 insert.ExecuteNonQuery()
             Next
-            For Each t As String In {ProjectConfigTableName, DataConfigTableName, ComponentTableName}
+            DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & ComponentTableName & "]", connection), sys.Tables.Add(ComponentTableName))
+        End Using
+        Dim rows As System.Data.DataTable = sys.Tables(ComponentTableName)
+        GlobalProperties.Forms.Add(DesignedForm(rows.Rows.Cast(Of System.Data.DataRow)().First(Function(r) CInt(r("Type")) = ControlTypeEnum.Form AndAlso r("Name").ToString() = name), rows))
+    End Sub
+
+    ''' <summary>
+    ''' The form of formRow built from the designer's rows, with the forms' part and the tables' parts
+    ''' the file names; the open form of that name is closed and its tables let go first.
+    ''' </summary>
+    Friend Function DesignedForm(ByVal formRow As System.Data.DataRow, ByVal rows As System.Data.DataTable) As WinForm.Form
+        Dim name As String = formRow("Name").ToString()
+        Dim sys As New DataSet("Sys")
+        Using connection As New OdbcConnection(ConnectionString(ProjectFile))
+            For Each t As String In {ProjectConfigTableName, DataConfigTableName}
                 DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & t & "]", connection), sys.Tables.Add(t))
             Next
         End Using
@@ -336,11 +350,9 @@ Friend Module ProjectLoader
         For Each t As Table In GlobalProperties.Tables.Where(Function(x) x._name.StartsWith(name & "_")).ToList()
             GlobalProperties.Tables.Remove(t._name)
         Next
-        Dim rows As System.Data.DataTable = sys.Tables(ComponentTableName)
         Dim part As String = sys.Tables(ProjectConfigTableName).Select("Name = 'FormsAssembly'").Select(Function(r) r("Config").ToString()).First()
-        GlobalProperties.Forms.Add(BuildForm(rows.Rows.Cast(Of System.Data.DataRow)().First(Function(r) CInt(r("Type")) = ControlTypeEnum.Form AndAlso r("Name").ToString() = name),
-                                             rows, LoadPart(part), sys.Tables(DataConfigTableName)))
-    End Sub
+        Return BuildForm(formRow, rows, LoadPart(part), sys.Tables(DataConfigTableName))
+    End Function
 
     ''' <summary>
     ''' The control of a SysForm row. Text is the caption (the list of a ComboBox, the pages of a

@@ -16,7 +16,8 @@ Partial Friend Class frmMdi
 
     Private Sub Command_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles CommandSave.Click, CommandDelete.Click, CommandUndo.Click,
             CommandAlignLeft.Click, CommandAlignRight.Click, CommandAlignTop.Click, CommandAlignBottom.Click, CommandSameWidth.Click, CommandSameHeight.Click,
-            CommandSameSize.Click, CommandSameVerticalSpace.Click, CommandSameHorizontalSpace.Click, CommandSameFont.Click, CommandExit.Click, CommandSetTabIndex.Click
+            CommandSameSize.Click, CommandSameVerticalSpace.Click, CommandSameHorizontalSpace.Click, CommandSameFont.Click, CommandExit.Click, CommandSetTabIndex.Click,
+            CommandPreview.Click, CommandDouble.Click
         OOlO(DirectCast(sender, C1Command))
     End Sub
 
@@ -41,6 +42,10 @@ Partial Friend Class frmMdi
             Case "CommandDelete"
                 surface.DeleteSelected()
                 _undoRecord = Nothing
+            Case "CommandPreview"
+                surface.Preview()
+            Case "CommandDouble"
+                _undoRecord = surface.Duplicate()
             Case "CommandSetTabIndex"
                 command.Checked = Not command.Checked
                 If command.Checked Then surface.StartSetTabOrder() Else surface.StopSetTabOrder()
