@@ -211,4 +211,20 @@ Public Class FormDesignerTests
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SysForm WHERE Form = '窗体1'")))
         d.Close()
     End Sub
+
+    ''' <summary>The grip of a control selected alone sizes it as it is dragged.</summary>
+    <Fact>
+    Public Sub GripSizesTheSelectedControl()
+        Dim d As frmMdi = OpenDesigner("(新建窗体)")
+        DoubleClick(d.ControlTree, d.ControlTree.Nodes("Button"))
+        Dim s As PixelPickerForm = DirectCast(d.ActiveMdiChild, PixelPickerForm)
+        Dim grip As SizerLabel = s.Controls.OfType(Of SizerLabel)().Single()
+        Assert.Equal(New Point(128, 32), grip.Location)
+        JobFormTests.Raise(grip, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        JobFormTests.Raise(grip, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 41, 11, 0))
+        JobFormTests.Raise(grip, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 41, 11, 0))
+        Dim p As ControlPanel = s.Panels.Single()
+        Assert.Equal(New Size(160, 34), p.Size)
+        Assert.Equal({160, 34}, {CInt(p.DataRow("Width")), CInt(p.DataRow("Height"))})
+    End Sub
 End Class

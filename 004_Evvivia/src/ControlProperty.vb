@@ -1,7 +1,8 @@
 Option Compare Text
 Imports System.ComponentModel
 ''' <summary>
-''' This is the object shown in the property grid for one placed control. Position, appearance and
+''' This is the object shown in the property grid for one placed control. Position rows act on
+''' the panel that holds it in the designer (ChildCtl itself when there is none), appearance and
 ''' behaviour rows pass straight through to ChildCtl, so edits apply at once. ChildCtl must be set
 ''' before the grid reads any row; otherwise every pass-through getter throws
 ''' NullReferenceException. Event rows only hold script text and never touch the control.
@@ -9,6 +10,12 @@ Imports System.ComponentModel
 <CodeCategory("Control")> Friend Class ControlPropertyBase
     Inherits PropertyBase
     Friend ChildCtl As System.Windows.Forms.Control
+
+    Private ReadOnly Property Placed() As System.Windows.Forms.Control
+        Get
+            Return If(CType(Holder, System.Windows.Forms.Control), ChildCtl)
+        End Get
+    End Property
     ''' <summary>
     ''' MergableProperty(False) makes the grid drop this row when several controls are selected
     ''' together. Dock, TabIndex, TopMost and BackMost behave the same way, because their values
@@ -25,37 +32,37 @@ Imports System.ComponentModel
     <Category("位置"), DisplayName("左"), PropertyOrder(1), MergableProperty(True)> _
     Public Property Left() As Integer
         Get
-            Return ChildCtl.Left
+            Return Placed.Left
         End Get
         Set(ByVal value As Integer)
-            ChildCtl.Left = value
+            Placed.Left = value
         End Set
     End Property
     <Category("位置"), DisplayName("上"), PropertyOrder(2), MergableProperty(True)> _
     Public Property Top() As Integer
         Get
-            Return ChildCtl.Top
+            Return Placed.Top
         End Get
         Set(ByVal value As Integer)
-            ChildCtl.Top = value
+            Placed.Top = value
         End Set
     End Property
     <Category("位置"), DisplayName("宽"), PropertyOrder(3), MergableProperty(True)> _
     Public Property Width() As Integer
         Get
-            Return ChildCtl.Width
+            Return Placed.Width
         End Get
         Set(ByVal value As Integer)
-            ChildCtl.Width = value
+            Placed.Width = value
         End Set
     End Property
     <Category("位置"), DisplayName("高"), PropertyOrder(4), MergableProperty(True)> _
     Public Property Height() As Integer
         Get
-            Return ChildCtl.Height
+            Return Placed.Height
         End Get
         Set(ByVal value As Integer)
-            ChildCtl.Height = value
+            Placed.Height = value
         End Set
     End Property
     ''' <summary>
@@ -65,21 +72,21 @@ Imports System.ComponentModel
     <Category("位置"), DisplayName("锚定"), PropertyOrder(5), MergableProperty(True), DefaultValue(AnchorStyles.Top Or AnchorStyles.Left), Description("在调整容器大小时，使控件的指定边缘和容器边缘的距离保持不变。")> _
     Public Property Anchor() As AnchorStyles
         Get
-            Return ChildCtl.Anchor
+            Return Placed.Anchor
         End Get
         Set(ByVal value As AnchorStyles)
-            ChildCtl.Anchor = value
+            Placed.Anchor = value
         End Set
     End Property
     <Category("位置"), DisplayName("停靠"), PropertyOrder(5.1), MergableProperty(False), Description("停靠到容器的指定边框。"), DefaultValue(DockStyle.None)> _
     Public Property Dock() As DockStyle
         Get
-            Return ChildCtl.Dock
+            Return Placed.Dock
         End Get
         Set(ByVal value As DockStyle)
             ' While a control is docked, the parent's layout sets its position and size and
             ' ignores Anchor. Edits to Left, Top, Width or Height can then be overwritten.
-            ChildCtl.Dock = value
+            Placed.Dock = value
         End Set
     End Property
     Private m_Flag2, m_Flag3, m_Flag4 As Boolean
@@ -638,10 +645,10 @@ Friend Class ButtonProperty
     <Category("基本"), DisplayName("标题"), PropertyOrder(2), MergableProperty(True)> _
     Overridable Overloads Property Text() As String
         Get
-            Return m_Button.Text
+            Return ChildCtl.Text
         End Get
         Set(ByVal value As String)
-            m_Button.Text = value
+            ChildCtl.Text = value
         End Set
     End Property
     Private m_Button As System.Windows.Forms.Button

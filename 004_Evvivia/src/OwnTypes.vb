@@ -98,7 +98,8 @@ Friend Class TabIndexBox
     Inherits System.Windows.Forms.Label
 
     Friend Sub New()
-        Me.AutoSize = True
+        Me.Size = New Size(20, 14)
+        Me.TextAlign = ContentAlignment.MiddleCenter
         Me.BackColor = Color.Navy
         Me.ForeColor = Color.White
     End Sub

@@ -105,6 +105,11 @@ Partial Friend Class PixelPickerForm
     Private _rows As System.Data.DataTable
 
     ''' <summary>
+    ''' The grip at the bottom right corner of a control selected alone.
+    ''' </summary>
+    Private WithEvents _sizer As New SizerLabel(SizerDirection.RightBottom) With {.Visible = False}
+
+    ''' <summary>
     ''' The design surface of the form of formRow: a ControlPanel for each of its control rows, in
     ''' its place (in a page of a TabControl when Parent names one).
     ''' </summary>
@@ -256,7 +261,7 @@ Partial Friend Class PixelPickerForm
                 Case ControlTypeEnum.DropDownBox : s = New DropDownBoxProperty With {.BindingField = p.DataRow("BindingField"), .DropFormName = p.DataRow("DropForm")}
                 Case Else : s = New ControlPropertyBase
             End Select
-            s.ChildCtl = p
+            s.ChildCtl = p.ChildControl
             s._Holder = p
             s.Name = p.Name
             _propertyDefinitions(p.Key) = s
@@ -271,6 +276,24 @@ Partial Friend Class PixelPickerForm
         Dim grid As PropertyGrid = DirectCast(Me.MdiParent, frmMdi).ControlPropertyGrid
         If _formProperty Is Nothing Then _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
         grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
+        PlaceSizer()
+    End Sub
+
+    Private Sub PlaceSizer()
+        Dim p As ControlPanel = If(_selectedPanels.Count = 1 AndAlso _selectedPanels(0).Parent IsNot Nothing, _selectedPanels(0), Nothing)
+        _sizer.Visible = p IsNot Nothing
+        If p Is Nothing Then Return
+        p.Parent.Controls.Add(_sizer)
+        _sizer.Location = New Point(p.Right - 4, p.Bottom - 4)
+        _sizer.BringToFront()
+    End Sub
+
+    ''' <summary>
+    ''' The selected control is sized so that its corner is under the dragged grip.
+    ''' </summary>
+    Private Sub _sizer_ResizeControl(ByVal sender As Object, ByVal e As EventArgs) Handles _sizer.ResizeControl
+        Dim p As ControlPanel = _selectedPanels(0)
+        p.Size = New Size(Math.Max(DesignerOptions.DesignGridWidth, _sizer.Left + 4 - p.Left), Math.Max(DesignerOptions.DesignGridHeight, _sizer.Top + 4 - p.Top))
     End Sub
 
     ''' <summary>
@@ -341,6 +364,7 @@ Partial Friend Class PixelPickerForm
     ''' </summary>
     Friend Sub Moved(ByVal before As ItemLocation)
         DirectCast(Me.MdiParent, frmMdi).Record(before)
+        PlaceSizer()
     End Sub
 
     ''' <summary>
