@@ -455,11 +455,23 @@ Partial Friend Class PixelPickerForm
     ''' rows in SysForm, and the run-time form is built from them again.
     ''' </summary>
     Friend Sub Save()
+        ProjectLoader.SaveForm(_dataRow.BaseDataRow, DropRemoved())
+    End Sub
+
+    ''' <summary>
+    ''' The rows of the controls taken off the form (deleted or undone) are dropped, also when the
+    ''' form is closed, so it opens again without them; the rows of those on it are returned.
+    ''' </summary>
+    Private Function DropRemoved() As List(Of System.Data.DataRow)
         Dim live As List(Of System.Data.DataRow) = Me.Panels.Select(Function(p) p.DataRow.BaseDataRow).ToList()
         For Each r As System.Data.DataRow In ControlRows(_rows, Me.Text).Where(Function(x) Not live.Contains(x)).ToList()
             r.Delete()
         Next
-        ProjectLoader.SaveForm(_dataRow.BaseDataRow, live)
+        Return live
+    End Function
+
+    Private Sub PixelPickerForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        DropRemoved()
     End Sub
 
 
