@@ -8,11 +8,15 @@ Imports System.Reflection
 Public Class FormDesignerTests
     Inherits JobTests
 
-    ''' <summary>A designer a failed test left open is closed with the main window.</summary>
+    ''' <summary>
+    ''' A designer a failed test left open is closed with the main window; the project is closed,
+    ''' so the forms designed here leave the forms of the next test's project.
+    ''' </summary>
     Public Overrides Sub Dispose()
         For Each d As frmMdi In Application.OpenForms.OfType(Of frmMdi)().ToList()
             d.Close()
         Next
+        ProjectLoader.CloseProject(_form)
         MyBase.Dispose()
     End Sub
 
