@@ -87,7 +87,10 @@ Public Class FormDesignerTests
         d.Close()
     End Sub
 
-    ''' <summary>撤销 puts a dragged control back, row and all; a second 撤销 has nothing left to take back.</summary>
+    ''' <summary>
+    ''' 撤销 puts a control moved by the mouse or an arrow key back, row and all; a second 撤销 has
+    ''' nothing left to take back.
+    ''' </summary>
     <Fact>
     Public Sub UndoTakesAMoveBack()
         Dim d As frmMdi = OpenDesigner("日常工作窗口")
@@ -98,6 +101,10 @@ Public Class FormDesignerTests
         Drag(d, "TextBox18", 10, 0)
         Drag(d, "TextBox18", 10, 0)
         Command(d, "CommandUndo")
+        Command(d, "CommandUndo")
+        Assert.Equal(New Point(102, 42), p.Location)
+        JobFormTests.Raise(p.FocusLabel, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(Keys.Down))
+        Assert.Equal(New Point(102, 43), p.Location)
         Command(d, "CommandUndo")
         Assert.Equal(New Point(102, 42), p.Location)
         d.Close()

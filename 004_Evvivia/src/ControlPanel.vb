@@ -239,6 +239,29 @@ Partial Friend Class ControlPanel
     End Sub
 
     ''' <summary>
+    ''' The arrow keys move the selected control by a pixel (with Shift, size it); 撤销 takes a move
+    ''' back.
+    ''' </summary>
+    Private Sub FocusLabel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FocusLabel.KeyDown
+        Dim offset As Size
+        Select Case e.KeyCode
+            Case Keys.Left : offset = New Size(-1, 0)
+            Case Keys.Right : offset = New Size(1, 0)
+            Case Keys.Up : offset = New Size(0, -1)
+            Case Keys.Down : offset = New Size(0, 1)
+            Case Else : Return
+        End Select
+        e.Handled = True
+        If e.Shift Then
+            Me.Size += offset
+            Return
+        End If
+        Dim before As New ItemLocation With {.Item = Me, .Location = Me.Location}
+        Me.Location += offset
+        DirectCast(Me.FindForm(), PixelPickerForm).Moved(before)
+    End Sub
+
+    ''' <summary>
     ''' The control's place and size go to its SysForm row as they change.
     ''' </summary>
     Protected Overrides Sub OnLocationChanged(ByVal e As EventArgs)
