@@ -515,9 +515,10 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' The ribbon item of a row, of its kind: a combo box lists its rows' texts, a menu or split
-    ''' button drops its rows down, the built-in lists (menus) hold the project's paper sizes, forms
-    ''' (a click shows one) or table pages (a click selects one); a click runs Click_ and the item's
-    ''' id, or with none in the part the command's action (CommandHandler).
+    ''' button drops its rows down, the built-in lists (menus) hold the paper sizes (a click sets the
+    ''' current table's), the project's forms (a click shows one), table pages (a click selects one),
+    ''' kept group and cross tables or subtotal modes (a click opens or applies one); a click runs
+    ''' Click_ and the item's id, or with none in the part the command's action (CommandHandler).
     ''' </summary>
     Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
         Dim id As String = row("Id").ToString()
@@ -542,8 +543,9 @@ Friend Module ProjectLoader
                 item = New C1.Win.C1Ribbon.RibbonMenu
                 Select Case CType(CInt(row("Type")), RibbonItemTypeEnum)
                     Case RibbonItemTypeEnum.PaperList
-                        For Each paper As String In [Enum].GetNames(GetType(System.Drawing.Printing.PaperKind)).Where(Function(p) p <> "Custom")
-                            list(paper) = Nothing
+                        For Each paper In PrintRenderer.Papers.Where(Function(p) p.Kind <> 0)
+                            Dim kind As Integer = paper.Kind
+                            list(paper.Name) = Sub() If GlobalProperties.CurrentTable IsNot Nothing Then GlobalProperties.CurrentTable.PrintInfo.PaperRawKind = kind
                         Next
                     Case RibbonItemTypeEnum.WindowList
                         For Each f As WinForm.Form In GlobalProperties.Forms
@@ -554,6 +556,15 @@ Friend Module ProjectLoader
                         For Each page As C1.Win.C1Command.C1DockingTabPage In form.MainPages.TabPages
                             Dim selected As C1.Win.C1Command.C1DockingTabPage = page
                             list(page.Text) = Sub() form.MainPages.SelectedTab = selected
+                        Next
+                    Case RibbonItemTypeEnum.GroupTableList, RibbonItemTypeEnum.CrossTableList, RibbonItemTypeEnum.SubtotalModeList
+                        Dim kind As ExtendTablePropertyTypeEnum = If(CInt(row("Type")) = RibbonItemTypeEnum.GroupTableList, ExtendTablePropertyTypeEnum.GroupTable,
+                            If(CInt(row("Type")) = RibbonItemTypeEnum.CrossTableList, ExtendTablePropertyTypeEnum.CrossTable, ExtendTablePropertyTypeEnum.SubtotalMode))
+                        For Each t As Table In GlobalProperties.Tables
+                            For Each name As String In TableViewSettings.Names(t, kind)
+                                Dim table As Table = t, kept As String = name
+                                list(If(list.ContainsKey(name), t._name & "." & name, name)) = Sub() OpenKept(form, table, kind, kept)
+                            Next
                         Next
                 End Select
             Case Else : item = New C1.Win.C1Ribbon.RibbonButton
@@ -584,6 +595,21 @@ Friend Module ProjectLoader
         End If
         Return item
     End Function
+
+    ''' <summary>
+    ''' A kept group or cross table built again and shown, or a kept subtotal mode put on its table
+    ''' (taken back by 撤销).
+    ''' </summary>
+    Private Sub OpenKept(ByVal form As frmMain, ByVal table As Table, ByVal kind As ExtendTablePropertyTypeEnum, ByVal name As String)
+        Select Case kind
+            Case ExtendTablePropertyTypeEnum.GroupTable : GroupTableSettings.Open(form, table, name)
+            Case ExtendTablePropertyTypeEnum.CrossTable : CrossTableSettings.Open(form, table, name)
+            Case Else
+                Dim undo As New TableViewUndo(table)
+                TableViewSettings.FromText(TableViewSettings.Load(table, kind, name)).Apply(table)
+                table.AddUndo(undo)
+        End Select
+    End Sub
 
     ''' <summary>
     ''' The links of a context menu's rows: a command (its click runs Click_ and its id, or with none
