@@ -101,4 +101,25 @@ Public Class RibbonListTests
         Click(menu, "A3")
         Assert.Equal(8, t.PrintInfo.PaperRawKind)
     End Sub
+
+    ''' <summary>
+    ''' An Excel report kept with the project (template and target beside it) is listed by
+    ''' XLS.Reports and by the report list, whose entry builds it; the built file is read back.
+    ''' </summary>
+    <Fact>
+    Public Sub ExcelReportListBuildsAKeptReport()
+        Dim dir As String = IO.Path.GetDirectoryName(_file)
+        Dim book As New XLS.Book()
+        book.Sheets(0)(0, 0).Value = "<维修工单>" : book.Sheets(0)(0, 1).Value = "[工单编号]"
+        book.Save(IO.Path.Combine(dir, "工单模板.xlsx"))
+        Keep(ExtendTablePropertyTypeEnum.ExcelReport, "工单清单", "Template" & vbTab & "工单模板.xlsx" & vbLf & "FileName" & vbTab & "工单清单.xlsx")
+        Dim menu As ToolStripDropDownButton = List(RibbonItemTypeEnum.ExcelReportList)
+        Dim report As XLS.Report = XLS.Reports.Single()
+        Assert.Equal({"工单清单", "维修工单", IO.Path.Combine(dir, "工单模板.xlsx")}, {report.Name, report.TableName, report.TempLate})
+        Assert.Equal({"工单清单"}, Texts(menu))
+        Dim target As String = IO.Path.Combine(dir, "工单清单.xlsx")
+        Assert.Equal({"报表已生成：" & target}, JobFormTests.Answering(DialogResult.OK, Sub() Click(menu, "工单清单")))
+        Dim s As XLS.Sheet = New XLS.Book(target).Sheets(0)
+        Assert.Equal({"GD0001", "GD0002", "GD0003"}, Enumerable.Range(0, 3).Select(Function(i) s(i, 1).Text))
+    End Sub
 End Class

@@ -517,8 +517,9 @@ Friend Module ProjectLoader
     ''' The ribbon item of a row, of its kind: a combo box lists its rows' texts, a menu or split
     ''' button drops its rows down, the built-in lists (menus) hold the paper sizes (a click sets the
     ''' current table's), the project's forms (a click shows one), table pages (a click selects one),
-    ''' kept group and cross tables or subtotal modes (a click opens or applies one); a click runs
-    ''' Click_ and the item's id, or with none in the part the command's action (CommandHandler).
+    ''' kept group and cross tables and subtotal modes (a click opens or applies one) or Excel
+    ''' reports (a click builds one); a click runs Click_ and the item's id, or with none in the
+    ''' part the command's action (CommandHandler).
     ''' </summary>
     Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
         Dim id As String = row("Id").ToString()
@@ -566,6 +567,11 @@ Friend Module ProjectLoader
                                 list(If(list.ContainsKey(name), t._name & "." & name, name)) = Sub() OpenKept(form, table, kind, kept)
                             Next
                         Next
+                    Case RibbonItemTypeEnum.ExcelReportList
+                        For Each report As XLS.Report In XLS.Reports
+                            Dim kept As XLS.Report = report
+                            list(report.Name) = Sub() BuildReport(kept)
+                        Next
                 End Select
             Case Else : item = New C1.Win.C1Ribbon.RibbonButton
         End Select
@@ -609,6 +615,22 @@ Friend Module ProjectLoader
                 TableViewSettings.FromText(TableViewSettings.Load(table, kind, name)).Apply(table)
                 table.AddUndo(undo)
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' A kept Excel report built from its template and saved as its target file (asked for when it
+    ''' has none).
+    ''' </summary>
+    Private Sub BuildReport(ByVal report As XLS.Report)
+        Dim target As String = report.FileName
+        If target = "" Then
+            Using d As New SaveFileDialog With {.Title = "保存报表", .Filter = "Excel文件(*.xlsx)|*.xlsx"}
+                If d.ShowDialog() <> DialogResult.OK Then Return
+                target = d.FileName
+            End Using
+        End If
+        report.Build(target)
+        MessageBox.Show("报表已生成：" & target, report.Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>

@@ -294,10 +294,37 @@ Public Class Report
         _Name = name
     End Sub
 
+    ''' <summary>
+    ''' A report kept with the project for the table: its text holds a "name(Tab)value" line for
+    ''' each ReportProperty set (Template, FileName, MergeFree), the files relative to the project's
+    ''' folder.
+    ''' </summary>
+    Friend Sub New(ByVal name As String, ByVal reports As ReportCollection, ByVal table As String, ByVal text As String)
+        Me.New(name, reports)
+        RP = New ReportProperty
+        For Each line As String In text.Split(vbLf(0))
+            Dim i As Integer = line.IndexOf(vbTab)
+            Dim p As Reflection.PropertyInfo = If(i > 0, GetType(ReportProperty).GetProperty(line.Substring(0, i)), Nothing)
+            If p IsNot Nothing Then p.SetValue(RP, Convert.ChangeType(line.Substring(i + 1), p.PropertyType))
+        Next
+        _TableName = table
+        _TempLate = IO.Path.Combine(ProjectPath, If(RP.Template, ""))
+        _FileName = If(RP.FileName = "", "", IO.Path.Combine(ProjectPath, RP.FileName))
+    End Sub
+
     Public ReadOnly Property Name() As String
     Public ReadOnly Property TempLate() As String
     Public ReadOnly Property FileName() As String
     Public ReadOnly Property TableName() As String
+
+    ''' <summary>
+    ''' The report built from its template (Book.Build) and saved as the file.
+    ''' </summary>
+    Friend Sub Build(ByVal target As String)
+        Dim book As New Book(TempLate)
+        book.Build()
+        book.Save(target)
+    End Sub
 End Class
 #End Region
 

@@ -3,8 +3,8 @@ Option Compare Text
 Namespace XLS
 
     ''' <summary>
-    ''' This is a lazily filled cache of reports keyed by name, so enumeration yields only reports
-    ''' already requested through Item.
+    ''' The Excel reports kept with the project (SysProject rows "ExcelReport|table|name"), keyed by
+    ''' name; an unknown name asked through Item is added.
     ''' </summary>
     Public Class ReportCollection
         Implements IEnumerable(Of Report)
@@ -13,6 +13,15 @@ Namespace XLS
         Private _reportAssembly As Reflection.Assembly 'Report程序集
         Friend _loaded As Boolean
         Private _reports As Dictionary(Of String, Report)
+
+        Friend Sub New()
+            _reports = New Dictionary(Of String, Report)
+            For Each t As Table In GlobalProperties.Tables
+                For Each name As String In TableViewSettings.Names(t, ExtendTablePropertyTypeEnum.ExcelReport)
+                    If Not _reports.ContainsKey(name) Then _reports.Add(name, New Report(name, Me, t._name, TableViewSettings.Load(t, ExtendTablePropertyTypeEnum.ExcelReport, name)))
+                Next
+            Next
+        End Sub
 
         Default Public ReadOnly Property Item(ByVal name As String) As Report
             Get
