@@ -585,9 +585,11 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' The ribbon item of a row, of its kind: a combo box lists its rows' texts, a menu or split
-    ''' button drops its rows down, the built-in lists (menus) hold the project's paper sizes, forms
-    ''' (a click shows one) or table pages (a click selects one); a click runs Click_ and the item's
-    ''' id, or with none in the part the command's action (CommandHandler).
+    ''' button drops its rows down, the built-in lists (menus) hold the paper sizes (a click sets the
+    ''' current table's), the project's forms (a click shows one), table pages (a click selects one),
+    ''' kept group and cross tables and subtotal modes (a click opens or applies one) or Excel
+    ''' reports (a click builds one); a click runs Click_ and the item's id, or with none in the
+    ''' part the command's action (CommandHandler).
     ''' </summary>
     Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
         Dim id As String = row("Id").ToString()
@@ -612,8 +614,9 @@ Friend Module ProjectLoader
                 item = New C1.Win.C1Ribbon.RibbonMenu
                 Select Case CType(CInt(row("Type")), RibbonItemTypeEnum)
                     Case RibbonItemTypeEnum.PaperList
-                        For Each paper As String In [Enum].GetNames(GetType(System.Drawing.Printing.PaperKind)).Where(Function(p) p <> "Custom")
-                            list(paper) = Nothing
+                        For Each paper In PrintRenderer.Papers.Where(Function(p) p.Kind <> 0)
+                            Dim kind As Integer = paper.Kind
+                            list(paper.Name) = Sub() If GlobalProperties.CurrentTable IsNot Nothing Then GlobalProperties.CurrentTable.PrintInfo.PaperRawKind = kind
                         Next
                     Case RibbonItemTypeEnum.WindowList
                         For Each f As WinForm.Form In GlobalProperties.Forms
@@ -624,6 +627,20 @@ Friend Module ProjectLoader
                         For Each page As C1.Win.C1Command.C1DockingTabPage In form.MainPages.TabPages
                             Dim selected As C1.Win.C1Command.C1DockingTabPage = page
                             list(page.Text) = Sub() form.MainPages.SelectedTab = selected
+                        Next
+                    Case RibbonItemTypeEnum.GroupTableList, RibbonItemTypeEnum.CrossTableList, RibbonItemTypeEnum.SubtotalModeList
+                        Dim kind As ExtendTablePropertyTypeEnum = If(CInt(row("Type")) = RibbonItemTypeEnum.GroupTableList, ExtendTablePropertyTypeEnum.GroupTable,
+                            If(CInt(row("Type")) = RibbonItemTypeEnum.CrossTableList, ExtendTablePropertyTypeEnum.CrossTable, ExtendTablePropertyTypeEnum.SubtotalMode))
+                        For Each t As Table In GlobalProperties.Tables
+                            For Each name As String In TableViewSettings.Names(t, kind)
+                                Dim table As Table = t, kept As String = name
+                                list(If(list.ContainsKey(name), t._name & "." & name, name)) = Sub() OpenKept(form, table, kind, kept)
+                            Next
+                        Next
+                    Case RibbonItemTypeEnum.ExcelReportList
+                        For Each report As XLS.Report In XLS.Reports
+                            Dim kept As XLS.Report = report
+                            list(report.Name) = Sub() BuildReport(kept)
                         Next
                 End Select
             Case Else : item = New C1.Win.C1Ribbon.RibbonButton
@@ -654,6 +671,37 @@ Friend Module ProjectLoader
         End If
         Return item
     End Function
+
+    ''' <summary>
+    ''' A kept group or cross table built again and shown, or a kept subtotal mode put on its table
+    ''' (taken back by 撤销).
+    ''' </summary>
+    Private Sub OpenKept(ByVal form As frmMain, ByVal table As Table, ByVal kind As ExtendTablePropertyTypeEnum, ByVal name As String)
+        Select Case kind
+            Case ExtendTablePropertyTypeEnum.GroupTable : GroupTableSettings.Open(form, table, name)
+            Case ExtendTablePropertyTypeEnum.CrossTable : CrossTableSettings.Open(form, table, name)
+            Case Else
+                Dim undo As New TableViewUndo(table)
+                TableViewSettings.FromText(TableViewSettings.Load(table, kind, name)).Apply(table)
+                table.AddUndo(undo)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A kept Excel report built from its template and saved as its target file (asked for when it
+    ''' has none).
+    ''' </summary>
+    Private Sub BuildReport(ByVal report As XLS.Report)
+        Dim target As String = report.FileName
+        If target = "" Then
+            Using d As New SaveFileDialog With {.Title = "保存报表", .Filter = "Excel文件(*.xlsx)|*.xlsx"}
+                If d.ShowDialog() <> DialogResult.OK Then Return
+                target = d.FileName
+            End Using
+        End If
+        report.Build(target)
+        MessageBox.Show("报表已生成：" & target, report.Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
 
     ''' <summary>
     ''' The links of a context menu's rows: a command (its click runs Click_ and its id, or with none
