@@ -301,6 +301,7 @@ Public Module Column
                                                   e.FormattingApplied = True
                                               End If
                                           End Sub
+        AddHandler t.Grid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs) EditCell(t, e)
     End Sub
 
     ''' <summary>
@@ -450,6 +451,57 @@ Public Module Column
             c.AllowEdit = allow
         Next
         t.AddUndo(undo)
+    End Sub
+
+    ''' <summary>
+    ''' The editor the column's settings choose for its cells: a list (ComboBoxEditor) of the 自定义项目
+    ''' or of the 数据表's rows, a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
+    ''' leaves the cell to the grid's own text box.
+    ''' </summary>
+    Friend Function CellEditor(ByVal settings As ColumnProperties, ByVal dc As System.Data.DataColumn) As C1.Win.C1Input.C1DropDownControl
+        If settings Is Nothing Then Return Nothing
+        If settings.ComboList <> "" OrElse settings.DataSource <> "" Then
+            Dim combo As New ComboBoxEditor With {.AllowEditValue = settings.AllowEditValue, .MaxDropDownItems = settings.MaxDropDownItems,
+                                                  .DropDownWidth = settings.DropDownWidth, .DropDownHeight = settings.DropDownHeight}
+            If settings.DataSource = "" Then
+                combo.ListBox.Items.AddRange(settings.ComboList.Split("|"c))
+            Else
+                combo.DisplayMember = settings.DisplayMember
+                combo.ValueMember = settings.ValueMember
+                combo.DataFilter = settings.DataFilter
+                combo.DataSort = settings.DataSort
+                combo.DataSource = settings.DataSource
+            End If
+            Return combo
+        End If
+        If dc.DataType Is GetType(Date) AndAlso settings.UsetBuildInEditor Then Return New DateEditEx
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' A cell of a column whose settings choose an editor (CellEditor) is edited in that editor, shown
+    ''' over the cell with its list dropped down: the value picked or typed is written to the row, and
+    ''' the editor goes when it is left.
+    ''' </summary>
+    Friend Sub EditCell(ByVal t As Evvivia.Table, ByVal e As DataGridViewCellCancelEventArgs)
+        Dim g As DataGridView = t.Grid
+        Dim field As String = g.Columns(e.ColumnIndex).DataPropertyName
+        Dim drv As DataRowView = t.Grid.RowView(e.RowIndex + t.Grid.Rows.Fixed)
+        If e.Cancel OrElse drv Is Nothing OrElse field = "" OrElse Not drv.Row.Table.Columns.Contains(field) Then Return
+        Dim dc As System.Data.DataColumn = drv.Row.Table.Columns(field)
+        Dim editor As C1.Win.C1Input.C1DropDownControl = CellEditor(TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties), dc)
+        If editor Is Nothing Then Return
+        e.Cancel = True
+        editor.Bounds = g.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False)
+        editor.Value = drv(field)
+        AddHandler editor.ValueChanged, Sub() drv.Row(field) = If(TypeOf editor.Value Is String AndAlso CStr(editor.Value) = "", DBNull.Value, editor.Value)
+        AddHandler editor.Leave, Sub() g.BeginInvoke(Sub()
+                                                          g.Controls.Remove(editor)
+                                                          editor.Dispose()
+                                                      End Sub)
+        g.Controls.Add(editor)
+        editor.Focus()
+        editor.OpenDropDown()
     End Sub
 End Module
 End Namespace
