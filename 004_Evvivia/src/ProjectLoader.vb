@@ -107,6 +107,7 @@ Friend Module ProjectLoader
             Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = t._name, .Text = r("Caption").ToString()}
             page.Controls.Add(t.Grid)
             Syscmd.Column.ApplySettings(t)
+            Syscmd.Table.ShowFilterTree(t, Syscmd.Table.FilterTreeColumns(t), False)
             form.MainPages.TabPages.Add(page)
         Next
         ' The child table of each relation, "Parent.Child", in the bottom dock area under the parent.

@@ -555,6 +555,22 @@ Partial Public Class Table
         book.Save(fileName)
     End Sub
 
+    ''' <summary>
+    ''' The navigation tree beside the grid, on the left of the grid's page; Nothing for none.
+    ''' </summary>
+    Friend Property TreeNavigator() As TreeNavigator
+        Get
+            Return _treeNavigator
+        End Get
+        Set(ByVal value As TreeNavigator)
+            If _treeNavigator IsNot Nothing Then _treeNavigator.Dispose()
+            _treeNavigator = value
+            If value Is Nothing OrElse Grid.Parent Is Nothing Then Return
+            value.Dock = DockStyle.Left
+            Grid.Parent.Controls.Add(value)
+        End Set
+    End Property
+
     Friend Property State As TableState
     Friend Property IconList As IconList
 

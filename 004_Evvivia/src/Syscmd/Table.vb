@@ -294,5 +294,34 @@ Namespace Syscmd
             End Using
         End Sub
 
+        '菜单：数据表|导航树
+        ''' <summary>
+        ''' 导航树: the columns of the current table's navigation tree, chosen in frmSetFilterTree.
+        ''' </summary>
+        Public Sub FilterTree()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New frmSetFilterTree(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The columns of the table's navigation tree kept with the project (SysProject row
+        ''' FilterTree|table), "a|b"; "" for none.
+        ''' </summary>
+        Friend Function FilterTreeColumns(ByVal t As Evvivia.Table) As String
+            Return GetConfigValue("FilterTree|" & t._name, "")
+        End Function
+
+        ''' <summary>
+        ''' Shows the table's navigation tree over the columns beside its grid (none for ""), kept with
+        ''' the project when save is set.
+        ''' </summary>
+        Friend Sub ShowFilterTree(ByVal t As Evvivia.Table, ByVal columns As String, ByVal save As Boolean)
+            If save Then SaveConfigValue("FilterTree|" & t._name, columns)
+            t.TreeNavigator = If(columns = "", Nothing, New TreeNavigator(t, columns))
+        End Sub
+
     End Module
 End Namespace
