@@ -73,4 +73,34 @@ Public Class GridPartsTests
         t.TreeNavigator.btnFirst.PerformClick()
         Assert.Equal(3, t.Rows.Count)
     End Sub
+
+    ''' <summary>
+    ''' 记录窗口 shows 维修工单's current record beside its grid, without the column whose 列属性 leave it
+    ''' out; a value of the wrong type is refused, one typed is saved, and it follows the current row.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordViewShowsTheCurrentRecordAndSavesItsEdits()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        GlobalProperties.CurrentTable = t
+        DirectCast(t.Grid, DataGridView).CurrentCell = Cell(t, "GD0002", "客户电话")
+        TableTests.OnDialog(Of frmDataColumnProperty)(Sub(f)
+                                                          f.Properties.ShowInRecordGrid = BooleanEnum.False
+                                                          f.btnAccept.PerformClick()
+                                                      End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "列属性")
+        t = GlobalProperties.Tables("维修工单")
+        t.Position = t.FindRow("工单编号 = 'GD0002'", 0, True)
+        CommandMenuTests.ClickEntry(_form, "行", "记录窗口")
+        Dim g As DataGridView = t.Grid.Parent.Controls.OfType(Of DataGridView)().Single(Function(c) TypeOf c.Tag Is WinForm.RecordGrid)
+        Dim value = Function(caption As String) g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = caption).Cells(1)
+        Assert.DoesNotContain("客户电话", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal("陈女士", value("客户姓名").Value)
+        Assert.Equal({"""八十""不是""服务费""列的值。"}, JobFormTests.Answering(DialogResult.OK, Sub() value("服务费").Value = "八十"))
+        value("客户姓名").Value = "陈小姐"
+        t.DataTable.Save()
+        Assert.Equal("陈小姐", Scalar("SELECT 客户姓名 FROM 维修工单 WHERE 工单编号 = 'GD0002'"))
+        Assert.Equal(80.0, CDbl(Scalar("SELECT 服务费 FROM 维修工单 WHERE 工单编号 = 'GD0002'")))
+        t.Position = t.FindRow("工单编号 = 'GD0001'", 0, True)
+        Assert.Equal("王先生", value("客户姓名").Value)
+    End Sub
 End Class

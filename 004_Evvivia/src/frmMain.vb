@@ -55,7 +55,7 @@ Partial Friend Class frmMain
         "列|修改|列属性|Column.ModifyProperty", "列|修改|获取全部值|Column.GetAllValue", "列|位置|列左移|Column.MoveLeft", "列|位置|列右移|Column.MoveRight",
         "列|格式|列宽|Column.ColumnWidth", "列|格式|隐藏列|Column.HideColumns", "列|格式|冻结列|Column.Freeze", "列|格式|合并|Column.Merge", "列|格式|分类汇总|Column.Subtotal",
         "列|视图|保存视图|Column.SaveView", "列|视图|视图|Column.Views", "列|锁定|锁定列|Column.Lock",
-        "行|行|增加行|Row.AddNew", "行|行|刷新行|Row.Refresh", "行|显示|只显示选定行|Row.HideUnSelectedRows", "行|显示|显示隐藏行|Row.ShowHideRows",
+        "行|行|增加行|Row.AddNew", "行|行|刷新行|Row.Refresh", "行|显示|只显示选定行|Row.HideUnSelectedRows", "行|显示|显示隐藏行|Row.ShowHideRows", "行|显示|记录窗口|Row.RecordView",
         "行|位置|上移|Row.MoveUp", "行|位置|下移|Row.MoveDown", "行|格式|行高|Row.RowHeight", "行|锁定|锁定行|Row.Lock",
         "筛选|文本|开头是|Filter.StartsWith", "筛选|文本|开头不是|Filter.NotStartsWith", "筛选|文本|结尾是|Filter.EndsWith", "筛选|文本|结尾不是|Filter.NotEndsWith",
         "筛选|文本|包含|Filter.Contains", "筛选|文本|不包含|Filter.NotContains", "筛选|文本|类似|Filter.Like",

@@ -128,5 +128,23 @@ Partial Public Module Row
         Next
         t.AddUndo(undo)
     End Sub
+
+    ''' <summary>
+    ''' 记录窗口: the current table's current record shown vertically (WinForm.RecordGrid) on the right
+    ''' of its page, and editable there; a second click takes it away.
+    ''' </summary>
+    Public Sub RecordView()
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing OrElse t.Grid.Parent Is Nothing Then Return
+        Dim shown As System.Windows.Forms.Control = t.Grid.Parent.Controls.Cast(Of System.Windows.Forms.Control)().FirstOrDefault(Function(c) TypeOf c.Tag Is WinForm.RecordGrid)
+        If shown IsNot Nothing Then
+            shown.Dispose()
+            Return
+        End If
+        Dim record As New WinForm.RecordGrid("RecordGrid") With {.TableName = t._name}
+        record.BaseControl.Dock = DockStyle.Right
+        record.BaseControl.Width = 260
+        t.Grid.Parent.Controls.Add(record.BaseControl)
+    End Sub
 End Module
 End Namespace
