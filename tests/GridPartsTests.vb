@@ -103,4 +103,69 @@ Public Class GridPartsTests
         t.Position = t.FindRow("工单编号 = 'GD0001'", 0, True)
         Assert.Equal("王先生", value("客户姓名").Value)
     End Sub
+
+    ''' <summary>
+    ''' 表属性 turns off deleting rows and resizing columns of 维修工单, kept with the project: after a
+    ''' reopen 删除行 is refused and the columns keep their widths; allowed again, 删除行 asks first and
+    ''' the row is gone from the file once saved.
+    ''' </summary>
+    <Fact>
+    Public Sub TablePropertiesRefuseADeleteAndAreKept()
+        GlobalProperties.CurrentTable = GlobalProperties.Tables("维修工单")
+        TableTests.OnDialog(Of PropertyEditorForm)(Sub(f)
+                                                       Dim s As GridTable = DirectCast(f.PropertyGrid1.SelectedObject, GridTable)
+                                                       s.AllowDelete = False
+                                                       s.AllowResizeColumn = False
+                                                       f.btnOK.PerformClick()
+                                                   End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "表属性")
+        Assert.Equal({"AllowDelete=False", "AllowResizeColumn=False"}, CStr(Scalar("SELECT Config FROM SysProject WHERE Name = 'TableSetting|维修工单'")).Split(CChar(vbLf)).OrderBy(Function(l) l).ToArray())
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        GlobalProperties.CurrentTable = t
+        t.Position = t.FindRow("工单编号 = 'GD0003'", 0, True)
+        Assert.False(DirectCast(t.Grid, DataGridView).AllowUserToResizeColumns)
+        Assert.Equal({"数据表""维修工单""不允许删除行。"}, JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "行", "删除行")))
+        Assert.Equal(3, t.Rows.Count)
+        t.DataTable.AllowDelete = True
+        Assert.Equal({"确定要删除选定的1行吗？"}, JobFormTests.Answering(DialogResult.Yes, Sub() CommandMenuTests.ClickEntry(_form, "行", "删除行")))
+        t.DataTable.Save()
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 维修工单 WHERE 工单编号 = 'GD0003'")))
+    End Sub
+
+    ''' <summary>
+    ''' 停靠 docks 员工资料 on the right of the main window, kept with the project and docked again at
+    ''' the next open (自动打开); 不停靠 puts it back among the main pages.
+    ''' </summary>
+    <Fact>
+    Public Sub DockedTableIsKeptAndOpensDocked()
+        GlobalProperties.CurrentTable = GlobalProperties.Tables("员工资料")
+        TableTests.OnDialog(Of DockSettingsForm)(Sub(f)
+                                                     f.cmbDockArea.SelectedIndex = 2
+                                                     f.chkAutoOpen.Checked = True
+                                                     f.chkTitle.Checked = True
+                                                     f.Button1.PerformClick()
+                                                 End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "停靠")
+        Assert.Contains("DockArea=Right", CStr(Scalar("SELECT Config FROM SysProject WHERE Name = 'DockSetting|员工资料'")))
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Dim t As Table = GlobalProperties.Tables("员工资料")
+        Dim area As C1DockArea = _form.Controls.OfType(Of C1DockArea)().Single()
+        Assert.Equal(DockStyle.Right, area.Dock)
+        Assert.True(area.Contains(t.Grid))
+        Assert.DoesNotContain("员工资料", _form.MainPages.TabPages.Cast(Of Control)().Select(Function(p) p.Name))
+        GlobalProperties.CurrentTable = t
+        Dim shown As Integer = -1
+        TableTests.OnDialog(Of DockSettingsForm)(Sub(f)
+                                                     shown = f.cmbDockArea.SelectedIndex
+                                                     f.cmbDockArea.SelectedIndex = 0
+                                                     f.Button1.PerformClick()
+                                                 End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "停靠")
+        Assert.Equal(2, shown)
+        Assert.Contains("员工资料", _form.MainPages.TabPages.Cast(Of Control)().Select(Function(p) p.Name))
+        Assert.False(area.Visible)
+    End Sub
 End Class

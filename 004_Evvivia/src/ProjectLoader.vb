@@ -107,8 +107,11 @@ Friend Module ProjectLoader
             Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = t._name, .Text = r("Caption").ToString()}
             page.Controls.Add(t.Grid)
             Syscmd.Column.ApplySettings(t)
+            Syscmd.Table.ReadGridSettings(t.DataTable)
             Syscmd.Table.ShowFilterTree(t, Syscmd.Table.FilterTreeColumns(t), False)
             form.MainPages.TabPages.Add(page)
+            Dim dock As Dictionary(Of String, String) = Syscmd.Table.DockSettings(t)
+            If dock.ContainsKey("AutoOpen") AndAlso CBool(dock("AutoOpen")) Then Syscmd.Table.DockTable(form, t, dock)
         Next
         ' The child table of each relation, "Parent.Child", in the bottom dock area under the parent.
         For Each rel As System.Data.DataRelation In data.Relations
@@ -161,6 +164,7 @@ Friend Module ProjectLoader
         Next
         Dim pages As New List(Of Control)(form.MainPages.TabPages.Cast(Of Control)())
         If form.BottomDockTab IsNot Nothing Then pages.AddRange(form.BottomDockTab.TabPages.Cast(Of Control)())
+        pages.AddRange(form.Controls.OfType(Of C1DockArea)())
         ' The grids' handlers still run (and find the forms) while their pages go.
         For Each page As Control In pages
             page.Dispose()

@@ -176,7 +176,7 @@ Partial Public Class Table
                        Return New KeyValuePair(Of DataRowView, String)(_foxGrid.RowView(row + _foxGrid.Rows.Fixed), _foxGrid.Columns(col).DataPropertyName)
                    End Function
         AddHandler _foxGrid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
-                                               If Rows(e.RowIndex).Locked OrElse (e.ColumnIndex > 0 AndAlso Not Cols(e.ColumnIndex - 1).AllowEdit) Then e.Cancel = True
+                                               If Not DataTable.AllowEdit OrElse Rows(e.RowIndex).Locked OrElse (e.ColumnIndex > 0 AndAlso Not Cols(e.ColumnIndex - 1).AllowEdit) Then e.Cancel = True
                                                Dim c = cell(e.RowIndex, e.ColumnIndex)
                                                before = If(c.Key Is Nothing OrElse c.Value = "", Nothing, c.Key(c.Value))
                                            End Sub

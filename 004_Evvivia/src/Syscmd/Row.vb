@@ -68,6 +68,10 @@ Partial Public Module Row
     Private Sub AddNews(ByVal count As Integer)
         Dim t As Evvivia.Table = GlobalProperties.CurrentTable
         If t Is Nothing Then Return
+        If Not t.DataTable.AllowAddNew Then
+            MessageBox.Show("数据表""" & t.DataTable.Name & """不允许增加行。", "增加行", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
         For i As Integer = 1 To count
             t.DataTable.BaseTable.Rows.Add(t.DataTable.BaseTable.NewRow())
         Next
@@ -145,6 +149,28 @@ Partial Public Module Row
         record.BaseControl.Dock = DockStyle.Right
         record.BaseControl.Width = 260
         t.Grid.Parent.Controls.Add(record.BaseControl)
+    End Sub
+
+    ''' <summary>
+    ''' 删除行: deletes the selected rows of the current table (else its current row), asking first
+    ''' when its data table's DeleteRowPrompt is on; refused when its AllowDelete is off. Saving
+    ''' removes them from the database.
+    ''' </summary>
+    Public Sub Delete()
+        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+        If t Is Nothing Then Return
+        If Not t.DataTable.AllowDelete Then
+            MessageBox.Show("数据表""" & t.DataTable.Name & """不允许删除行。", "删除行", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+        Dim positions As List(Of Integer) = DirectCast(t.Grid, DataGridView).SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) c.RowIndex).Distinct().ToList()
+        If positions.Count = 0 AndAlso t.Position >= 0 Then positions.Add(t.Position)
+        Dim rows As List(Of System.Data.DataRow) = positions.Select(Function(i) t.Rows(i).BaseDataRow).Where(Function(r) r IsNot Nothing).ToList()
+        If rows.Count = 0 Then Return
+        If t.DataTable.DeleteRowPrompt AndAlso MessageBox.Show("确定要删除选定的" & rows.Count & "行吗？", "删除行", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+        For Each r As System.Data.DataRow In rows
+            r.Delete()
+        Next
     End Sub
 End Module
 End Namespace

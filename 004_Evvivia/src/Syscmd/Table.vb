@@ -323,5 +323,142 @@ Namespace Syscmd
             t.TreeNavigator = If(columns = "", Nothing, New TreeNavigator(t, columns))
         End Sub
 
+        '菜单：数据表|表属性
+        ''' <summary>
+        ''' 表属性: the current table's grid settings (GridTable) in PropertyEditorForm.
+        ''' </summary>
+        Public Sub TableProperty()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New PropertyEditorForm(t.DataTable)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The data table's grid settings as kept with the project (SysProject row TableSetting|table,
+        ''' a line "name=value" for each flag not at its default) read into its GridTable, the others
+        ''' at their defaults, and put in force.
+        ''' </summary>
+        Friend Sub ReadGridSettings(ByVal dt As DataTable)
+            Dim s As GridTable = dt._frdSetting
+            Dim flags As List(Of System.ComponentModel.PropertyDescriptor) = GridFlags(s)
+            For Each p As System.ComponentModel.PropertyDescriptor In flags
+                p.ResetValue(s)
+            Next
+            For Each line As String In GetConfigValue("TableSetting|" & dt.Name, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                Dim pair() As String = line.Split("="c)
+                Dim p As System.ComponentModel.PropertyDescriptor = flags.FirstOrDefault(Function(f) f.Name = pair(0))
+                If p IsNot Nothing AndAlso pair.Length = 2 Then p.SetValue(s, CBool(pair(1)))
+            Next
+            PutGridSettings(dt)
+        End Sub
+
+        ''' <summary>
+        ''' Keeps the data table's grid settings with the project and puts them in force.
+        ''' </summary>
+        Friend Sub SaveGridSettings(ByVal dt As DataTable)
+            Dim s As GridTable = dt._frdSetting
+            SaveConfigValue("TableSetting|" & dt.Name, String.Join(vbLf, GridFlags(s).Where(Function(p) p.ShouldSerializeValue(s)).Select(Function(p) p.Name & "=" & p.GetValue(s).ToString())))
+            PutGridSettings(dt)
+        End Sub
+
+        ''' <summary>
+        ''' The GridTable's flags that have a default.
+        ''' </summary>
+        Private Function GridFlags(ByVal s As GridTable) As List(Of System.ComponentModel.PropertyDescriptor)
+            Return System.ComponentModel.TypeDescriptor.GetProperties(s).Cast(Of System.ComponentModel.PropertyDescriptor)().Where(Function(p) p.PropertyType Is GetType(Boolean) AndAlso Not p.IsReadOnly AndAlso p.Attributes(GetType(System.ComponentModel.DefaultValueAttribute)) IsNot Nothing).ToList()
+        End Function
+
+        ''' <summary>
+        ''' The GridTable's flags go to the data table's flags of the same name (AllowEdit, AllowAddNew,
+        ''' AllowDelete, DeleteRowPrompt ... in force where rows are edited, added and deleted); the
+        ''' grids of its tables take the resizing, column dragging and clipboard flags.
+        ''' </summary>
+        Private Sub PutGridSettings(ByVal dt As DataTable)
+            Dim s As GridTable = dt._frdSetting
+            For Each p As System.ComponentModel.PropertyDescriptor In GridFlags(s)
+                Dim target As Reflection.PropertyInfo = GetType(DataTable).GetProperty(p.Name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+                If target IsNot Nothing AndAlso target.CanWrite AndAlso target.PropertyType Is GetType(Boolean) Then target.SetValue(dt, p.GetValue(s))
+            Next
+            For Each t As Evvivia.Table In If(GlobalProperties.Tables, New TableCollection).Where(Function(x) x.DataTable Is dt)
+                Dim g As DataGridView = t.Grid
+                g.AllowUserToResizeColumns = dt.AllowResizeColumn
+                g.AllowUserToResizeRows = dt.AllowResizeRow
+                g.AllowUserToOrderColumns = dt.AllowDragColumn
+                g.ClipboardCopyMode = If(Not dt.AllowClipBoard, DataGridViewClipboardCopyMode.Disable, If(dt.AllowCopyHeader, DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText, DataGridViewClipboardCopyMode.EnableWithoutHeaderText))
+            Next
+        End Sub
+
+        '菜单：数据表|停靠
+        ''' <summary>
+        ''' 停靠: the current table's dock settings in DockSettingsForm.
+        ''' </summary>
+        Public Sub DockSetting()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing OrElse TypeOf t.Grid.Parent IsNot C1.Win.C1Command.C1DockingTabPage OrElse TypeOf t.Grid.Parent Is ChildTableTabPage Then Return
+            Using f As New DockSettingsForm(t)
+                f.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The table's dock settings kept with the project (SysProject row DockSetting|table, lines
+        ''' "name=value"): DockArea (a DockAreaEnum name; none when the table is not docked), Title,
+        ''' AutoOpen, AutoHide, ShowCaption and AllowClose.
+        ''' </summary>
+        Friend Function DockSettings(ByVal t As Evvivia.Table) As Dictionary(Of String, String)
+            Dim s As New Dictionary(Of String, String)
+            For Each line As String In GetConfigValue("DockSetting|" & t._name, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                Dim pair() As String = line.Split({"="c}, 2)
+                If pair.Length = 2 Then s(pair(0)) = pair(1)
+            Next
+            Return s
+        End Function
+
+        ''' <summary>
+        ''' Keeps the table's dock settings with the project and docks it as they say.
+        ''' </summary>
+        Friend Sub SaveDockSettings(ByVal t As Evvivia.Table, ByVal s As Dictionary(Of String, String))
+            SaveConfigValue("DockSetting|" & t._name, String.Join(vbLf, s.Select(Function(p) p.Key & "=" & p.Value)))
+            DockTable(Application.OpenForms.OfType(Of frmMain)().First(), t, s)
+        End Sub
+
+        ''' <summary>
+        ''' Puts the table's page in the dock area of the main window on the side of its DockArea (a
+        ''' C1DockArea for each side, its tabs shown with Title, the page captioned with the table's
+        ''' caption with ShowCaption and else its name, folding away with AutoHide); without a DockArea
+        ''' the page goes back among the main pages. A dock area left without pages is hidden.
+        ''' </summary>
+        Friend Sub DockTable(ByVal form As frmMain, ByVal t As Evvivia.Table, ByVal s As Dictionary(Of String, String))
+            Dim page As C1.Win.C1Command.C1DockingTabPage = TryCast(t.Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+            If page Is Nothing Then Return
+            Dim flag = Function(name As String) s.ContainsKey(name) AndAlso CBool(s(name))
+            Dim area As DockAreaEnum
+            Dim docked As Boolean = s.ContainsKey("DockArea") AndAlso [Enum].TryParse(s("DockArea"), area)
+            Dim target As C1.Win.C1Command.C1DockingTab = form.MainPages
+            Dim dock As C1DockArea = Nothing
+            If docked Then
+                Dim side As DockStyle = {DockStyle.Left, DockStyle.Right, DockStyle.Top, DockStyle.Bottom}(CInt(area))
+                dock = form.Controls.OfType(Of C1DockArea)().FirstOrDefault(Function(d) d.Dock = side)
+                If dock Is Nothing Then
+                    dock = New C1DockArea With {.Name = area.ToString() & "DockArea", .Dock = side, .DockSize = 260, .Width = 260, .Height = 200}
+                    dock.Controls.Add(New C1.Win.C1Command.C1DockingTab With {.Name = area.ToString() & "DockTab", .Dock = DockStyle.Fill})
+                    form.Controls.Add(dock)
+                    form.Controls.SetChildIndex(dock, 0)
+                    form.MainPages.BringToFront()
+                End If
+                target = DirectCast(dock.Controls(0), C1.Win.C1Command.C1DockingTab)
+                target.ShowTabs = flag("Title")
+            End If
+            page.Text = If(Not docked OrElse flag("ShowCaption"), If(t.DataTable.Caption, t._name), t._name)
+            target.TabPages.Add(page)
+            target.SelectedTab = page
+            For Each d As C1DockArea In form.Controls.OfType(Of C1DockArea)()
+                d.Visible = DirectCast(d.Controls(0), C1.Win.C1Command.C1DockingTab).TabPages.Count > 0
+            Next
+            If dock IsNot Nothing Then dock.AutoHide = flag("AutoHide")
+        End Sub
+
     End Module
 End Namespace
