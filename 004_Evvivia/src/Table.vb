@@ -176,7 +176,7 @@ Partial Public Class Table
                        Return New KeyValuePair(Of DataRowView, String)(_foxGrid.RowView(row + _foxGrid.Rows.Fixed), _foxGrid.Columns(col).DataPropertyName)
                    End Function
         AddHandler _foxGrid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
-                                               If Rows(e.RowIndex).Locked OrElse (e.ColumnIndex > 0 AndAlso Not Cols(e.ColumnIndex - 1).AllowEdit) Then e.Cancel = True
+                                               If Not DataTable.AllowEdit OrElse Rows(e.RowIndex).Locked OrElse (e.ColumnIndex > 0 AndAlso Not Cols(e.ColumnIndex - 1).AllowEdit) Then e.Cancel = True
                                                Dim c = cell(e.RowIndex, e.ColumnIndex)
                                                before = If(c.Key Is Nothing OrElse c.Value = "", Nothing, c.Key(c.Value))
                                            End Sub
@@ -564,6 +564,22 @@ Partial Public Class Table
         Next
         book.Save(fileName)
     End Sub
+
+    ''' <summary>
+    ''' The navigation tree beside the grid, on the left of the grid's page; Nothing for none.
+    ''' </summary>
+    Friend Property TreeNavigator() As TreeNavigator
+        Get
+            Return _treeNavigator
+        End Get
+        Set(ByVal value As TreeNavigator)
+            If _treeNavigator IsNot Nothing Then _treeNavigator.Dispose()
+            _treeNavigator = value
+            If value Is Nothing OrElse Grid.Parent Is Nothing Then Return
+            value.Dock = DockStyle.Left
+            Grid.Parent.Controls.Add(value)
+        End Set
+    End Property
 
     Friend Property State As TableState
     Friend Property IconList As IconList
