@@ -466,8 +466,19 @@ Namespace Neodynamic.WinControls.BarcodeProfessional
         Public Property UpcESystem As UpcE
         Public Property UspsFimPattern As FIM
 
+        ' The quiet zone left and right of the symbol (mm); 0 keeps the symbology's own (10 modules, 2 for 2D).
+        Private _quietZoneWidth As Double
+        Public Property QuietZoneWidth As Double
+            Get
+                Return _quietZoneWidth
+            End Get
+            Set(value As Double)
+                _quietZoneWidth = value : Invalidate()
+            End Set
+        End Property
+
         ' The image the control paints; it shows the encoder's message when Code does not fit the Symbology.
-        Private Function GetBarcodeImage() As Image
+        Public Function GetBarcodeImage() As Image
             Try
                 Return Render()
             Catch ex As Exception
@@ -571,7 +582,7 @@ Namespace Neodynamic.WinControls.BarcodeProfessional
                 Case Else : mw = Px(_barWidth) : mh = Px(_barHeight)
             End Select
             ' Quiet zone: 10 modules left and right of a linear symbol, 2 modules around a 2D one.
-            Dim quiet = If(twoD, 2, 10) * mw
+            Dim quiet = If(_quietZoneWidth > 0, Px(_quietZoneWidth), If(twoD, 2, 10) * mw)
             Dim quietY = If(twoD, 2 * mh, 0)
             Dim bearer = If(twoD OrElse _bearerBarStyle = BearerBarStyle.None, 0, Px(_bearerBarWidth))
             Dim frame = If(_bearerBarStyle = BearerBarStyle.Frame, bearer, 0)

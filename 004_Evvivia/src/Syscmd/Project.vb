@@ -182,5 +182,14 @@ Partial Public Module Project
 
     End Sub
 
+    ''' <summary>
+    ''' 条码生成器: the barcode of the text typed, and the batch labels of the current table's rows.
+    ''' </summary>
+    Public Sub BarCodeGenerator()
+        Using f As New BarCodeGeneratorForm
+            f.ShowDialog()
+        End Using
+    End Sub
+
 End Module
 End Namespace

@@ -12,45 +12,73 @@ Namespace WinForm
         ''' is touched.
         ''' </summary>
         Private control1 As BarcodeEngine
+        Private _bindingField As String
+        Private _bindingText As String
+        Private _bindingHumanReadableText As String
 
+        Public Sub New()
+            Me.New(New BarcodeEngine)
+        End Sub
+
+        ''' <summary>
+        ''' Over a barcode control already laid out (a dialog's preview).
+        ''' </summary>
+        Friend Sub New(ByVal engine As BarcodeEngine)
+            control1 = engine
+            Attach(engine.Name, engine)
+        End Sub
+
+        ''' <summary>
+        ''' The barcode as drawn: symbol, code and caption text.
+        ''' </summary>
         Public ReadOnly Property Image() As Image
             Get
-
+                Return control1.GetBarcodeImage()
             End Get
         End Property
 
         Public Property QuietZoneWidth() As Double
             Get
-
+                Return control1.QuietZoneWidth
             End Get
             Set(ByVal Value As Double)
-
+                control1.QuietZoneWidth = Value
             End Set
         End Property
 
+        ''' <summary>
+        ''' The column whose value is the code of each row's barcode.
+        ''' </summary>
         Public Overrides Property BindingField() As String
             Get
+                Return _bindingField
             End Get
             Set(ByVal Value As String)
-
+                _bindingField = Value
             End Set
         End Property
 
+        ''' <summary>
+        ''' The column whose value is the caption (Text) of each row's barcode.
+        ''' </summary>
         Public Property BindingText() As String
             Get
-
+                Return _bindingText
             End Get
             Set(ByVal Value As String)
-
+                _bindingText = Value
             End Set
         End Property
 
+        ''' <summary>
+        ''' The column whose value is shown under the bars in place of the code.
+        ''' </summary>
         Public Property BindingHumanReadableText() As String
             Get
-
+                Return _bindingHumanReadableText
             End Get
             Set(ByVal Value As String)
-
+                _bindingHumanReadableText = Value
             End Set
         End Property
 

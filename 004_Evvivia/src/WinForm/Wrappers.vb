@@ -19,6 +19,13 @@ Namespace WinForm
     ''' </summary>
     Public Class BarCodeBuilder
         Inherits BarCode
+
+        Public Sub New()
+        End Sub
+
+        Friend Sub New(ByVal engine As BarcodeEngine)
+            MyBase.New(engine)
+        End Sub
     End Class
 
     ''' <summary>
