@@ -291,6 +291,17 @@ Public Module GlobalProperties
         End Get
     End Property
 
+    ''' <summary>
+    ''' 获取一个值，该值指示本机是否连接到网络（Internet）。Windows answers through wininet; elsewhere
+    ''' a network interface that is up answers.
+    ''' </summary>
+    Public ReadOnly Property InternetConnected() As Boolean
+        Get
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then Return InternetGetConnectedState(0, 0)
+            Return System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
+        End Get
+    End Property
+
     Public ReadOnly Property Ports() As MyPortCollections
         Get
             If _MyPorts Is Nothing Then

@@ -11,6 +11,10 @@ Public Class NetworkAvailabilityEventArgs
     ''' </summary>
     Private _IsAvailable As Boolean
 
+    Friend Sub New(ByVal isAvailable As Boolean)
+        _IsAvailable = isAvailable
+    End Sub
+
     ''' <summary>
     ''' 获取一个值，该值指示网络是否可用
     ''' </summary>

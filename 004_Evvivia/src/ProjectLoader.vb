@@ -107,6 +107,7 @@ Friend Module ProjectLoader
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
+        DeviceEvents.Start(form, sys)
         LoadRecentFiles()
         RecentFiles.Remove(file)
         RecentFiles.Add(file)
@@ -141,6 +142,7 @@ Friend Module ProjectLoader
         For Each tab As C1.Win.C1Ribbon.RibbonTab In form.RibbonMenuStrip1.Tabs.Where(Function(t) t IsNot form.RibbonTab1 AndAlso Not form.DevelopTabs.Contains(t)).ToList()
             form.RibbonMenuStrip1.Tabs.Remove(tab)
         Next
+        DeviceEvents.Stop()
         GlobalProperties.CurrentTable = Nothing
         GlobalProperties.User = Nothing
         SystemReady = False

@@ -8,7 +8,7 @@ Public Class TimerCollection
     Inherits Dictionary(Of String, Timer)
 
     ''' <summary>
-    ''' Only stores the flag; setting it does not stop or start any timer here.
+    ''' Setting Pause stops the timers that may pause (CanPause); clearing it starts them again.
     ''' </summary>
     Private _Pause As Boolean
 
@@ -24,6 +24,9 @@ Public Class TimerCollection
         End Get
         Set(ByVal value As Boolean)
             _Pause = value
+            For Each t As Timer In Values
+                If t.CanPause Then t.Enabled = Not value
+            Next
         End Set
     End Property
 

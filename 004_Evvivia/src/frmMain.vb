@@ -61,7 +61,8 @@ Partial Friend Class frmMain
         "编辑|附件|插入附件|Edit.InsertFile", "编辑|撤销|撤销|Edit.Undo", "编辑|撤销|重做|Edit.Redo",
         "项目|代码|VB代码|Project.VBCode", "项目|代码|引用|Project.Refrence", "项目|代码|命令窗口|Project.CommandWindow", "项目|代码|变量|Project.Variable",
         "项目|设计|主窗体设计|Project.MainFormDesigner", "项目|设计|功能区设计|Project.Redirect", "项目|设计|二维码|Project.QRCode",
-        "项目|设备|加密锁|Project.SetUKey", "项目|设备|端口|Project.SetPortWatcher", "项目|设备|短信|Project.SetSMSWatcher", "项目|设备|条码|Project.BarCodeGenerator", "项目|更新|检查更新|Project.UpdateEvviVia"}
+        "项目|设备|加密锁|Project.SetUKey", "项目|设备|端口|Project.SetPortWatcher", "项目|设备|短信|Project.SetSMSWatcher", "项目|设备|条码|Project.BarCodeGenerator",
+        "项目|设备|指纹|Project.FingerEnroll", "项目|设备|摄像头|Project.CameraSnapshot", "项目|更新|检查更新|Project.UpdateEvviVia"}
 
     ''' <summary>
     ''' The development tabs, before the project's own.

@@ -25,6 +25,15 @@ Namespace DPFP.Capture
     Public Class Capture
     End Class
 
+    ' The readers attached: none.
+    Public Class ReadersCollection
+        Public ReadOnly Property Count As Integer
+            Get
+                Return 0
+            End Get
+        End Property
+    End Class
+
     Public Class ReaderDescription
     End Class
 

@@ -115,6 +115,11 @@ Partial Public Module Project
     ''' 进入短信属性设置界面。
     ''' </summary>
     Public Sub SetSMSWatcher()
+        ' A modem with no room for messages is no modem: the stand-in's, as none is attached.
+        If New FoxSMSControl().SimMsgcapacity = 0 Then
+            MessageBox.Show("没有找到短信猫。", "短信设置", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
         SetDeviceWatcher()
     End Sub
 
@@ -167,11 +172,26 @@ Partial Public Module Project
     End Sub
 
     ''' <summary>
-    ''' The port and SMS watcher settings: shows the serial ports this computer has.
+    ''' The port watcher settings: the serial ports the project watches ("name:baud", comma
+    ''' separated; the ports of this computer are listed), kept with the project (SysProject row
+    ''' "Ports") and opened at once; data coming in on them runs the project's DataReceived.
     ''' </summary>
     Private Sub SetDeviceWatcher()
         Dim names As List(Of String) = GlobalProperties.Ports.PortNames
-        MessageBox.Show(If(names.Count = 0, "本机没有可用的串口。", "本机可用的串口：" & String.Join(", ", names)), "端口设置", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Dim current As String = String.Join(",", GlobalProperties.Ports.Values.Select(Function(p) p.PortName & ":" & p.BaudRate))
+        Dim value As String = InputBox("监视的串口（名称:波特率，多个用逗号分隔）。" & If(names.Count = 0, "本机没有可用的串口。", "本机可用的串口：" & String.Join(", ", names)), "端口设置", current)
+        If value = "" OrElse value = current Then Return
+        Using cn As New Odbc.OdbcConnection(ConnectionString(GlobalProperties.ProjectFile))
+            cn.Open()
+            Using del As New Odbc.OdbcCommand("DELETE FROM [" & ProjectConfigTableName & "] WHERE Name = ?", cn), ins As New Odbc.OdbcCommand("INSERT INTO [" & ProjectConfigTableName & "] (Name, Config) VALUES (?, ?)", cn)
+                del.Parameters.AddWithValue("Name", "Ports")
+                del.ExecuteNonQuery()
+                ins.Parameters.AddWithValue("Name", "Ports")
+                ins.Parameters.AddWithValue("Config", value)
+                ins.ExecuteNonQuery()
+            End Using
+        End Using
+        DeviceEvents.WatchPorts(value)
     End Sub
 
     ''' <summary>
@@ -189,6 +209,27 @@ Partial Public Module Project
         Using f As New BarCodeGeneratorForm
             f.ShowDialog()
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' 指纹录入: frmEnroll, which tells whether a fingerprint reader is attached.
+    ''' </summary>
+    Public Sub FingerEnroll()
+        Using f As New frmEnroll
+            f.ShowDialog()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 摄像头: the camera's snapshot; with no camera the user is told.
+    ''' </summary>
+    Public Sub CameraSnapshot()
+        Dim cam As New Camera
+        If cam.Image Is Nothing Then
+            MessageBox.Show("没有找到摄像头。", "摄像头", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+        Clipboard.SetImage(cam.Image)
     End Sub
 
 End Module
