@@ -122,11 +122,23 @@ Friend Module DeviceEvents
     ''' The network events come on a thread of their own; the handlers run on the window's.
     ''' </summary>
     Friend Sub AvailabilityChanged(ByVal sender As Object, ByVal e As System.Net.NetworkInformation.NetworkAvailabilityEventArgs)
-        _form.BeginInvoke(New Action(Sub() Raise("NetworkAvailabilityChanged", New NetworkAvailabilityEventArgs(e.IsAvailable))))
+        OnWindowThread(Sub() Raise("NetworkAvailabilityChanged", New NetworkAvailabilityEventArgs(e.IsAvailable)))
     End Sub
 
     Private Sub AddressChanged(ByVal sender As Object, ByVal e As EventArgs)
-        _form.BeginInvoke(New Action(Sub() Raise("NetworkAddressChanged", e)))
+        OnWindowThread(Sub() Raise("NetworkAddressChanged", e))
+    End Sub
+
+    ''' <summary>
+    ''' A window already closed takes no more events.
+    ''' </summary>
+    Private Sub OnWindowThread(ByVal run As Action)
+        Dim form As Control = _form
+        If form Is Nothing OrElse form.IsDisposed OrElse Not form.IsHandleCreated Then Return
+        Try
+            form.BeginInvoke(run)
+        Catch ex As InvalidOperationException
+        End Try
     End Sub
 
 End Module
