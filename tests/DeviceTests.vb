@@ -87,6 +87,9 @@ Public Class DeviceTests
         Finally
             socat.Kill()
             socat.WaitForExit()
+            ' Killed, socat leaves its links behind: this test's two are removed.
+            IO.File.Delete(a)
+            IO.File.Delete(b)
         End Try
         Assert.Equal("", Errors)
     End Sub
