@@ -130,6 +130,7 @@ Friend Module ProjectLoader
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
+        DeviceEvents.Start(form, sys)
         LoadRecentFiles()
         RecentFiles.Remove(file)
         RecentFiles.Add(file)
@@ -174,6 +175,7 @@ Friend Module ProjectLoader
         Next
         GlobalProperties.Forms.Clear()
         RemoveProjectTabs(form)
+        DeviceEvents.Stop()
         GlobalProperties.CurrentTable = Nothing
         GlobalProperties.User = Nothing
         SystemReady = False

@@ -12,59 +12,78 @@ Namespace WinForm
         ''' is touched.
         ''' </summary>
         Private control1 As BarcodeEngine
+        Private _bindingField As String
+        Private _bindingText As String
+        Private _bindingHumanReadableText As String
 
         Friend Sub New(ByVal name As String)
             control1 = New BarcodeEngine()
             Attach(name, control1)
         End Sub
 
-        Friend Sub New()
+        Public Sub New()
             Me.New("BarCode")
         End Sub
 
         ''' <summary>
-        ''' The symbol as the control draws it.
+        ''' Over a barcode control already laid out (a dialog's preview).
+        ''' </summary>
+        Friend Sub New(ByVal engine As BarcodeEngine)
+            control1 = engine
+            Attach(engine.Name, engine)
+        End Sub
+
+        ''' <summary>
+        ''' The barcode as drawn: symbol, code and caption text.
         ''' </summary>
         Public ReadOnly Property Image() As Image
             Get
-                Dim bmp As New Bitmap(control1.Width, control1.Height)
-                control1.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
-                Return bmp
+                Return control1.GetBarcodeImage()
             End Get
         End Property
 
         Public Property QuietZoneWidth() As Double
             Get
-
+                Return control1.QuietZoneWidth
             End Get
             Set(ByVal Value As Double)
-
+                control1.QuietZoneWidth = Value
             End Set
         End Property
 
+        ''' <summary>
+        ''' The column whose value is the code of each row's barcode.
+        ''' </summary>
         Public Overrides Property BindingField() As String
             Get
+                Return _bindingField
             End Get
             Set(ByVal Value As String)
-
+                _bindingField = Value
             End Set
         End Property
 
+        ''' <summary>
+        ''' The column whose value is the caption (Text) of each row's barcode.
+        ''' </summary>
         Public Property BindingText() As String
             Get
-
+                Return _bindingText
             End Get
             Set(ByVal Value As String)
-
+                _bindingText = Value
             End Set
         End Property
 
+        ''' <summary>
+        ''' The column whose value is shown under the bars in place of the code.
+        ''' </summary>
         Public Property BindingHumanReadableText() As String
             Get
-
+                Return _bindingHumanReadableText
             End Get
             Set(ByVal Value As String)
-
+                _bindingHumanReadableText = Value
             End Set
         End Property
 
