@@ -16,6 +16,13 @@ Public Class FileInfo
     Private Sub New(ByVal s As String)
         Me.info = New System.IO.FileInfo(s)
     End Sub
+
+    ''' <summary>
+    ''' 获取指定文件的信息
+    ''' </summary>
+    Public Shared Function FromFile(ByVal fileName As String) As FileInfo
+        Return New FileInfo(fileName)
+    End Function
     ''' <summary>
     '''获取或设置文件的创建时间。
     ''' </summary>

@@ -45,7 +45,8 @@ Public Class FileSystemWatcher
             If value Then
                 Me.fw = New System.IO.FileSystemWatcher
                 Me.fw.InternalBufferSize = Me._bufferSize
-                Me.Timer1 = New Timers.Timer
+                Me.Timer1 = New Timers.Timer With {.AutoReset = False}
+                If Application.OpenForms.Count > 0 Then Me.Timer1.SynchronizingObject = Application.OpenForms(0)
 
     
                 AddHandler fw.Created, AddressOf Me.OnChanged
@@ -103,6 +104,7 @@ Public Class FileSystemWatcher
         End Get
         Set(ByVal value As String)
             Me.fw.Path = value
+            Me.fw.EnableRaisingEvents = True
         End Set
     End Property
 
@@ -167,5 +169,27 @@ Public Class FileSystemWatcher
 
     End Sub
 
-  
+    ''' <summary>
+    ''' 文件创建、修改、删除事件: raised once for each file of a burst of changes (its last change),
+    ''' when the delay after the burst's first change has passed; on the main window's thread.
+    ''' </summary>
+    Public Event Created(ByVal sender As Object, ByVal e As FileWatchEventArgs)
+    Public Event Changed(ByVal sender As Object, ByVal e As FileWatchEventArgs)
+    Public Event Deleted(ByVal sender As Object, ByVal e As FileWatchEventArgs)
+
+    Private Sub Timer1_Elapsed(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs) Handles Timer1.Elapsed
+        Dim events As List(Of IO.FileSystemEventArgs)
+        SyncLock Me
+            events = Me.UniqueChangeEvent.Values.ToList()
+            Me.UniqueChangeEvent.Clear()
+        End SyncLock
+        For Each args As IO.FileSystemEventArgs In events
+            Select Case args.ChangeType
+                Case IO.WatcherChangeTypes.Created : RaiseEvent Created(Me, New FileWatchEventArgs(args))
+                Case IO.WatcherChangeTypes.Deleted : RaiseEvent Deleted(Me, New FileWatchEventArgs(args))
+                Case Else : RaiseEvent Changed(Me, New FileWatchEventArgs(args))
+            End Select
+        Next
+    End Sub
+
 End Class

@@ -11,6 +11,10 @@ Public Class FileWatchEventArgs
     ''' </summary>
     Private fileArgs As System.IO.FileSystemEventArgs
 
+    Friend Sub New(ByVal args As System.IO.FileSystemEventArgs)
+        Me.fileArgs = args
+    End Sub
+
     ''' <summary>
     ''' 获取文件名字
     ''' </summary>
