@@ -78,4 +78,80 @@ Public Class AttachmentTests
         Assert.False(wrong.Connect())
         Assert.Contains("530", Assert.Single(shown))
     End Sub
+
+    ''' <summary>
+    ''' Answers the modal forms as they show, in turn: each fill gets the form of that type name
+    ''' (DialogForm: the file dialog) and presses its button.
+    ''' </summary>
+    Private Shared Sub Answer(ByVal ParamArray steps() As (Name As String, Fill As Action(Of Form)))
+        Dim i As Integer = 0
+        JobTablesTests.Later(Function()
+                                 Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso x.GetType().Name = steps(i).Name)
+                                 If f Is Nothing Then Return False
+                                 steps(i).Fill(f)
+                                 i += 1
+                                 Return i = steps.Length
+                             End Function)
+    End Sub
+
+    ''' <summary>Names the file in the open file dialog and presses Open.</summary>
+    Private Shared Function Choose(ByVal file As String) As (String, Action(Of Form))
+        Return ("DialogForm", Sub(dialog)
+                                  Dim label As Control = dialog.Controls.OfType(Of Label)().First(Function(l) l.Text = "File name:")
+                                  dialog.Controls.OfType(Of ComboBox)().OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First().Text = file
+                                  dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                              End Sub)
+    End Function
+
+    ''' <summary>Makes the row's cell of the column current (the grid entered first).</summary>
+    Private Shared Function Enter(ByVal row As Integer, ByVal column As String) As DataCol
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        Dim g As DataGridView = t.Grid
+        g.Focus()
+        Application.DoEvents()
+        g.CurrentCell = g.Rows(row).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = column).Index)
+        Return t.DataTable.DataCols(column)
+    End Function
+
+    ''' <summary>
+    ''' 插入附件: a file copied into the attachment folder's subfolder after CopyOptionsForm (not asked
+    ''' again), the same file again asks ConflictChoiceForm (kept: listed once); on a remote column
+    ''' a file is uploaded to the column's server folder. Each name is kept in the cell.
+    ''' </summary>
+    <Fact>
+    Public Sub InsertFileStoresLocallyOrOnTheServerAndAsksOnConflict()
+        Dim server As String = StartServer()
+        Dim note As String = MakeFile("说明.txt", 2000), photo As String = MakeFile("照片.png", 5000)
+        Dim local As DataCol = Enter(1, "特殊说明")
+        ProjectGlobals.IsDesignMode = True
+        local.DefaultFolder = "工单"
+        ProjectGlobals.IsDesignMode = False
+        Answer(Choose(note), ("CopyOptionsForm", Sub(f)
+                                                    DirectCast(f, CopyOptionsForm).chkAuto.Checked = True
+                                                    DirectCast(f, CopyOptionsForm).Button1.PerformClick()
+                                                End Sub))
+        CommandMenuTests.ClickEntry(_form, "编辑", "插入附件")
+        Dim stored As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "Attachments", "工单", "说明.txt")
+        Assert.Equal(IO.File.ReadAllBytes(note), IO.File.ReadAllBytes(stored))
+        Dim asked As Boolean
+        Answer(Choose(note), ("ConflictChoiceForm", Sub(f)
+                                                       asked = True
+                                                       DirectCast(f, ConflictChoiceForm).Button1.PerformClick()
+                                                   End Sub))
+        CommandMenuTests.ClickEntry(_form, "编辑", "插入附件")
+        Assert.True(asked)
+        Assert.Equal({"工单\说明.txt"}, local.GetFiles(GlobalProperties.CurrentTable.Current.DataRow))
+
+        Dim remote As DataCol = Enter(1, "服务跟踪")
+        remote.Remote = True
+        remote.Host = _host
+        remote.Account = "ftpuser"
+        remote.Password = "secret"
+        remote.RootDir = "附件"
+        Answer(Choose(photo))
+        CommandMenuTests.ClickEntry(_form, "编辑", "插入附件")
+        Assert.Equal(IO.File.ReadAllBytes(photo), IO.File.ReadAllBytes(IO.Path.Combine(server, "附件", "照片.png")))
+        Assert.Equal("照片.png", GlobalProperties.Tables("维修工单").Rows(1)("服务跟踪"))
+        Assert.Equal("", Errors)
+    End Sub
 End Class

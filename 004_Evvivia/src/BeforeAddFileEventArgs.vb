@@ -5,6 +5,14 @@ Option Compare Text
 ''' </summary>
 Public Class BeforeAddFileEventArgs
 
+    Friend Sub New(ByVal col As DataCol, ByVal row As DataRow, ByVal path As String, ByVal isDir As Boolean)
+        Me.dataTableValue = col.DataTable
+        Me.dataRowValue = row
+        Me.dataColValue = col
+        Me.pathStr = path
+        Me.isDirValue = isDir
+    End Sub
+
 
     ''' <summary>
     ''' 获取数据表

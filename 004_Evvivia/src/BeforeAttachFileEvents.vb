@@ -5,6 +5,21 @@ Option Compare Text
 ''' </summary>
 Public Class BeforeAttachFileEvents
 
+    Friend Sub New(ByVal col As DataCol, ByVal row As DataRow, ByVal subFolder As String, ByVal file As String)
+        Me.dataTableValue = col.DataTable
+        Me.dataRowValue = row
+        Me.dataColValue = col
+        Me.subFolderValue = subFolder
+        Me.sourceFolderValue = IO.Path.GetDirectoryName(file)
+        Me.fileNameValue = IO.Path.GetFileName(file)
+    End Sub
+
+    Friend ReadOnly Property Cancelled() As Boolean
+        Get
+            Return Me.cancelValue
+        End Get
+    End Property
+
     ''' <summary>
     ''' 获取数据表
     ''' </summary>

@@ -5,6 +5,13 @@ Option Compare Text
 ''' </summary>
 Public Class BeforeDeleteFileEventArgs
 
+    Friend Sub New(ByVal col As DataCol, ByVal row As DataRow, ByVal fileName As String)
+        Me.dataTableValue = col.DataTable
+        Me.dataRowValue = row
+        Me.dataColValue = col
+        Me.fileNameValue = fileName
+    End Sub
+
     ''' <summary>
     ''' 获取数据表
     ''' </summary>
@@ -74,6 +81,7 @@ Public Class BeforeDeleteFileEventArgs
         End Get
         Set(ByVal value As Boolean)
             Me.deleteLocalFileValue = value
+            Me.deleteModeSet = True
         End Set
     End Property
     ''' <summary>
@@ -82,8 +90,7 @@ Public Class BeforeDeleteFileEventArgs
     Private deleteLocalFileValue As Boolean
 
     ''' <summary>
-    ''' Friend and read-only; it returns deleteModeSet, a separate field that the DeleteLocalFile
-    ''' setter above does not touch.
+    ''' Whether a handler set DeleteLocalFile (the DeleteLocalFile setter marks it).
     ''' </summary>
     Friend ReadOnly Property HaveSetDeleteMode() As Boolean
         Get

@@ -5,6 +5,13 @@ Option Compare Text
 ''' </summary>
 Public Class BeforeOpenFileEventArgs
 
+    Friend Sub New(ByVal col As DataCol, ByVal row As DataRow, ByVal fileName As String)
+        Me.dataTableValue = col.DataTable
+        Me.dataRowValue = row
+        Me.dataColValue = col
+        Me.fileNameValue = fileName
+    End Sub
+
     ''' <summary>
     ''' 获取数据表
     ''' </summary>
@@ -76,5 +83,11 @@ Public Class BeforeOpenFileEventArgs
     ''' Can only be set; starts as False, which matches the default named in the summary.
     ''' </summary>
     Private autoUpdateValue As Boolean
+
+    Friend ReadOnly Property UpdateFile() As Boolean
+        Get
+            Return Me.autoUpdateValue
+        End Get
+    End Property
 
 End Class

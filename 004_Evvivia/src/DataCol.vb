@@ -130,6 +130,7 @@ Partial Public Class DataCol
 
   Friend Sub New(ByVal column As System.Data.DataColumn)
     _Col = column
+    _Setting = New ColumnProperties(column.ColumnName) With {._column = Me}
   End Sub
 
   Friend Sub New(ByVal table As DataTable, ByVal name As String)

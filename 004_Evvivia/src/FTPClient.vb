@@ -204,8 +204,8 @@ Public Class FTPClient
     ''' <summary>
     ''' A request for the path (under the root folder) with the method.
     ''' </summary>
-    Private Function Request(ByVal remote As String, ByVal method As String) As FtpWebRequest
-        Dim path As String = String.Join("/", {mRootDir, If(remote, "").Replace("\", "/").Trim("/"c)}.Where(Function(x) x <> ""))
+    Private Function Request(ByVal remote As String, ByVal method As String, Optional ByVal fromTop As Boolean = False) As FtpWebRequest
+        Dim path As String = String.Join("/", {If(fromTop, "", mRootDir), If(remote, "").Replace("\", "/").Trim("/"c)}.Where(Function(x) x <> ""))
         Dim r As FtpWebRequest = CType(WebRequest.Create(New Uri("ftp://" & mHost & ":" & mPort & "/" & path)), FtpWebRequest)
         r.Credentials = New NetworkCredential(mAccount, mPassword)
         r.Method = method
@@ -219,9 +219,9 @@ Public Class FTPClient
     ''' <summary>
     ''' Sends the command without data; the server's reply, or Nothing (the error shown) when it fails.
     ''' </summary>
-    Private Function Command(ByVal remote As String, ByVal method As String, Optional ByVal renameTo As String = Nothing) As String
+    Private Function Command(ByVal remote As String, ByVal method As String, Optional ByVal renameTo As String = Nothing, Optional ByVal fromTop As Boolean = False) As String
         Try
-            Dim r As FtpWebRequest = Request(remote, method)
+            Dim r As FtpWebRequest = Request(remote, method, fromTop)
             If renameTo IsNot Nothing Then r.RenameTo = renameTo
             Using resp As FtpWebResponse = CType(r.GetResponse(), FtpWebResponse)
                 mResponse = resp.StatusDescription
@@ -255,9 +255,9 @@ Public Class FTPClient
     ''' <summary>
     ''' The lines of LIST for the folder, or Nothing (the error shown).
     ''' </summary>
-    Private Function ListDetails(ByVal folder As String) As List(Of String)
+    Private Function ListDetails(ByVal folder As String, Optional ByVal fromTop As Boolean = False) As List(Of String)
         Try
-            Using resp As WebResponse = Request(folder & "/", WebRequestMethods.Ftp.ListDirectoryDetails).GetResponse(),
+            Using resp As WebResponse = Request(folder & "/", WebRequestMethods.Ftp.ListDirectoryDetails, fromTop).GetResponse(),
                   reader As New StreamReader(resp.GetResponseStream(), mEncode)
                 Return reader.ReadToEnd().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).ToList()
             End Using
@@ -270,9 +270,9 @@ Public Class FTPClient
     ''' <summary>
     ''' The names of the files (folders: True) in the remote folder, from LIST's Unix lines.
     ''' </summary>
-    Friend Function GetFileList(ByVal folder As String, Optional ByVal folders As Boolean = False) As List(Of String)
+    Friend Function GetFileList(ByVal folder As String, Optional ByVal folders As Boolean = False, Optional ByVal fromTop As Boolean = False) As List(Of String)
         Dim result As New List(Of String)
-        For Each line As String In If(ListDetails(folder), New List(Of String))
+        For Each line As String In If(ListDetails(folder, fromTop), New List(Of String))
             Dim f() As String = line.Split(New Char() {" "c}, 9, StringSplitOptions.RemoveEmptyEntries)
             If f.Length = 9 AndAlso (f(0).StartsWith("d") = folders) AndAlso f(8) <> "." AndAlso f(8) <> ".." Then result.Add(f(8))
         Next
@@ -307,14 +307,14 @@ Public Class FTPClient
     End Function
 
     ''' <summary>
-    ''' Makes the remote folder and the folders above it that are missing.
+    ''' Makes the remote folder and the folders above it that are missing (the root folder too).
     ''' </summary>
     Friend Function MakeDir(ByVal remote As String) As Boolean
         Dim path As String = ""
-        For Each part As String In remote.Replace("\", "/").Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Each part As String In (mRootDir & "/" & remote).Replace("\", "/").Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
             Dim parent As String = path
             path = If(path = "", part, path & "/" & part)
-            If Not GetFileList(parent, True).Contains(part) AndAlso Command(path, WebRequestMethods.Ftp.MakeDirectory) Is Nothing Then Return False
+            If Not GetFileList(parent, True, True).Contains(part) AndAlso Command(path, WebRequestMethods.Ftp.MakeDirectory, Nothing, True) Is Nothing Then Return False
         Next
         Return True
     End Function
@@ -326,8 +326,8 @@ Public Class FTPClient
     ''' </summary>
     Friend Function Upload(ByVal locFileName As String, ByVal remFileName As String, Optional ByVal [resume] As Boolean = False) As Boolean
         Try
-            Dim folder As String = Path.GetDirectoryName(remFileName.Replace("/", "\"))
-            If Not String.IsNullOrEmpty(folder) Then MakeDir(folder)
+            Dim folder As String = Path.GetDirectoryName(remFileName.Replace("\", "/"))
+            If Not String.IsNullOrEmpty(folder) OrElse mRootDir <> "" Then MakeDir(folder)
             Dim offset As Long = If([resume], Math.Max(GetFileSize(remFileName), 0), 0)
             Using local As New FileStream(locFileName, FileMode.Open, FileAccess.Read)
                 Dim total As Long = local.Length, written As Long = offset

@@ -181,7 +181,7 @@ Public Module GlobalProperties
 
     Public ReadOnly Property AttachPath() As String
         Get
-            Return _AttachPath
+            Return If(_AttachPath, IO.Path.Combine(ProjectPath, "Attachments"))
         End Get
     End Property
 

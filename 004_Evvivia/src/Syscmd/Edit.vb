@@ -7,11 +7,19 @@ Namespace Syscmd
     Public Module Edit
 
         ''' <summary>
-        ''' 插入附件。
+        ''' 插入附件: the files chosen (the current column's FileFilter, from its SourceFolder) are
+        ''' attached to the current row's cell of the current column (DataCol.AttachFiles).
         ''' </summary>
         ''' <remarks></remarks>
         Public Sub InsertFile()
             Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+            If T Is Nothing OrElse T.Current Is Nothing OrElse T.Grid.CurrentCell.Col < T.Grid.Cols.Fixed Then Return
+            Dim grid As DataGridView = T.Grid
+            Dim dc As DataCol = T.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+            Using d As New OpenFileDialog With {.Multiselect = True, .Filter = If(dc.FileFilter, ""), .InitialDirectory = If(dc.SourceFolder, "")}
+                If d.ShowDialog() <> DialogResult.OK Then Return
+                dc.AttachFiles(T.Current.DataRow, d.FileNames)
+            End Using
         End Sub
 
         ''' <summary>
