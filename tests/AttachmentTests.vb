@@ -154,4 +154,37 @@ Public Class AttachmentTests
         Assert.Equal("照片.png", GlobalProperties.Tables("维修工单").Rows(1)("服务跟踪"))
         Assert.Equal("", Errors)
     End Sub
+
+    ''' <summary>
+    ''' GlobalProperties.FileWatcher: a file made and written in the watched folder reaches the
+    ''' handlers once (its last change), after the delay; another kind of file does not.
+    ''' </summary>
+    <Fact>
+    Public Sub FileWatcherRaisesOneMergedEventForAFile()
+        Dim w As FileSystemWatcher = GlobalProperties.FileWatcher
+        Dim seen As New List(Of String)
+        Dim changed As FileSystemWatcher.ChangedEventHandler = Sub(s, e) seen.Add(e.Name)
+        Dim created As FileSystemWatcher.CreatedEventHandler = Sub(s, e) seen.Add(e.Name)
+        w.Enabled = True
+        Try
+            w.Path = _temp
+            w.Filter = "*.txt"
+            w.Delay = 500
+            AddHandler w.Changed, changed
+            AddHandler w.Created, created
+            IO.File.WriteAllText(IO.Path.Combine(_temp, "a.txt"), "1")
+            IO.File.AppendAllText(IO.Path.Combine(_temp, "a.txt"), "2")
+            IO.File.WriteAllText(IO.Path.Combine(_temp, "b.dat"), "1")
+            Dim until As Date = Now.AddSeconds(5)
+            Do While Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+            Assert.Equal({"a.txt"}, seen)
+        Finally
+            RemoveHandler w.Changed, changed
+            RemoveHandler w.Created, created
+            w.Enabled = False
+        End Try
+    End Sub
 End Class

@@ -126,6 +126,11 @@ Public Class FileSystemWatcher
             Else
                 Me.fw.Filter = value
             End If
+            ' A running watcher takes a new filter only when it starts again.
+            If Me.fw.EnableRaisingEvents Then
+                Me.fw.EnableRaisingEvents = False
+                Me.fw.EnableRaisingEvents = True
+            End If
         End Set
     End Property
 
