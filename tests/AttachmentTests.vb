@@ -187,4 +187,91 @@ Public Class AttachmentTests
             w.Enabled = False
         End Try
     End Sub
+
+    ''' <summary>Sets the column to a remote one on the test's server, under the folder 附件.</summary>
+    Private Sub MakeRemote(ByVal c As DataCol)
+        c.Remote = True
+        c.Host = _host
+        c.Account = "ftpuser"
+        c.Password = "secret"
+        c.RootDir = "附件"
+    End Sub
+
+    ''' <summary>
+    ''' A remote file column's FileManager adds a file (uploaded) and lists it, and deletes it from
+    ''' the cell and the server; a picture column's PictureViewer shows the picture added and its
+    ''' 全屏 shows it in ImageViewerForm.
+    ''' </summary>
+    <Fact>
+    Public Sub FileManagerAndPictureViewerAddListAndDeleteARowsFiles()
+        Dim server As String = StartServer()
+        Dim doc As String = MakeFile("文档.txt", 3000), picture As String = IO.Path.Combine(_temp, "图.png")
+        Using b As New Bitmap(40, 30)
+            b.Save(picture, Imaging.ImageFormat.Png)
+        End Using
+        Dim files As DataCol = Enter(2, "服务跟踪"), pictures As DataCol = GlobalProperties.Tables("维修工单").DataTable.DataCols("特殊说明")
+        MakeRemote(files)
+        files.ExtendColumnType = ExtendColumnTypeEnum.File
+        pictures.ExtendColumnType = ExtendColumnTypeEnum.Image
+        ProjectGlobals.IsDesignMode = True
+        files.AutoDeleteAttachFile = BooleanEnum.True
+        pictures.AutoCopyAttachFile = BooleanEnum.True
+        ProjectGlobals.IsDesignMode = False
+        Dim manager As WinForm.FileManager = GlobalProperties.Tables("维修工单").Cols("服务跟踪").FileManager
+        Dim viewer As WinForm.PictureViewer = GlobalProperties.Tables("维修工单").Cols("特殊说明").PictureViewer
+        Using host As New Form
+            host.Controls.Add(manager.BaseControl)
+            host.Controls.Add(viewer.BaseControl)
+            viewer.BaseControl.Left = 370
+            host.Show()
+            Answer(Choose(doc))
+            JobFormTests.Raise(manager.AddCommand, "OnClick", EventArgs.Empty)
+            Assert.Equal({"文档.txt"}, manager.Files)
+            Assert.True(IO.File.Exists(IO.Path.Combine(server, "附件", "文档.txt")))
+            manager.SelectedItem = "文档.txt"
+            JobFormTests.Raise(manager.DeleteCommand, "OnClick", EventArgs.Empty)
+            Assert.Empty(manager.Files)
+            Assert.False(IO.File.Exists(IO.Path.Combine(server, "附件", "文档.txt")))
+
+            Answer(Choose(picture))
+            JobFormTests.Raise(viewer.AddCommand, "OnClick", EventArgs.Empty)
+            Assert.Equal("图.png", viewer.SelectedItem)
+            Dim shown As Size
+            Answer(("ImageViewerForm", Sub(f)
+                                           shown = DirectCast(f, ImageViewerForm).PictureViewer1.C1PictureBox1.Image.Size
+                                           f.Close()
+                                       End Sub))
+            JobFormTests.Raise(viewer.FullViewCommand, "OnClick", EventArgs.Empty)
+            Assert.Equal(New Size(40, 30), shown)
+        End Using
+        Assert.Equal("", Errors)
+    End Sub
+
+    ''' <summary>
+    ''' 编辑|FTP管理 on a remote column: frmFTPDialog lists the server's folders and, once one is
+    ''' opened, its files; 上传 sends the local file chosen into that folder.
+    ''' </summary>
+    <Fact>
+    Public Sub FtpManagerListsTheServersFoldersAndUploads()
+        Dim server As String = StartServer()
+        IO.Directory.CreateDirectory(IO.Path.Combine(server, "附件", "工单"))
+        IO.File.WriteAllText(IO.Path.Combine(server, "附件", "工单", "旧.txt"), "old")
+        MakeRemote(Enter(0, "服务跟踪"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetDirectoryName(_file), "Attachments"))
+        IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetDirectoryName(_file), "Attachments", "新.txt"), "new")
+        Dim folders As String = "", listed As String = ""
+        Answer(("frmFTPDialog", Sub(f)
+                                    Dim d As frmFTPDialog = DirectCast(f, frmFTPDialog)
+                                    folders = String.Join("|", d.cmbFTPPath.Items.Cast(Of String)())
+                                    d.cmbFTPPath.SelectedItem = "/工单"
+                                    d.btnOpen.PerformClick()
+                                    listed = String.Join("|", DirectCast(d.C1FlexGrid1, DataGridView).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(r.Cells.Count - 1).Value)))
+                                    d.btnUpload.PerformClick()
+                                    d.Close()
+                                End Sub))
+        CommandMenuTests.ClickEntry(_form, "编辑", "FTP管理")
+        Assert.Equal("/|/工单", folders)
+        Assert.Equal("旧.txt", listed)
+        Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(server, "附件", "工单", "新.txt")))
+    End Sub
 End Class

@@ -666,7 +666,9 @@ Partial Public Class Col
     ''' <remarks></remarks>
     Public ReadOnly Property FileManager() As Evvivia.WinForm.FileManager
         Get
-            ' Returns Nothing when the attached editor is not a FileManager.
+            ' Returns Nothing when the attached editor is not a FileManager. A file column's manager
+            ' (its files of the current row) is made the first time it is asked for.
+            If Me.ColWindowControl Is Nothing AndAlso Me.ExtendColumnType = ExtendColumnTypeEnum.File Then Me.ColWindowControl = New Evvivia.WinForm.FileManager(Me._Name) With {.BindingField = Me._Table._name & "." & Me._Name}
             Return TryCast(Me.ColWindowControl, Evvivia.WinForm.FileManager)
         End Get
     End Property
@@ -678,7 +680,18 @@ Partial Public Class Col
     ''' <remarks></remarks>
     Public ReadOnly Property PictureViewer() As Evvivia.WinForm.PictureViewer
         Get
+            If Me.ColWindowControl Is Nothing AndAlso Me.ExtendColumnType = ExtendColumnTypeEnum.Image Then Me.ColWindowControl = New Evvivia.WinForm.PictureViewer(Me._Name) With {.BindingField = Me._Table._name & "." & Me._Name}
             Return TryCast(Me.ColWindowControl, Evvivia.WinForm.PictureViewer)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The extend type (file, picture) of the data column behind this column.
+    ''' </summary>
+    Private ReadOnly Property ExtendColumnType() As ExtendColumnTypeEnum
+        Get
+            Dim dc As DataCol = If(Me._Table Is Nothing, Nothing, Me._Table.DataTable.DataCols(Me._Name))
+            Return If(dc Is Nothing, ExtendColumnTypeEnum.None, dc.ExtendColumnType)
         End Get
     End Property
 

@@ -163,4 +163,117 @@ Partial Friend Class FtpFileBrowser
         End Set
     End Property
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' The column (BindingField: table.column) and the table's current row the files belong to.
+    ''' </summary>
+    Private Function Column() As DataCol
+        Dim parts() As String = If(_bindingField, "").Split("."c)
+        Dim t As Table = If(parts.Length = 2, GlobalProperties.Tables(parts(0)), Nothing)
+        Return If(t Is Nothing, Nothing, t.DataTable.DataCols(parts(1)))
+    End Function
+
+    Private Function Row() As DataRow
+        Dim t As Table = GlobalProperties.Tables(_bindingField.Split("."c)(0))
+        Return If(t.Current Is Nothing, Nothing, t.Current.DataRow)
+    End Function
+
+    ''' <summary>
+    ''' Lists the files of the current row's cell.
+    ''' </summary>
+    Friend Sub ShowFiles()
+        Dim c As DataCol = Column()
+        Files = If(c Is Nothing, Nothing, c.GetFiles(Row()))
+        _loaded = True
+    End Sub
+
+    Private Sub FtpFileBrowser_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
+        If Visible Then ShowFiles()
+    End Sub
+
+    ''' <summary>
+    ''' Adds the files after BeforeAddFile (a folder: its files), then attaches them to the row.
+    ''' </summary>
+    Private Sub AddFiles(ByVal paths As IEnumerable(Of String), ByVal isDir As Boolean)
+        Dim c As DataCol = Column(), r As DataRow = Row()
+        If c Is Nothing OrElse r Is Nothing Then Return
+        Dim files As New List(Of String)
+        For Each p As String In paths
+            Dim e As New BeforeAddFileEventArgs(c, r, p, isDir)
+            ProjectCode.RaiseProjectEvent("BeforeAddFile", e)
+            If e.Cancel Then Continue For
+            files.AddRange(If(isDir, IO.Directory.GetFiles(e.Path), {e.Path}))
+        Next
+        c.AttachFiles(r, files)
+        ShowFiles()
+    End Sub
+
+    Private Sub Add_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Add.Click
+        If _readOnly = BooleanEnum.True OrElse Column() Is Nothing Then Return
+        Using d As New OpenFileDialog With {.Multiselect = True, .Filter = If(Column().FileFilter, ""), .InitialDirectory = If(Column().SourceFolder, "")}
+            If d.ShowDialog() = DialogResult.OK Then AddFiles(d.FileNames, False)
+        End Using
+    End Sub
+
+    Private Sub Folder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Folder.Click
+        If _readOnly = BooleanEnum.True OrElse Column() Is Nothing Then Return
+        Using d As New FolderBrowserDialog
+            If d.ShowDialog() = DialogResult.OK Then AddFiles({d.SelectedPath}, True)
+        End Using
+    End Sub
+
+    Private Sub Delete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Delete.Click
+        If _readOnly = BooleanEnum.True OrElse ListBox1.SelectedItem Is Nothing Then Return
+        Column().DeleteFile(Row(), CStr(ListBox1.SelectedItem))
+        ShowFiles()
+    End Sub
+
+    Private Sub Clear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Clear.Click
+        If _readOnly = BooleanEnum.True OrElse Column() Is Nothing Then Return
+        For Each f As String In Files
+            Column().DeleteFile(Row(), f)
+        Next
+        ShowFiles()
+    End Sub
+
+    Private Sub Open_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open.Click
+        If _openEnabled AndAlso ListBox1.SelectedItem IsNot Nothing Then Column().OpenFile(Row(), CStr(ListBox1.SelectedItem))
+    End Sub
+
+    Private Sub ListBox1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox1.DoubleClick
+        If _DoubleClickOpen Then Open_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Copies the selected file (downloaded first when remote) to a file the user names.
+    ''' </summary>
+    Private Sub SaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAs.Click
+        If ListBox1.SelectedItem Is Nothing Then Return
+        Dim file As String = Column().GetLocalFile(Row(), CStr(ListBox1.SelectedItem))
+        If file Is Nothing Then Return
+        Using d As New SaveFileDialog With {.FileName = IO.Path.GetFileName(file)}
+            If d.ShowDialog() = DialogResult.OK Then IO.File.Copy(file, d.FileName, True)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 连接: logs on to the column's server; 管理: the server's files in the FTP dialog.
+    ''' </summary>
+    Private Sub Connect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Connect.Click
+        If Column() Is Nothing OrElse Not Column().Remote Then Return
+        _ftpClient = Column().GetFTPClient()
+        If Not _ftpClient.Connect() Then MessageBox.Show(_ftpClient.ReplyMessage, "连接", MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Sub
+
+    Private Sub Manager_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Manager.Click
+        If Column() Is Nothing OrElse Not Column().Remote Then Return
+        Using f As New frmFTPDialog
+            f.ShowDialog(Column().GetFTPClient(), GlobalProperties.AttachPath)
+        End Using
+        ShowFiles()
+    End Sub
+
 End Class

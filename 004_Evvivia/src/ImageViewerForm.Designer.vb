@@ -16,4 +16,15 @@ Partial Class ImageViewerForm
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents PictureViewer1 As Evvivia.FtpImageViewer
+
+    Private Sub InitializeComponent()
+        Me.PictureViewer1 = New Evvivia.FtpImageViewer With {.Name = "PictureViewer1", .Dock = DockStyle.Fill, .TabIndex = 0}
+        Me.SuspendLayout()
+        Me.Controls.Add(Me.PictureViewer1)
+        Me.ClientSize = New System.Drawing.Size(800, 600)
+        Me.StartPosition = FormStartPosition.CenterParent
+        Me.Name = "ImageViewerForm"
+        Me.Text = "图片"
+        Me.ResumeLayout(False)
+    End Sub
 End Class

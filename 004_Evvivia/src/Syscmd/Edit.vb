@@ -67,6 +67,24 @@ Namespace Syscmd
             t.AllowEdit = Not t.AllowEdit
             t.AddUndo(undo)
         End Sub
+
+        ''' <summary>
+        ''' FTP管理: the files on the FTP server of the current column (a remote file or picture
+        ''' column) in frmFTPDialog, beside the attachment folder.
+        ''' </summary>
+        Public Sub FTPManager()
+            Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+            If T Is Nothing OrElse T.Grid.CurrentCell.Col < T.Grid.Cols.Fixed Then Return
+            Dim grid As DataGridView = T.Grid
+            Dim dc As DataCol = T.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+            If Not dc.Remote Then
+                MessageBox.Show("当前列不是远程文件列。", "FTP管理", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return
+            End If
+            Using f As New frmFTPDialog
+                f.ShowDialog(dc.GetFTPClient(), GlobalProperties.AttachPath)
+            End Using
+        End Sub
 End Module
 
 End Namespace

@@ -25,6 +25,11 @@ Public Class FileManager
     Private _rootDir As String
     Private _utf8 As Boolean
 
+    Friend Sub New(ByVal name As String)
+        Me._browser = New FtpFileBrowser()
+        Attach(name, Me._browser)
+    End Sub
+
     ''' <summary>
     ''' Overrides the base binding field and stores the value on the browser, not on this control.
     ''' </summary>

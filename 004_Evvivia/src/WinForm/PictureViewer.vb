@@ -25,6 +25,11 @@ Public Class PictureViewer
     Private _rootDir As String
     Private _utf8 As Boolean
 
+    Friend Sub New(ByVal name As String)
+        Me._viewer = New FtpImageViewer()
+        Attach(name, Me._viewer)
+    End Sub
+
     ''' <summary>
     ''' Overrides the base binding field and stores the value on the viewer, not on this control.
     ''' </summary>
