@@ -249,7 +249,8 @@ Public Class AttachmentTests
 
     ''' <summary>
     ''' 编辑|FTP管理 on a remote column: frmFTPDialog lists the server's folders and, once one is
-    ''' opened, its files; 上传 sends the local file chosen into that folder.
+    ''' opened, its files; 上传 sends the local file chosen into that folder. 插入远程文件 adds the
+    ''' server's files chosen in frmFTPSelectFile to the cell.
     ''' </summary>
     <Fact>
     Public Sub FtpManagerListsTheServersFoldersAndUploads()
@@ -273,5 +274,13 @@ Public Class AttachmentTests
         Assert.Equal("/|/工单", folders)
         Assert.Equal("旧.txt", listed)
         Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(server, "附件", "工单", "新.txt")))
+        Answer(("frmFTPSelectFile", Sub(f)
+                                        Dim d As frmFTPSelectFile = DirectCast(f, frmFTPSelectFile)
+                                        d.cmbFTPPath.SelectedItem = "/工单"
+                                        DirectCast(d.C1FlexGrid1, DataGridView).SelectAll()
+                                        d.btnOK.PerformClick()
+                                    End Sub))
+        CommandMenuTests.ClickEntry(_form, "编辑", "插入远程文件")
+        Assert.Equal({"工单/新.txt", "工单/旧.txt"}, GlobalProperties.Tables("维修工单").DataTable.DataCols("服务跟踪").GetFiles(GlobalProperties.Tables("维修工单").Current.DataRow).Skip(1).OrderBy(Function(n) n))
     End Sub
 End Class

@@ -102,11 +102,18 @@ Partial Public Class DataCol
             End If
             added.Add(name)
         Next
-        Dim all As List(Of String) = GetFiles(row)
-        all.AddRange(added.Where(Function(n) Not all.Contains(n)))
-        SetFiles(row, all)
+        AddFileNames(row, added)
         Return added
     End Function
+
+    ''' <summary>
+    ''' Adds the names the cell does not keep yet (files already in place, e.g. on the server).
+    ''' </summary>
+    Friend Sub AddFileNames(ByVal row As DataRow, ByVal names As IEnumerable(Of String))
+        Dim all As List(Of String) = GetFiles(row)
+        all.AddRange(names.Where(Function(n) Not all.Contains(n)))
+        SetFiles(row, all)
+    End Sub
 
     ''' <summary>
     ''' Takes the name out of the row's cell after BeforeDeleteFile; the file itself is deleted (in

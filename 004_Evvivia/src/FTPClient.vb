@@ -280,6 +280,18 @@ Public Class FTPClient
     End Function
 
     ''' <summary>
+    ''' The remote folders under the folder, each as "/" and its path, its own folders after it.
+    ''' </summary>
+    Friend Function GetFolders(Optional ByVal folder As String = "") As List(Of String)
+        Dim result As New List(Of String)
+        For Each f As String In GetFileList(folder, True)
+            result.Add(folder & "/" & f)
+            result.AddRange(GetFolders(folder & "/" & f))
+        Next
+        Return result
+    End Function
+
+    ''' <summary>
     ''' The size of the remote file, -1 when there is none; read from its folder's LIST line (the
     ''' server refuses SIZE before the transfer type is set, which FtpWebRequest sends only with a
     ''' transfer).

@@ -31,7 +31,7 @@ Partial Class FtpImageViewer
 
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.PictureSplitContainer = New System.Windows.Forms.SplitContainer With {.Name = "PictureSplitContainer", .Dock = DockStyle.Fill, .Orientation = Orientation.Horizontal, .FixedPanel = FixedPanel.Panel1, .SplitterDistance = 26, .TabIndex = 0}
+        Me.PictureSplitContainer = New System.Windows.Forms.SplitContainer With {.Name = "PictureSplitContainer", .Dock = DockStyle.Fill, .Orientation = Orientation.Horizontal, .FixedPanel = FixedPanel.Panel1, .SplitterDistance = 44, .TabIndex = 0}
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel With {.Name = "FlowLayoutPanel1", .Dock = DockStyle.Fill, .TabIndex = 0}
         Me.PrevRecord = New System.Windows.Forms.Label With {.Name = "PrevRecord", .Text = "上一张", .AutoSize = True, .Cursor = Cursors.Hand, .TabIndex = 0}
         Me.NextRecord = New System.Windows.Forms.Label With {.Name = "NextRecord", .Text = "下一张", .AutoSize = True, .Cursor = Cursors.Hand, .TabIndex = 1}

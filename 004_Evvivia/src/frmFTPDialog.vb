@@ -27,20 +27,13 @@ Friend Class frmFTPDialog
         If Not RefreshOK OrElse force Then
             cmbFTPPath.Items.Clear()
             cmbFTPPath.Items.Add("/")
-            AddFolders("")
+            cmbFTPPath.Items.AddRange(ftp1.GetFolders().ToArray())
             If Not cmbFTPPath.Items.Contains(If(RemoteRootFolder, "/")) Then RemoteRootFolder = "/"
             cmbFTPPath.SelectedItem = If(RemoteRootFolder, "/")
             RefreshOK = True
             LastRefreshTime = Now
         End If
         ShowRemoteFiles()
-    End Sub
-
-    Private Sub AddFolders(ByVal folder As String)
-        For Each f As String In ftp1.GetFileList(folder, True)
-            cmbFTPPath.Items.Add(folder & "/" & f)
-            AddFolders(folder & "/" & f)
-        Next
     End Sub
 
     ''' <summary>

@@ -60,7 +60,7 @@ Partial Friend Class frmMain
         "筛选|文本|包含|Filter.Contains", "筛选|文本|不包含|Filter.NotContains", "筛选|文本|类似|Filter.Like",
         "筛选|重复值|隐藏重复值|Filter.HideSameValues", "筛选|重复值|显示重复值|Filter.ShowRedundantValues", "筛选|空值|为空|Filter.Null", "筛选|空值|非空|Filter.NotNull",
         "排序|排序|升序|Sort.Ascending",
-        "编辑|附件|插入附件|Edit.InsertFile", "编辑|附件|FTP管理|Edit.FTPManager", "编辑|撤销|撤销|Edit.Undo", "编辑|撤销|重做|Edit.Redo", "编辑|锁定|锁定表|Edit.LockTable",
+        "编辑|附件|插入附件|Edit.InsertFile", "编辑|附件|FTP管理|Edit.FTPManager", "编辑|附件|插入远程文件|Edit.InsertFtpFile", "编辑|撤销|撤销|Edit.Undo", "编辑|撤销|重做|Edit.Redo", "编辑|锁定|锁定表|Edit.LockTable",
         "项目|代码|VB代码|Project.VBCode", "项目|代码|引用|Project.Refrence", "项目|代码|命令窗口|Project.CommandWindow", "项目|代码|变量|Project.Variable",
         "项目|设计|主窗体设计|Project.MainFormDesigner", "项目|设计|功能区设计|Project.Redirect", "项目|设计|二维码|Project.QRCode",
         "项目|设备|加密锁|Project.SetUKey", "项目|设备|端口|Project.SetPortWatcher", "项目|设备|短信|Project.SetSMSWatcher", "项目|更新|检查更新|Project.UpdateEvviVia"}

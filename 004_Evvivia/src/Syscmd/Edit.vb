@@ -85,6 +85,24 @@ Namespace Syscmd
                 f.ShowDialog(dc.GetFTPClient(), GlobalProperties.AttachPath)
             End Using
         End Sub
+
+        ''' <summary>
+        ''' 插入远程文件: files already on the current remote column's server, chosen in
+        ''' frmFTPSelectFile, are added to the current row's cell.
+        ''' </summary>
+        Public Sub InsertFtpFile()
+            Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+            If T Is Nothing OrElse T.Current Is Nothing OrElse T.Grid.CurrentCell.Col < T.Grid.Cols.Fixed Then Return
+            Dim grid As DataGridView = T.Grid
+            Dim dc As DataCol = T.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+            If Not dc.Remote Then
+                MessageBox.Show("当前列不是远程文件列。", "插入远程文件", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return
+            End If
+            Using f As New frmFTPSelectFile With {.MultiSelect = True}
+                If f.ShowDialog(dc.GetFTPClient()) = DialogResult.OK Then dc.AddFileNames(T.Current.DataRow, f.Filenames)
+            End Using
+        End Sub
 End Module
 
 End Namespace
