@@ -154,11 +154,15 @@ Partial Public Class DataCol
     End Function
 
     ''' <summary>
-    ''' Opens the file with the program the system gives its kind.
+    ''' Opens the file with the program the system gives its kind; without one the error is shown.
     ''' </summary>
     Friend Sub OpenFile(ByVal row As DataRow, ByVal name As String)
         Dim file As String = GetLocalFile(row, name)
-        If file IsNot Nothing Then System.Diagnostics.Process.Start(New ProcessStartInfo(file) With {.UseShellExecute = True})
+        Try
+            If file IsNot Nothing Then System.Diagnostics.Process.Start(New ProcessStartInfo(file) With {.UseShellExecute = True})
+        Catch ex As System.ComponentModel.Win32Exception
+            MessageBox.Show(ex.Message, "打开文件", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 End Class
