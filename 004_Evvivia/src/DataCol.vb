@@ -130,7 +130,8 @@ Partial Public Class DataCol
 
   Friend Sub New(ByVal column As System.Data.DataColumn)
     _Col = column
-    _Setting = TryCast(column.ExtendedProperties("ColumnProperties"), ColumnProperties)
+    _Setting = If(TryCast(column.ExtendedProperties("ColumnProperties"), ColumnProperties), New ColumnProperties(column.ColumnName))
+    _Setting._column = Me
   End Sub
 
   Friend Sub New(ByVal table As DataTable, ByVal name As String)

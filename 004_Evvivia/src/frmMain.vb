@@ -68,7 +68,7 @@ Partial Friend Class frmMain
         "筛选|区间|日期介于|Filter.DateBetween", "筛选|区间|日期不介于|Filter.DateNotBetween", "筛选|区间|介于|Filter.NumberBetween", "筛选|区间|不介于|Filter.NumberNotBetween",
         "筛选|高级|选择值|Filter.SelectValues", "筛选|高级|勾选值|Filter.CheckValues", "筛选|高级|高级筛选|Filter.Advanced", "筛选|高级|取消筛选|Filter.ShowAll",
         "排序|排序|升序|Sort.Ascending",
-        "编辑|附件|插入附件|Edit.InsertFile", "编辑|撤销|撤销|Edit.Undo", "编辑|撤销|重做|Edit.Redo", "编辑|锁定|锁定表|Edit.LockTable",
+        "编辑|附件|插入附件|Edit.InsertFile", "编辑|附件|FTP管理|Edit.FTPManager", "编辑|附件|插入远程文件|Edit.InsertFtpFile", "编辑|撤销|撤销|Edit.Undo", "编辑|撤销|重做|Edit.Redo", "编辑|锁定|锁定表|Edit.LockTable",
         "编辑|查找|查找替换|Edit.FindReplace",
         "项目|代码|VB代码|Project.VBCode", "项目|代码|引用|Project.Refrence", "项目|代码|命令窗口|Project.CommandWindow", "项目|代码|变量|Project.Variable",
         "项目|设计|主窗体设计|Project.MainFormDesigner", "项目|设计|功能区设计|Project.Redirect", "项目|设计|二维码|Project.QRCode",

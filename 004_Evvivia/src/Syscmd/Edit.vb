@@ -7,11 +7,19 @@ Namespace Syscmd
     Public Module Edit
 
         ''' <summary>
-        ''' 插入附件。
+        ''' 插入附件: the files chosen (the current column's FileFilter, from its SourceFolder) are
+        ''' attached to the current row's cell of the current column (DataCol.AttachFiles).
         ''' </summary>
         ''' <remarks></remarks>
         Public Sub InsertFile()
             Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+            If T Is Nothing OrElse T.Current Is Nothing OrElse T.Grid.CurrentCell.Col < T.Grid.Cols.Fixed Then Return
+            Dim grid As DataGridView = T.Grid
+            Dim dc As DataCol = T.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+            Using d As New OpenFileDialog With {.Multiselect = True, .Filter = If(dc.FileFilter, ""), .InitialDirectory = If(dc.SourceFolder, "")}
+                If d.ShowDialog() <> DialogResult.OK Then Return
+                dc.AttachFiles(T.Current.DataRow, d.FileNames)
+            End Using
         End Sub
 
         ''' <summary>
@@ -70,6 +78,42 @@ Namespace Syscmd
             Dim undo As New LockTableUndo(t)
             t.AllowEdit = Not t.AllowEdit
             t.AddUndo(undo)
+        End Sub
+
+        ''' <summary>
+        ''' FTP管理: the files on the FTP server of the current column (a remote file or picture
+        ''' column) in frmFTPDialog, beside the attachment folder.
+        ''' </summary>
+        Public Sub FTPManager()
+            Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+            If T Is Nothing OrElse T.Grid.CurrentCell.Col < T.Grid.Cols.Fixed Then Return
+            Dim grid As DataGridView = T.Grid
+            Dim dc As DataCol = T.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+            If Not dc.Remote Then
+                MessageBox.Show("当前列不是远程文件列。", "FTP管理", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return
+            End If
+            Using f As New frmFTPDialog
+                f.ShowDialog(dc.GetFTPClient(), GlobalProperties.AttachPath)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' 插入远程文件: files already on the current remote column's server, chosen in
+        ''' frmFTPSelectFile, are added to the current row's cell.
+        ''' </summary>
+        Public Sub InsertFtpFile()
+            Dim T As Evvivia.Table = GlobalProperties.CurrentTable
+            If T Is Nothing OrElse T.Current Is Nothing OrElse T.Grid.CurrentCell.Col < T.Grid.Cols.Fixed Then Return
+            Dim grid As DataGridView = T.Grid
+            Dim dc As DataCol = T.DataTable.DataCols(grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+            If Not dc.Remote Then
+                MessageBox.Show("当前列不是远程文件列。", "插入远程文件", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return
+            End If
+            Using f As New frmFTPSelectFile With {.MultiSelect = True}
+                If f.ShowDialog(dc.GetFTPClient()) = DialogResult.OK Then dc.AddFileNames(T.Current.DataRow, f.Filenames)
+            End Using
         End Sub
 End Module
 
