@@ -5,7 +5,7 @@ Friend Class ExportColumnsForm
     ''' <summary>
     ''' The click handler's parameter e hides this field, so it is reached there as Me.e.
     ''' </summary>
-    Dim e As Exporter
+    Friend e As Exporter
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub

@@ -29,7 +29,7 @@ Public Class Exporter
     Private _Header As Boolean
 
     ''' <summary>
-    ''' dtSource and Book are not assigned by any member shown here.
+    ''' The table and the workbook of the last Export.
     ''' </summary>
     Private dtSource As DataTable
     Private Book As C1XLBook
@@ -150,4 +150,39 @@ Public Class Exporter
         End Set
     End Property
 
+    ''' <summary>
+    ''' The separator of a delimited text's fields (ExportOptionsForm2: tab, comma or one typed).
+    ''' </summary>
+    Friend Separator As String = vbTab
+
+    ''' <summary>
+    ''' Writes the chosen columns (Fields, all when empty) of the rows of the project's table
+    ''' SourceTableName that pass Filter: to the project's new table NewTableName (no Format), to the
+    ''' first sheet of an .xls/.xlsx (Excel, named SheetName) or to a delimited text (Text), with a
+    ''' header row when Header is on. The number of rows written.
+    ''' </summary>
+    Friend Function Export() As Integer
+        Dim t As DataTable = GlobalProperties.DataTables(_SourceTableName)
+        dtSource = t
+        Dim cols As String() = If(String.IsNullOrEmpty(_Fields), t.BaseTable.Columns.Cast(Of DataColumn)().Where(Function(c) c.Expression = "" AndAlso c.ColumnName <> "_Identify").Select(Function(c) c.ColumnName).ToArray(), _Fields.Split(","c).Select(Function(f) f.Trim()).ToArray())
+        Dim rows As System.Data.DataRow() = t.BaseTable.Select(If(_Filter, ""))
+        If String.IsNullOrEmpty(_Format) Then Return Importer.WriteRows(rows, cols, cols, _NewTableName, _NewTableName)
+        Dim lines As New List(Of Object())
+        If _Header Then lines.Add(cols)
+        lines.AddRange(rows.Select(Function(r) cols.Select(Function(c) r(c)).ToArray()))
+        If _Format = "Excel" Then
+            Book = New C1XLBook
+            Dim sheet As XLSheet = Book.Sheets(0)
+            If Not String.IsNullOrEmpty(_SheetName) Then sheet.Name = _SheetName
+            For r As Integer = 0 To lines.Count - 1
+                For c As Integer = 0 To cols.Length - 1
+                    sheet(r, c).Value = lines(r)(c)
+                Next
+            Next
+            Book.Save(_FilePath)
+        Else
+            IO.File.WriteAllLines(_FilePath, lines.Select(Function(l) String.Join(Separator, l.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("yyyy-MM-dd HH:mm:ss"), v.ToString())))))
+        End If
+        Return rows.Length
+    End Function
 End Class

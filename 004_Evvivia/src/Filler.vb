@@ -138,4 +138,34 @@ Public Class Filler
     ''' </summary>
     Private distinctValue As Boolean
 
+    ''' <summary>
+    ''' Fills the receiving table from the source table: the values of SourceCols (comma-joined) of
+    ''' the source rows that pass Filter go to DataCols (the same names when not given), as new
+    ''' rows, or with Append into the receiving table's rows in turn (new rows after its last).
+    ''' ExcludeNullValue leaves out rows whose values are all empty, ExcludeExistValue the values the
+    ''' receiving table has already, Distinct repeated ones. The receiving table is saved; the
+    ''' number of rows filled.
+    ''' </summary>
+    Public Function Fill() As Integer
+        Dim source As System.Data.DataTable = sourceTableValue.BaseTable, target As System.Data.DataTable = dataTableValue.BaseTable
+        Dim sCols As String() = sourceColsStr.Split(","c).Select(Function(c) c.Trim()).ToArray()
+        Dim dCols As String() = If(String.IsNullOrEmpty(dataColsStr), sCols, dataColsStr.Split(","c).Select(Function(c) c.Trim()).ToArray())
+        Dim key = Function(values As IEnumerable(Of Object)) String.Join(ChrW(1), values.Select(Function(v) v.ToString()))
+        Dim seen As New HashSet(Of String)
+        If excludeExistValueFlag Then seen.UnionWith(target.Rows.Cast(Of System.Data.DataRow)().Where(Function(r) r.RowState <> DataRowState.Deleted).Select(Function(r) key(dCols.Select(Function(c) r(c)))))
+        Dim n As Integer = 0
+        For Each r As System.Data.DataRow In source.Select(If(filterValue, ""))
+            Dim values As Object() = sCols.Select(Function(c) r(c)).ToArray()
+            If excludeNullValueFlag AndAlso values.All(Function(v) v Is DBNull.Value OrElse v.ToString() = "") Then Continue For
+            If (excludeExistValueFlag OrElse distinctValue) AndAlso Not seen.Add(key(values)) Then Continue For
+            Dim row As System.Data.DataRow = If(isAppend AndAlso n < target.Rows.Count, target.Rows(n), target.NewRow())
+            For i As Integer = 0 To dCols.Length - 1
+                row(dCols(i)) = values(i)
+            Next
+            If row.RowState = DataRowState.Detached Then target.Rows.Add(row)
+            n += 1
+        Next
+        dataTableValue.Save()
+        Return n
+    End Function
 End Class

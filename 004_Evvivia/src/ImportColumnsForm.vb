@@ -19,7 +19,7 @@ Friend Class ImportColumnsForm
 
             ' The fourth restriction is the table type; "TABLE" limits the list to user tables and
             ' leaves out views.
-            Dim dt As System.Data.DataTable = Cn.GetSchema("Tables", New String() {Nothing, Nothing, Nothing, "TABLE"})
+            Dim dt As System.Data.DataTable = service.GetSchema(Cn, "Tables", New String() {Nothing, Nothing, Nothing, "TABLE"})
             For Each dr As System.Data.DataRow In dt.Rows
                 Me.lstTable.Items.Add(dr("TABLE_NAME"))
             Next

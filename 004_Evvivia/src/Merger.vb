@@ -12,7 +12,7 @@ Public Class Merger
     ''' FieldMaps returns this dictionary itself, not a copy, so callers that edit it change
     ''' this merger's mappings.
     ''' </summary>
-    Private shareDatas As Dictionary(Of String, String)
+    Private shareDatas As New Dictionary(Of String, String)
     Private connection As String            '连接串
     Private tempDataTable As DataTable
 
@@ -33,9 +33,10 @@ Public Class Merger
 
     Public Property ConnectionName() As String
         Get
+            Return Me.connection
         End Get
         Set(ByVal Value As String)
-
+            Me.connection = Value
         End Set
     End Property
 
@@ -121,4 +122,32 @@ Public Class Merger
         End Get
     End Property
 
+    ''' <summary>
+    ''' Merges the source's rows (with Filter) into the project's table DataTableName: each source
+    ''' column of FieldMaps (all the source's columns of the table's names when empty, or those of
+    ''' Fields) goes to its column of the table. The source is an outer source of the project by
+    ''' ConnectionName, else a file (Format Database, Excel or Text with tab separator) read as
+    ''' Importer reads it. The rows are added in the database and the table loads them; their number.
+    ''' </summary>
+    Public Function Merge() As Integer
+        Dim cs As String = Nothing
+        If Not String.IsNullOrEmpty(connection) Then
+            Dim config As New System.Data.DataTable
+            DataTable.FillTable(Syscmd.Table.Command("SELECT Config FROM [" & OuterDataSourceTableName & "] WHERE Name = ?", connection), config)
+            If config.Rows.Count = 0 Then Throw New ImportException("项目中没有外部数据源""" & connection & """！")
+            cs = OdbcText(config.Rows(0)(0).ToString().Replace("{ProjectPath}", ProjectPath))
+        End If
+        Dim source As System.Data.DataTable = Importer.ReadSource(fmtMerge, merFile, sTableName, hasHeader, vbTab,
+                                                                   If(shareDatas.Count > 0, String.Join(",", shareDatas.Keys), fldMerge), cs)
+        Dim maps As New Dictionary(Of String, String)(shareDatas)
+        If maps.Count = 0 Then
+            Dim target As System.Data.DataTable = GlobalProperties.DataTables(dTableName).BaseTable
+            For Each c As DataColumn In source.Columns
+                If (String.IsNullOrEmpty(fldMerge) OrElse fldMerge.Split(","c).Contains(c.ColumnName)) AndAlso target.Columns.Contains(c.ColumnName) AndAlso c.ColumnName <> "_Identify" Then maps(c.ColumnName) = c.ColumnName
+            Next
+        End If
+        Dim n As Integer = Importer.WriteRows(source.Select(If(filtMerge, "")), maps.Keys.ToArray(), maps.Values.ToArray(), dTableName, dTableName)
+        GlobalProperties.DataTables(dTableName).Load(False)
+        Return n
+    End Function
 End Class

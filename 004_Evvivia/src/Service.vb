@@ -26,4 +26,20 @@ Friend Module service
         builder("Database") = New Uri(IO.Path.GetFullPath(CStr(builder("Database")))).AbsoluteUri
         Return builder.ConnectionString
     End Function
+
+    ''' <summary>
+    ''' What OdbcConnection.GetSchema gives for "Tables" (TABLE_NAME) and "Columns" (COLUMN_NAME of
+    ''' the table named by the third restriction) of a SQLite database: Mono's ODBC has no metadata
+    ''' for GetSchema and throws (ArgumentNullException xmlStream).
+    ''' </summary>
+    Friend Function GetSchema(ByVal cn As System.Data.Odbc.OdbcConnection, ByVal collection As String, ByVal restrictions As String()) As System.Data.DataTable
+        Dim result As New System.Data.DataTable(collection)
+        Dim c As New System.Data.Odbc.OdbcCommand("SELECT name AS TABLE_NAME FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%' ORDER BY name", cn)
+        If collection = "Columns" Then
+            c.CommandText = "SELECT name AS COLUMN_NAME FROM pragma_table_info(?) ORDER BY cid"
+            c.Parameters.Add(New System.Data.Odbc.OdbcParameter With {.Value = restrictions(2)})
+        End If
+        DataTable.FillTable(c, result)
+        Return result
+    End Function
 End Module

@@ -16,7 +16,7 @@ Friend Class TableBrowserForm
             Cn.Open()
 
             ' The fourth restriction is the table type; "TABLE" leaves out views.
-            Dim dt As System.Data.DataTable = Cn.GetSchema("Tables", New String() {Nothing, Nothing, Nothing, "TABLE"})
+            Dim dt As System.Data.DataTable = service.GetSchema(Cn, "Tables", New String() {Nothing, Nothing, Nothing, "TABLE"})
             For Each dr As System.Data.DataRow In dt.Rows
                 Me.lstTables.Items.Add(dr("TABLE_NAME"))
             Next
@@ -58,7 +58,7 @@ Friend Class TableBrowserForm
                 Cn.Open()
 
                 ' The third restriction filters the column schema to the selected table.
-                Dim dt As System.Data.DataTable = Cn.GetSchema("Columns", New String() {Nothing, Nothing, Me.lstTables.Text, Nothing})
+                Dim dt As System.Data.DataTable = service.GetSchema(Cn, "Columns", New String() {Nothing, Nothing, Me.lstTables.Text, Nothing})
                 ' Count 1 keeps only the header row, clearing the previous table's columns.
                 Me.Grid.Rows.Count = 1
                 For Each dr As System.Data.DataRow In dt.Rows

@@ -12,4 +12,41 @@ Partial Friend Class TableImportForm
     ''' No DataSet is created here, so it stays Nothing until assigned.
     ''' </summary>
     Friend _importData As DataSet
+
+    ''' <summary>
+    ''' Picks the database file and lists its tables.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
+        _filePath = dlg.FileName
+        lstTables.Items.Clear()
+        Dim cn As New OdbcConnection(service.ConnectionString(_filePath))
+        Try
+            cn.Open()
+            For Each dr As System.Data.DataRow In service.GetSchema(cn, "Tables", New String() {Nothing, Nothing, Nothing, "TABLE"}).Rows
+                lstTables.Items.Add(dr("TABLE_NAME"))
+            Next
+        Catch ex As Exception
+            MessageBox.Show("无法读取数据库！", "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            cn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the rows of the chosen table.
+    ''' </summary>
+    Private Sub lstTables_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstTables.SelectedIndexChanged
+        _importData = New DataSet
+        _importData.Tables.Add(Importer.ReadSource("Database", _filePath, lstTables.Text, True, Nothing))
+        Grid.DataSource = _importData.Tables(0)
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
+        If lstTables.Text = "" Then
+            MessageBox.Show("请选择要导入的表！", "信息", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+        DialogResult = DialogResult.OK
+    End Sub
 End Class

@@ -49,6 +49,8 @@ Partial Friend Class frmMain
         "数据表|管理|删除数据表|Table.Delete", "数据表|管理|表间关系|Table.ModifyDataRelation", "数据表|管理|获取全部值|Table.GetAllValue",
         "数据表|管理|状态查看器|Table.StatusViewer", "数据表|管理|刷新|Table.Refresh", "数据表|管理|设置函数字段|Table.SetFunctionColumn",
         "数据表|统计|分组统计|Table.GroupTable", "数据表|统计|交叉统计|Table.CrossTable", "数据表|统计|图表|Table.Chart",
+        "数据表|导入导出|导入数据库|Table.ImportDatabase", "数据表|导入导出|导入文件|Table.ImportFile", "数据表|导入导出|导出到新表|Table.ExportTable",
+        "数据表|导入导出|导出Excel|Table.ExportExcel", "数据表|导入导出|导出文本|Table.ExportText", "数据表|导入导出|合并|Table.MergeData",
         "列|数据列|插入数据列|Column.InsertDataColumn", "列|数据列|追加数据列|Column.AddDataColumn",
         "列|表达式列|插入表达式列|Column.InsertExpressionColumn", "列|表达式列|追加表达式列|Column.AddExpressionColumn", "列|表达式列|取值代码|Column.EditGetValueCode",
         "列|修改|删除列|Column.Delete", "列|修改|更改类型|Column.ChangeType", "列|修改|修改列|Column.Modify", "列|修改|重命名|Column.Rename",

@@ -294,5 +294,132 @@ Namespace Syscmd
             End Using
         End Sub
 
+        '菜单：数据表|导入导出|导入数据库
+        ''' <summary>
+        ''' Rows of a table of another SQLite database (TableImportForm), into a new or existing table.
+        ''' </summary>
+        Public Sub ImportDatabase()
+            Using f As New TableImportForm
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                ImportInto(New Importer With {.Format = "Database", .SourcePath = f._filePath, .SourceTableName = f.lstTables.Text}, f._importData.Tables(0))
+            End Using
+        End Sub
+
+        '菜单：数据表|导入导出|导入文件
+        ''' <summary>
+        ''' Rows of an Excel sheet or a delimited text (SeparatorOptionsForm), into a new or existing table.
+        ''' </summary>
+        Public Sub ImportFile()
+            Using f As New SeparatorOptionsForm
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                ImportInto(f.Source(), DirectCast(f.Grid.DataSource, System.Data.DataTable))
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' ImportColumnsForm chooses the columns of the source and the table (typed: a new one); the
+        ''' rows go there and the project opens again on it. What cannot be done is told.
+        ''' </summary>
+        Private Sub ImportInto(ByVal ie As Importer, ByVal source As System.Data.DataTable)
+            Using f As New ImportColumnsForm With {.Ie = ie}
+                For Each c As DataColumn In source.Columns
+                    If c.ColumnName <> "_Identify" Then f.lstCols.Items.Add(c.ColumnName)
+                Next
+                If f.ShowDialog() <> DialogResult.OK Then Return
+            End Using
+            If Told(Sub() ie.Import()) Then Reopen(ie.NewTableName)
+        End Sub
+
+        ''' <summary>
+        ''' Runs the work; an ImportException's message is shown to the user. True when done.
+        ''' </summary>
+        Private Function Told(ByVal work As Action) As Boolean
+            Try
+                work()
+                Return True
+            Catch ex As ImportException
+                MessageBox.Show(ex.Message, "导入导出", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return False
+            End Try
+        End Function
+
+        '菜单：数据表|导入导出|导出到新表
+        ''' <summary>
+        ''' The current table's chosen columns to a new table of the project (ExportColumnsForm).
+        ''' </summary>
+        Public Sub ExportTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Dim ex As New Exporter With {.SourceTableName = t.DataTable.Name}
+            Using f As New ExportColumnsForm With {.e = ex}
+                f.lstCols.Items.AddRange(ExportColumns(t))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+            End Using
+            t.DataTable.Save()
+            If Told(Sub() ex.Export()) Then Reopen(ex.NewTableName)
+        End Sub
+
+        ''' <summary>
+        ''' The table's columns that hold data (no key, no expression).
+        ''' </summary>
+        Private Function ExportColumns(ByVal t As Evvivia.Table) As Object()
+            Return t.DataTable.BaseTable.Columns.Cast(Of DataColumn)().Where(Function(c) c.Expression = "" AndAlso c.ColumnName <> "_Identify").Select(Function(c) CObj(c.ColumnName)).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' A filter of the grid's selected rows, by their key.
+        ''' </summary>
+        Private Function SelectedRows(ByVal t As Evvivia.Table) As String
+            Dim keys = t.Grid.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) TryCast(c.OwningRow.DataBoundItem, DataRowView)).Where(Function(v) v IsNot Nothing).Select(Function(v) v("_Identify").ToString()).Distinct()
+            Return "_Identify IN (" & String.Join(",", keys.DefaultIfEmpty("-1")) & ")"
+        End Function
+
+        '菜单：数据表|导入导出|导出Excel
+        ''' <summary>
+        ''' The current table's chosen columns (and rows) to an .xlsx/.xls file (ExportColumnsForm2).
+        ''' </summary>
+        Public Sub ExportExcel()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New ExportColumnsForm2
+                f.lstColumns.Items.AddRange(ExportColumns(t))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                Dim ex As New Exporter With {.SourceTableName = t.DataTable.Name, .Format = "Excel", .FilePath = f.dlg.FileName, .Header = True,
+                    .Fields = String.Join(",", f.lstColumns.CheckedItems.Cast(Of String)()), .Filter = If(f.OnlySelected.Checked, SelectedRows(t), "")}
+                Told(Sub() ex.Export())
+            End Using
+        End Sub
+
+        '菜单：数据表|导入导出|导出文本
+        ''' <summary>
+        ''' The current table's chosen columns (and rows) to a delimited text (ExportOptionsForm2).
+        ''' </summary>
+        Public Sub ExportText()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New ExportOptionsForm2
+                f.lstColumns.Items.AddRange(ExportColumns(t))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                Dim ex As New Exporter With {.SourceTableName = t.DataTable.Name, .Format = "Text", .FilePath = f.dlg.FileName, .Header = f.IncludeFixed.Checked, .Separator = f._separatorValue,
+                    .Fields = String.Join(",", f.lstColumns.CheckedItems.Cast(Of String)()), .Filter = If(f.OnlySelected.Checked, SelectedRows(t), "")}
+                Told(Sub() ex.Export())
+            End Using
+        End Sub
+
+        '菜单：数据表|导入导出|合并
+        ''' <summary>
+        ''' Rows of a table of another SQLite database (TableImportForm) merged into the current table
+        ''' by its columns of the same names (Merger).
+        ''' </summary>
+        Public Sub MergeData()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New TableImportForm
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                Dim m As New Merger With {.Format = "Database", .SourcePath = f._filePath, .SourceTableName = f.lstTables.Text, .DataTableName = t.DataTable.Name}
+                t.DataTable.Save()
+                Told(Sub() m.Merge())
+            End Using
+        End Sub
     End Module
 End Namespace

@@ -1,6 +1,6 @@
 ' Stand-in for ComponentOne C1.C1Excel (not served by any registry): the workbook, its sheet list, styles and the
-' picture-shape type. The workbook lives in an NPOI workbook (NuGet NPOI 2.4.1); Save writes it as .xlsx, whatever the
-' file name says.
+' picture-shape type. The workbook lives in an NPOI workbook (NuGet NPOI 2.4.1); Load reads an .xls or .xlsx, Save writes
+' it as .xlsx, whatever the file name says.
 Imports System.ComponentModel
 Imports System.IO
 Imports NPOI.SS.UserModel
@@ -45,6 +45,14 @@ Namespace C1.C1Excel
                 f.IsItalic = value.Italic
             End Set
         End Property
+
+        ' Reads an .xls or .xlsx file (NPOI tells them apart) in place of the book's sheets.
+        Public Sub Load(fileName As String)
+            Using fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                Workbook = WorkbookFactory.Create(fs)
+            End Using
+            _sheets.Reload()
+        End Sub
 
         Public Sub Save(fileName As String)
             Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
