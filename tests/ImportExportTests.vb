@@ -147,6 +147,40 @@ Public Class ImportExportTests
     End Sub
 
     ''' <summary>
+    ''' 导入到当前表 takes another database's rows into the current table: by key skipped or updated,
+    ''' or all appended; a source without the key column is told for the keyed ways.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportsIntoTheCurrentTableSkippingUpdatingOrAppending()
+        Dim file As String = SourceDatabase("'螺丝', 12")
+        ProjectTests.Scalar(file, "CREATE TABLE 带键 (_Identify INTEGER PRIMARY KEY, 名称 TEXT, 数量 INTEGER)")
+        ProjectTests.Scalar(file, "INSERT INTO 带键 VALUES (1, '螺丝', 12), (5, '垫片', 3)")
+        For Each sql As String In {"CREATE TABLE 库存 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 名称 TEXT, 数量 INTEGER)", "INSERT INTO 库存 (名称, 数量) VALUES ('螺母', 1)", "INSERT INTO SysTable VALUES ('库存', '库存', '', 99)"}
+            Scalar(sql)
+        Next
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        GlobalProperties.CurrentTable = GlobalProperties.Tables("库存")
+        Dim import = Function(table As String, way As Func(Of ImportTablesForm, RadioButton)) As List(Of String)
+                         Pick(file)
+                         TableTests.OnDialog(Of ImportTablesForm)(Sub(f)
+                                                                      f.lstTables.SelectedItem = table
+                                                                      way(f).Checked = True
+                                                                      f.Button3.PerformClick()
+                                                                  End Sub)
+                         Return JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "数据表", "导入到当前表"))
+                     End Function
+        Assert.Equal({"表""零件""没有主键列_Identify！"}, import("零件", Function(f) f.SkipExistRow))
+        Assert.Empty(import("带键", Function(f) f.SkipExistRow))
+        Assert.Equal("螺母|垫片", Scalar("SELECT group_concat(名称, '|') FROM 库存"))
+        Assert.Empty(import("带键", Function(f) f.UpdateExistRow))
+        Assert.Equal("螺丝|垫片", Scalar("SELECT group_concat(名称, '|') FROM 库存"))
+        Assert.Empty(import("带键", Function(f) f.IgnorePrimaryKey))
+        Assert.Equal(30L, CLng(Scalar("SELECT SUM(数量) FROM 库存")))
+        Assert.Equal(4, GlobalProperties.Tables("库存").Rows.Count)
+    End Sub
+
+    ''' <summary>
     ''' 合并 adds another database's rows to the current table by the columns of the same names;
     ''' Merger's field map takes other names, and a map of a column the source lacks is told.
     ''' </summary>

@@ -421,5 +421,37 @@ Namespace Syscmd
                 Told(Sub() m.Merge())
             End Using
         End Sub
+
+        '菜单：数据表|导入导出|导入到当前表
+        ''' <summary>
+        ''' Rows of a table of another SQLite file (ImportTablesForm) into the current table by its
+        ''' columns of the same names: all appended with new keys, or by _Identify those whose key the
+        ''' table has skipped or updated.
+        ''' </summary>
+        Public Sub ImportIntoTable()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing Then Return
+            Using f As New ImportTablesForm
+                If f.dlg.ShowDialog() <> DialogResult.OK OrElse f.ShowDialog() <> DialogResult.OK Then Return
+                Dim source As System.Data.DataTable = f._importData.Tables(0), name As String = t.DataTable.Name
+                Dim keyed As Boolean = Not f.IgnorePrimaryKey.Checked
+                If keyed AndAlso Not source.Columns.Contains("_Identify") Then
+                    MessageBox.Show("表""" & source.TableName & """没有主键列_Identify！", "导入导出", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return
+                End If
+                Dim cols As String() = DatabaseColumns(name).Select(Function(c) c(0)).Where(Function(c) source.Columns.Contains(c) AndAlso (keyed OrElse c <> "_Identify")).ToArray()
+                Dim insert As String = "INSERT OR IGNORE INTO [" & name & "] (" & String.Join(", ", cols.Select(Function(c) "[" & c & "]")) & ") VALUES (" & String.Join(", ", cols.Select(Function(c) "?")) & ")"
+                Dim others As String() = cols.Where(Function(c) c <> "_Identify").ToArray()
+                Dim update As String = "UPDATE [" & name & "] SET " & String.Join(", ", others.Select(Function(c) "[" & c & "] = ?")) & " WHERE _Identify = ?"
+                Dim commands As New List(Of OdbcCommand)
+                For Each r As System.Data.DataRow In source.Rows
+                    If f.UpdateExistRow.Checked Then commands.Add(Command(update, others.Select(Function(c) r(c)).Concat({r("_Identify")}).ToArray()))
+                    commands.Add(Command(insert, cols.Select(Function(c) r(c)).ToArray()))
+                Next
+                t.DataTable.Save()
+                RunCommands(commands.ToArray())
+                t.DataTable.Load(True)
+            End Using
+        End Sub
     End Module
 End Namespace
