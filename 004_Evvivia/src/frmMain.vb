@@ -49,6 +49,8 @@ Partial Friend Class frmMain
         "数据表|管理|删除数据表|Table.Delete", "数据表|管理|表间关系|Table.ModifyDataRelation", "数据表|管理|获取全部值|Table.GetAllValue",
         "数据表|管理|状态查看器|Table.StatusViewer", "数据表|管理|刷新|Table.Refresh", "数据表|管理|设置函数字段|Table.SetFunctionColumn", "数据表|管理|表属性|Table.TableProperty",
         "数据表|统计|分组统计|Table.GroupTable", "数据表|统计|交叉统计|Table.CrossTable", "数据表|统计|图表|Table.Chart", "数据表|导航|导航树|Table.FilterTree", "数据表|停靠|停靠|Table.DockSetting",
+        "数据表|导入导出|导入数据库|Table.ImportDatabase", "数据表|导入导出|导入文件|Table.ImportFile", "数据表|导入导出|导入到当前表|Table.ImportIntoTable",
+        "数据表|导入导出|导出到新表|Table.ExportTable", "数据表|导入导出|导出Excel|Table.ExportExcel", "数据表|导入导出|导出文本|Table.ExportText", "数据表|导入导出|合并|Table.MergeData",
         "数据表|打印/报表|打印预览|Table.PrintPreview", "数据表|打印/报表|打印|Table.Print", "数据表|打印/报表|页面设置|Table.PageSetting",
         "数据表|打印/报表|RTF模板|Table.RtfTemplate", "数据表|打印/报表|模板报表|Table.ExcelReport",
         "列|数据列|插入数据列|Column.InsertDataColumn", "列|数据列|追加数据列|Column.AddDataColumn",
