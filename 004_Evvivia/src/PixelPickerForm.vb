@@ -264,6 +264,7 @@ Partial Friend Class PixelPickerForm
             s.ChildCtl = p.ChildControl
             s._Holder = p
             s.Name = p.Name
+            ProjectCode.ReadObjectEvents(s, p.DataRow("Id").ToString())
             _propertyDefinitions(p.Key) = s
         End If
         Return DirectCast(_propertyDefinitions(p.Key), ControlPropertyBase)
@@ -274,8 +275,12 @@ Partial Friend Class PixelPickerForm
     ''' </summary>
     Friend Sub ShowSheets()
         Dim grid As PropertyGrid = DirectCast(Me.MdiParent, frmMdi).ControlPropertyGrid
-        If _formProperty Is Nothing Then _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
+        If _formProperty Is Nothing Then
+            _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
+            ProjectCode.ReadObjectEvents(_formProperty, _dataRow("Id").ToString())
+        End If
         grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
+        DirectCast(Me.MdiParent, frmMdi).ControlEventGrid.SelectedObjects = grid.SelectedObjects
         PlaceSizer()
     End Sub
 
@@ -451,10 +456,16 @@ Partial Friend Class PixelPickerForm
     End Function
 
     ''' <summary>
-    ''' 保存: the form's rows (its own, then its controls' in their order) take the place of its
-    ''' rows in SysForm, and the run-time form is built from them again.
+    ''' 保存: the event code of the form and its controls is kept and compiled, the form's rows (its
+    ''' own, then its controls' in their order) take the place of its rows in SysForm, and the
+    ''' run-time form is built from them again.
     ''' </summary>
     Friend Sub Save()
+        If _formProperty IsNot Nothing Then ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
+        For Each p As ControlPanel In Me.Panels.Where(Function(x) _propertyDefinitions.ContainsKey(x.Key))
+            ProjectCode.SaveObjectEvents(_propertyDefinitions(p.Key), p.DataRow("Id").ToString())
+        Next
+        ProjectCode.Compile()
         ProjectLoader.SaveForm(_dataRow.BaseDataRow, DropRemoved())
     End Sub
 

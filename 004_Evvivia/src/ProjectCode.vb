@@ -9,7 +9,8 @@ Imports Microsoft.CodeAnalysis.VisualBasic
 ''' shared code (VBCode, the body of a module whose public members event code and the command window
 ''' call), the assemblies it is compiled against (References, one file a line, found in the project's
 ''' folder, the program's or the framework's) and the event code of the project and of its tables
-''' (Event.Project.AfterOpenProject, Event.维修工单.AfterEdit). Roslyn compiles them in process into
+''' (Event.Project.AfterOpenProject, Event.维修工单.AfterEdit) and of the designed forms, controls and
+''' ribbon items (ObjectEvent.Click_1a2b3c4d). Roslyn compiles them in process into
 ''' ScriptAssembly when the project opens and after each change; a table's event code is a module
 ''' bound to its grid as the loader binds a part's handlers. An error is shown with its place and line;
 ''' the project goes on without that code.
@@ -18,6 +19,9 @@ Friend Module ProjectCode
 
     Friend Const SharedCodeKey As String = "VBCode", ReferencesKey As String = "References", EventKeyPrefix As String = "Event."
     Friend Const FunctionColumnsPrefix As String = "FunctionColumns.", ColumnCodePrefix As String = "ColumnCode."
+    ' The event code of a designed form, control or ribbon item: ObjectEvent.<Event>_<id>, compiled as
+    ' the Sub <Event>_<id> of the module ObjectEvents and bound as the parts' handlers of that name.
+    Friend Const ObjectEventPrefix As String = "ObjectEvent.", ObjectEventsModule As String = "ObjectEvents"
 
     ''' <summary>The errors of the last compile of the project's code, each "place 第n行: message".</summary>
     Friend Errors As New List(Of String)
@@ -183,6 +187,9 @@ Friend Module ProjectCode
                 pieces.Add((o.Name & "." & p.Name, "Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
             Next
         Next
+        For Each pair As KeyValuePair(Of String, String) In ObjectEventCode("").Where(Function(x) x.Value.Trim() <> "")
+            pieces.Add((pair.Key, "Partial Public Module " & ObjectEventsModule & vbLf & "Public Sub " & pair.Key & "(ByVal e)", pair.Value, "End Sub" & vbLf & "End Module"))
+        Next
         ColumnModules.Clear()
         For Each dt As DataTable In If(GlobalProperties.DataTables, New DataTableCollection)
             For Each c As String In FunctionColumns(dt.Name)
@@ -211,6 +218,62 @@ Friend Module ProjectCode
         End If
         If Errors.Count > 0 Then MessageBox.Show(String.Join(vbCrLf, Errors), "项目代码有错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Return Errors
+    End Function
+
+    ''' <summary>
+    ''' The kept event code of designed objects by handler name (Click_1a2b3c4d), those of the id given
+    ''' or all ("").
+    ''' </summary>
+    Friend Function ObjectEventCode(ByVal id As String) As Dictionary(Of String, String)
+        Dim code As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Using connection As OdbcConnection = service.NewConnection(), command As New OdbcCommand("SELECT Name, Config FROM [" & ProjectConfigTableName & "] WHERE Name LIKE ?", connection)
+            command.Parameters.AddWithValue("@Name", ObjectEventPrefix & "%" & If(id = "", "", "_" & id))
+            connection.Open()
+            Using reader As OdbcDataReader = command.ExecuteReader()
+                While reader.Read()
+                    code(reader.GetString(0).Substring(ObjectEventPrefix.Length)) = Convert.ToString(reader.GetValue(1))
+                End While
+            End Using
+        End Using
+        Return code
+    End Function
+
+    ''' <summary>
+    ''' Reads the kept code of the object's events (its designer sheet's event properties) into them.
+    ''' </summary>
+    Friend Sub ReadObjectEvents(ByVal target As Object, ByVal id As String)
+        Dim code As Dictionary(Of String, String) = ObjectEventCode(id)
+        For Each p As PropertyInfo In EventProperties(target).Where(Function(x) x.CanWrite AndAlso code.ContainsKey(x.Name & "_" & id))
+            p.SetValue(target, New EventString(code(p.Name & "_" & id)))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the code of the object's event properties with the project.
+    ''' </summary>
+    Friend Sub SaveObjectEvents(ByVal target As Object, ByVal id As String)
+        Dim kept As Dictionary(Of String, String) = ObjectEventCode(id)
+        For Each p As PropertyInfo In EventProperties(target)
+            Dim code As String = CType(DirectCast(p.GetValue(target), EventString), String)
+            If code <> "" OrElse kept.ContainsKey(p.Name & "_" & id) Then SaveConfigValue(ObjectEventPrefix & p.Name & "_" & id, code)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The compiled handlers of the designed objects' event code.
+    ''' </summary>
+    Friend Function ObjectHandlers() As MethodInfo()
+        Dim t As Type = ScriptAssembly?.GetType(ObjectEventsModule)
+        Return If(t Is Nothing, {}, t.GetMethods(BindingFlags.Public Or BindingFlags.Static Or BindingFlags.DeclaredOnly))
+    End Function
+
+    ''' <summary>
+    ''' The handler of the current compile that takes the place of a replaced designed object's
+    ''' handler (its form or ribbon item stays bound to the old one); Nothing for other code.
+    ''' </summary>
+    Friend Function Renewed(ByVal method As MethodInfo) As MethodInfo
+        If method.DeclaringType.Name <> ObjectEventsModule Then Return Nothing
+        Return ObjectHandlers().FirstOrDefault(Function(m) m.Name = method.Name)
     End Function
 
     ''' <summary>

@@ -123,10 +123,10 @@ Friend Module ProjectLoader
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
+        ProjectCode.Load()
         ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
         If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
         If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
-        ProjectCode.Load()
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
@@ -220,10 +220,12 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
-    ''' Runs a user-code handler; an error in it is reported and does not stop the program.
+    ''' Runs a user-code handler; an error in it is reported and does not stop the program. Of the
+    ''' project's code replaced by a later compile only a designed object's handler runs, in its new version.
     ''' </summary>
     Friend Sub RunUserCode(ByVal method As MethodInfo, ByVal e As Object)
-        If ProjectCode.IsReplaced(method) Then Return
+        If ProjectCode.IsReplaced(method) Then method = ProjectCode.Renewed(method)
+        If method Is Nothing Then Return
         Try
             method.Invoke(Nothing, {e})
         Catch ex As TargetInvocationException
@@ -318,7 +320,7 @@ Friend Module ProjectLoader
     ''' Builds the form of one Type 229 row of the SysForm rows (see BuildForms).
     ''' </summary>
     Private Function BuildForm(ByVal formRow As System.Data.DataRow, ByVal rows As System.Data.DataTable, ByVal code As Type, ByVal tables As System.Data.DataTable) As WinForm.Form
-        Dim handlers As ILookup(Of String, MethodInfo) = code.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(m) m.Name.Contains("_")) _
+        Dim handlers As ILookup(Of String, MethodInfo) = code.GetMethods(BindingFlags.Public Or BindingFlags.Static).Concat(ProjectCode.ObjectHandlers()).Where(Function(m) m.Name.Contains("_")) _
             .ToLookup(Function(m) m.Name.Substring(m.Name.LastIndexOf("_"c) + 1), StringComparer.OrdinalIgnoreCase)
         Dim name As String = formRow("Name").ToString()
         Dim f As New WinForm.Form(name, formRow("Text").ToString(), CInt(formRow("Width")), CInt(formRow("Height")))
@@ -668,7 +670,7 @@ Friend Module ProjectLoader
             Next
         End If
         If list.Count = 0 AndAlso Not TypeOf item Is C1.Win.C1Ribbon.RibbonMenu Then
-            Dim click As MethodInfo = Handler(code, "Click_" & id)
+            Dim click As MethodInfo = If(Handler(code, "Click_" & id), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = "Click_" & id))
             Dim wrapper As New RibbonMenu.Button With {._nativeItem = item, .RibbonButton = TryCast(item, C1.Win.C1Ribbon.RibbonButton)}
             If click IsNot Nothing Then
                 AddHandler item.Click, Sub() RunUserCode(click, New RibbonButtonEventArgs(wrapper))

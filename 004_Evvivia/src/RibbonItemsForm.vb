@@ -6,8 +6,9 @@ Imports Evvivia.RibbonMenu
 ''' 功能区设计: edits the project's ribbon rows (DataTable, a copy of SysRibbon): tabs, their
 ''' groups and items of each kind, the lists of combo boxes and menus, and the context menus. The
 ''' list shows the rows as a tree; the property pages show the selected item's properties and events
-''' (its designer class, found by CodeCategory) and the handler that runs an event. 确定 saves the rows
-''' to SysRibbon and builds the project's tabs again; 预览 builds them without saving.
+''' (its designer class, found by CodeCategory) and the handler that runs an event, or its event code
+''' (kept with the project's code, ProjectCode). 确定 saves the rows and the event code to SysRibbon and
+''' the project and builds the project's tabs again; 预览 builds them without saving.
 ''' </summary>
 Partial Friend Class RibbonItemsForm
 
@@ -143,6 +144,7 @@ Partial Friend Class RibbonItemsForm
                 Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(name)
                 If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(item, selectedRow(name).ToString())
             Next
+            ProjectCode.ReadObjectEvents(item, selectedRow("Id").ToString())
             items(selectedRow) = item
         End If
         PropertyGrid1.SelectedObject = item
@@ -174,14 +176,36 @@ Partial Friend Class RibbonItemsForm
         ShowHandler(If(e.NewSelection Is Nothing OrElse e.NewSelection.PropertyDescriptor Is Nothing, Nothing, e.NewSelection.PropertyDescriptor.Name))
     End Sub
 
+    ' The event property whose code txtCode edits (Nothing: it shows the part's handler or nothing).
+    Private codeEvent As Reflection.PropertyInfo
+
+    ''' <summary>
+    ''' The part's handler of the event when the part has one, else the item's code of the event,
+    ''' edited in txtCode (or in CodeEditorForm2 from the page).
+    ''' </summary>
     Private Sub ShowHandler(ByVal eventName As String)
+        codeEvent = Nothing
+        txtCode.ReadOnly = True
         txtCode.Clear()
-        If selectedRow Is Nothing OrElse eventName Is Nothing OrElse RibbonCode Is Nothing Then Return
+        If selectedRow Is Nothing OrElse eventName Is Nothing Then Return
         Dim handler As String = eventName & "_" & selectedRow("Id").ToString()
-        Dim part As String = RibbonCode.Assembly.GetName().Name
-        txtCode.Text = If(RibbonCode.GetMethod(handler, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.IgnoreCase) IsNot Nothing,
-                          part & " 的 UserCode." & handler & " 处理此事件。",
-                          "此事件未处理：在 " & part & " 的 UserCode 中写 Public Sub " & handler & "(e) 处理它。")
+        If RibbonCode IsNot Nothing AndAlso RibbonCode.GetMethod(handler, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.IgnoreCase) IsNot Nothing Then
+            txtCode.Text = RibbonCode.Assembly.GetName().Name & " 的 UserCode." & handler & " 处理此事件。"
+            Return
+        End If
+        Dim p As Reflection.PropertyInfo = ProjectCode.EventProperties(PropertyGrid2.SelectedObject).FirstOrDefault(Function(x) x.Name = eventName)
+        If p Is Nothing Then Return
+        txtCode.Text = CType(DirectCast(p.GetValue(PropertyGrid2.SelectedObject), EventString), String)
+        txtCode.ReadOnly = Not p.CanWrite
+        codeEvent = p
+    End Sub
+
+    Private Sub txtCode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtCode.TextChanged
+        If codeEvent IsNot Nothing AndAlso codeEvent.CanWrite Then codeEvent.SetValue(PropertyGrid2.SelectedObject, New EventString(txtCode.Text))
+    End Sub
+
+    Private Sub PropertyGrid2_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles PropertyGrid2.PropertyValueChanged
+        ShowHandler(If(e.ChangedItem Is Nothing OrElse e.ChangedItem.PropertyDescriptor Is Nothing, Nothing, e.ChangedItem.PropertyDescriptor.Name))
     End Sub
 
     Private Sub btnAddItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddItem.Click
@@ -307,7 +331,13 @@ Partial Friend Class RibbonItemsForm
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         SyncRows()
-        If Not fromEditor Then SaveRibbon(_mainForm, DataTable)
+        If Not fromEditor Then
+            For Each pair As KeyValuePair(Of System.Data.DataRow, Object) In items.Where(Function(x) x.Key.RowState <> DataRowState.Deleted)
+                ProjectCode.SaveObjectEvents(pair.Value, pair.Key("Id").ToString())
+            Next
+            ProjectCode.Compile()
+            SaveRibbon(_mainForm, DataTable)
+        End If
         previewed = False
         DialogResult = DialogResult.OK
     End Sub

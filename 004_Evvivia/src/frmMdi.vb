@@ -56,9 +56,42 @@ Partial Friend Class frmMdi
         surface.ShowSheets()
     End Sub
 
-    Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ControlPropertyGrid.PropertyValueChanged
+    Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ControlPropertyGrid.PropertyValueChanged, ControlEventGrid.PropertyValueChanged
         _undoRecord = Nothing '有新操作记录时，都应删除以前的
         TryCast(Me.ActiveMdiChild, PixelPickerForm)?.ApplySheets()
+        ShowEventCode()
+    End Sub
+
+    ' True while txtEventCode is being filled with the chosen event's code.
+    Private _showingCode As Boolean
+
+    ''' <summary>
+    ''' The event page: the code of the event chosen in ControlEventGrid (of the selected control or
+    ''' the form) shows in txtEventCode, where it is edited (or in CodeEditorForm2 from the grid).
+    ''' </summary>
+    Private Function ChosenEvent() As System.ComponentModel.PropertyDescriptor
+        Dim item As GridItem = ControlEventGrid.SelectedGridItem
+        If item Is Nothing OrElse item.PropertyDescriptor Is Nothing OrElse item.PropertyDescriptor.PropertyType IsNot GetType(EventString) Then Return Nothing
+        Return item.PropertyDescriptor
+    End Function
+
+    Private Sub ShowEventCode() Handles ControlEventGrid.SelectedGridItemChanged, ControlEventGrid.SelectedObjectsChanged
+        Dim chosen As System.ComponentModel.PropertyDescriptor = ChosenEvent()
+        _showingCode = True
+        txtEventCode.ReadOnly = chosen Is Nothing OrElse chosen.IsReadOnly
+        txtEventCode.Text = If(chosen Is Nothing OrElse ControlEventGrid.SelectedObject Is Nothing, "", Convert.ToString(chosen.GetValue(ControlEventGrid.SelectedObject)))
+        _showingCode = False
+    End Sub
+
+    ''' <summary>
+    ''' The code typed is the chosen event's code of the selected objects.
+    ''' </summary>
+    Private Sub txtEventCode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtEventCode.TextChanged
+        Dim chosen As System.ComponentModel.PropertyDescriptor = ChosenEvent()
+        If _showingCode OrElse chosen Is Nothing OrElse chosen.IsReadOnly Then Return
+        For Each o As Object In If(ControlEventGrid.SelectedObjects, {})
+            chosen.SetValue(o, New EventString(txtEventCode.Text))
+        Next
     End Sub
 
     ''' <summary>
