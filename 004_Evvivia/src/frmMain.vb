@@ -43,6 +43,7 @@ Partial Friend Class frmMain
     ''' </summary>
     Private Shared ReadOnly DevelopEntries As String() = {
         "数据表|数据表|新建数据表|Table.AddDataTable", "数据表|数据表|修改表结构|Table.ModiStructure",
+        "数据表|外部数据|数据源|Table.DataSources",
         "数据表|外部数据|新建外部表|Table.AddOuterTable", "数据表|外部数据|修改外部表设置|Table.ModifyOuterTableSetting",
         "数据表|外部数据|新建外部查询|Table.AddOuterQuery", "数据表|外部数据|修改外部查询设置|Table.ModifyOuterQuerySetting",
         "数据表|内部查询|新建内部查询|Table.AddInnerQuery", "数据表|内部查询|修改内部查询|Table.ModifyInnerQuery",

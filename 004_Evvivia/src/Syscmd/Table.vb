@@ -294,5 +294,18 @@ Namespace Syscmd
             End Using
         End Sub
 
+        '菜单：数据表|数据源
+        ''' <summary>
+        ''' DataSourceListForm: the project's outside data sources; after a change the project opens
+        ''' again so that its connections follow.
+        ''' </summary>
+        Public Sub DataSources()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            Using f As New DataSourceListForm
+                f.ShowDialog()
+                If f._hasChanges Then Reopen(If(t Is Nothing, Nothing, t.DataTable.Name))
+            End Using
+        End Sub
+
     End Module
 End Namespace

@@ -1,0 +1,55 @@
+Imports Evvivia
+
+''' <summary>
+''' Outside data sources, outside tables and queries, inner queries and partial loading, run from the
+''' 数据表 tab's entries with their dialogs filled as a user does; the outside source is a SQLite file
+''' of the test's own beside the project.
+''' </summary>
+Public Class OuterDataTests
+    Inherits JobTests
+
+    Private ReadOnly _source As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "外部.db")
+
+    ''' <summary>The outside file with a table 零件 (编号 key, 名称, 数量) of three rows, kept as the source 外部 of the project.</summary>
+    Private Sub MakeSource(ByVal kept As Boolean)
+        For Each sql As String In {"CREATE TABLE 零件 (编号 INTEGER PRIMARY KEY, 名称 TEXT, 数量 INTEGER)",
+                                   "INSERT INTO 零件 VALUES (1, '螺丝', 12), (2, '垫片', 3), (3, '弹簧', 7)"}
+            ProjectTests.Scalar(_source, sql)
+        Next
+        If Not kept Then Return
+        Scalar("INSERT INTO SysOuterSource VALUES ('外部', 'Driver=SQLite3;Database={ProjectPath}/外部.db')")
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+    End Sub
+
+    <Fact>
+    Public Sub DataSourceIsSavedAndTestedAWrongPathReported()
+        MakeSource(False)
+        Dim failed As List(Of String) = Nothing, passed As List(Of String) = Nothing
+        TableTests.OnDialog(Of DataSourceListForm)(
+            Sub(f)
+                TableTests.OnDialog(Of CreatorDialogForm)(
+                    Sub(d)
+                        d.TextBox1.Text = "外部"
+                        TableTests.OnDialog(Of CreatorForm)(
+                            Sub(c)
+                                c.TextBox1.Text = "Driver=SQLite3;Database={ProjectPath}/没有的文件夹/外部.db"
+                                failed = JobFormTests.Answering(DialogResult.OK, Sub() c.btnTest.PerformClick())
+                                c.TextBox1.Text = "Driver=SQLite3;Database={ProjectPath}/外部.db"
+                                c.btnOK.PerformClick()
+                            End Sub)
+                        d.btnCreator.PerformClick()
+                        d.btnOK.PerformClick()
+                    End Sub)
+                f.Add.PerformClick()
+                passed = JobFormTests.Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
+                f.btnClose.PerformClick()
+            End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "数据源")
+        Assert.StartsWith("连接失败", failed.Single())
+        Assert.Equal("连接成功。", passed.Single())
+        Assert.Equal("Driver=SQLite3;Database={ProjectPath}/外部.db", Scalar("SELECT Config FROM SysOuterSource WHERE Name = '外部'"))
+        Assert.Equal(3L, Convert.ToInt64(New SQLCommand With {.ConnectionName = "外部", .CommandText = "SELECT COUNT(*) FROM {零件}"}.ExecuteScalar()))
+    End Sub
+
+End Class
