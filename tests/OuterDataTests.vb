@@ -17,7 +17,7 @@ Public Class OuterDataTests
             ProjectTests.Scalar(_source, sql)
         Next
         If Not kept Then Return
-        Scalar("INSERT INTO SysOuterSource VALUES ('外部', 'Driver=SQLite3;Database={ProjectPath}/外部.db')")
+        Syscmd.Table.RunCommands(Syscmd.Table.Command("INSERT INTO SysOuterSource VALUES (?, ?)", "外部", "Driver=SQLite3;Database={ProjectPath}/外部.db"))
         ProjectLoader.CloseProject(_form)
         ProjectLoader.OpenProject(_form, _file)
     End Sub
@@ -50,6 +50,33 @@ Public Class OuterDataTests
         Assert.Equal("连接成功。", passed.Single())
         Assert.Equal("Driver=SQLite3;Database={ProjectPath}/外部.db", Scalar("SELECT Config FROM SysOuterSource WHERE Name = '外部'"))
         Assert.Equal(3L, Convert.ToInt64(New SQLCommand With {.ConnectionName = "外部", .CommandText = "SELECT COUNT(*) FROM {零件}"}.ExecuteScalar()))
+    End Sub
+
+    <Fact>
+    Public Sub OuterTableShowsTopRowsAndSavesAnEditToTheSource()
+        MakeSource(True)
+        TableTests.OnDialog(Of frmOuterTableEditor)(Sub(f)
+                                                        f.cmbDataSource.SelectedItem = "外部"
+                                                        f.cmbSourceTable.SelectedItem = "零件"
+                                                        f.rdoRows.Checked = True
+                                                        f.txtTop.Value = 2
+                                                        f.txtOrder.Text = "数量 DESC"
+                                                        f.btnAccept.PerformClick()
+                                                    End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "新建外部表")
+        Dim t As Table = GlobalProperties.CurrentTable
+        Assert.Equal("零件", _form.MainPages.SelectedTab.Text)
+        Assert.Equal({"螺丝", "弹簧"}, t.Rows.Cast(Of Row)().Select(Function(r) r("名称").ToString()))
+        t.Rows(1)("数量") = 30
+        CommandMenuTests.ClickEntry(_form, "文件", "保存")
+        Assert.Equal(30L, Convert.ToInt64(ProjectTests.Scalar(_source, "SELECT 数量 FROM 零件 WHERE 名称 = '弹簧'")))
+        TableTests.OnDialog(Of frmOuterTableEditor)(Sub(f)
+                                                        f.rdoAllRows.Checked = True
+                                                        f.txtFilter.Text = "数量 < 20"
+                                                        f.btnAccept.PerformClick()
+                                                    End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "修改外部表设置")
+        Assert.Equal({"垫片", "螺丝"}, GlobalProperties.CurrentTable.Rows.Cast(Of Row)().Select(Function(r) r("名称").ToString()).OrderBy(Function(n) n))
     End Sub
 
 End Class

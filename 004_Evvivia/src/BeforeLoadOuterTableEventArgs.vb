@@ -59,5 +59,17 @@ Public Class BeforeLoadOuterTableEventArgs
     ''' </summary>
     Private cancelValue As Boolean
 
+    Friend Sub New(ByVal user As UserInfo, ByVal dataTableName As String, ByVal selectString As String)
+        userValue = user
+        dataTableNameValue = dataTableName
+        selectStringValue = selectString
+    End Sub
+
+    Friend ReadOnly Property Cancelled() As Boolean
+        Get
+            Return cancelValue
+        End Get
+    End Property
+
 
 End Class

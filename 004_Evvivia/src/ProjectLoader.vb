@@ -115,6 +115,7 @@ Friend Module ProjectLoader
             GlobalProperties.Tables.Add(child)
             form.AddChildTable(child)
         Next
+        Syscmd.Table.ShowOuterTables(form, sys.Tables(ProjectConfigTableName))
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next

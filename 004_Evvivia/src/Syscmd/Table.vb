@@ -36,12 +36,13 @@ Namespace Syscmd
 
         '菜单：数据表|新建外部表
         Public Sub AddOuterTable()
-
+            EditOuterTable(Nothing)
         End Sub
 
         '菜单：数据表|修改外部表设置
         Public Sub ModifyOuterTableSetting()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso GetConfigValue(OuterTablePrefix & t.DataTable.Name, "") <> "" Then EditOuterTable(t.DataTable.Name)
         End Sub
 
         '菜单：数据表|新建外部查询
@@ -305,6 +306,73 @@ Namespace Syscmd
                 f.ShowDialog()
                 If f._hasChanges Then Reopen(If(t Is Nothing, Nothing, t.DataTable.Name))
             End Using
+        End Sub
+
+        Friend Const OuterTablePrefix As String = "OuterTable|"
+
+        ''' <summary>
+        ''' frmOuterTableEditor over the outside table of the name (Nothing for a new one, named as its
+        ''' table in the source); its settings kept in SysProject, its page shown.
+        ''' </summary>
+        Private Sub EditOuterTable(ByVal name As String)
+            Using f As New frmOuterTableEditor(If(name Is Nothing, Nothing, frmOuterTableEditor.ReadSettings(GetConfigValue(OuterTablePrefix & name, ""))))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                name = f.Settings("Table")
+                If GetConfigValue(OuterTablePrefix & name, "") = "" AndAlso GlobalProperties.Tables(name) IsNot Nothing Then
+                    MessageBox.Show("已有名为""" & name & """的表。", "外部表", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return
+                End If
+                SaveConfigValue(OuterTablePrefix & name, frmOuterTableEditor.WriteSettings(f.Settings))
+                Reopen(name)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' A new, closed connection to the outside data source of the name.
+        ''' </summary>
+        Friend Function OuterConnection(ByVal source As String) As OdbcConnection
+            Dim c As Connection = GlobalProperties.Connections.FirstOrDefault(Function(x) String.Equals(x.Name, source, StringComparison.OrdinalIgnoreCase))
+            Return If(c Is Nothing, Nothing, New OdbcConnection(OdbcText(c.ConnectionString)))
+        End Function
+
+        ''' <summary>
+        ''' The project's outside tables (OuterTable| rows of SysProject) as pages of the main window:
+        ''' BeforeLoadOuterTable may change the SELECT ([] is the table) or load nothing; the rows are
+        ''' read from the source and, when the source table has a key that is among the fields, the
+        ''' page is editable and its changes are saved back to the source. A source that cannot be
+        ''' read is told to the user.
+        ''' </summary>
+        Friend Sub ShowOuterTables(ByVal form As frmMain, ByVal config As System.Data.DataTable)
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterTablePrefix & "%'")
+                Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
+                Dim name As String = s("Table")
+                Dim e As New BeforeLoadOuterTableEventArgs(GlobalProperties.User, name, frmOuterTableEditor.SelectText(s))
+                ProjectCode.RaiseProjectEvent("BeforeLoadOuterTable", e)
+                If e.Cancelled Then Continue For
+                Dim connection As OdbcConnection = OuterConnection(s("Source"))
+                Dim dt As New DataTable With {.BaseTable = New System.Data.DataTable(name), .Caption = name, .SEQUENCE = s("SEQUENCE")}
+                Dim keys As New System.Data.DataTable
+                Try
+                    If connection Is Nothing Then Throw New ArgumentException("没有名为 " & s("Source") & " 的数据源")
+                    dt._Adapter = New OdbcDataAdapter(e.SelectString.Replace("[]", "[" & name & "]"), connection)
+                    DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
+                    DataTable.FillTable(New OdbcCommand("SELECT name FROM pragma_table_info('" & name.Replace("'", "''") & "') WHERE pk > 0 ORDER BY pk", connection), keys)
+                Catch ex As Exception
+                    MessageBox.Show("外部表""" & name & """无法加载：" & ex.Message, "外部表", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Continue For
+                End Try
+                Dim keyNames As List(Of String) = keys.Rows.Cast(Of System.Data.DataRow)().Select(Function(k) k(0).ToString()).ToList()
+                Dim editable As Boolean = keyNames.Count > 0 AndAlso keyNames.All(Function(k) dt.BaseTable.Columns.Contains(k))
+                If editable Then dt.BaseTable.PrimaryKey = keyNames.Select(Function(k) dt.BaseTable.Columns(k)).ToArray()
+                GlobalProperties.DataTables.Add(dt)
+                Dim t As New Evvivia.Table(name, name)
+                GlobalProperties.Tables.Add(t)
+                t.AllowEdit = editable
+                t.Grid.Dock = DockStyle.Fill
+                Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = name, .Text = name}
+                page.Controls.Add(t.Grid)
+                form.MainPages.TabPages.Add(page)
+            Next
         End Sub
 
     End Module
