@@ -79,4 +79,31 @@ Public Class OuterDataTests
         Assert.Equal({"垫片", "螺丝"}, GlobalProperties.CurrentTable.Rows.Cast(Of Row)().Select(Function(r) r("名称").ToString()).OrderBy(Function(n) n))
     End Sub
 
+    <Fact>
+    Public Sub OuterQueryIsPreviewedAndShownReadOnly()
+        MakeSource(True)
+        Dim preview As String = Nothing
+        TableTests.OnDialog(Of SqlQueryForm)(Sub(f)
+                                                 f.cmbDataSource.SelectedItem = "外部"
+                                                 f.txtSql.Text = "SELECT 名称, 数量 * 2 AS 双倍 FROM 零件 WHERE 数量 > 5"
+                                                 TableTests.OnDialog(Of GridRefreshForm)(Sub(g)
+                                                                                             preview = g.Text
+                                                                                             g.Close()
+                                                                                         End Sub)
+                                                 f.btnPreview.PerformClick()
+                                                 TableTests.OnDialog(Of NewTableForm)(Sub(n)
+                                                                                          n.txtName.Text = "大件"
+                                                                                          n.txtCaption.Text = "大件查询"
+                                                                                          n.btnAccept.PerformClick()
+                                                                                      End Sub)
+                                                 f.btnOk.PerformClick()
+                                             End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "新建外部查询")
+        Assert.Equal("预览 (2 行)", preview)
+        Assert.Equal("大件查询", _form.MainPages.SelectedTab.Text)
+        Dim t As Table = GlobalProperties.Tables("大件")
+        Assert.False(t.AllowEdit)
+        Assert.Equal({"螺丝|24", "弹簧|14"}, t.Rows.Cast(Of Row)().Select(Function(r) r("名称").ToString() & "|" & r("双倍").ToString()))
+    End Sub
+
 End Class

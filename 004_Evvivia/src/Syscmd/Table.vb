@@ -47,12 +47,13 @@ Namespace Syscmd
 
         '菜单：数据表|新建外部查询
         Public Sub AddOuterQuery()
-
+            EditOuterQuery(Nothing)
         End Sub
 
         '菜单：数据表|修改外部查询设置
         Public Sub ModifyOuterQuerySetting()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso GetConfigValue(OuterQueryPrefix & t.DataTable.Name, "") <> "" Then EditOuterQuery(t.DataTable.Name)
         End Sub
 
         '菜单：数据表|新建内部查询
@@ -336,12 +337,38 @@ Namespace Syscmd
         End Function
 
         ''' <summary>
-        ''' The project's outside tables (OuterTable| rows of SysProject) as pages of the main window:
+        ''' The project's outside tables (OuterTable| rows of SysProject) as pages of the main window,
+        ''' then its outside queries (OuterQuery| rows) as read-only pages. For a table:
         ''' BeforeLoadOuterTable may change the SELECT ([] is the table) or load nothing; the rows are
         ''' read from the source and, when the source table has a key that is among the fields, the
         ''' page is editable and its changes are saved back to the source. A source that cannot be
         ''' read is told to the user.
         ''' </summary>
+        Friend Const OuterQueryPrefix As String = "OuterQuery|"
+
+        ''' <summary>
+        ''' SqlQueryForm over the outside query of the name (Nothing for a new one, then named and
+        ''' captioned in NewTableForm); kept in SysProject as OuterQuery|name, its page shown.
+        ''' </summary>
+        Private Sub EditOuterQuery(ByVal name As String)
+            Dim s As Dictionary(Of String, String) = If(name Is Nothing, Nothing, frmOuterTableEditor.ReadSettings(GetConfigValue(OuterQueryPrefix & name, "")))
+            Using f As New SqlQueryForm(If(s Is Nothing, Nothing, New QueryBuilder With {.ConnectionName = s("Source"), .SelectString = s("Sql")}))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                If s Is Nothing Then
+                    Using n As New NewTableForm With {.TableNames = ExistingTableNames().Concat(GlobalProperties.Tables.Cast(Of Evvivia.Table)().Select(Function(x) x._name)).ToList(), .Text = "新建外部查询"}
+                        n.ShowDialog()
+                        If Not n.Accepted Then Return
+                        name = n.txtName.Text.Trim()
+                        s = New Dictionary(Of String, String) From {{"Caption", If(n.txtCaption.Text.Trim() = "", name, n.txtCaption.Text.Trim())}}
+                    End Using
+                End If
+                s("Source") = f.Query.ConnectionName
+                s("Sql") = f.Query.SelectString
+                SaveConfigValue(OuterQueryPrefix & name, frmOuterTableEditor.WriteSettings(s))
+                Reopen(name)
+            End Using
+        End Sub
+
         Friend Sub ShowOuterTables(ByVal form As frmMain, ByVal config As System.Data.DataTable)
             For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterTablePrefix & "%'")
                 Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
@@ -373,6 +400,23 @@ Namespace Syscmd
                 page.Controls.Add(t.Grid)
                 form.MainPages.TabPages.Add(page)
             Next
+            ' The outside queries: read-only pages of their rows.
+            Dim selected As C1.Win.C1Command.C1DockingTabPage = form.MainPages.SelectedTab
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterQueryPrefix & "%'")
+                Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
+                Dim rows As New fxDataSource
+                Try
+                    Using connection As OdbcConnection = OuterConnection(s("Source"))
+                        If connection Is Nothing Then Throw New ArgumentException("没有名为 " & s("Source") & " 的数据源")
+                        DataTable.FillTable(New OdbcCommand(s("Sql"), connection), rows)
+                    End Using
+                Catch ex As Exception
+                    MessageBox.Show("外部查询""" & s("Caption") & """无法加载：" & ex.Message, "外部查询", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Continue For
+                End Try
+                rows.Show(form, r("Name").ToString().Substring(OuterQueryPrefix.Length), s("Caption"))
+            Next
+            If selected IsNot Nothing Then form.MainPages.SelectedTab = selected
         End Sub
 
     End Module
