@@ -106,4 +106,23 @@ Public Class OuterDataTests
         Assert.Equal({"螺丝|24", "弹簧|14"}, t.Rows.Cast(Of Row)().Select(Function(r) r("名称").ToString() & "|" & r("双倍").ToString()))
     End Sub
 
+    <Fact>
+    Public Sub InnerQueryJoinsTwoProjectTablesIntoAPage()
+        TableTests.OnDialog(Of frmJoinTableBuilder)(Sub(f)
+                                                        f.Tables.Rows.Add("售出配件")
+                                                        f.Tables.Rows.Add("维修工单", "内连接", "工单编号", "售出配件", "工单编号")
+                                                        f.Columns.Rows.Add("售出配件.产品名称")
+                                                        f.Columns.Rows.Add("维修工单.客户姓名", "客户")
+                                                        f.txtOrder.Text = "产品名称"
+                                                        TableTests.OnDialog(Of NewTableForm)(Sub(n)
+                                                                                                 n.txtName.Text = "配件客户"
+                                                                                                 n.btnAccept.PerformClick()
+                                                                                             End Sub)
+                                                        f.btnOK.PerformClick()
+                                                    End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "新建内部查询")
+        Assert.Equal("配件客户", _form.MainPages.SelectedTab.Text)
+        Assert.Equal({"排水泵|陈女士", "进水阀|陈女士"}, GlobalProperties.Tables("配件客户").Rows.Cast(Of Row)().Select(Function(r) r("产品名称").ToString() & "|" & r("客户").ToString()))
+    End Sub
+
 End Class

@@ -2,6 +2,12 @@ Option Compare Text
 
 Imports System.Data.Odbc
 
+''' <summary>
+''' An inner query: the project's tables (or an outside source's) joined in grdTables (the first
+''' row is the base table, each other row a table joined by its column to a column of a table
+''' above, 内连接 or 左连接), the columns of grdColumns (none for every column, _Identify only
+''' with chkSysColumns), condition, order, first N rows and DISTINCT. Settings are lines key=value.
+''' </summary>
 Partial Public Class frmJoinTableBuilder
     Inherits System.Windows.Forms.Form
 
@@ -12,5 +18,101 @@ Partial Public Class frmJoinTableBuilder
     ''' builder.
     ''' </summary>
     Private dropDownForm As TreeDropDownForm2
+
+    Friend Const ProjectSource As String = "(本项目)"
+    Friend ReadOnly Tables As New System.Data.DataTable
+    Friend ReadOnly Columns As New System.Data.DataTable
+    ''' <summary>The settings confirmed with 确定; Nothing when cancelled.</summary>
+    Friend Settings As Dictionary(Of String, String)
+
+    Friend Sub New(ByVal settings As Dictionary(Of String, String))
+        InitializeComponent()
+        For Each c As String In {"表", "连接", "列", "关联表", "关联列"}
+            Tables.Columns.Add(c)
+        Next
+        Columns.Columns.Add("列") : Columns.Columns.Add("标题")
+        grdTables.DataSource = Tables
+        grdColumns.DataSource = Columns
+        cmbDataSource.Items.Add(ProjectSource)
+        For Each c As Connection In GlobalProperties.Connections
+            cmbDataSource.Items.Add(c.Name)
+        Next
+        cmbDataSource.SelectedIndex = 0
+        If settings Is Nothing Then Return
+        cmbDataSource.SelectedItem = settings("Source")
+        For Each r As String In settings("Tables").Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+            Tables.Rows.Add(r.Split(","c))
+        Next
+        For Each r As String In settings("Columns").Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+            Columns.Rows.Add(r.Split(","c))
+        Next
+        txtFilter.Text = settings("Filter") : txtOrder.Text = settings("Order") : txtTop.Text = settings("Top")
+        chkDistinct.Checked = settings("Distinct") = "True" : chkSysColumns.Checked = settings("SysColumns") = "True"
+    End Sub
+
+    Private Sub cmbDataSource_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDataSource.SelectedIndexChanged
+        connection = If(cmbDataSource.SelectedIndex = 0, NewConnection(), Syscmd.Table.OuterConnection(CStr(cmbDataSource.SelectedItem)))
+    End Sub
+
+    Private Function Current() As Dictionary(Of String, String)
+        Dim text = Function(t As System.Data.DataTable) String.Join(";", t.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) v.ToString().Trim()))))
+        Dim s As New Dictionary(Of String, String) From {{"Source", CStr(cmbDataSource.SelectedItem)}, {"Tables", text(Tables)}, {"Columns", text(Columns)},
+            {"Filter", txtFilter.Text.Trim()}, {"Order", txtOrder.Text.Trim()}, {"Top", txtTop.Text.Trim()}, {"Distinct", chkDistinct.Checked.ToString()}, {"SysColumns", chkSysColumns.Checked.ToString()}}
+        s("Sql") = SelectText(s)
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' The SELECT of the settings; a column name two tables share is named 表.列 in the result.
+    ''' </summary>
+    Private Function SelectText(ByVal s As Dictionary(Of String, String)) As String
+        Dim rows As List(Of String()) = Tables.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r.ItemArray.Select(Function(v) v.ToString().Trim()).ToArray()).ToList()
+        If rows.Count = 0 OrElse rows(0)(0) = "" Then Throw New ArgumentException("请在第一行输入基础表。")
+        Dim picked As New List(Of String())
+        For Each r As System.Data.DataRow In Columns.Rows
+            Dim parts As String() = r(0).ToString().Trim().Split("."c)
+            If parts.Length = 2 Then picked.Add({parts(0), parts(1), r(1).ToString().Trim()})
+        Next
+        If picked.Count = 0 Then
+            For Each t As String() In rows
+                Dim names As New System.Data.DataTable
+                DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & t(0) & "] LIMIT 0", connection), names)
+                picked.AddRange(names.Columns.Cast(Of DataColumn)().Where(Function(c) chkSysColumns.Checked OrElse c.ColumnName <> "_Identify").Select(Function(c) {t(0), c.ColumnName, ""}))
+            Next
+        End If
+        Dim doubled As List(Of String) = picked.GroupBy(Function(c) c(1)).Where(Function(g) g.Count() > 1).Select(Function(g) g.Key).ToList()
+        Dim sql As String = "SELECT " & If(s("Distinct") = "True", "DISTINCT ", "") &
+            String.Join(", ", picked.Select(Function(c) "[" & c(0) & "].[" & c(1) & "] AS [" & If(c(2) <> "", c(2), If(doubled.Contains(c(1)), c(0) & "." & c(1), c(1))) & "]")) & " FROM [" & rows(0)(0) & "]"
+        For Each t As String() In rows.Skip(1)
+            sql &= If(t(1) = "左连接", " LEFT JOIN [", " INNER JOIN [") & t(0) & "] ON [" & t(0) & "].[" & t(2) & "] = [" & t(3) & "].[" & t(4) & "]"
+        Next
+        If s("Filter") <> "" Then sql &= " WHERE " & s("Filter")
+        If s("Order") <> "" Then sql &= " ORDER BY " & s("Order")
+        If s("Top") <> "" Then sql &= " LIMIT " & CInt(s("Top"))
+        Return sql
+    End Function
+
+    Private Sub btnPreview_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPreview.Click
+        Dim s As Dictionary(Of String, String)
+        Try
+            s = Current()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End Try
+        Using f As New GridRefreshForm(connection, s("Sql"))
+            f.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        Try
+            Settings = Current()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End Try
+        DialogResult = DialogResult.OK
+    End Sub
 
 End Class

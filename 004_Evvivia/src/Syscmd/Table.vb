@@ -58,11 +58,12 @@ Namespace Syscmd
 
         '菜单：数据表|新建内部查询
         Public Sub AddInnerQuery()
-
+            EditInnerQuery(Nothing)
         End Sub
 
         Public Sub ModifyInnerQuery()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso GetConfigValue(InnerQueryPrefix & t.DataTable.Name, "") <> "" Then EditInnerQuery(t.DataTable.Name)
         End Sub
 
         ''' <summary>
@@ -338,7 +339,7 @@ Namespace Syscmd
 
         ''' <summary>
         ''' The project's outside tables (OuterTable| rows of SysProject) as pages of the main window,
-        ''' then its outside queries (OuterQuery| rows) as read-only pages. For a table:
+        ''' then its outside and inner queries (OuterQuery|, InnerQuery| rows) as read-only pages. For a table:
         ''' BeforeLoadOuterTable may change the SELECT ([] is the table) or load nothing; the rows are
         ''' read from the source and, when the source table has a key that is among the fields, the
         ''' page is editable and its changes are saved back to the source. A source that cannot be
@@ -365,6 +366,31 @@ Namespace Syscmd
                 s("Source") = f.Query.ConnectionName
                 s("Sql") = f.Query.SelectString
                 SaveConfigValue(OuterQueryPrefix & name, frmOuterTableEditor.WriteSettings(s))
+                Reopen(name)
+            End Using
+        End Sub
+
+        Friend Const InnerQueryPrefix As String = "InnerQuery|"
+
+        ''' <summary>
+        ''' frmJoinTableBuilder over the inner query of the name (Nothing for a new one, then named
+        ''' and captioned in NewTableForm); kept in SysProject as InnerQuery|name, its page shown.
+        ''' </summary>
+        Private Sub EditInnerQuery(ByVal name As String)
+            Dim s As Dictionary(Of String, String) = If(name Is Nothing, Nothing, frmOuterTableEditor.ReadSettings(GetConfigValue(InnerQueryPrefix & name, "")))
+            Using f As New frmJoinTableBuilder(s)
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                Dim caption As String = If(s Is Nothing, Nothing, s("Caption"))
+                If name Is Nothing Then
+                    Using n As New NewTableForm With {.TableNames = ExistingTableNames().Concat(GlobalProperties.Tables.Cast(Of Evvivia.Table)().Select(Function(x) x._name)).ToList(), .Text = "新建内部查询"}
+                        n.ShowDialog()
+                        If Not n.Accepted Then Return
+                        name = n.txtName.Text.Trim()
+                        caption = If(n.txtCaption.Text.Trim() = "", name, n.txtCaption.Text.Trim())
+                    End Using
+                End If
+                f.Settings("Caption") = caption
+                SaveConfigValue(InnerQueryPrefix & name, frmOuterTableEditor.WriteSettings(f.Settings))
                 Reopen(name)
             End Using
         End Sub
@@ -400,21 +426,21 @@ Namespace Syscmd
                 page.Controls.Add(t.Grid)
                 form.MainPages.TabPages.Add(page)
             Next
-            ' The outside queries: read-only pages of their rows.
+            ' The outside and inner queries: read-only pages of their rows.
             Dim selected As C1.Win.C1Command.C1DockingTabPage = form.MainPages.SelectedTab
-            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterQueryPrefix & "%'")
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterQueryPrefix & "%' OR Name LIKE '" & InnerQueryPrefix & "%'")
                 Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
                 Dim rows As New fxDataSource
                 Try
-                    Using connection As OdbcConnection = OuterConnection(s("Source"))
+                    Using connection As OdbcConnection = If(s("Source") = frmJoinTableBuilder.ProjectSource, NewConnection(), OuterConnection(s("Source")))
                         If connection Is Nothing Then Throw New ArgumentException("没有名为 " & s("Source") & " 的数据源")
                         DataTable.FillTable(New OdbcCommand(s("Sql"), connection), rows)
                     End Using
                 Catch ex As Exception
-                    MessageBox.Show("外部查询""" & s("Caption") & """无法加载：" & ex.Message, "外部查询", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("查询""" & s("Caption") & """无法加载：" & ex.Message, "查询", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Continue For
                 End Try
-                rows.Show(form, r("Name").ToString().Substring(OuterQueryPrefix.Length), s("Caption"))
+                rows.Show(form, r("Name").ToString().Substring(r("Name").ToString().IndexOf("|"c) + 1), s("Caption"))
             Next
             If selected IsNot Nothing Then form.MainPages.SelectedTab = selected
         End Sub
