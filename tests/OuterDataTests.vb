@@ -125,4 +125,23 @@ Public Class OuterDataTests
         Assert.Equal({"排水泵|陈女士", "进水阀|陈女士"}, GlobalProperties.Tables("配件客户").Rows.Cast(Of Row)().Select(Function(r) r("产品名称").ToString() & "|" & r("客户").ToString()))
     End Sub
 
+    <Fact>
+    Public Sub LoadTreeLoadsOneBranchThenAll()
+        GlobalProperties.CurrentTable = GlobalProperties.Tables("维修工单")
+        TableTests.OnDialog(Of frmSetLoadTree)(Sub(f)
+                                                   f.TextBox1.Text = "网点|没有的列"
+                                                   Dim shown As List(Of String) = JobFormTests.Answering(DialogResult.OK, Sub() f.Button2.PerformClick())
+                                                   f.TextBox1.Text = If(shown.Count = 1, "网点", "")
+                                                   f.Button2.PerformClick()
+                                               End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "加载树")
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        Dim tree As TreeView = t.Grid.Parent.Controls.OfType(Of TreeView)().Single()
+        Assert.Equal(0, t.DataTable.BaseTable.Rows.Count)
+        tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "张江网点")
+        Assert.Equal({"张江网点", "张江网点"}, t.Rows.Cast(Of Row)().Select(Function(r) r("网点").ToString()))
+        CommandMenuTests.ClickEntry(_form, "数据表", "获取全部值")
+        Assert.Equal(3, t.DataTable.BaseTable.Rows.Count)
+    End Sub
+
 End Class

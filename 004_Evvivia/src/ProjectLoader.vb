@@ -116,6 +116,7 @@ Friend Module ProjectLoader
             form.AddChildTable(child)
         Next
         Syscmd.Table.ShowOuterTables(form, sys.Tables(ProjectConfigTableName))
+        Syscmd.Table.ShowLoadTrees(sys.Tables(ProjectConfigTableName))
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next

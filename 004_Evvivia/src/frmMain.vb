@@ -49,6 +49,7 @@ Partial Friend Class frmMain
         "数据表|内部查询|新建内部查询|Table.AddInnerQuery", "数据表|内部查询|修改内部查询|Table.ModifyInnerQuery",
         "数据表|管理|删除数据表|Table.Delete", "数据表|管理|表间关系|Table.ModifyDataRelation", "数据表|管理|获取全部值|Table.GetAllValue",
         "数据表|管理|状态查看器|Table.StatusViewer", "数据表|管理|刷新|Table.Refresh", "数据表|管理|设置函数字段|Table.SetFunctionColumn",
+        "数据表|管理|加载树|Table.SetLoadTree",
         "数据表|统计|分组统计|Table.GroupTable", "数据表|统计|交叉统计|Table.CrossTable", "数据表|统计|图表|Table.Chart",
         "列|数据列|插入数据列|Column.InsertDataColumn", "列|数据列|追加数据列|Column.AddDataColumn",
         "列|表达式列|插入表达式列|Column.InsertExpressionColumn", "列|表达式列|追加表达式列|Column.AddExpressionColumn", "列|表达式列|取值代码|Column.EditGetValueCode",

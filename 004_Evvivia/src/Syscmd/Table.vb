@@ -99,6 +99,7 @@ Namespace Syscmd
         Public Sub GetAllValue()
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             If t Is Nothing Then Return
+            If GetConfigValue(LoadTreePrefix & t.DataTable.Name, "") <> "" Then t.DataTable.Save() : Reload(t.DataTable)
             For Each c As String In ProjectCode.FunctionColumns(t.DataTable.Name)
                 t.DataTable.DataCols(c).Recalc()
             Next
@@ -306,7 +307,7 @@ Namespace Syscmd
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             Using f As New DataSourceListForm
                 f.ShowDialog()
-                If f._hasChanges Then Reopen(If(t Is Nothing, Nothing, t.DataTable.Name))
+                If f._hasChanges Then Reopen(If(t Is Nothing, Nothing, t._name))
             End Using
         End Sub
 
@@ -443,6 +444,71 @@ Namespace Syscmd
                 rows.Show(form, r("Name").ToString().Substring(r("Name").ToString().IndexOf("|"c) + 1), s("Caption"))
             Next
             If selected IsNot Nothing Then form.MainPages.SelectedTab = selected
+        End Sub
+
+        Friend Const LoadTreePrefix As String = "LoadTree|"
+
+        '菜单：数据表|加载树
+        ''' <summary>
+        ''' frmSetLoadTree over the current table: its load tree kept in SysProject as LoadTree|table
+        ''' (no columns: none), the table opened again with it.
+        ''' </summary>
+        Public Sub SetLoadTree()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing OrElse t.DataTable._Adapter Is Nothing Then Return
+            Dim name As String = t.DataTable.Name
+            Dim kept As String = GetConfigValue(LoadTreePrefix & name, "")
+            Using f As New frmSetLoadTree(t, If(kept = "", Nothing, frmOuterTableEditor.ReadSettings(kept)))
+                f.ShowDialog()
+                If Not f.Accepted Then Return
+                SaveConfigValue(LoadTreePrefix & name, If(f.TextBox1.Text.Trim() = "", "", frmOuterTableEditor.WriteSettings(New Dictionary(Of String, String) From {
+                    {"Columns", f.TextBox1.Text.Trim()}, {"AutoOpen", f.chkAutoOpen.Checked.ToString()}, {"Reverse", f.LoadReverse.Checked.ToString()}})))
+                Reopen(name)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The tables with a load tree: a tree of their columns' values (read from the database)
+        ''' beside the grid, and only the rows of the branch picked loaded - at the start those of
+        ''' the first branch (打开时加载第一个分支) or none. 获取全部值 loads them all.
+        ''' </summary>
+        Friend Sub ShowLoadTrees(ByVal config As System.Data.DataTable)
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & LoadTreePrefix & "%' AND Config <> ''")
+                Dim t As Evvivia.Table = GlobalProperties.Tables(r("Name").ToString().Substring(LoadTreePrefix.Length))
+                If t Is Nothing Then Continue For
+                Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
+                Dim columns As String() = s("Columns").Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(c) "[" & c.Trim() & "]").ToArray()
+                Dim values As New System.Data.DataTable
+                DataTable.FillTable(Command("SELECT DISTINCT " & String.Join(", ", columns) & " FROM [" & t.DataTable.Name & "] ORDER BY " &
+                                            String.Join(", ", columns.Select(Function(c) c & If(s("Reverse") = "True", " DESC", "")))), values)
+                Dim tree As New TreeView With {.Dock = DockStyle.Left, .Width = 160, .HideSelection = False}
+                For Each v As System.Data.DataRow In values.Rows
+                    Dim nodes As TreeNodeCollection = tree.Nodes
+                    For i As Integer = 0 To columns.Length - 1
+                        Dim text As String = v(i).ToString()
+                        Dim node As TreeNode = nodes.Cast(Of TreeNode)().FirstOrDefault(Function(n) n.Text = text)
+                        If node Is Nothing Then
+                            node = nodes.Add(text)
+                            node.Tag = v.ItemArray.Take(i + 1).ToArray()
+                        End If
+                        nodes = node.Nodes
+                    Next
+                Next
+                AddHandler tree.AfterSelect, Sub(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) LoadBranch(t.DataTable, columns, DirectCast(e.Node.Tag, Object()))
+                t.Grid.Parent.Controls.Add(tree)
+                If s("AutoOpen") = "True" AndAlso tree.Nodes.Count > 0 Then tree.SelectedNode = tree.Nodes(0) Else LoadBranch(t.DataTable, columns, New Object() {})
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' The table's rows whose tree columns have the branch's values (none: no rows), its changes
+        ''' saved first.
+        ''' </summary>
+        Private Sub LoadBranch(ByVal dt As DataTable, ByVal columns As String(), ByVal values As Object())
+            dt.Save()
+            dt.BaseTable.Clear()
+            DataTable.FillTable(Command(dt._Adapter.SelectCommand.CommandText & " WHERE " & If(values.Length = 0, "0", String.Join(" AND ", columns.Take(values.Length).Select(Function(c) c & " IS ?"))), values), dt.BaseTable)
+            dt.Refresh()
         End Sub
 
     End Module
