@@ -144,4 +144,16 @@ Public Class OuterDataTests
         Assert.Equal(3, t.DataTable.BaseTable.Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub SQLCommandWritesAndReadsAnOutsideSourceWithParameters()
+        MakeSource(True)
+        Dim c As New SQLCommand With {.ConnectionName = "外部", .CommandText = "UPDATE {零件} SET 数量 = ? WHERE 名称 = ?"}
+        c.Parameters.AddRange({40, "垫片"})
+        Assert.Equal(1, c.ExecuteNonQuery())
+        Dim r As New SQLCommand With {.ConnectionName = "外部", .CommandText = "SELECT 名称 FROM {零件} WHERE 数量 > ? ORDER BY 数量"}
+        r.Parameters.Add(10)
+        Assert.Equal({"螺丝", "垫片"}, r.ExecuteReader().BaseTable.Rows.Cast(Of System.Data.DataRow)().Select(Function(x) x(0).ToString()))
+        Assert.Throws(Of ArgumentException)(Sub() Call New SQLCommand With {.ConnectionName = "没有", .CommandText = "SELECT 1"}.ExecuteScalar())
+    End Sub
+
 End Class

@@ -57,6 +57,21 @@ Public Class SQLCommand
         End Using
     End Function
 
+    ''' <summary>
+    ''' The values of the command's ? marks, in their order.
+    ''' </summary>
+    Public ReadOnly Property Parameters As New List(Of Object)
+
+    ''' <summary>
+    ''' Runs a command that reads nothing (INSERT, UPDATE, DELETE, ...); the rows it touched.
+    ''' </summary>
+    Public Function ExecuteNonQuery() As Integer
+        Using command As OdbcCommand = NewCommand(), connection As OdbcConnection = command.Connection
+            connection.Open()
+            Return command.ExecuteNonQuery()
+        End Using
+    End Function
+
     Private Function NewCommand() As OdbcCommand
         Dim connection As OdbcConnection = Nothing
         If String.IsNullOrEmpty(_connectionName) Then
@@ -67,7 +82,11 @@ Public Class SQLCommand
             Next
         End If
         If connection Is Nothing Then Throw New ArgumentException("没有名为 " & _connectionName & " 的数据源")
-        Return New OdbcCommand(Regex.Replace(_commandText, "\{([^{}]+)\}", "[$1]"), connection)
+        Dim command As New OdbcCommand(Regex.Replace(_commandText, "\{([^{}]+)\}", "[$1]"), connection)
+        For Each v As Object In Parameters
+            command.Parameters.Add(New OdbcParameter With {.Value = If(v, DBNull.Value)})
+        Next
+        Return command
     End Function
 
 End Class
