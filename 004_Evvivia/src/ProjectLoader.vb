@@ -120,6 +120,8 @@ Friend Module ProjectLoader
             GlobalProperties.Tables.Add(child)
             form.AddChildTable(child)
         Next
+        Syscmd.Table.ShowOuterTables(form, sys.Tables(ProjectConfigTableName))
+        Syscmd.Table.ShowLoadTrees(sys.Tables(ProjectConfigTableName))
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next

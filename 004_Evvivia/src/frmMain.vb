@@ -43,11 +43,13 @@ Partial Friend Class frmMain
     ''' </summary>
     Private Shared ReadOnly DevelopEntries As String() = {
         "数据表|数据表|新建数据表|Table.AddDataTable", "数据表|数据表|修改表结构|Table.ModiStructure",
+        "数据表|外部数据|数据源|Table.DataSources",
         "数据表|外部数据|新建外部表|Table.AddOuterTable", "数据表|外部数据|修改外部表设置|Table.ModifyOuterTableSetting",
         "数据表|外部数据|新建外部查询|Table.AddOuterQuery", "数据表|外部数据|修改外部查询设置|Table.ModifyOuterQuerySetting",
         "数据表|内部查询|新建内部查询|Table.AddInnerQuery", "数据表|内部查询|修改内部查询|Table.ModifyInnerQuery",
         "数据表|管理|删除数据表|Table.Delete", "数据表|管理|表间关系|Table.ModifyDataRelation", "数据表|管理|获取全部值|Table.GetAllValue",
         "数据表|管理|状态查看器|Table.StatusViewer", "数据表|管理|刷新|Table.Refresh", "数据表|管理|设置函数字段|Table.SetFunctionColumn", "数据表|管理|表属性|Table.TableProperty",
+        "数据表|管理|加载树|Table.SetLoadTree",
         "数据表|统计|分组统计|Table.GroupTable", "数据表|统计|交叉统计|Table.CrossTable", "数据表|统计|图表|Table.Chart", "数据表|导航|导航树|Table.FilterTree", "数据表|停靠|停靠|Table.DockSetting",
         "数据表|导入导出|导入数据库|Table.ImportDatabase", "数据表|导入导出|导入文件|Table.ImportFile", "数据表|导入导出|导入到当前表|Table.ImportIntoTable",
         "数据表|导入导出|导出到新表|Table.ExportTable", "数据表|导入导出|导出Excel|Table.ExportExcel", "数据表|导入导出|导出文本|Table.ExportText", "数据表|导入导出|合并|Table.MergeData",

@@ -36,31 +36,34 @@ Namespace Syscmd
 
         '菜单：数据表|新建外部表
         Public Sub AddOuterTable()
-
+            EditOuterTable(Nothing)
         End Sub
 
         '菜单：数据表|修改外部表设置
         Public Sub ModifyOuterTableSetting()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso GetConfigValue(OuterTablePrefix & t.DataTable.Name, "") <> "" Then EditOuterTable(t.DataTable.Name)
         End Sub
 
         '菜单：数据表|新建外部查询
         Public Sub AddOuterQuery()
-
+            EditOuterQuery(Nothing)
         End Sub
 
         '菜单：数据表|修改外部查询设置
         Public Sub ModifyOuterQuerySetting()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso GetConfigValue(OuterQueryPrefix & t.DataTable.Name, "") <> "" Then EditOuterQuery(t.DataTable.Name)
         End Sub
 
         '菜单：数据表|新建内部查询
         Public Sub AddInnerQuery()
-
+            EditInnerQuery(Nothing)
         End Sub
 
         Public Sub ModifyInnerQuery()
-
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso GetConfigValue(InnerQueryPrefix & t.DataTable.Name, "") <> "" Then EditInnerQuery(t.DataTable.Name)
         End Sub
 
         ''' <summary>
@@ -96,6 +99,7 @@ Namespace Syscmd
         Public Sub GetAllValue()
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
             If t Is Nothing Then Return
+            If GetConfigValue(LoadTreePrefix & t.DataTable.Name, "") <> "" Then t.DataTable.Save() : Reload(t.DataTable)
             For Each c As String In ProjectCode.FunctionColumns(t.DataTable.Name)
                 t.DataTable.DataCols(c).Recalc()
             Next
@@ -705,5 +709,218 @@ Namespace Syscmd
                 t.DataTable.Load(True)
             End Using
         End Sub
+        '菜单：数据表|数据源
+        ''' <summary>
+        ''' DataSourceListForm: the project's outside data sources; after a change the project opens
+        ''' again so that its connections follow.
+        ''' </summary>
+        Public Sub DataSources()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            Using f As New DataSourceListForm
+                f.ShowDialog()
+                If f._hasChanges Then Reopen(If(t Is Nothing, Nothing, t._name))
+            End Using
+        End Sub
+
+        Friend Const OuterTablePrefix As String = "OuterTable|"
+
+        ''' <summary>
+        ''' frmOuterTableEditor over the outside table of the name (Nothing for a new one, named as its
+        ''' table in the source); its settings kept in SysProject, its page shown.
+        ''' </summary>
+        Private Sub EditOuterTable(ByVal name As String)
+            Using f As New frmOuterTableEditor(If(name Is Nothing, Nothing, frmOuterTableEditor.ReadSettings(GetConfigValue(OuterTablePrefix & name, ""))))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                name = f.Settings("Table")
+                If GetConfigValue(OuterTablePrefix & name, "") = "" AndAlso GlobalProperties.Tables(name) IsNot Nothing Then
+                    MessageBox.Show("已有名为""" & name & """的表。", "外部表", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return
+                End If
+                SaveConfigValue(OuterTablePrefix & name, frmOuterTableEditor.WriteSettings(f.Settings))
+                Reopen(name)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' A new, closed connection to the outside data source of the name.
+        ''' </summary>
+        Friend Function OuterConnection(ByVal source As String) As OdbcConnection
+            Dim c As Connection = GlobalProperties.Connections.FirstOrDefault(Function(x) String.Equals(x.Name, source, StringComparison.OrdinalIgnoreCase))
+            Return If(c Is Nothing, Nothing, New OdbcConnection(OdbcText(c.ConnectionString)))
+        End Function
+
+        ''' <summary>
+        ''' The project's outside tables (OuterTable| rows of SysProject) as pages of the main window,
+        ''' then its outside and inner queries (OuterQuery|, InnerQuery| rows) as read-only pages. For a table:
+        ''' BeforeLoadOuterTable may change the SELECT ([] is the table) or load nothing; the rows are
+        ''' read from the source and, when the source table has a key that is among the fields, the
+        ''' page is editable and its changes are saved back to the source. A source that cannot be
+        ''' read is told to the user.
+        ''' </summary>
+        Friend Const OuterQueryPrefix As String = "OuterQuery|"
+
+        ''' <summary>
+        ''' SqlQueryForm over the outside query of the name (Nothing for a new one, then named and
+        ''' captioned in NewTableForm); kept in SysProject as OuterQuery|name, its page shown.
+        ''' </summary>
+        Private Sub EditOuterQuery(ByVal name As String)
+            Dim s As Dictionary(Of String, String) = If(name Is Nothing, Nothing, frmOuterTableEditor.ReadSettings(GetConfigValue(OuterQueryPrefix & name, "")))
+            Using f As New SqlQueryForm(If(s Is Nothing, Nothing, New QueryBuilder With {.ConnectionName = s("Source"), .SelectString = s("Sql")}))
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                If s Is Nothing Then
+                    Using n As New NewTableForm With {.TableNames = ExistingTableNames().Concat(GlobalProperties.Tables.Cast(Of Evvivia.Table)().Select(Function(x) x._name)).ToList(), .Text = "新建外部查询"}
+                        n.ShowDialog()
+                        If Not n.Accepted Then Return
+                        name = n.txtName.Text.Trim()
+                        s = New Dictionary(Of String, String) From {{"Caption", If(n.txtCaption.Text.Trim() = "", name, n.txtCaption.Text.Trim())}}
+                    End Using
+                End If
+                s("Source") = f.Query.ConnectionName
+                s("Sql") = f.Query.SelectString
+                SaveConfigValue(OuterQueryPrefix & name, frmOuterTableEditor.WriteSettings(s))
+                Reopen(name)
+            End Using
+        End Sub
+
+        Friend Const InnerQueryPrefix As String = "InnerQuery|"
+
+        ''' <summary>
+        ''' frmJoinTableBuilder over the inner query of the name (Nothing for a new one, then named
+        ''' and captioned in NewTableForm); kept in SysProject as InnerQuery|name, its page shown.
+        ''' </summary>
+        Private Sub EditInnerQuery(ByVal name As String)
+            Dim s As Dictionary(Of String, String) = If(name Is Nothing, Nothing, frmOuterTableEditor.ReadSettings(GetConfigValue(InnerQueryPrefix & name, "")))
+            Using f As New frmJoinTableBuilder(s)
+                If f.ShowDialog() <> DialogResult.OK Then Return
+                Dim caption As String = If(s Is Nothing, Nothing, s("Caption"))
+                If name Is Nothing Then
+                    Using n As New NewTableForm With {.TableNames = ExistingTableNames().Concat(GlobalProperties.Tables.Cast(Of Evvivia.Table)().Select(Function(x) x._name)).ToList(), .Text = "新建内部查询"}
+                        n.ShowDialog()
+                        If Not n.Accepted Then Return
+                        name = n.txtName.Text.Trim()
+                        caption = If(n.txtCaption.Text.Trim() = "", name, n.txtCaption.Text.Trim())
+                    End Using
+                End If
+                f.Settings("Caption") = caption
+                SaveConfigValue(InnerQueryPrefix & name, frmOuterTableEditor.WriteSettings(f.Settings))
+                Reopen(name)
+            End Using
+        End Sub
+
+        Friend Sub ShowOuterTables(ByVal form As frmMain, ByVal config As System.Data.DataTable)
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterTablePrefix & "%'")
+                Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
+                Dim name As String = s("Table")
+                Dim e As New BeforeLoadOuterTableEventArgs(GlobalProperties.User, name, frmOuterTableEditor.SelectText(s))
+                ProjectCode.RaiseProjectEvent("BeforeLoadOuterTable", e)
+                If e.Cancelled Then Continue For
+                Dim connection As OdbcConnection = OuterConnection(s("Source"))
+                Dim dt As New DataTable With {.BaseTable = New System.Data.DataTable(name), .Caption = name, .SEQUENCE = s("SEQUENCE")}
+                Dim keys As New System.Data.DataTable
+                Try
+                    If connection Is Nothing Then Throw New ArgumentException("没有名为 " & s("Source") & " 的数据源")
+                    dt._Adapter = New OdbcDataAdapter(e.SelectString.Replace("[]", "[" & name & "]"), connection)
+                    DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
+                    DataTable.FillTable(New OdbcCommand("SELECT name FROM pragma_table_info('" & name.Replace("'", "''") & "') WHERE pk > 0 ORDER BY pk", connection), keys)
+                Catch ex As Exception
+                    MessageBox.Show("外部表""" & name & """无法加载：" & ex.Message, "外部表", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Continue For
+                End Try
+                Dim keyNames As List(Of String) = keys.Rows.Cast(Of System.Data.DataRow)().Select(Function(k) k(0).ToString()).ToList()
+                Dim editable As Boolean = keyNames.Count > 0 AndAlso keyNames.All(Function(k) dt.BaseTable.Columns.Contains(k))
+                If editable Then dt.BaseTable.PrimaryKey = keyNames.Select(Function(k) dt.BaseTable.Columns(k)).ToArray()
+                GlobalProperties.DataTables.Add(dt)
+                Dim t As New Evvivia.Table(name, name)
+                GlobalProperties.Tables.Add(t)
+                t.AllowEdit = editable
+                t.Grid.Dock = DockStyle.Fill
+                Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = name, .Text = name}
+                page.Controls.Add(t.Grid)
+                form.MainPages.TabPages.Add(page)
+            Next
+            ' The outside and inner queries: read-only pages of their rows.
+            Dim selected As C1.Win.C1Command.C1DockingTabPage = form.MainPages.SelectedTab
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & OuterQueryPrefix & "%' OR Name LIKE '" & InnerQueryPrefix & "%'")
+                Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
+                Dim rows As New fxDataSource
+                Try
+                    Using connection As OdbcConnection = If(s("Source") = frmJoinTableBuilder.ProjectSource, NewConnection(), OuterConnection(s("Source")))
+                        If connection Is Nothing Then Throw New ArgumentException("没有名为 " & s("Source") & " 的数据源")
+                        DataTable.FillTable(New OdbcCommand(s("Sql"), connection), rows)
+                    End Using
+                Catch ex As Exception
+                    MessageBox.Show("查询""" & s("Caption") & """无法加载：" & ex.Message, "查询", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Continue For
+                End Try
+                rows.Show(form, r("Name").ToString().Substring(r("Name").ToString().IndexOf("|"c) + 1), s("Caption"))
+            Next
+            If selected IsNot Nothing Then form.MainPages.SelectedTab = selected
+        End Sub
+
+        Friend Const LoadTreePrefix As String = "LoadTree|"
+
+        '菜单：数据表|加载树
+        ''' <summary>
+        ''' frmSetLoadTree over the current table: its load tree kept in SysProject as LoadTree|table
+        ''' (no columns: none), the table opened again with it.
+        ''' </summary>
+        Public Sub SetLoadTree()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t Is Nothing OrElse t.DataTable._Adapter Is Nothing Then Return
+            Dim name As String = t.DataTable.Name
+            Dim kept As String = GetConfigValue(LoadTreePrefix & name, "")
+            Using f As New frmSetLoadTree(t, If(kept = "", Nothing, frmOuterTableEditor.ReadSettings(kept)))
+                f.ShowDialog()
+                If Not f.Accepted Then Return
+                SaveConfigValue(LoadTreePrefix & name, If(f.TextBox1.Text.Trim() = "", "", frmOuterTableEditor.WriteSettings(New Dictionary(Of String, String) From {
+                    {"Columns", f.TextBox1.Text.Trim()}, {"AutoOpen", f.chkAutoOpen.Checked.ToString()}, {"Reverse", f.LoadReverse.Checked.ToString()}})))
+                Reopen(name)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The tables with a load tree: a tree of their columns' values (read from the database)
+        ''' beside the grid, and only the rows of the branch picked loaded - at the start those of
+        ''' the first branch (打开时加载第一个分支) or none. 获取全部值 loads them all.
+        ''' </summary>
+        Friend Sub ShowLoadTrees(ByVal config As System.Data.DataTable)
+            For Each r As System.Data.DataRow In config.Select("Name LIKE '" & LoadTreePrefix & "%' AND Config <> ''")
+                Dim t As Evvivia.Table = GlobalProperties.Tables(r("Name").ToString().Substring(LoadTreePrefix.Length))
+                If t Is Nothing Then Continue For
+                Dim s As Dictionary(Of String, String) = frmOuterTableEditor.ReadSettings(r("Config").ToString())
+                Dim columns As String() = s("Columns").Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(c) "[" & c.Trim() & "]").ToArray()
+                Dim values As New System.Data.DataTable
+                DataTable.FillTable(Command("SELECT DISTINCT " & String.Join(", ", columns) & " FROM [" & t.DataTable.Name & "] ORDER BY " &
+                                            String.Join(", ", columns.Select(Function(c) c & If(s("Reverse") = "True", " DESC", "")))), values)
+                Dim tree As New TreeView With {.Dock = DockStyle.Left, .Width = 160, .HideSelection = False}
+                For Each v As System.Data.DataRow In values.Rows
+                    Dim nodes As TreeNodeCollection = tree.Nodes
+                    For i As Integer = 0 To columns.Length - 1
+                        Dim text As String = v(i).ToString()
+                        Dim node As TreeNode = nodes.Cast(Of TreeNode)().FirstOrDefault(Function(n) n.Text = text)
+                        If node Is Nothing Then
+                            node = nodes.Add(text)
+                            node.Tag = v.ItemArray.Take(i + 1).ToArray()
+                        End If
+                        nodes = node.Nodes
+                    Next
+                Next
+                AddHandler tree.AfterSelect, Sub(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) LoadBranch(t.DataTable, columns, DirectCast(e.Node.Tag, Object()))
+                t.Grid.Parent.Controls.Add(tree)
+                If s("AutoOpen") = "True" AndAlso tree.Nodes.Count > 0 Then tree.SelectedNode = tree.Nodes(0) Else LoadBranch(t.DataTable, columns, New Object() {})
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' The table's rows whose tree columns have the branch's values (none: no rows), its changes
+        ''' saved first.
+        ''' </summary>
+        Private Sub LoadBranch(ByVal dt As DataTable, ByVal columns As String(), ByVal values As Object())
+            dt.Save()
+            dt.BaseTable.Clear()
+            DataTable.FillTable(Command(dt._Adapter.SelectCommand.CommandText & " WHERE " & If(values.Length = 0, "0", String.Join(" AND ", columns.Take(values.Length).Select(Function(c) c & " IS ?"))), values), dt.BaseTable)
+            dt.Refresh()
+        End Sub
+
     End Module
 End Namespace
