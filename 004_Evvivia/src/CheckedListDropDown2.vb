@@ -25,6 +25,34 @@ Friend Class CheckedListDropDown2
     ''' </summary>
     Private WithEvents CheckedListBox As CheckedListBoxEx
     Dim _dropDown As CheckedListDropDown
+
+    ''' <summary>
+    ''' The list is the checked list of a CheckedListDropDown shown under the box: 确定 makes the values
+    ''' checked (in the list's order) the value, joined by the separator; 取消 leaves it.
+    ''' </summary>
+    Public Sub New()
+        _dropDown = New CheckedListDropDown()
+        CheckedListBox = _dropDown.CheckedListBox
+        DropDownForm = _dropDown
+        AddHandler _dropDown.btnOK.Click, Sub()
+                                              Dim list As New List(Of String)
+                                              For Each item As Object In CheckedListBox.CheckedItems
+                                                  list.Add(CStr(If(CheckedListBox.ValueMember = "", item, System.ComponentModel.TypeDescriptor.GetProperties(item)(CheckedListBox.ValueMember).GetValue(item))))
+                                              Next
+                                              CheckedListBox.SelectedValue2 = list
+                                              MyBase.Value = CheckedListBox.Value
+                                              CloseDropDown()
+                                          End Sub
+        AddHandler _dropDown.btnCancel.Click, Sub() CloseDropDown()
+    End Sub
+
+    ''' <summary>
+    ''' Checks the items of the box's value before the list is shown.
+    ''' </summary>
+    Public Overrides Sub OpenDropDown()
+        CheckedListBox.Value = If(IsDBNull(MyBase.Value), "", CStr(MyBase.Value))
+        MyBase.OpenDropDown()
+    End Sub
     ''' <summary>
     ''' 获取或设置分隔符
     ''' </summary>

@@ -455,11 +455,24 @@ Public Module Column
 
     ''' <summary>
     ''' The editor the column's settings choose for its cells: a list (ComboBoxEditor) of the 自定义项目
-    ''' or of the 数据表's rows, a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
+    ''' or of the 数据表's rows (a checked list, CheckedListDropDown2, of several values joined by the
+    ''' 多值分隔符 when one other than the default "," is given), a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
     ''' leaves the cell to the grid's own text box.
     ''' </summary>
     Friend Function CellEditor(ByVal settings As ColumnProperties, ByVal dc As System.Data.DataColumn) As C1.Win.C1Input.C1DropDownControl
         If settings Is Nothing Then Return Nothing
+        If (settings.ComboList <> "" OrElse settings.DataSource <> "") AndAlso settings.Separator <> "," AndAlso settings.Separator <> "" Then
+            Dim checked As New CheckedListDropDown2 With {.Separator = settings.Separator, .AllowEditValue = settings.AllowEditValue}
+            If settings.DataSource = "" Then
+                checked.Items.AddRange(settings.ComboList.Split("|"c))
+            Else
+                Dim view As New DataView(GlobalProperties.DataTables(settings.DataSource).BaseTable, settings.DataFilter, settings.DataSort, DataViewRowState.CurrentRows)
+                checked.DataSource = view
+                checked.DisplayMember = If(settings.DisplayMember = "", settings.ValueMember, settings.DisplayMember)
+                checked.ValueMember = settings.ValueMember
+            End If
+            Return checked
+        End If
         If settings.ComboList <> "" OrElse settings.DataSource <> "" Then
             Dim combo As New ComboBoxEditor With {.AllowEditValue = settings.AllowEditValue, .MaxDropDownItems = settings.MaxDropDownItems,
                                                   .DropDownWidth = settings.DropDownWidth, .DropDownHeight = settings.DropDownHeight}
