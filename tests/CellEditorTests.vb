@@ -42,6 +42,43 @@ Public Class CellEditorTests
         Assert.Equal("李工、王工", Scalar("SELECT 工程师 FROM 维修工单 WHERE 工单编号 = 'GD0003'"))
     End Sub
 
+    ''' <summary>
+    ''' 列属性 gives 工程师 a drop tree of 员工资料 by 所属网点|员工姓名: editing its cell drops the tree
+    ''' down, the leaf clicked writes its row's 所属网点|员工姓名 to 网点|工程师, saved in the file; 网点 is
+    ''' a tree column without receiving columns and gets the leaf's path.
+    ''' </summary>
+    <Fact>
+    Public Sub DropTreeWritesThePickedLeafToTheReceivingColumns()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        GlobalProperties.CurrentTable = t
+        For Each column As String In {"工程师", "网点"}
+            DirectCast(t.Grid, DataGridView).CurrentCell = Cell(t, "GD0003", column)
+            Dim receive As Boolean = column = "工程师"
+            TableTests.OnDialog(Of frmDataColumnProperty)(Sub(f)
+                                                              f.Properties.TreeDataTable = "员工资料"
+                                                              f.Properties.TreeBuildCols = "所属网点|员工姓名"
+                                                              If receive Then f.Properties.TreeSourceCols = "所属网点|员工姓名" : f.Properties.TreeReceiveCols = "网点|工程师"
+                                                              f.btnAccept.PerformClick()
+                                                          End Sub)
+            CommandMenuTests.ClickEntry(_form, "列", "列属性")
+            t = GlobalProperties.Tables("维修工单")
+            Dim g As DataGridView = t.Grid
+            g.Focus()
+            g.CurrentCell = Cell(t, "GD0003", column)
+            g.BeginEdit(True)
+            Dim editor As BuildInDropTree = g.Controls.OfType(Of BuildInDropTree)().Single()
+            Assert.True(editor.DroppedDown)
+            Dim tree As TreeView = editor.frm.TreeView1
+            Assert.Equal({"张江网点", "徐汇网点"}, tree.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray())
+            Dim leaf As TreeNode = tree.Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "徐汇网点").Nodes(0)
+            GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(leaf, MouseButtons.Left, 1, 0, 0)})
+            Assert.False(editor.DroppedDown)
+            t.DataTable.Save()
+        Next
+        Assert.Equal("张工", Scalar("SELECT 工程师 FROM 维修工单 WHERE 工单编号 = 'GD0003'"))
+        Assert.Equal("徐汇网点\张工", Scalar("SELECT 网点 FROM 维修工单 WHERE 工单编号 = 'GD0003'"))
+    End Sub
+
     ''' <summary>The grid cell of the named data column in the row of the work order.</summary>
     Friend Shared Function Cell(ByVal t As Table, ByVal order As String, ByVal name As String) As DataGridViewCell
         Dim g As DataGridView = t.Grid

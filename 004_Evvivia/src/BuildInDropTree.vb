@@ -20,4 +20,24 @@ Public Class BuildInDropTree
         End Set
     End Property
 
+    ''' <summary>
+    ''' Joins the form frm holds: shown as the drop-down (filled at its first showing), a leaf clicked
+    ''' is the value (its path: the values from the root joined by the path separator), its row's
+    ''' source columns written to the receiving columns of the Row, the drop-down closed.
+    ''' </summary>
+    Friend Sub Join()
+        DropDownForm = frm
+        AddHandler frm.TreeView1.NodeMouseClick, Sub(s As Object, e As TreeNodeMouseClickEventArgs)
+                                                     If e.Node.Nodes.Count > 0 Then Return
+                                                     Value = e.Node.FullPath
+                                                     frm.Receive(e.Node)
+                                                     CloseDropDown()
+                                                 End Sub
+    End Sub
+
+    Public Overrides Sub OpenDropDown()
+        frm.Fill()
+        MyBase.OpenDropDown()
+    End Sub
+
 End Class

@@ -188,4 +188,25 @@ Public Class DropTreeBuilder
     ''' </summary>
     Private treeHeightInt As Integer
 
+    ''' <summary>
+    ''' A drop-down tree of these settings: the levels are the TreeCols ("a|b") of the SourceTable's
+    ''' rows passing TreeFilter; a leaf picked gives its path joined by PathSeparator, and writes its
+    ''' row's SourceCols to the ReceiveCols of the row edited (BuildInDropTree.Row).
+    ''' </summary>
+    Friend Function Build() As BuildInDropTree
+        Dim tree As New BuildInDropTree With {.frm = New TreeDropDownForm}
+        Dim split As Func(Of String, String()) = Function(s) If(s = "", Nothing, s.Split("|"c))
+        With tree.frm
+            ._sourceTable = SourceTable
+            ._treeFields = split(TreeCols)
+            ._sourceFields = split(SourceCols)
+            ._receiveFields = split(ReceiveCols)
+            ._filterText = TreeFilter
+            ._separatorChar = PathSeparator
+            .Size = New Size(If(TreeWidth > 0, TreeWidth, .Width), If(treeHeightInt > 0, treeHeightInt, .Height))
+        End With
+        tree.Join()
+        Return tree
+    End Function
+
 End Class

@@ -456,7 +456,8 @@ Public Module Column
     ''' <summary>
     ''' The editor the column's settings choose for its cells: a list (ComboBoxEditor) of the 自定义项目
     ''' or of the 数据表's rows (a checked list, CheckedListDropDown2, of several values joined by the
-    ''' 多值分隔符 when one other than the default "," is given), a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
+    ''' 多值分隔符 when one other than the default "," is given), a tree
+    ''' (DropTreeBuilder) of a 目录树表's 目录树列, a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
     ''' leaves the cell to the grid's own text box.
     ''' </summary>
     Friend Function CellEditor(ByVal settings As ColumnProperties, ByVal dc As System.Data.DataColumn) As C1.Win.C1Input.C1DropDownControl
@@ -487,6 +488,11 @@ Public Module Column
             End If
             Return combo
         End If
+        If settings.TreeDataTable <> "" AndAlso settings.TreeBuildCols <> "" Then
+            Return New DropTreeBuilder With {.SourceTable = GlobalProperties.DataTables(settings.TreeDataTable), .TreeCols = settings.TreeBuildCols,
+                                             .SourceCols = settings.TreeSourceCols, .ReceiveCols = settings.TreeReceiveCols, .TreeFilter = settings.TreeFilter,
+                                             .PathSeparator = settings.TreePathSeparator, .TreeWidth = settings.TreeWidth, .TreeHeight = settings.TreeHeight}.Build()
+        End If
         If dc.DataType Is GetType(Date) AndAlso settings.UsetBuildInEditor Then Return New DateEditEx
         Return Nothing
     End Function
@@ -505,10 +511,11 @@ Public Module Column
         Dim editor As C1.Win.C1Input.C1DropDownControl = CellEditor(TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties), dc)
         If editor Is Nothing Then Return
         e.Cancel = True
+        If TypeOf editor Is BuildInDropTree Then DirectCast(editor, BuildInDropTree).Row = New Evvivia.Row(t, e.RowIndex + t.Grid.Rows.Fixed)
         editor.Bounds = g.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False)
         editor.Value = drv(field)
         AddHandler editor.ValueChanged, Sub() drv.Row(field) = If(TypeOf editor.Value Is String AndAlso CStr(editor.Value) = "", DBNull.Value, editor.Value)
-        AddHandler editor.Leave, Sub() g.BeginInvoke(Sub()
+        AddHandler editor.Leave, Sub() If g.IsHandleCreated Then g.BeginInvoke(Sub()
                                                           g.Controls.Remove(editor)
                                                           editor.Dispose()
                                                       End Sub)
