@@ -79,6 +79,31 @@ Public Class CellEditorTests
         Assert.Equal("徐汇网点\张工", Scalar("SELECT 网点 FROM 维修工单 WHERE 工单编号 = 'GD0003'"))
     End Sub
 
+    ''' <summary>
+    ''' 列属性's 表数据映射 page: 工程师 shows the 员工工号 of the 员工资料 row with its name, kept in the
+    ''' column's Setting and in force after the reopen; a table without value column is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub TableDataMapShowsTheOtherTablesColumn()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        GlobalProperties.CurrentTable = t
+        DirectCast(t.Grid, DataGridView).CurrentCell = Cell(t, "GD0002", "工程师")
+        Dim refused As List(Of String) = Nothing
+        TableTests.OnDialog(Of frmDataColumnProperty)(Sub(f)
+                                                          f.DropTable.SelectedItem = "员工资料"
+                                                          refused = JobFormTests.Answering(DialogResult.OK, Sub() f.btnAccept.PerformClick())
+                                                          f.ValueColumn.SelectedItem = "员工姓名"
+                                                          f.DisplayColumn.SelectedItem = "员工工号"
+                                                          f.btnAccept.PerformClick()
+                                                      End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "列属性")
+        Assert.Equal({"表数据映射须指定值列和显示列。"}, refused)
+        Assert.Contains("DataMapTable=员工资料", CStr(Scalar("SELECT Setting FROM SysExpression WHERE TableName = '维修工单' AND Name = '工程师'")))
+        t = GlobalProperties.Tables("维修工单")
+        Assert.Equal("E002", Cell(t, "GD0002", "工程师").FormattedValue)
+        Assert.Equal("张工", Cell(t, "GD0002", "工程师").Value)
+    End Sub
+
     ''' <summary>The grid cell of the named data column in the row of the work order.</summary>
     Friend Shared Function Cell(ByVal t As Table, ByVal order As String, ByVal name As String) As DataGridViewCell
         Dim g As DataGridView = t.Grid

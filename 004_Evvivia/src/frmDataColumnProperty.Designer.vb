@@ -54,6 +54,20 @@ Partial Class frmDataColumnProperty
         Me.DataMapGrid = New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "DataMapGrid", .Location = New System.Drawing.Point(6, 6), .Size = New System.Drawing.Size(380, 320)}
         Me.btnAddRows = New System.Windows.Forms.Button With {.Name = "btnAddRows", .Text = "增加行", .Location = New System.Drawing.Point(6, 334)}
         Me.btnDeleteRows = New System.Windows.Forms.Button With {.Name = "btnDeleteRows", .Text = "删除行", .Location = New System.Drawing.Point(90, 334)}
+        Me.TableDataMapPage = New C1.Win.C1Command.C1DockingTabPage With {.Name = "TableDataMapPage", .Text = "表数据映射"}
+        Me.Label5 = New System.Windows.Forms.Label With {.Name = "Label5", .Text = "数据表:", .Location = New System.Drawing.Point(6, 9), .AutoSize = True}
+        Me.DropTable = New System.Windows.Forms.ComboBox With {.Name = "DropTable", .Location = New System.Drawing.Point(80, 6), .Size = New System.Drawing.Size(300, 21), .DropDownStyle = ComboBoxStyle.DropDownList, .TabIndex = 0}
+        Me.Label6 = New System.Windows.Forms.Label With {.Name = "Label6", .Text = "值列:", .Location = New System.Drawing.Point(6, 36), .AutoSize = True}
+        Me.ValueColumn = New System.Windows.Forms.ComboBox With {.Name = "ValueColumn", .Location = New System.Drawing.Point(80, 33), .Size = New System.Drawing.Size(300, 21), .DropDownStyle = ComboBoxStyle.DropDownList, .TabIndex = 1}
+        Me.Label7 = New System.Windows.Forms.Label With {.Name = "Label7", .Text = "显示列:", .Location = New System.Drawing.Point(6, 63), .AutoSize = True}
+        Me.DisplayColumn = New System.Windows.Forms.ComboBox With {.Name = "DisplayColumn", .Location = New System.Drawing.Point(80, 60), .Size = New System.Drawing.Size(300, 21), .DropDownStyle = ComboBoxStyle.DropDownList, .TabIndex = 2}
+        Me.IncludeAllColumns = New System.Windows.Forms.RadioButton With {.Name = "IncludeAllColumns", .Text = "下拉显示全部列", .Location = New System.Drawing.Point(6, 88), .Size = New System.Drawing.Size(180, 20), .Checked = True, .TabIndex = 3}
+        Me.IncludeSomeColumns = New System.Windows.Forms.RadioButton With {.Name = "IncludeSomeColumns", .Text = "下拉显示以下列", .Location = New System.Drawing.Point(190, 88), .Size = New System.Drawing.Size(180, 20), .TabIndex = 4}
+        Me.DropColumns = New System.Windows.Forms.CheckedListBox With {.Name = "DropColumns", .Location = New System.Drawing.Point(6, 112), .Size = New System.Drawing.Size(374, 150), .CheckOnClick = True, .IntegralHeight = False, .TabIndex = 5}
+        Me.Label10 = New System.Windows.Forms.Label With {.Name = "Label10", .Text = "过滤条件:", .Location = New System.Drawing.Point(6, 273), .AutoSize = True}
+        Me.txtDropFilter = New System.Windows.Forms.TextBox With {.Name = "txtDropFilter", .Location = New System.Drawing.Point(80, 270), .Size = New System.Drawing.Size(300, 21), .TabIndex = 6}
+        Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Text = "排序:", .Location = New System.Drawing.Point(6, 300), .AutoSize = True}
+        Me.txtDropSort = New System.Windows.Forms.TextBox With {.Name = "txtDropSort", .Location = New System.Drawing.Point(80, 297), .Size = New System.Drawing.Size(300, 21), .TabIndex = 7}
         Me.btnAccept = New System.Windows.Forms.Button With {.Name = "btnAccept", .Text = "确定", .Location = New System.Drawing.Point(256, 420), .TabIndex = 1}
         Me.btnCancel = New System.Windows.Forms.Button With {.Name = "btnCancel", .Text = "取消", .Location = New System.Drawing.Point(337, 420), .TabIndex = 2, .DialogResult = DialogResult.Cancel}
         Me.SuspendLayout()
@@ -61,6 +75,8 @@ Partial Class frmDataColumnProperty
         Me.DataMapPage.Controls.AddRange({Me.DataMapGrid, Me.btnAddRows, Me.btnDeleteRows})
         Me.C1DockingTab1.TabPages.Add(Me.PropertyPage)
         Me.C1DockingTab1.TabPages.Add(Me.DataMapPage)
+        Me.TableDataMapPage.Controls.AddRange({Me.Label5, Me.DropTable, Me.Label6, Me.ValueColumn, Me.Label7, Me.DisplayColumn, Me.IncludeAllColumns, Me.IncludeSomeColumns, Me.DropColumns, Me.Label10, Me.txtDropFilter, Me.Label1, Me.txtDropSort})
+        Me.C1DockingTab1.TabPages.Add(Me.TableDataMapPage)
         Me.Controls.AddRange({Me.C1DockingTab1, Me.btnAccept, Me.btnCancel})
         Me.AcceptButton = Me.btnAccept
         Me.CancelButton = Me.btnCancel

@@ -289,6 +289,14 @@ Public Module Column
             Dim settings As ColumnProperties = TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties)
             If settings Is Nothing Then Continue For
             c.ReadOnly = Not settings.AllowEdit
+            If settings.DataMapTable <> "" AndAlso GlobalProperties.DataTables.Any(Function(d) d.Name = settings.DataMapTable) Then
+                Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
+                If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
+                For Each r As DataRowView In New DataView(GlobalProperties.DataTables(settings.DataMapTable).BaseTable, settings.DataMapFilter, settings.DataMapSort, DataViewRowState.CurrentRows)
+                    Dim key As String = Convert.ToString(r(settings.DataMapValueColumn), Globalization.CultureInfo.InvariantCulture)
+                    If Not map.ContainsKey(key) Then map(key) = Convert.ToString(r(settings.DataMapListColumn))
+                Next
+            End If
             If settings.DefaultValue <> "" Then dc.DefaultValue = Convert.ChangeType(settings.DefaultValue, dc.DataType, Globalization.CultureInfo.InvariantCulture)
             If (settings.Decimals > 0 OrElse settings.ThousandSeparator) AndAlso dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then c.DefaultCellStyle.Format = If(settings.ThousandSeparator, "N", "F") & settings.Decimals
         Next
