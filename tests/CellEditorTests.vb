@@ -104,6 +104,34 @@ Public Class CellEditorTests
         Assert.Equal("张工", Cell(t, "GD0002", "工程师").Value)
     End Sub
 
+    ''' <summary>
+    ''' 列属性's 多列映射 page: rows of three columns, the first the value and the second the text shown
+    ''' for 网点, kept in the Setting and in force after the reopen; a value column past 列数 is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub MultiColumnMapShowsTheColumnChosen()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        GlobalProperties.CurrentTable = t
+        DirectCast(t.Grid, DataGridView).CurrentCell = Cell(t, "GD0002", "网点")
+        Dim refused As List(Of String) = Nothing
+        TableTests.OnDialog(Of frmDataColumnProperty)(Sub(f)
+                                                          f.MultiDataMapCols.Value = 3
+                                                          f.MultiDataMapValueCol.Value = 3
+                                                          refused = JobFormTests.Answering(DialogResult.OK, Sub() f.btnAccept.PerformClick())
+                                                          f.MultiDataMapValueCol.Value = 0
+                                                          f.MultiDataMapDisplayCol.Value = 1
+                                                          Dim map As System.Data.DataTable = DirectCast(f.MultiDataMapGrid.DataSource, System.Data.DataTable)
+                                                          map.Rows.Add("徐汇网点", "XH", "徐汇")
+                                                          map.Rows.Add("张江网点", "ZJ", "浦东")
+                                                          f.btnAccept.PerformClick()
+                                                      End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "列属性")
+        Assert.Equal({"多列映射的值列和显示列须小于列数。"}, refused)
+        t = GlobalProperties.Tables("维修工单")
+        Assert.Equal("XH", Cell(t, "GD0002", "网点").FormattedValue)
+        Assert.Equal("ZJ", Cell(t, "GD0001", "网点").FormattedValue)
+    End Sub
+
     ''' <summary>The grid cell of the named data column in the row of the work order.</summary>
     Friend Shared Function Cell(ByVal t As Table, ByVal order As String, ByVal name As String) As DataGridViewCell
         Dim g As DataGridView = t.Grid

@@ -68,6 +68,16 @@ Partial Class frmDataColumnProperty
         Me.txtDropFilter = New System.Windows.Forms.TextBox With {.Name = "txtDropFilter", .Location = New System.Drawing.Point(80, 270), .Size = New System.Drawing.Size(300, 21), .TabIndex = 6}
         Me.Label1 = New System.Windows.Forms.Label With {.Name = "Label1", .Text = "排序:", .Location = New System.Drawing.Point(6, 300), .AutoSize = True}
         Me.txtDropSort = New System.Windows.Forms.TextBox With {.Name = "txtDropSort", .Location = New System.Drawing.Point(80, 297), .Size = New System.Drawing.Size(300, 21), .TabIndex = 7}
+        Me.MultiDataMapPage = New C1.Win.C1Command.C1DockingTabPage With {.Name = "MultiDataMapPage", .Text = "多列映射"}
+        Me.Label3 = New System.Windows.Forms.Label With {.Name = "Label3", .Text = "列数:", .Location = New System.Drawing.Point(6, 9), .AutoSize = True}
+        Me.MultiDataMapCols = New System.Windows.Forms.NumericUpDown With {.Name = "MultiDataMapCols", .Location = New System.Drawing.Point(50, 6), .Size = New System.Drawing.Size(60, 21), .Minimum = 2, .Maximum = 10, .TabIndex = 0}
+        Me.Label4 = New System.Windows.Forms.Label With {.Name = "Label4", .Text = "值列:", .Location = New System.Drawing.Point(124, 9), .AutoSize = True}
+        Me.MultiDataMapValueCol = New System.Windows.Forms.NumericUpDown With {.Name = "MultiDataMapValueCol", .Location = New System.Drawing.Point(168, 6), .Size = New System.Drawing.Size(60, 21), .Maximum = 9, .TabIndex = 1}
+        Me.Label2 = New System.Windows.Forms.Label With {.Name = "Label2", .Text = "显示列:", .Location = New System.Drawing.Point(242, 9), .AutoSize = True}
+        Me.MultiDataMapDisplayCol = New System.Windows.Forms.NumericUpDown With {.Name = "MultiDataMapDisplayCol", .Location = New System.Drawing.Point(300, 6), .Size = New System.Drawing.Size(60, 21), .Maximum = 9, .TabIndex = 2}
+        Me.MultiDataMapGrid = New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "MultiDataMapGrid", .Location = New System.Drawing.Point(6, 34), .Size = New System.Drawing.Size(380, 292), .TabIndex = 3}
+        Me.btnAdd = New System.Windows.Forms.Button With {.Name = "btnAdd", .Text = "增加行", .Location = New System.Drawing.Point(6, 334), .TabIndex = 4}
+        Me.btnDelete = New System.Windows.Forms.Button With {.Name = "btnDelete", .Text = "删除行", .Location = New System.Drawing.Point(90, 334), .TabIndex = 5}
         Me.btnAccept = New System.Windows.Forms.Button With {.Name = "btnAccept", .Text = "确定", .Location = New System.Drawing.Point(256, 420), .TabIndex = 1}
         Me.btnCancel = New System.Windows.Forms.Button With {.Name = "btnCancel", .Text = "取消", .Location = New System.Drawing.Point(337, 420), .TabIndex = 2, .DialogResult = DialogResult.Cancel}
         Me.SuspendLayout()
@@ -77,6 +87,8 @@ Partial Class frmDataColumnProperty
         Me.C1DockingTab1.TabPages.Add(Me.DataMapPage)
         Me.TableDataMapPage.Controls.AddRange({Me.Label5, Me.DropTable, Me.Label6, Me.ValueColumn, Me.Label7, Me.DisplayColumn, Me.IncludeAllColumns, Me.IncludeSomeColumns, Me.DropColumns, Me.Label10, Me.txtDropFilter, Me.Label1, Me.txtDropSort})
         Me.C1DockingTab1.TabPages.Add(Me.TableDataMapPage)
+        Me.MultiDataMapPage.Controls.AddRange({Me.Label3, Me.MultiDataMapCols, Me.Label4, Me.MultiDataMapValueCol, Me.Label2, Me.MultiDataMapDisplayCol, Me.MultiDataMapGrid, Me.btnAdd, Me.btnDelete})
+        Me.C1DockingTab1.TabPages.Add(Me.MultiDataMapPage)
         Me.Controls.AddRange({Me.C1DockingTab1, Me.btnAccept, Me.btnCancel})
         Me.AcceptButton = Me.btnAccept
         Me.CancelButton = Me.btnCancel

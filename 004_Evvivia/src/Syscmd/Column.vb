@@ -289,6 +289,14 @@ Public Module Column
             Dim settings As ColumnProperties = TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties)
             If settings Is Nothing Then Continue For
             c.ReadOnly = Not settings.AllowEdit
+            If settings.MultiDataMap <> "" Then
+                Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
+                If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
+                For Each row As String In settings.MultiDataMap.Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
+                    Dim cells() As String = row.Split(vbTab)
+                    If cells.Length > Math.Max(settings.MultiDataMapValueCol, settings.MultiDataMapDisplayCol) AndAlso Not map.ContainsKey(cells(settings.MultiDataMapValueCol)) Then map(cells(settings.MultiDataMapValueCol)) = cells(settings.MultiDataMapDisplayCol)
+                Next
+            End If
             If settings.DataMapTable <> "" AndAlso GlobalProperties.DataTables.Any(Function(d) d.Name = settings.DataMapTable) Then
                 Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
                 If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
