@@ -289,6 +289,22 @@ Public Module Column
             Dim settings As ColumnProperties = TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties)
             If settings Is Nothing Then Continue For
             c.ReadOnly = Not settings.AllowEdit
+            If settings.MultiDataMap <> "" Then
+                Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
+                If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
+                For Each row As String In settings.MultiDataMap.Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
+                    Dim cells() As String = row.Split(vbTab)
+                    If cells.Length > Math.Max(settings.MultiDataMapValueCol, settings.MultiDataMapDisplayCol) AndAlso Not map.ContainsKey(cells(settings.MultiDataMapValueCol)) Then map(cells(settings.MultiDataMapValueCol)) = cells(settings.MultiDataMapDisplayCol)
+                Next
+            End If
+            If settings.DataMapTable <> "" AndAlso GlobalProperties.DataTables.Any(Function(d) d.Name = settings.DataMapTable) Then
+                Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
+                If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
+                For Each r As DataRowView In New DataView(GlobalProperties.DataTables(settings.DataMapTable).BaseTable, settings.DataMapFilter, settings.DataMapSort, DataViewRowState.CurrentRows)
+                    Dim key As String = Convert.ToString(r(settings.DataMapValueColumn), Globalization.CultureInfo.InvariantCulture)
+                    If Not map.ContainsKey(key) Then map(key) = Convert.ToString(r(settings.DataMapListColumn))
+                Next
+            End If
             If settings.DefaultValue <> "" Then dc.DefaultValue = Convert.ChangeType(settings.DefaultValue, dc.DataType, Globalization.CultureInfo.InvariantCulture)
             If (settings.Decimals > 0 OrElse settings.ThousandSeparator) AndAlso dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then c.DefaultCellStyle.Format = If(settings.ThousandSeparator, "N", "F") & settings.Decimals
         Next
@@ -455,11 +471,25 @@ Public Module Column
 
     ''' <summary>
     ''' The editor the column's settings choose for its cells: a list (ComboBoxEditor) of the 自定义项目
-    ''' or of the 数据表's rows, a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
+    ''' or of the 数据表's rows (a checked list, CheckedListDropDown2, of several values joined by the
+    ''' 多值分隔符 when one other than the default "," is given), a tree
+    ''' (DropTreeBuilder) of a 目录树表's 目录树列, a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
     ''' leaves the cell to the grid's own text box.
     ''' </summary>
     Friend Function CellEditor(ByVal settings As ColumnProperties, ByVal dc As System.Data.DataColumn) As C1.Win.C1Input.C1DropDownControl
         If settings Is Nothing Then Return Nothing
+        If (settings.ComboList <> "" OrElse settings.DataSource <> "") AndAlso settings.Separator <> "," AndAlso settings.Separator <> "" Then
+            Dim checked As New CheckedListDropDown2 With {.Separator = settings.Separator, .AllowEditValue = settings.AllowEditValue}
+            If settings.DataSource = "" Then
+                checked.Items.AddRange(settings.ComboList.Split("|"c))
+            Else
+                Dim view As New DataView(GlobalProperties.DataTables(settings.DataSource).BaseTable, settings.DataFilter, settings.DataSort, DataViewRowState.CurrentRows)
+                checked.DataSource = view
+                checked.DisplayMember = If(settings.DisplayMember = "", settings.ValueMember, settings.DisplayMember)
+                checked.ValueMember = settings.ValueMember
+            End If
+            Return checked
+        End If
         If settings.ComboList <> "" OrElse settings.DataSource <> "" Then
             Dim combo As New ComboBoxEditor With {.AllowEditValue = settings.AllowEditValue, .MaxDropDownItems = settings.MaxDropDownItems,
                                                   .DropDownWidth = settings.DropDownWidth, .DropDownHeight = settings.DropDownHeight}
@@ -473,6 +503,11 @@ Public Module Column
                 combo.DataSource = settings.DataSource
             End If
             Return combo
+        End If
+        If settings.TreeDataTable <> "" AndAlso settings.TreeBuildCols <> "" Then
+            Return New DropTreeBuilder With {.SourceTable = GlobalProperties.DataTables(settings.TreeDataTable), .TreeCols = settings.TreeBuildCols,
+                                             .SourceCols = settings.TreeSourceCols, .ReceiveCols = settings.TreeReceiveCols, .TreeFilter = settings.TreeFilter,
+                                             .PathSeparator = settings.TreePathSeparator, .TreeWidth = settings.TreeWidth, .TreeHeight = settings.TreeHeight}.Build()
         End If
         If dc.DataType Is GetType(Date) AndAlso settings.UsetBuildInEditor Then Return New DateEditEx
         Return Nothing
@@ -492,10 +527,11 @@ Public Module Column
         Dim editor As C1.Win.C1Input.C1DropDownControl = CellEditor(TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties), dc)
         If editor Is Nothing Then Return
         e.Cancel = True
+        If TypeOf editor Is BuildInDropTree Then DirectCast(editor, BuildInDropTree).Row = New Evvivia.Row(t, e.RowIndex + t.Grid.Rows.Fixed)
         editor.Bounds = g.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False)
         editor.Value = drv(field)
         AddHandler editor.ValueChanged, Sub() drv.Row(field) = If(TypeOf editor.Value Is String AndAlso CStr(editor.Value) = "", DBNull.Value, editor.Value)
-        AddHandler editor.Leave, Sub() g.BeginInvoke(Sub()
+        AddHandler editor.Leave, Sub() If g.IsHandleCreated Then g.BeginInvoke(Sub()
                                                           g.Controls.Remove(editor)
                                                           editor.Dispose()
                                                       End Sub)
