@@ -95,7 +95,14 @@ Public Class GridPartsTests
         Dim value = Function(caption As String) g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = caption).Cells(1)
         Assert.DoesNotContain("客户电话", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.Equal("陈女士", value("客户姓名").Value)
-        Assert.Equal({"""八十""不是""服务费""列的值。"}, JobFormTests.Answering(DialogResult.OK, Sub() value("服务费").Value = "八十"))
+        ' typed as a user does: the grid takes the text, and the view refuses it
+        g.CurrentCell = value("服务费")
+        Assert.Equal({"""八十""不是""服务费""列的值。"}, JobFormTests.Answering(DialogResult.OK, Sub()
+                                                                                             g.BeginEdit(True)
+                                                                                             g.EditingControl.Text = "八十"
+                                                                                             g.EndEdit()
+                                                                                         End Sub))
+        Assert.False(g.IsCurrentCellInEditMode)
         value("客户姓名").Value = "陈小姐"
         t.DataTable.Save()
         Assert.Equal("陈小姐", Scalar("SELECT 客户姓名 FROM 维修工单 WHERE 工单编号 = 'GD0002'"))

@@ -111,7 +111,7 @@ Public Class GridTests
     End Sub
 
     ''' <summary>
-    ''' 分类汇总 by 网点 adds a row below each 网点's orders with the sum of their 服务费; a total column
+    ''' 分类汇总 by 网点 adds a row below each 网点's orders with the sum of their 服务费, drawn bold; a total column
     ''' the table does not have is refused with a message; 撤销 shows the plain rows again.
     ''' </summary>
     <Fact>
@@ -133,6 +133,8 @@ Public Class GridTests
         Dim groups = _t.Rows.Cast(Of Row)().Where(Function(r) r.IsGroup).Select(Function(r) CStr(r("网点")) & "=" & Convert.ToString(r("服务费"))).ToList()
         Assert.Equal({"张江网点 小计=50", "徐汇网点 小计=80"}.OrderBy(Function(s) s), groups.OrderBy(Function(s) s))
         Assert.Equal(5, _t.Rows.Count)
+        ' only the subtotal rows are drawn bold
+        Assert.Equal(_t.Rows.Cast(Of Row)().Select(Function(r) r.IsGroup), DirectCast(_t.Grid, DataGridView).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.DefaultCellStyle.Font IsNot Nothing AndAlso r.DefaultCellStyle.Font.Bold))
         Click("编辑", "撤销")
         Assert.Equal(3, _t.Rows.Count)
         Assert.DoesNotContain(_t.Rows.Cast(Of Row)(), Function(r) r.IsGroup)

@@ -59,7 +59,7 @@ Partial Public Class ChartOptionsForm
     Dim captions As String() = text.Split(","c).Select(Function(c) c.Trim()).Where(Function(c) c <> "").ToArray()
     Dim unknown As String = captions.FirstOrDefault(Function(c) Not nameMap.ContainsKey(c))
     If unknown IsNot Nothing Then
-      MessageBox.Show("表中没有列""" & unknown & """。", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+      MessageBox.Show("表中没有列""" & unknown & """。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
       Return Nothing
     End If
     Return captions.ToList()

@@ -31,10 +31,12 @@ Friend Class ColumnWidthForm
     End Sub
 
     ''' <summary>
-    ''' 最适列宽: each column as wide as its caption and values need.
+    ''' 最适列宽: each column as wide as its caption and values need, measured in the grid's font
+    ''' (Mono's GetPreferredWidth gives a few pixels only).
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        SetWidths(Function(c) grid.Columns(c.Index + 1).GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, True))
+        Dim view As DataGridView = grid
+        SetWidths(Function(c) {view.Columns(c.Index + 1).HeaderText}.Concat(view.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Convert.ToString(r.Cells(c.Index + 1).FormattedValue))).Max(Function(s) TextRenderer.MeasureText(s, view.Font).Width) + 8)
     End Sub
 
     ''' <summary>

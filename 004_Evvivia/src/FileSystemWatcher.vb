@@ -8,13 +8,13 @@ Public Class FileSystemWatcher
 
 
     ''' <summary>
-    ''' fw and Timer1 exist only while Enabled is True; Path, Filter and Delay use them directly, so
-    ''' Enabled must be set first.
+    ''' fw and Timer1 exist only while Enabled is True; Path, Filter and Delay are kept and applied
+    ''' when they open.
     ''' </summary>
     Private WithEvents fw As System.IO.FileSystemWatcher
     ''' <summary>
     ''' Keyed by full path so a burst of events for one file collapses into a single entry holding
-    ''' the latest event.
+    ''' the latest event (a file created in the burst stays Created).
     ''' </summary>
     Private UniqueChangeEvent As Dictionary(Of String, IO.FileSystemEventArgs)
     Private WithEvents Timer1 As Timers.Timer
@@ -45,7 +45,9 @@ Public Class FileSystemWatcher
             If value Then
                 Me.fw = New System.IO.FileSystemWatcher
                 Me.fw.InternalBufferSize = Me._bufferSize
-                Me.Timer1 = New Timers.Timer With {.AutoReset = False}
+                Me.Timer1 = New Timers.Timer With {.AutoReset = False, .Interval = _delay}
+                Me.fw.Filter = _filter
+                If _path <> "" Then Me.Path = _path
                 If Application.OpenForms.Count > 0 Then Me.Timer1.SynchronizingObject = Application.OpenForms(0)
 
     
@@ -77,6 +79,9 @@ Public Class FileSystemWatcher
     End Property
 
     Private _bufferSize As Integer = 8192
+    Private _path As String = ""
+    Private _filter As String = "*.*"
+    Private _delay As Double = 100
 
     ''' <summary>
     ''' The watcher's buffer size in bytes; it may be set before Enabled and is applied when the
@@ -100,9 +105,11 @@ Public Class FileSystemWatcher
     ''' <remarks></remarks>
     Public Property Path() As String
         Get
-            Return Me.fw.Path
+            Return _path
         End Get
         Set(ByVal value As String)
+            _path = value
+            If Me.fw Is Nothing Then Return
             Me.fw.Path = value
             Me.fw.EnableRaisingEvents = True
         End Set
@@ -117,15 +124,17 @@ Public Class FileSystemWatcher
     Public Property Filter() As String
         Get
 
-            Return Me.fw.Filter
+            Return _filter
         End Get
         Set(ByVal value As String)
             ' Nothing and the empty string both map to "*.*" so every file is watched.
             If value Is Nothing OrElse String.IsNullOrEmpty(value) OrElse value = "" Then
-                Me.fw.Filter = "*.*"
+                _filter = "*.*"
             Else
-                Me.fw.Filter = value
+                _filter = value
             End If
+            If Me.fw Is Nothing Then Return
+            Me.fw.Filter = _filter
             ' A running watcher takes a new filter only when it starts again.
             If Me.fw.EnableRaisingEvents Then
                 Me.fw.EnableRaisingEvents = False
@@ -143,12 +152,12 @@ Public Class FileSystemWatcher
     ''' <remarks></remarks>
     Public Property Delay() As Double
         Get
-            ' A new Timers.Timer starts with an interval of 100 ms; values of zero or below throw
-            ' ArgumentException.
-            Return Me.Timer1.Interval
+            ' 100 ms unless set; values of zero or below throw ArgumentException once the timer has them.
+            Return _delay
         End Get
         Set(ByVal value As Double)
-            Me.Timer1.Interval = value
+            If Me.Timer1 IsNot Nothing Then Me.Timer1.Interval = value
+            _delay = value
         End Set
     End Property
 
@@ -162,10 +171,10 @@ Public Class FileSystemWatcher
             If Not Me.Timer1.Enabled Then
                 Me.Timer1.Start()
             End If
-            ' A later event for the same path replaces the earlier one, e.g. Created then Changed
-            ' on a.txt leaves only Changed.
+            ' A later event for the same path replaces the earlier one, but Changed after Created
+            ' leaves Created: the file is new.
             If Me.UniqueChangeEvent.ContainsKey(e.FullPath) Then
-                Me.UniqueChangeEvent(e.FullPath) = e
+                If Me.UniqueChangeEvent(e.FullPath).ChangeType <> IO.WatcherChangeTypes.Created OrElse e.ChangeType <> IO.WatcherChangeTypes.Changed Then Me.UniqueChangeEvent(e.FullPath) = e
             Else
                 Me.UniqueChangeEvent.Add(e.FullPath, e)
             End If

@@ -96,6 +96,14 @@ Partial Public Class FlexGridEx
     End Sub
 
     ''' <summary>
+    ''' A click on a data row's header (its fixed cell) ticks the row, or takes its tick away.
+    ''' </summary>
+    Protected Overrides Sub OnCellMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
+        MyBase.OnCellMouseClick(e)
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex < Cols.Fixed AndAlso e.Button = MouseButtons.Left Then SetRowChecked(e.RowIndex + Rows.Fixed, Not GetRowChecked(e.RowIndex + Rows.Fixed))
+    End Sub
+
+    ''' <summary>
     ''' Lays the grid out again and repaints it; resizeCols also fits the columns to their content.
     ''' </summary>
     Friend Sub RecalcLayout(ByVal resizeCols As Boolean)
@@ -172,8 +180,7 @@ Partial Public Class FlexGridEx
                     Next
                     Dim gridRow As DataGridViewRow = DirectCast(Me, DataGridView).Rows(r.Index - Rows.Fixed)
                     gridRow.ReadOnly = True
-                    gridRow.DefaultCellStyle.Font = New Font(Font, FontStyle.Bold)
-                    gridRow.DefaultCellStyle.BackColor = SystemColors.Info
+                    gridRow.DefaultCellStyle = New DataGridViewCellStyle With {.Font = New Font(Font, FontStyle.Bold), .BackColor = SystemColors.Info}
                 End If
             Next
         Finally

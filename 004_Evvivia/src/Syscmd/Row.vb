@@ -1,4 +1,4 @@
-Namespace Syscmd
+﻿Namespace Syscmd
 Partial Public Module Row
     ''' <summary>
     ''' Adds exactly one row through AddNews; Refresh simply reloads through Load.
@@ -73,7 +73,7 @@ Partial Public Module Row
             Return
         End If
         For i As Integer = 1 To count
-            t.DataTable.BaseTable.Rows.Add(t.DataTable.BaseTable.NewRow())
+            t.AddNew()
         Next
     End Sub
 
@@ -89,12 +89,14 @@ Partial Public Module Row
 
     ''' <summary>
     ''' Mode 1 keeps only the checked (selected) rows of the current table, mode 0 only the others.
-    ''' The rows are found by the data table's primary key.
+    ''' The rows are found by the data table's primary key, else by _Identify.
     ''' </summary>
     Private Sub SelectedRowsFilter(ByVal mode As Integer)
         Dim t As Evvivia.Table = GlobalProperties.CurrentTable
-        If t Is Nothing OrElse t.DataTable.BaseTable.PrimaryKey.Length <> 1 Then Return
-        Dim key As DataColumn = t.DataTable.BaseTable.PrimaryKey(0)
+        If t Is Nothing Then Return
+        Dim keys As DataColumn() = t.DataTable.BaseTable.PrimaryKey
+        Dim key As DataColumn = If(keys.Length = 1, keys(0), t.DataTable.BaseTable.Columns("_Identify"))
+        If key Is Nothing OrElse keys.Length > 1 Then Return
         Dim values As New List(Of String)
         For i As Integer = t.Grid.Rows.Fixed To t.Grid.Rows.Count - 1
             Dim r As System.Data.DataRow = New Evvivia.Row(t, i).BaseDataRow
