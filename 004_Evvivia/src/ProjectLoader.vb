@@ -516,6 +516,12 @@ Friend Module ProjectLoader
     End Sub
 
     ''' <summary>
+    ''' The start of the project settings' keys of the ribbon items' icons (file names): then the
+    ''' property (LargeImage, SmallImage, Image) and the item's id.
+    ''' </summary>
+    Friend Const RibbonImagePrefix As String = "RibbonImage."
+
+    ''' <summary>
     ''' The ribbon rows the ribbon was built from (SysRibbon) and the ribbon's part.
     ''' </summary>
     Friend RibbonRows As System.Data.DataTable
@@ -600,7 +606,10 @@ Friend Module ProjectLoader
     ''' current table's), the project's forms (a click shows one), table pages (a click selects one),
     ''' kept group and cross tables and subtotal modes (a click opens or applies one) or Excel
     ''' reports (a click builds one); a click runs Click_ and the item's id, or with none in the
-    ''' part the command's action (CommandHandler).
+    ''' part the command's action (CommandHandler). A box shows the row's text as its caption (Label);
+    ''' the kept icons are shown; the change of a box, check box or toggle button runs its
+    ''' SelectedIndexChanged_, TextChanged_, CheckedChanged_, PressedChanged_ or ValueChanged_ and the
+    ''' id with its own args. The part's handler, else the designer's event code, runs.
     ''' </summary>
     Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
         Dim id As String = row("Id").ToString()
@@ -657,8 +666,11 @@ Friend Module ProjectLoader
             Case Else : item = New C1.Win.C1Ribbon.RibbonButton
         End Select
         item.Name = row("Name").ToString()
-        item.Text = row("Text").ToString()
+        If {RibbonItemTypeEnum.TextBox, RibbonItemTypeEnum.ComboBox, RibbonItemTypeEnum.FontComboBox, RibbonItemTypeEnum.NumericBox, RibbonItemTypeEnum.DatePicker}.Contains(CType(CInt(row("Type")), RibbonItemTypeEnum)) Then CObj(item).Label = row("Text").ToString() Else item.Text = row("Text").ToString()
         item.UserData = id
+        Dim large As String = GetConfigValue(RibbonImagePrefix & "LargeImage_" & id, ""), small As String = GetConfigValue(RibbonImagePrefix & "SmallImage_" & id, "")
+        If IO.File.Exists(large) Then item.LargeImage = System.Drawing.Image.FromFile(large)
+        If IO.File.Exists(small) Then item.SmallImage = System.Drawing.Image.FromFile(small)
         Dim items As C1.Win.C1Ribbon.RibbonItemCollection = If(TryCast(item, C1.Win.C1Ribbon.RibbonComboBox)?.Items, If(TryCast(item, C1.Win.C1Ribbon.RibbonMenu)?.Items, TryCast(item, C1.Win.C1Ribbon.RibbonSplitButton)?.Items))
         If items IsNot Nothing Then
             For Each entry As KeyValuePair(Of String, Action) In list
@@ -671,14 +683,39 @@ Friend Module ProjectLoader
                 items.Add(NewRibbonItem(form, childRow, children, code))
             Next
         End If
+        Dim handlerOf = Function(name As String) If(Handler(code, name & "_" & id), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = name & "_" & id))
         If list.Count = 0 AndAlso Not TypeOf item Is C1.Win.C1Ribbon.RibbonMenu Then
-            Dim click As MethodInfo = If(Handler(code, "Click_" & id), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = "Click_" & id))
+            Dim click As MethodInfo = handlerOf("Click")
             Dim wrapper As New RibbonMenu.Button With {._nativeItem = item, .RibbonButton = TryCast(item, C1.Win.C1Ribbon.RibbonButton)}
             If click IsNot Nothing Then
                 AddHandler item.Click, Sub() RunUserCode(click, New RibbonButtonEventArgs(wrapper))
             Else
                 Dim commandHandler As New CommandHandler(item)
             End If
+        End If
+        Dim changed As MethodInfo = handlerOf(If(TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox, "SelectedIndexChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox, "TextChanged",
+            If(TypeOf item Is C1.Win.C1Ribbon.RibbonCheckBox, "CheckedChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonToggleButton, "PressedChanged", "ValueChanged")))))
+        If changed IsNot Nothing Then
+            Select Case True
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox
+                    Dim box As C1.Win.C1Ribbon.RibbonComboBox = item
+                    AddHandler box.SelectedIndexChanged, Sub() RunUserCode(changed, New RibbonComboBoxEventArgs(New RibbonMenu.ComboBox With {._nativeItem = box, .RibbonComboBox = box, .Text = box.Text, .Label = box.Label}))
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox
+                    Dim box As C1.Win.C1Ribbon.RibbonTextBox = item
+                    AddHandler box.TextChanged, Sub() RunUserCode(changed, New RibbonTextBoxEventArgs(New RibbonMenu.TextBox(box) With {.Text = box.Text, .Label = box.Label}))
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonCheckBox
+                    Dim box As C1.Win.C1Ribbon.RibbonCheckBox = item
+                    AddHandler box.CheckedChanged, Sub() RunUserCode(changed, New RibbonCheckBoxEventArgs(New RibbonMenu.CheckBox With {._nativeItem = box, .RibbonCheckBox = box, .Text = box.Text, .Checked = box.Checked}))
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonToggleButton
+                    Dim button As C1.Win.C1Ribbon.RibbonToggleButton = item
+                    AddHandler button.PressedChanged, Sub() RunUserCode(changed, New RibbonToggleButtonEventArgs(New RibbonMenu.ToggleButton With {._nativeItem = button, .RibbonToggleButton = button, .Text = button.Text, .Pressed = button.Pressed}))
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonNumericBox
+                    Dim box As C1.Win.C1Ribbon.RibbonNumericBox = item
+                    AddHandler box.ValueChanged, Sub() RunUserCode(changed, New RibbonNumericBoxEventArgs(New RibbonMenu.NumericBox With {._nativeItem = box, .RibbonNumericBox = box, .value = box.Value, .Label = box.Label}))
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonDatePicker
+                    Dim box As C1.Win.C1Ribbon.RibbonDatePicker = item
+                    AddHandler box.ValueChanged, Sub() RunUserCode(changed, New RibbonDatePickerEventArgs(New RibbonMenu.DatePicker With {._nativeItem = box, .RibbonDatePicker = box, .value = If(box.ValueIsNull, Nothing, CObj(box.Value)), .Label = box.Label}))
+            End Select
         End If
         Return item
     End Function
@@ -715,8 +752,9 @@ Friend Module ProjectLoader
     End Sub
 
     ''' <summary>
-    ''' The links of a context menu's rows: a command (its click runs Click_ and its id, or with none
-    ''' the command's action), a command menu with its own rows, a separator line before the next link.
+    ''' The links of a context menu's rows: a command with its kept icon (its click runs Click_ and its
+    ''' id of the part or of the designer's event code, or with none the command's action), a command
+    ''' menu with its own rows, a separator line before the next link.
     ''' </summary>
     Private Sub AddContextLinks(ByVal links As C1.Win.C1Command.C1CommandLinks, ByVal parent As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type)
         Dim beginGroup As Boolean
@@ -726,12 +764,14 @@ Friend Module ProjectLoader
             Dim command As C1.Win.C1Command.C1Command = If(isMenu, New C1.Win.C1Command.C1CommandMenu, New C1.Win.C1Command.C1Command)
             command.Name = r("Name").ToString()
             command.Text = r("Text").ToString()
+            Dim image As String = GetConfigValue(RibbonImagePrefix & "Image_" & r("Id").ToString(), "")
+            If IO.File.Exists(image) Then command.Image = System.Drawing.Image.FromFile(image)
             Dim link As New C1.Win.C1Command.C1CommandLink With {.Command = command, .BeginGroup = beginGroup}
             beginGroup = False
             If isMenu Then
                 AddContextLinks(DirectCast(command, C1.Win.C1Command.C1CommandMenu).CommandLinks, r, children, code)
             Else
-                Dim click As MethodInfo = Handler(code, "Click_" & r("Id").ToString())
+                Dim click As MethodInfo = If(Handler(code, "Click_" & r("Id").ToString()), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = "Click_" & r("Id").ToString()))
                 Dim wrapper As New RibbonMenu.ContextCommand With {.Link = link}
                 If click IsNot Nothing Then
                     AddHandler command.Click, Sub() RunUserCode(click, New ContextCommandEventArgs(wrapper))

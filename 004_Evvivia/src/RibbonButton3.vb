@@ -1,4 +1,4 @@
-Option Compare Text
+﻿Option Compare Text
 
 Imports System.ComponentModel
 
@@ -13,8 +13,8 @@ Friend Class RibbonButton3
     Private _smallImage As String
     Private _toolTip As String
     Private _autoHide As Boolean
-    Private _enabled As Boolean
-    Private _visible As Boolean
+    Private _enabled As Boolean = True
+    Private _visible As Boolean = True
     Private _textImageRelation As TextImageRelationEnum
     Private _enterCode As EventString
     Private _leaveCode As EventString
@@ -106,8 +106,6 @@ Friend Class RibbonButton3
     <DefaultValue(True)>
     Public Property Enabled() As Boolean
         Get
-            ' DefaultValue(True) only tells the designer which value counts as default; it
-            ' does not initialize _enabled.
             Return _enabled
         End Get
         Set(ByVal value As Boolean)
@@ -127,7 +125,6 @@ Friend Class RibbonButton3
     <PropertyOrder(7)>
     Public Property Visible() As Boolean
         Get
-            ' As with Enabled, DefaultValue does not set _visible.
             Return _visible
         End Get
         Set(ByVal value As Boolean)

@@ -14,9 +14,11 @@ Friend Class RibbonExcelReportListItem
     ''' 设置标题。
     ''' </summary>
     <DisplayName("标题"), PropertyOrder(1.1), Category("属性")> _
-    Public WriteOnly Property Text() As String
+    Public Property Text() As String
+        Get
+            Return _text
+        End Get
         Set(ByVal Value As String)
-            ' Write-only, so the caption cannot be read back through this property.
             _text = Value
         End Set
     End Property

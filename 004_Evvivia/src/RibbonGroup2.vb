@@ -12,7 +12,7 @@ Friend Class RibbonGroup2
     Inherits RibbonItem2
 
     Private _text, _image, _toolTip As String
-    Private _visible, _enabled, _hasLauncherButton As Boolean
+    Private _visible As Boolean = True, _enabled As Boolean = True, _hasLauncherButton As Boolean
     Private _dialogLauncherClick As EventString
     Private _mouseEnter As EventString
     Private _mouseLeave As EventString

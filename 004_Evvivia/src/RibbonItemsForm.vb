@@ -141,10 +141,13 @@ Partial Friend Class RibbonItemsForm
             Dim type As Type = GetType(RibbonItemsForm).Assembly.GetTypes().FirstOrDefault(Function(t) t.GetCustomAttributes(GetType(CodeCategoryAttribute), False).Cast(Of CodeCategoryAttribute)().Any(Function(a) a.Category = category))
             item = Activator.CreateInstance(If(type, GetType(RibbonButton2)), True)
             For Each name As String In {"Name", "Text"}
-                Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(name)
+                Dim p As Reflection.PropertyInfo = RowProperty(item, name)
                 If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(item, selectedRow(name).ToString())
             Next
             ProjectCode.ReadObjectEvents(item, selectedRow("Id").ToString())
+            For Each p As Reflection.PropertyInfo In ImageProperties(item)
+                p.SetValue(item, GetConfigValue(RibbonImagePrefix & p.Name & "_" & selectedRow("Id").ToString(), Nothing))
+            Next
             items(selectedRow) = item
         End If
         PropertyGrid1.SelectedObject = item
@@ -154,12 +157,26 @@ Partial Friend Class RibbonItemsForm
     End Sub
 
     ''' <summary>
+    ''' The item's property kept in the row's column: for Text the caption (Label) of a box that has one.
+    ''' </summary>
+    Private Shared Function RowProperty(ByVal item As Object, ByVal name As String) As Reflection.PropertyInfo
+        Return If(If(name = "Text", item.GetType().GetProperty("Label"), Nothing), item.GetType().GetProperty(name))
+    End Function
+
+    ''' <summary>
+    ''' The item's icons (file names), kept with the project under RibbonImagePrefix, the property's name and the id.
+    ''' </summary>
+    Private Shared Function ImageProperties(ByVal item As Object) As IEnumerable(Of Reflection.PropertyInfo)
+        Return {"LargeImage", "SmallImage", "Image"}.Select(Function(n) item.GetType().GetProperty(n)).Where(Function(p) p IsNot Nothing AndAlso p.CanRead AndAlso p.CanWrite)
+    End Function
+
+    ''' <summary>
     ''' Takes the name and text the property page shows into the row.
     ''' </summary>
     Private Sub SyncRow(ByVal row As System.Data.DataRow, ByVal item As Object)
         If row.RowState = DataRowState.Deleted Then Return
         For Each name As String In {"Name", "Text"}
-            Dim p As Reflection.PropertyInfo = item.GetType().GetProperty(name)
+            Dim p As Reflection.PropertyInfo = RowProperty(item, name)
             If p IsNot Nothing AndAlso p.CanRead AndAlso Not Equals(p.GetValue(item), row(name).ToString()) Then row(name) = p.GetValue(item)
         Next
     End Sub
@@ -334,6 +351,10 @@ Partial Friend Class RibbonItemsForm
         If Not fromEditor Then
             For Each pair As KeyValuePair(Of System.Data.DataRow, Object) In items.Where(Function(x) x.Key.RowState <> DataRowState.Deleted)
                 ProjectCode.SaveObjectEvents(pair.Value, pair.Key("Id").ToString())
+                For Each p As Reflection.PropertyInfo In ImageProperties(pair.Value)
+                    Dim key As String = RibbonImagePrefix & p.Name & "_" & pair.Key("Id").ToString()
+                    If p.GetValue(pair.Value) <> GetConfigValue(key, "") Then SaveConfigValue(key, p.GetValue(pair.Value))
+                Next
             Next
             ProjectCode.Compile()
             SaveRibbon(_mainForm, DataTable)

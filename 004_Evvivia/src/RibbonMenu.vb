@@ -237,12 +237,25 @@ End Class
 
 
 ''' <summary>
-''' Top-level context menu. It derives straight from RibbonItem2, so none of ContextMenuItem's
-''' properties apply to it.
+''' Top-level context menu. It derives straight from RibbonItem2: of ContextMenuItem's properties
+''' it has only its caption.
 ''' </summary>
 <CodeCategory("ContextMenu")> _
 Friend Class ContextMenu2
     Inherits RibbonItem2
+
+    Private FText As String
+    <System.ComponentModel.Category("属性"), _
+    PropertyOrder(2), _
+    System.ComponentModel.DisplayName("标题")> _
+    Public Property Text() As String
+        Get
+            Return FText
+        End Get
+        Set(ByVal value As String)
+            FText = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Same editor-holder pattern as ContextSubMenu.Items: the setter ignores its value.

@@ -14,9 +14,11 @@ Friend Class RibbonMenuButton
     ''' 设置标题。
     ''' </summary>
     <Category("属性"), DisplayName("标题"), PropertyOrder(1.1)> _
-    Public WriteOnly Property Text() As String
+    Public Property Text() As String
+        Get
+            Return _text
+        End Get
         Set(ByVal Value As String)
-            ' Write-only: the caption cannot be read back through this property.
             _text = Value
         End Set
     End Property

@@ -18,6 +18,9 @@ End Class
 ''' control itself.
 ''' </summary>
 Public Class RibbonToggleButtonEventArgs
+    Friend Sub New(ByVal toggleButton As RibbonMenu.ToggleButton)
+        e = toggleButton
+    End Sub
     Public ReadOnly Property ToggleButton() As RibbonMenu.ToggleButton
         Get
             Return e
@@ -27,6 +30,9 @@ Public Class RibbonToggleButtonEventArgs
 End Class
 
 Public Class RibbonCheckBoxEventArgs
+    Friend Sub New(ByVal checkBox As RibbonMenu.CheckBox)
+        e = checkBox
+    End Sub
     Public ReadOnly Property CheckBox() As RibbonMenu.CheckBox
         Get
             Return e
@@ -74,6 +80,9 @@ End Class
 ''' either one breaks any handler that uses that name.
 ''' </summary>
 Public Class RibbonTextBoxEventArgs
+    Friend Sub New(ByVal textBox As RibbonMenu.TextBox)
+        e = textBox
+    End Sub
     Public ReadOnly Property TextBox() As RibbonMenu.TextBox
         Get
             Return e
@@ -87,6 +96,9 @@ Public Class RibbonTextBoxEventArgs
     Private e As RibbonMenu.TextBox
 End Class
 Public Class RibbonDatePickerEventArgs
+    Friend Sub New(ByVal datePicker As RibbonMenu.DatePicker)
+        e = datePicker
+    End Sub
     Public ReadOnly Property DatePicker() As RibbonMenu.DatePicker
         Get
             Return e
@@ -95,6 +107,9 @@ Public Class RibbonDatePickerEventArgs
     Private e As RibbonMenu.DatePicker
 End Class
 Public Class RibbonNumericBoxEventArgs
+    Friend Sub New(ByVal numericBox As RibbonMenu.NumericBox)
+        e = numericBox
+    End Sub
     Public ReadOnly Property NumericBox() As RibbonMenu.NumericBox
         Get
             Return e
@@ -120,6 +135,9 @@ Public Class RibbonFontComboBoxEventArgs
 End Class
 
 Public Class RibbonComboBoxEventArgs
+    Friend Sub New(ByVal comboBox As RibbonMenu.ComboBox)
+        e = comboBox
+    End Sub
     Public ReadOnly Property ComboBox() As RibbonMenu.ComboBox
         Get
             Return e

@@ -135,7 +135,7 @@ End Class
 
 
 ''' <summary>
-''' Text is write-only, so this class keeps no readable caption.
+''' The caption of an Excel report list.
 ''' </summary>
 <CodeCategory("RibbonExcelReportList")> _
 Friend Class RibbonReportList
@@ -145,7 +145,10 @@ Friend Class RibbonReportList
     <System.ComponentModel.Category("属性"), _
     PropertyOrder(1.1), _
     System.ComponentModel.DisplayName("标题")> _
-Public WriteOnly Property Text() As String
+Public Property Text() As String
+        Get
+            Return FText
+        End Get
         Set(value As String)
             FText = value
         End Set
@@ -253,7 +256,7 @@ End Class
 
 
 ''' <summary>
-''' Same write-only Text pattern as RibbonReportList.
+''' The caption of a cross-table list.
 ''' </summary>
 <CodeCategory("RibbonCrossTableList")> _
 Friend Class RibbonCrossTableList
@@ -263,7 +266,10 @@ Friend Class RibbonCrossTableList
     <System.ComponentModel.Category("属性"), _
     PropertyOrder(1.1), _
     System.ComponentModel.DisplayName("标题")> _
-Public WriteOnly Property Text() As String
+Public Property Text() As String
+        Get
+            Return FText
+        End Get
         Set(value As String)
             FText = value
         End Set

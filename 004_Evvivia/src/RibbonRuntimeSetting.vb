@@ -381,7 +381,10 @@ Public Shadows Property DropDownClosed() As EventString
     PropertyOrder(11), _
     System.ComponentModel.Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), _
     System.ComponentModel.Description("选择不同项目后执行。")> _
-Public WriteOnly Property SelectedIndexChanged() As EventString
+Public Property SelectedIndexChanged() As EventString
+        Get
+            Return FSelectedIndexChanged
+        End Get
         Set(ByVal value As EventString)
             FSelectedIndexChanged = value
         End Set

@@ -14,8 +14,8 @@ Friend Class RibbonTab2
     ''' </summary>
     Private _text As String
     Private _image As String
-    Private _enabled As Boolean
-    Private _visible As Boolean
+    Private _enabled As Boolean = True
+    Private _visible As Boolean = True
     Private _toolTip As String
     Private _selectTab As EventString
     Private _deselectTab As EventString

@@ -54,9 +54,11 @@ Friend Class RibbonToggleButton2
 PropertyOrder(1.1), _
 Editor(GetType(CodeEditor), _
 GetType(System.Drawing.Design.UITypeEditor))> _
-    Public WriteOnly Property PressedChanged() As EventString
+    Public Property PressedChanged() As EventString
+        Get
+            Return _pressedChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' Write-only: the script cannot be read back through this property.
             _pressedChanged = Value
         End Set
     End Property

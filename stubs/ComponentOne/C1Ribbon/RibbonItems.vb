@@ -20,6 +20,8 @@ Namespace C1.Win.C1Ribbon
 
         Public Property Name As String
         Public Property UserData As Object
+        ' The caption a box (text, combo, numeric, date) shows before it.
+        Public Property Label As String
 
         Public Property Text As String
             Get
@@ -167,8 +169,16 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonTextBox
         Inherits RibbonItem
 
+        Public Event TextChanged As EventHandler
+
+        ' Typing sets Text.
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return New ToolStripTextBox()
+            Dim box As New ToolStripTextBox()
+            AddHandler box.TextChanged, Sub()
+                                            Text = box.Text
+                                            RaiseEvent TextChanged(Me, EventArgs.Empty)
+                                        End Sub
+            Return box
         End Function
     End Class
 
@@ -178,6 +188,9 @@ Namespace C1.Win.C1Ribbon
         ' The list: the Text of each item, shown again each time the list drops down.
         Public ReadOnly Property Items As New RibbonItemCollection
 
+        Public Event SelectedIndexChanged As EventHandler
+
+        ' Choosing an entry sets Text.
         Friend Overrides Function CreateToolItem() As ToolStripItem
             Dim box As New ToolStripComboBox()
             Dim fill = Sub()
@@ -186,6 +199,11 @@ Namespace C1.Win.C1Ribbon
                        End Sub
             fill()
             AddHandler box.DropDown, Sub() fill()
+            AddHandler box.SelectedIndexChanged, Sub()
+                                                     If box.SelectedIndex < 0 Then Return
+                                                     Text = box.Text
+                                                     RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
+                                                 End Sub
             Return box
         End Function
     End Class
@@ -203,16 +221,36 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonCheckBox
         Inherits RibbonItem
 
+        Public Event CheckedChanged As EventHandler
+
+        Public ReadOnly Property Checked As Boolean
+            Get
+                Return DirectCast(ToolItem, ToolStripButton).Checked
+            End Get
+        End Property
+
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return New ToolStripButton() With {.CheckOnClick = True}
+            Dim button As New ToolStripButton() With {.CheckOnClick = True}
+            AddHandler button.CheckedChanged, Sub() RaiseEvent CheckedChanged(Me, EventArgs.Empty)
+            Return button
         End Function
     End Class
 
     Public Class RibbonToggleButton
         Inherits RibbonItem
 
+        Public Event PressedChanged As EventHandler
+
+        Public ReadOnly Property Pressed As Boolean
+            Get
+                Return DirectCast(ToolItem, ToolStripButton).Checked
+            End Get
+        End Property
+
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return New ToolStripButton() With {.CheckOnClick = True}
+            Dim button As New ToolStripButton() With {.CheckOnClick = True}
+            AddHandler button.CheckedChanged, Sub() RaiseEvent PressedChanged(Me, EventArgs.Empty)
+            Return button
         End Function
     End Class
 
@@ -266,6 +304,18 @@ Namespace C1.Win.C1Ribbon
 
         Private ReadOnly _picker As New DateTimePicker With {.ShowCheckBox = True, .Checked = False, .Format = DateTimePickerFormat.Short, .Width = 110}
 
+        Public Event ValueChanged As EventHandler
+
+        Public Sub New()
+            AddHandler _picker.ValueChanged, Sub() RaiseEvent ValueChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Public ReadOnly Property Value As Date
+            Get
+                Return _picker.Value
+            End Get
+        End Property
+
         ' True while no date is chosen (the picker's check box is clear).
         Public Property ValueIsNull As Boolean
             Get
@@ -285,6 +335,18 @@ Namespace C1.Win.C1Ribbon
         Inherits RibbonItem
 
         Private ReadOnly _box As New NumericUpDown With {.Width = 70, .Text = ""}
+
+        Public Event ValueChanged As EventHandler
+
+        Public Sub New()
+            AddHandler _box.ValueChanged, Sub() RaiseEvent ValueChanged(Me, EventArgs.Empty)
+        End Sub
+
+        Public ReadOnly Property Value As Decimal
+            Get
+                Return _box.Value
+            End Get
+        End Property
 
         ' True while the box is empty.
         Public Property ValueIsNull As Boolean
@@ -425,6 +487,7 @@ Namespace C1.Win.C1Ribbon
             End If
             _strip.Items.Clear()
             For Each it In Items
+                If it.Label <> "" Then _strip.Items.Add(New ToolStripLabel(it.Label))
                 _strip.Items.Add(it.ToolItem)
             Next
             Sync()
