@@ -38,7 +38,7 @@ Public Class RibbonTests
                                                d.btnAddItem.PerformClick()
                                                d.ContextMenuStrip1.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = kind).PerformClick()
                                                d.ContextMenuStrip1.Close()
-                                               CallByName(d.PropertyGrid1.SelectedObject, "Text", CallType.Let, text)
+                                               RibbonDesignerTests.SetCaption(d, text)
                                            End Sub
                                  add("选项卡", "设计")
                                  add("组", "试验")
