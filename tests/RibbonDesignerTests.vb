@@ -86,13 +86,15 @@ Public Class RibbonDesignerTests
     ''' <summary>
     ''' The changes of a check box, toggle button, text box, numeric box and date picker run the
     ''' ribbon part's handlers with their own args; a combo box's choice runs the SelectedIndexChanged
-    ''' code and a context-menu command the Click code written on the designer's 事件 page.
+    ''' code and a context-menu command the Click code written on the designer's 事件 page; a context
+    ''' menu's opening runs the part's Popup, its submenu's the Popup code of the designer.
     ''' </summary>
     <Fact>
     Public Sub ItemEventsRunThePartsHandlersAndTheDesignersCodeWithTheirArgs()
         Execute("INSERT INTO SysRibbon VALUES ('rc000001', 'g0000004', 13, 'Combo1', '型号', 10), ('rc000002', 'rc000001', 10, 'A', '甲', 1), ('rc000003', 'rc000001', 10, 'B', '乙', 2)," &
                 " ('rt000001', 'g0000004', 14, 'Text1', '备注', 11), ('rk000001', 'g0000004', 11, 'Check1', '勾选', 12), ('rg000001', 'g0000004', 20, 'Toggle1', '切换', 13)," &
-                " ('rn000001', 'g0000004', 28, 'Num1', '数量', 14), ('rd000001', 'g0000004', 27, 'Date1', '日期', 15), ('cm000001', '', 128, '表格菜单', '表格菜单', 1), ('cc000002', 'cm000001', 129, 'Note', '记下', 1)")
+                " ('rn000001', 'g0000004', 28, 'Num1', '数量', 14), ('rd000001', 'g0000004', 27, 'Date1', '日期', 15), ('cm000001', '', 128, '表格菜单', '表格菜单', 1), ('cc000002', 'cm000001', 129, 'Note', '记下', 1)," &
+                " ('cs000001', 'cm000001', 130, 'More', '更多操作', 2), ('cc000003', 'cs000001', 129, 'Sub', '子项', 1)")
         Execute("UPDATE SysTable SET Assembly = 'Tests' WHERE Name = '维修工单'")
         Execute("UPDATE SysProject SET Config = 'Tests' WHERE Name = 'RibbonAssembly'")
         ProjectLoader.CloseProject(_form)
@@ -105,6 +107,9 @@ Public Class RibbonDesignerTests
             SelectRow(d, "记下")
             EventCodeTests.ChooseEvent(d.PropertyGrid2, "Click")
             d.txtCode.Text = "RibbonMenu.StatusBar.Message2 = e.Command.Text"
+            SelectRow(d, "更多操作")
+            EventCodeTests.ChooseEvent(d.PropertyGrid2, "Popup")
+            d.txtCode.Text = "RibbonMenu.StatusBar.Message3 = e.CommandMenu.Text"
             d.btnOK.PerformClick()
         End Using
         Application.DoEvents()
@@ -123,9 +128,11 @@ Public Class RibbonDesignerTests
         Dim grid As DataGridView = GlobalProperties.Tables("维修工单").Grid
         grid.ContextMenuStrip.Show(grid, New Point(60, 40))
         Application.DoEvents()
+        DirectCast(grid.ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "更多操作"), ToolStripMenuItem).ShowDropDown()
         grid.ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "记下").PerformClick()
         grid.ContextMenuStrip.Close()
-        Assert.Equal("记下", RibbonMenu.StatusBar.Message2)
+        Assert.Equal(("记下", "更多操作"), (RibbonMenu.StatusBar.Message2, RibbonMenu.StatusBar.Message3))
+        Assert.Contains("弹出 表格菜单", UserCode.RibbonSeen)
         Assert.True(Errors = "", Errors)
     End Sub
 
@@ -158,6 +165,10 @@ Namespace Global
 
         Public Sub ValueChanged_rn000001(ByVal e As Evvivia.RibbonNumericBoxEventArgs)
             RibbonSeen.Add(e.NumericBox.Label & " " & e.NumericBox.value)
+        End Sub
+
+        Public Sub Popup_cm000001(ByVal e As Evvivia.ContextMenuEventArgs)
+            RibbonSeen.Add("弹出 " & e.ContextMenu.Name)
         End Sub
 
         Public Sub ValueChanged_rd000001(ByVal e As Evvivia.RibbonDatePickerEventArgs)

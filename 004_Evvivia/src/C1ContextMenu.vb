@@ -13,7 +13,8 @@ Public Class C1ContextMenu
 
     ''' <summary>
     ''' Puts the menu's links into a shown menu: a line before a link that begins a group, a
-    ''' command menu as a submenu; a click runs the command's Click.
+    ''' command menu as a submenu (its opening and closing raise its Popup and Closed); a click runs
+    ''' the command's Click.
     ''' </summary>
     Friend Shared Sub Fill(ByVal items As ToolStripItemCollection, ByVal links As C1CommandLinks)
         items.Clear()
@@ -25,6 +26,8 @@ Public Class C1ContextMenu
             Dim menu As C1CommandMenu = TryCast(command, C1CommandMenu)
             If menu IsNot Nothing Then
                 Fill(item.DropDownItems, menu.CommandLinks)
+                AddHandler item.DropDownOpening, Sub() menu.PerformPopup()
+                AddHandler item.DropDownClosed, Sub() menu.PerformClosed()
             Else
                 AddHandler item.Click, Sub()
                                            If command.CheckAutoToggle Then command.Checked = Not command.Checked

@@ -7,6 +7,10 @@ Public Class ContextCommandMenuEventArgs
     ''' </summary>
     Private _contextCommandMenu As RibbonMenu.ContextCommandMenu
 
+    Friend Sub New(ByVal commandMenu As RibbonMenu.ContextCommandMenu)
+        _contextCommandMenu = commandMenu
+    End Sub
+
     ''' <summary>
     ''' 取得菜单。
     ''' </summary>

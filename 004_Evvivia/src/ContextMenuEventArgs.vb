@@ -7,6 +7,10 @@ Public Class ContextMenuEventArgs
     ''' </summary>
     Private _contextMenu As RibbonMenu.ContextMenu
 
+    Friend Sub New(ByVal contextMenu As RibbonMenu.ContextMenu)
+        _contextMenu = contextMenu
+    End Sub
+
     ''' <summary>
     ''' 取得菜单。
     ''' </summary>

@@ -298,7 +298,7 @@ Friend Module ProjectLoader
                                                        RunUserCode(beforeShowContextMenu, args)
                                                        Dim menu As C1ContextMenu = Nothing
                                                        e.Cancel = args.Cancel OrElse args.Menu Is Nothing OrElse Not C1ContextMenus.TryGetValue(args.Menu.Name, menu)
-                                                       If Not e.Cancel Then C1ContextMenu.Fill(g.ContextMenuStrip.Items, menu.CommandLinks)
+                                                       If Not e.Cancel Then menu.PerformPopup() : C1ContextMenu.Fill(g.ContextMenuStrip.Items, menu.CommandLinks)
                                                    End Sub
         End If
         If doubleClick IsNot Nothing Then
@@ -558,6 +558,8 @@ Friend Module ProjectLoader
         For Each menuRow As System.Data.DataRow In children("").Where(Function(r) CInt(r("Type")) = RibbonItemTypeEnum.ContextMenu)
             Dim menu As New C1ContextMenu With {.Name = menuRow("Name").ToString(), .Text = menuRow("Text").ToString()}
             AddContextLinks(menu.CommandLinks, menuRow, children, code)
+            Dim popup As MethodInfo = ItemHandler(code, "Popup_" & menuRow("Id").ToString()), wrapper As New RibbonMenu.ContextMenu(menu)
+            If popup IsNot Nothing Then AddHandler menu.Popup, Sub() RunUserCode(popup, New ContextMenuEventArgs(wrapper))
             C1ContextMenus(menu.Name) = menu
         Next
     End Sub
@@ -683,9 +685,8 @@ Friend Module ProjectLoader
                 items.Add(NewRibbonItem(form, childRow, children, code))
             Next
         End If
-        Dim handlerOf = Function(name As String) If(Handler(code, name & "_" & id), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = name & "_" & id))
         If list.Count = 0 AndAlso Not TypeOf item Is C1.Win.C1Ribbon.RibbonMenu Then
-            Dim click As MethodInfo = handlerOf("Click")
+            Dim click As MethodInfo = ItemHandler(code, "Click_" & id)
             Dim wrapper As New RibbonMenu.Button With {._nativeItem = item, .RibbonButton = TryCast(item, C1.Win.C1Ribbon.RibbonButton)}
             If click IsNot Nothing Then
                 AddHandler item.Click, Sub() RunUserCode(click, New RibbonButtonEventArgs(wrapper))
@@ -693,8 +694,8 @@ Friend Module ProjectLoader
                 Dim commandHandler As New CommandHandler(item)
             End If
         End If
-        Dim changed As MethodInfo = handlerOf(If(TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox, "SelectedIndexChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox, "TextChanged",
-            If(TypeOf item Is C1.Win.C1Ribbon.RibbonCheckBox, "CheckedChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonToggleButton, "PressedChanged", "ValueChanged")))))
+        Dim changed As MethodInfo = ItemHandler(code, If(TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox, "SelectedIndexChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox, "TextChanged",
+            If(TypeOf item Is C1.Win.C1Ribbon.RibbonCheckBox, "CheckedChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonToggleButton, "PressedChanged", "ValueChanged")))) & "_" & id)
         If changed IsNot Nothing Then
             Select Case True
                 Case TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox
@@ -718,6 +719,14 @@ Friend Module ProjectLoader
             End Select
         End If
         Return item
+    End Function
+
+    ''' <summary>
+    ''' The handler of a ribbon item's or context menu's event (Click_ and its id): the ribbon part's,
+    ''' else the designer's event code of that name.
+    ''' </summary>
+    Private Function ItemHandler(ByVal code As Type, ByVal name As String) As MethodInfo
+        Return If(Handler(code, name), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = name))
     End Function
 
     ''' <summary>
@@ -753,8 +762,8 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' The links of a context menu's rows: a command with its kept icon (its click runs Click_ and its
-    ''' id of the part or of the designer's event code, or with none the command's action), a command
-    ''' menu with its own rows, a separator line before the next link.
+    ''' id, or with none the command's action), a command menu with its own rows (its opening and
+    ''' closing run Popup_ and Closed_ and its id), a separator line before the next link.
     ''' </summary>
     Private Sub AddContextLinks(ByVal links As C1.Win.C1Command.C1CommandLinks, ByVal parent As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type)
         Dim beginGroup As Boolean
@@ -769,9 +778,13 @@ Friend Module ProjectLoader
             Dim link As New C1.Win.C1Command.C1CommandLink With {.Command = command, .BeginGroup = beginGroup}
             beginGroup = False
             If isMenu Then
-                AddContextLinks(DirectCast(command, C1.Win.C1Command.C1CommandMenu).CommandLinks, r, children, code)
+                Dim menu As C1.Win.C1Command.C1CommandMenu = command, menuWrapper As New RibbonMenu.ContextCommandMenu With {.Link = link}
+                AddContextLinks(menu.CommandLinks, r, children, code)
+                Dim popup As MethodInfo = ItemHandler(code, "Popup_" & r("Id").ToString()), closed As MethodInfo = ItemHandler(code, "Closed_" & r("Id").ToString())
+                If popup IsNot Nothing Then AddHandler menu.Popup, Sub() RunUserCode(popup, New ContextCommandMenuEventArgs(menuWrapper))
+                If closed IsNot Nothing Then AddHandler menu.Closed, Sub() RunUserCode(closed, New ContextCommandMenuEventArgs(menuWrapper))
             Else
-                Dim click As MethodInfo = If(Handler(code, "Click_" & r("Id").ToString()), ProjectCode.ObjectHandlers().FirstOrDefault(Function(m) m.Name = "Click_" & r("Id").ToString()))
+                Dim click As MethodInfo = ItemHandler(code, "Click_" & r("Id").ToString())
                 Dim wrapper As New RibbonMenu.ContextCommand With {.Link = link}
                 If click IsNot Nothing Then
                     AddHandler command.Click, Sub() RunUserCode(click, New ContextCommandEventArgs(wrapper))

@@ -62,6 +62,18 @@ Namespace C1.Win.C1Command
         Inherits C1Command
 
         Public ReadOnly Property CommandLinks As New C1CommandLinks
+
+        Public Event Popup As EventHandler
+        Public Event Closed As EventHandler
+
+        ' Raised by the menu that shows the links as it opens and closes.
+        Public Sub PerformPopup()
+            RaiseEvent Popup(Me, EventArgs.Empty)
+        End Sub
+
+        Public Sub PerformClosed()
+            RaiseEvent Closed(Me, EventArgs.Empty)
+        End Sub
     End Class
 
     Public Class C1ContextMenu
