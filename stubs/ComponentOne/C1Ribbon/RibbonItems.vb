@@ -359,7 +359,7 @@ Namespace C1.Win.C1Ribbon
         End Property
 
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return New ToolStripControlHost(_box)
+            Return New ToolStripControlHost(_box) With {.AutoSize = False, .Width = _box.Width}
         End Function
     End Class
 
