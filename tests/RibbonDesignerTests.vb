@@ -91,12 +91,12 @@ Public Class RibbonDesignerTests
     ''' </summary>
     <Fact>
     Public Sub ItemEventsRunThePartsHandlersAndTheDesignersCodeWithTheirArgs()
-        Execute("INSERT INTO SysRibbon VALUES ('rc000001', 'g0000004', 13, 'Combo1', '型号', 10), ('rc000002', 'rc000001', 10, 'A', '甲', 1), ('rc000003', 'rc000001', 10, 'B', '乙', 2)," &
+        Scalar("INSERT INTO SysRibbon VALUES ('rc000001', 'g0000004', 13, 'Combo1', '型号', 10), ('rc000002', 'rc000001', 10, 'A', '甲', 1), ('rc000003', 'rc000001', 10, 'B', '乙', 2)," &
                 " ('rt000001', 'g0000004', 14, 'Text1', '备注', 11), ('rk000001', 'g0000004', 11, 'Check1', '勾选', 12), ('rg000001', 'g0000004', 20, 'Toggle1', '切换', 13)," &
                 " ('rn000001', 'g0000004', 28, 'Num1', '数量', 14), ('rd000001', 'g0000004', 27, 'Date1', '日期', 15), ('cm000001', '', 128, '表格菜单', '表格菜单', 1), ('cc000002', 'cm000001', 129, 'Note', '记下', 1)," &
                 " ('cs000001', 'cm000001', 130, 'More', '更多操作', 2), ('cc000003', 'cs000001', 129, 'Sub', '子项', 1)")
-        Execute("UPDATE SysTable SET Assembly = 'Tests' WHERE Name = '维修工单'")
-        Execute("UPDATE SysProject SET Config = 'Tests' WHERE Name = 'RibbonAssembly'")
+        Scalar("UPDATE SysTable SET Assembly = 'Tests' WHERE Name = '维修工单'")
+        Scalar("UPDATE SysProject SET Config = 'Tests' WHERE Name = 'RibbonAssembly'")
         ProjectLoader.CloseProject(_form)
         ProjectLoader.OpenProject(_form, _file)
         Using d As New RibbonItemsForm(False) With {.DataTable = ProjectLoader.RibbonRows.Copy()}
@@ -134,13 +134,6 @@ Public Class RibbonDesignerTests
         Assert.Equal(("记下", "更多操作"), (RibbonMenu.StatusBar.Message2, RibbonMenu.StatusBar.Message3))
         Assert.Contains("弹出 表格菜单", UserCode.RibbonSeen)
         Assert.True(Errors = "", Errors)
-    End Sub
-
-    Private Sub Execute(ByVal sql As String)
-        Using cn As New Odbc.OdbcConnection(service.ConnectionString(_file)), cmd As New Odbc.OdbcCommand(sql, cn)
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 End Class
 

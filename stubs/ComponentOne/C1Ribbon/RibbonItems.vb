@@ -1,6 +1,7 @@
 ' Stand-in for ComponentOne C1.Win.C1Ribbon items (not served by any registry): each RibbonItem is shown by
 ' one WinForms ToolStripItem that follows its Text, images, TextImageRelation, ToolTip, ForeColor, Enabled
-' and Visible, and whose click raises the item's Click; tabs hold groups, groups hold items.
+' and Visible, and whose click raises the item's Click (a box shows its Label before it and raises its change
+' event, check boxes and toggle buttons theirs); tabs hold groups, groups hold items.
 Imports System.ComponentModel
 Imports WinTextImageRelation = System.Windows.Forms.TextImageRelation
 
