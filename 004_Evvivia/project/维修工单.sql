@@ -158,7 +158,7 @@ CREATE TABLE 注册管理 (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 单位�
 INSERT INTO 注册管理 (单位名称, 使用人, 联系电话, 注册理由, 机器码, 用户性质) VALUES ('张江网点', '赵敏', '13700000001', '新网点', 'A1B2C3', '正式用户');
 
 -- 用户类型: UserTypeEnum (0 user, 1 administrator, 2 developer: the developer lock does not hide the development tabs from him).
-CREATE TABLE Users (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 用户名 TEXT, 用户组名 TEXT, 密码 TEXT, 排序列 INTEGER, 用户类型 INTEGER);
+CREATE TABLE Users (_Identify INTEGER PRIMARY KEY AUTOINCREMENT, 用户名 TEXT, 用户组名 TEXT, 密码 TEXT, 排序列 INTEGER, 用户类型 INTEGER, 附加数据 TEXT);
 INSERT INTO Users (用户名, 用户组名, 密码, 排序列, 用户类型) VALUES ('admin', '管理员', 'admin', 1, 2);
 INSERT INTO Users (用户名, 用户组名, 密码, 排序列) VALUES ('赵敏', '网点', '123', 2);
 INSERT INTO Users (用户名, 用户组名, 密码, 排序列) VALUES ('周丽', '销售', '123', 3);

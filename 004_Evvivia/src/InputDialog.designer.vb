@@ -21,4 +21,25 @@ Partial Class InputDialog
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents btnAccept As System.Windows.Forms.Button
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TextBox1 = New System.Windows.Forms.TextBox With {.Name = "TextBox1", .Location = New System.Drawing.Point(12, 12), .Size = New System.Drawing.Size(360, 160), .Multiline = True, .ScrollBars = ScrollBars.Vertical, .AcceptsReturn = True, .TabIndex = 0}
+        Me.btnAccept = New System.Windows.Forms.Button With {.Name = "btnAccept", .Text = "确定", .Location = New System.Drawing.Point(216, 182), .TabIndex = 1, .DialogResult = DialogResult.OK}
+        Me.btnCancel = New System.Windows.Forms.Button With {.Name = "btnCancel", .Text = "取消", .Location = New System.Drawing.Point(297, 182), .TabIndex = 2, .DialogResult = DialogResult.Cancel}
+        Me.SuspendLayout()
+        Me.Controls.AddRange({Me.TextBox1, Me.btnAccept, Me.btnCancel})
+        Me.CancelButton = Me.btnCancel
+        Me.ClientSize = New System.Drawing.Size(384, 216)
+        Me.FormBorderStyle = FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.StartPosition = FormStartPosition.CenterParent
+        Me.Name = "InputDialog"
+        Me.ResumeLayout(False)
+    End Sub
 End Class

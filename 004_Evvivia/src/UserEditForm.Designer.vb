@@ -39,6 +39,10 @@ Partial Class UserEditForm
         Me.cmbRoles = New RoleComboBox()
         Me.btnOk = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
+        Me.Label7 = New System.Windows.Forms.Label With {.Name = "Label7", .Text = "附加数据:", .Location = New System.Drawing.Point(16, 190), .Size = New System.Drawing.Size(80, 20)}
+        Me.txtTag = New System.Windows.Forms.TextBox With {.Name = "txtTag", .Location = New System.Drawing.Point(100, 186), .Size = New System.Drawing.Size(166, 23), .TabIndex = 5}
+        Me.btnTag = New System.Windows.Forms.Button With {.Name = "btnTag", .Text = "...", .Location = New System.Drawing.Point(270, 185), .Size = New System.Drawing.Size(30, 25), .TabIndex = 6}
+        Me.Label2 = New System.Windows.Forms.Label With {.Name = "Label2", .Text = "附加数据由代码的 User.Tag 读取。", .Location = New System.Drawing.Point(100, 214), .AutoSize = True}
         Me.SuspendLayout()
         Dim labels As System.Windows.Forms.Label() = {Me.Label1, Me.Label3, Me.Label4, Me.Label5, Me.Label6}
         Dim boxes As System.Windows.Forms.Control() = {Me.txtName, Me.txtPassword1, Me.txtPassword2, Me.cmbGroups, Me.cmbRoles}
@@ -60,21 +64,21 @@ Partial Class UserEditForm
         Me.cmbRoles.Items.AddRange(New Object() {"普通用户", "管理员", "开发者"})
         Me.btnOk.Name = "btnOk"
         Me.btnOk.Text = "确定"
-        Me.btnOk.Location = New System.Drawing.Point(134, 192)
+        Me.btnOk.Location = New System.Drawing.Point(134, 240)
         Me.btnOk.Size = New System.Drawing.Size(80, 26)
-        Me.btnOk.TabIndex = 5
+        Me.btnOk.TabIndex = 7
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Text = "取消"
-        Me.btnCancel.Location = New System.Drawing.Point(220, 192)
+        Me.btnCancel.Location = New System.Drawing.Point(220, 240)
         Me.btnCancel.Size = New System.Drawing.Size(80, 26)
-        Me.btnCancel.TabIndex = 6
+        Me.btnCancel.TabIndex = 8
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Controls.AddRange(labels)
         Me.Controls.AddRange(boxes)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnOk, Me.btnCancel})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label7, Me.txtTag, Me.btnTag, Me.Label2, Me.btnOk, Me.btnCancel})
         Me.AcceptButton = Me.btnOk
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(320, 232)
+        Me.ClientSize = New System.Drawing.Size(320, 280)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -27,6 +27,18 @@ Friend Class UserEditForm
         txtPassword2.Text = txtPassword1.Text
         cmbGroups.Text = row("用户组名").ToString()
         cmbRoles.SelectedIndex = If(row.IsNull("用户类型"), UserTypeEnum.User, CInt(row("用户类型")))
+        txtTag.Text = row("附加数据").ToString()
+    End Sub
+
+    ''' <summary>
+    ''' The tag in a larger box (InputDialog), several lines.
+    ''' </summary>
+    Private Sub btnTag_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnTag.Click
+        Using f As New InputDialog
+            f.Text = Label7.Text.TrimEnd(":"c)
+            f.TextBox1.Text = txtTag.Text
+            If f.ShowDialog(Me) = DialogResult.OK Then txtTag.Text = f.TextBox1.Text
+        End Using
     End Sub
 
     ''' <summary>
@@ -49,6 +61,7 @@ Friend Class UserEditForm
         Account.PassWord = txtPassword1.Text
         Account.Group = cmbGroups.Text
         Account.Type = CType(cmbRoles.SelectedIndex, UserTypeEnum)
+        Account.Tag = txtTag.Text
         If drUser Is Nothing Then
             drUser = dtUsers.NewRow()
             drUser("排序列") = dtUsers.Rows.Count + 1
@@ -58,6 +71,7 @@ Friend Class UserEditForm
         drUser("密码") = Account.PassWord
         drUser("用户组名") = Account.Group
         drUser("用户类型") = CInt(Account.Type)
+        drUser("附加数据") = Account._Tag
         DialogResult = DialogResult.OK
     End Sub
 End Class
