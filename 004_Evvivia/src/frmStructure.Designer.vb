@@ -35,10 +35,12 @@ Partial Class frmStructure
         Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "插入列", .Location = New System.Drawing.Point(425, 44), .TabIndex = 2}
         Me.btnRename = New System.Windows.Forms.Button With {.Name = "btnRename", .Text = "修改列", .Location = New System.Drawing.Point(425, 76), .TabIndex = 3}
         Me.btnDelete = New System.Windows.Forms.Button With {.Name = "btnDelete", .Text = "删除列", .Location = New System.Drawing.Point(425, 108), .TabIndex = 4}
+        Me.Button4 = New System.Windows.Forms.Button With {.Name = "Button4", .Text = "预览", .Location = New System.Drawing.Point(425, 150), .TabIndex = 7}
+        Me.btnPrint = New System.Windows.Forms.Button With {.Name = "btnPrint", .Text = "打印", .Location = New System.Drawing.Point(425, 182), .TabIndex = 8}
         Me.Button2 = New System.Windows.Forms.Button With {.Name = "Button2", .Text = "确定", .Location = New System.Drawing.Point(425, 257), .TabIndex = 5}
         Me.Button3 = New System.Windows.Forms.Button With {.Name = "Button3", .Text = "取消", .Location = New System.Drawing.Point(425, 289), .TabIndex = 6, .DialogResult = DialogResult.Cancel}
         Me.SuspendLayout()
-        Me.Controls.AddRange({Me.C1FlexGrid1, Me.btnAdd, Me.Button1, Me.btnRename, Me.btnDelete, Me.Button2, Me.Button3})
+        Me.Controls.AddRange({Me.C1FlexGrid1, Me.btnAdd, Me.Button1, Me.btnRename, Me.btnDelete, Me.Button4, Me.btnPrint, Me.Button2, Me.Button3})
         Me.CancelButton = Me.Button3
         Me.ClientSize = New System.Drawing.Size(512, 324)
         Me.FormBorderStyle = FormBorderStyle.FixedDialog

@@ -116,4 +116,39 @@ Partial Friend Class frmStructure
         Syscmd.Table.Reopen(TableName)
     End Sub
 
+    ''' <summary>
+    ''' The structure as edited on a page: the table's name, then its columns' names, types and captions.
+    ''' </summary>
+    Private Function StructureDocument() As PrintDoc
+        Dim doc As New PrintDoc
+        doc.Body.Children.Add(New C1.C1Preview.RenderText With {.Text = "表结构 - " & TableName})
+        Dim view As System.Data.DataTable = DirectCast(C1FlexGrid1.DataSource, System.Data.DataTable)
+        Dim table As New C1.C1Preview.RenderTable
+        table.Style.GridLines.All = New C1.C1Preview.LineDef(Color.Gray)
+        For c As Integer = 0 To view.Columns.Count - 1
+            table.Cells(0, c).Text = view.Columns(c).ColumnName
+            For r As Integer = 0 To view.Rows.Count - 1
+                table.Cells(r + 1, c).Text = view.Rows(r)(c).ToString()
+            Next
+        Next
+        doc.Body.Children.Add(table)
+        Return doc
+    End Function
+
+    Private Sub Button4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
+        StructureDocument().PrintPreview()
+    End Sub
+
+    ''' <summary>
+    ''' Prints the structure; with no printer installed that is said and the preview shows it, as 数据表|打印 does.
+    ''' </summary>
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrint.Click
+        If GlobalProperties.InstalledPrinters.Count = 0 Then
+            MessageBox.Show("本机没有安装打印机，将在预览中显示打印结果。", "打印", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Button4.PerformClick()
+            Return
+        End If
+        StructureDocument().Print()
+    End Sub
+
 End Class
