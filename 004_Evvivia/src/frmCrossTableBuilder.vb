@@ -158,4 +158,12 @@ Public Partial Class frmCrossTableBuilder
         MessageBox.Show(String.Join(vbCrLf, code), btnViewCode.Text)
     End Sub
 
+    ''' <summary>
+    ''' The condition in the expression builder over the table's columns.
+    ''' </summary>
+    Private Sub btnEditExpression_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEditExpression.Click
+        Using f As New ExpressionBuilderForm2(currentTable.DataTable, txtFilter.Text)
+            If f.ShowDialog(Me) = DialogResult.OK Then txtFilter.Text = f.txtExpression.Text
+        End Using
+    End Sub
 End Class

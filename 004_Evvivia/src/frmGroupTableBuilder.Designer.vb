@@ -51,7 +51,7 @@ Partial Public Class frmGroupTableBuilder
         Me.TotalGrid = New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "TotalGrid", .Location = New System.Drawing.Point(12, 183), .Size = New System.Drawing.Size(420, 130), .ContextMenuStrip = Me.ContextMenuStrip1, .TabIndex = 1}
         Me.Label3 = New System.Windows.Forms.Label With {.Name = "Label3", .Text = "筛选条件:", .Location = New System.Drawing.Point(12, 326), .AutoSize = True}
         Me.txtFilter = New System.Windows.Forms.TextBox With {.Name = "txtFilter", .Location = New System.Drawing.Point(80, 323), .Size = New System.Drawing.Size(318, 21), .TabIndex = 2}
-        Me.btnEditExpression = New System.Windows.Forms.Button With {.Name = "btnEditExpression", .Text = "...", .Location = New System.Drawing.Point(404, 322), .Size = New System.Drawing.Size(28, 23), .Enabled = False, .TabIndex = 3}
+        Me.btnEditExpression = New System.Windows.Forms.Button With {.Name = "btnEditExpression", .Text = "...", .Location = New System.Drawing.Point(404, 322), .Size = New System.Drawing.Size(28, 23), .TabIndex = 3}
         Me.Label4 = New System.Windows.Forms.Label With {.Name = "Label4", .Text = "表名:", .Location = New System.Drawing.Point(12, 356), .AutoSize = True}
         Me.txtName = New System.Windows.Forms.TextBox With {.Name = "txtName", .Location = New System.Drawing.Point(80, 353), .Size = New System.Drawing.Size(130, 21), .TabIndex = 4}
         Me.Label5 = New System.Windows.Forms.Label With {.Name = "Label5", .Text = "标题:", .Location = New System.Drawing.Point(230, 356), .AutoSize = True}

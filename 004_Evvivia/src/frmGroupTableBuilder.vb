@@ -196,4 +196,13 @@ Partial Public Class frmGroupTableBuilder
         code.Add("Dim t As System.Data.DataTable = b.Build()")
         MessageBox.Show(String.Join(vbCrLf, code), btnViewCode.Text)
     End Sub
+
+    ''' <summary>
+    ''' The condition in the expression builder over the table's columns.
+    ''' </summary>
+    Private Sub btnEditExpression_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEditExpression.Click
+        Using f As New ExpressionBuilderForm2(_SrcTable.DataTable, txtFilter.Text)
+            If f.ShowDialog(Me) = DialogResult.OK Then txtFilter.Text = f.txtExpression.Text
+        End Using
+    End Sub
 End Class
