@@ -78,6 +78,11 @@ Partial Class frmDataColumnProperty
         Me.MultiDataMapGrid = New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "MultiDataMapGrid", .Location = New System.Drawing.Point(6, 34), .Size = New System.Drawing.Size(380, 292), .TabIndex = 3}
         Me.btnAdd = New System.Windows.Forms.Button With {.Name = "btnAdd", .Text = "增加行", .Location = New System.Drawing.Point(6, 334), .TabIndex = 4}
         Me.btnDelete = New System.Windows.Forms.Button With {.Name = "btnDelete", .Text = "删除行", .Location = New System.Drawing.Point(90, 334), .TabIndex = 5}
+        Me.ImageMapPage = New C1.Win.C1Command.C1DockingTabPage With {.Name = "ImageMapPage", .Text = "图片映射"}
+        Me.ImageMapGrid = New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "ImageMapGrid", .Location = New System.Drawing.Point(6, 6), .Size = New System.Drawing.Size(380, 320), .TabIndex = 0}
+        Me.btnAddRows2 = New System.Windows.Forms.Button With {.Name = "btnAddRows2", .Text = "增加行", .Location = New System.Drawing.Point(6, 334), .TabIndex = 1}
+        Me.btnDeleteRows2 = New System.Windows.Forms.Button With {.Name = "btnDeleteRows2", .Text = "删除行", .Location = New System.Drawing.Point(90, 334), .TabIndex = 2}
+        Me.OnlyShowImage = New System.Windows.Forms.CheckBox With {.Name = "OnlyShowImage", .Text = "只显示图片", .Location = New System.Drawing.Point(180, 337), .AutoSize = True, .TabIndex = 3}
         Me.btnAccept = New System.Windows.Forms.Button With {.Name = "btnAccept", .Text = "确定", .Location = New System.Drawing.Point(256, 420), .TabIndex = 1}
         Me.btnCancel = New System.Windows.Forms.Button With {.Name = "btnCancel", .Text = "取消", .Location = New System.Drawing.Point(337, 420), .TabIndex = 2, .DialogResult = DialogResult.Cancel}
         Me.SuspendLayout()
@@ -89,6 +94,8 @@ Partial Class frmDataColumnProperty
         Me.C1DockingTab1.TabPages.Add(Me.TableDataMapPage)
         Me.MultiDataMapPage.Controls.AddRange({Me.Label3, Me.MultiDataMapCols, Me.Label4, Me.MultiDataMapValueCol, Me.Label2, Me.MultiDataMapDisplayCol, Me.MultiDataMapGrid, Me.btnAdd, Me.btnDelete})
         Me.C1DockingTab1.TabPages.Add(Me.MultiDataMapPage)
+        Me.ImageMapPage.Controls.AddRange({Me.ImageMapGrid, Me.btnAddRows2, Me.btnDeleteRows2, Me.OnlyShowImage})
+        Me.C1DockingTab1.TabPages.Add(Me.ImageMapPage)
         Me.Controls.AddRange({Me.C1DockingTab1, Me.btnAccept, Me.btnCancel})
         Me.AcceptButton = Me.btnAccept
         Me.CancelButton = Me.btnCancel

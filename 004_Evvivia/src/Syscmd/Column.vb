@@ -305,6 +305,7 @@ Public Module Column
                     If Not map.ContainsKey(key) Then map(key) = Convert.ToString(r(settings.DataMapListColumn))
                 Next
             End If
+            If settings.ImageMap <> "" Then dc.ExtendedProperties("ImageMap") = New DataCol(dc).imageDictionary
             If settings.DefaultValue <> "" Then dc.DefaultValue = Convert.ChangeType(settings.DefaultValue, dc.DataType, Globalization.CultureInfo.InvariantCulture)
             If (settings.Decimals > 0 OrElse settings.ThousandSeparator) AndAlso dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then c.DefaultCellStyle.Format = If(settings.ThousandSeparator, "N", "F") & settings.Decimals
         Next
@@ -317,7 +318,32 @@ Public Module Column
                                                   e.FormattingApplied = True
                                               End If
                                           End Sub
+        AddHandler t.Grid.CellPainting, Sub(s As Object, e As DataGridViewCellPaintingEventArgs) PaintImage(t, e)
         AddHandler t.Grid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs) EditCell(t, e)
+    End Sub
+
+    ''' <summary>
+    ''' A cell whose value has a picture in its column's image map shows the picture, then its text
+    ''' unless the map shows only pictures (ImageAndText off).
+    ''' </summary>
+    Private Sub PaintImage(ByVal t As Evvivia.Table, ByVal e As DataGridViewCellPaintingEventArgs)
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.Value Is Nothing Then Return
+        Dim name As String = t.Grid.Columns(e.ColumnIndex).DataPropertyName
+        Dim dt As System.Data.DataTable = t.DataTable.BaseTable
+        Dim images As IDictionary = If(name = "" OrElse Not dt.Columns.Contains(name), Nothing, TryCast(dt.Columns(name).ExtendedProperties("ImageMap"), IDictionary))
+        Dim key As String = Convert.ToString(e.Value, Globalization.CultureInfo.InvariantCulture)
+        If images Is Nothing OrElse Not images.Contains(key) Then Return
+        Dim image As Image = DirectCast(images(key), Image)
+        Dim size As Integer = e.CellBounds.Height - 4
+        Dim box As New Rectangle(e.CellBounds.X + 2, e.CellBounds.Y + 2, size, size)
+        e.PaintBackground(e.ClipBounds, True)
+        e.Graphics.DrawImage(image, box)
+        If DirectCast(dt.Columns(name).ExtendedProperties("ColumnProperties"), ColumnProperties).ImageAndText Then
+            Dim selected As Boolean = (e.State And DataGridViewElementStates.Selected) <> 0
+            TextRenderer.DrawText(e.Graphics, Convert.ToString(e.FormattedValue), e.CellStyle.Font, New Rectangle(box.Right + 2, e.CellBounds.Y, e.CellBounds.Right - box.Right - 2, e.CellBounds.Height),
+                                  If(selected, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+        End If
+        e.Handled = True
     End Sub
 
     ''' <summary>
