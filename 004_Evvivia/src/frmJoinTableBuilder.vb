@@ -92,6 +92,44 @@ Partial Public Class frmJoinTableBuilder
         Return sql
     End Function
 
+    ''' <summary>
+    ''' A cell of the 列 column of grdColumns drops the tree of the tables above and their columns
+    ''' (dropDownForm); a column clicked is written as 表.列.
+    ''' </summary>
+    Private Sub grdColumns_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles grdColumns.CellBeginEdit
+        If DirectCast(grdColumns, DataGridView).Columns(e.ColumnIndex).DataPropertyName <> "列" Then Return
+        e.Cancel = True
+        dropDownForm = New TreeDropDownForm2
+        For Each t As String In Tables.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r(0).ToString().Trim()).Where(Function(n) n <> "").Distinct()
+            Dim node As TreeNode = dropDownForm.tre.Nodes.Add(t)
+            Dim names As New System.Data.DataTable
+            Try
+                DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & t & "] LIMIT 0", connection), names)
+            Catch ex As Exception
+            End Try
+            For Each c As DataColumn In names.Columns
+                node.Nodes.Add(c.ColumnName).Tag = t & "." & c.ColumnName
+            Next
+        Next
+        dropDownForm.tre.ExpandAll()
+        Dim grid As DataGridView = grdColumns
+        Dim editor As New C1.Win.C1Input.C1DropDownControl With {.DropDownForm = dropDownForm, .Bounds = grid.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False), .Value = grid(e.ColumnIndex, e.RowIndex).Value}
+        Dim tree As TreeDropDownForm2 = dropDownForm
+        AddHandler tree.tre.NodeMouseClick, Sub(s As Object, n As TreeNodeMouseClickEventArgs)
+                                                If n.Node.Tag Is Nothing Then Return
+                                                If e.RowIndex < Columns.Rows.Count Then Columns.Rows(e.RowIndex)(0) = n.Node.Tag Else Columns.Rows.Add(n.Node.Tag)
+                                                editor.CloseDropDown()
+                                            End Sub
+        AddHandler editor.Leave, Sub() BeginInvoke(Sub()
+                                                       grid.Controls.Remove(editor)
+                                                       editor.Dispose()
+                                                       tree.Dispose()
+                                                   End Sub)
+        grid.Controls.Add(editor)
+        editor.Focus()
+        editor.OpenDropDown()
+    End Sub
+
     Private Sub btnPreview_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPreview.Click
         Dim s As Dictionary(Of String, String)
         Try
