@@ -37,10 +37,11 @@ Partial Class frmSetLoadTree
         Me.TextBox1 = New System.Windows.Forms.TextBox With {.Name = "TextBox1", .Location = P(10, 218), .Width = 360, .TabIndex = 1}
         Me.chkAutoOpen = New System.Windows.Forms.CheckBox With {.Name = "chkAutoOpen", .Text = "打开时加载第一个分支", .Location = P(10, 248), .AutoSize = True, .TabIndex = 2}
         Me.LoadReverse = New System.Windows.Forms.CheckBox With {.Name = "LoadReverse", .Text = "倒序", .Location = P(200, 248), .AutoSize = True, .TabIndex = 3}
-        Me.Label2 = New System.Windows.Forms.Label With {.Text = "每页行数:", .Location = P(10, 280), .AutoSize = True, .Enabled = False}
-        Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown With {.Name = "NumericUpDown1", .Location = P(80, 276), .Width = 80, .Maximum = 100000, .Enabled = False, .TabIndex = 4}
-        Me.Label3 = New System.Windows.Forms.Label With {.Text = "翻页:", .Location = P(180, 280), .AutoSize = True, .Enabled = False}
-        Me.cmbPageOver = New System.Windows.Forms.ComboBox With {.Name = "cmbPageOver", .Location = P(230, 276), .Width = 140, .DropDownStyle = ComboBoxStyle.DropDownList, .Enabled = False, .TabIndex = 5}
+        Me.Label2 = New System.Windows.Forms.Label With {.Text = "每页行数:", .Location = P(10, 280), .AutoSize = True}
+        Me.NumericUpDown1 = New System.Windows.Forms.NumericUpDown With {.Name = "NumericUpDown1", .Location = P(80, 276), .Width = 80, .Maximum = 100000, .TabIndex = 4}
+        Me.Label3 = New System.Windows.Forms.Label With {.Text = "翻页:", .Location = P(180, 280), .AutoSize = True}
+        Me.cmbPageOver = New System.Windows.Forms.ComboBox With {.Name = "cmbPageOver", .Location = P(230, 276), .Width = 140, .DropDownStyle = ComboBoxStyle.DropDownList, .TabIndex = 5}
+        Me.cmbPageOver.Items.AddRange({"PageUp/PageDown", "Ctrl+PageUp/Ctrl+PageDown"})
         Me.Button2 = New System.Windows.Forms.Button With {.Name = "Button2", .Text = "确定", .Location = P(210, 312), .TabIndex = 6}
         Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "取消", .Location = P(295, 312), .TabIndex = 7}
         Me.SuspendLayout()

@@ -8,7 +8,8 @@ Imports Evvivia.DataSource
 ''' <summary>
 ''' The load tree of a table: the columns (levels, separated by |) whose values make a tree beside
 ''' the grid; only the rows of the branch picked are loaded. 打开时加载第一个分支 loads the first
-''' branch at the start, 倒序 lists the values in descending order.
+''' branch at the start, 倒序 lists the values in descending order; 每页行数 (0: all) reads the branch a
+''' page at a time, the keys of 翻页 turning the pages in the grid.
 ''' </summary>
 Public Class frmSetLoadTree
     Private m_Table As Table
@@ -28,10 +29,13 @@ Public Class frmSetLoadTree
             columns.Rows.Add(p.Key, p.Value)
         Next
         C1FlexGrid1.DataSource = columns
+        cmbPageOver.SelectedIndex = 0
         If settings Is Nothing Then Return
         TextBox1.Text = settings("Columns")
         chkAutoOpen.Checked = settings("AutoOpen") = "True"
         LoadReverse.Checked = settings("Reverse") = "True"
+        NumericUpDown1.Value = CInt(settings("PageRows"))
+        cmbPageOver.SelectedItem = settings("PageOver")
     End Sub
 
     ''' <summary>

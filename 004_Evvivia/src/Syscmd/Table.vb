@@ -873,7 +873,8 @@ Namespace Syscmd
                 f.ShowDialog()
                 If Not f.Accepted Then Return
                 SaveConfigValue(LoadTreePrefix & name, If(f.TextBox1.Text.Trim() = "", "", frmOuterTableEditor.WriteSettings(New Dictionary(Of String, String) From {
-                    {"Columns", f.TextBox1.Text.Trim()}, {"AutoOpen", f.chkAutoOpen.Checked.ToString()}, {"Reverse", f.LoadReverse.Checked.ToString()}})))
+                    {"Columns", f.TextBox1.Text.Trim()}, {"AutoOpen", f.chkAutoOpen.Checked.ToString()}, {"Reverse", f.LoadReverse.Checked.ToString()},
+                    {"PageRows", f.NumericUpDown1.Value.ToString()}, {"PageOver", f.cmbPageOver.Text}})))
                 Reopen(name)
             End Using
         End Sub
@@ -905,20 +906,34 @@ Namespace Syscmd
                         nodes = node.Nodes
                     Next
                 Next
-                AddHandler tree.AfterSelect, Sub(sender As Object, e As System.Windows.Forms.TreeViewEventArgs) LoadBranch(t.DataTable, columns, DirectCast(e.Node.Tag, Object()))
+                Dim pageRows As Integer = CInt(s("PageRows")), branch As Object() = {}
+                t._frdLoadTreePageOver = s("PageOver")
+                AddHandler tree.AfterSelect, Sub(sender As Object, e As System.Windows.Forms.TreeViewEventArgs)
+                                                 branch = DirectCast(e.Node.Tag, Object())
+                                                 t._pageIndex = 0
+                                                 LoadBranch(t.DataTable, columns, branch, pageRows, 0)
+                                             End Sub
+                AddHandler DirectCast(t.Grid, DataGridView).KeyDown, Sub(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+                                                                        If pageRows = 0 OrElse (e.KeyCode <> Keys.PageDown AndAlso e.KeyCode <> Keys.PageUp) OrElse e.Control <> t._frdLoadTreePageOver.StartsWith("Ctrl") Then Return
+                                                                        e.Handled = True
+                                                                        If e.KeyCode = Keys.PageUp AndAlso t._pageIndex = 0 OrElse e.KeyCode = Keys.PageDown AndAlso t.DataTable.BaseTable.Rows.Count < pageRows Then Return
+                                                                        t._pageIndex += If(e.KeyCode = Keys.PageDown, 1, -1)
+                                                                        LoadBranch(t.DataTable, columns, branch, pageRows, t._pageIndex)
+                                                                    End Sub
                 t.Grid.Parent.Controls.Add(tree)
-                If s("AutoOpen") = "True" AndAlso tree.Nodes.Count > 0 Then tree.SelectedNode = tree.Nodes(0) Else LoadBranch(t.DataTable, columns, New Object() {})
+                If s("AutoOpen") = "True" AndAlso tree.Nodes.Count > 0 Then tree.SelectedNode = tree.Nodes(0) Else LoadBranch(t.DataTable, columns, branch, pageRows, 0)
             Next
         End Sub
 
         ''' <summary>
-        ''' The table's rows whose tree columns have the branch's values (none: no rows), its changes
-        ''' saved first.
+        ''' The table's rows whose tree columns have the branch's values (none: no rows), with rows per
+        ''' page the rows of the page given (from 0), its changes saved first.
         ''' </summary>
-        Private Sub LoadBranch(ByVal dt As DataTable, ByVal columns As String(), ByVal values As Object())
+        Private Sub LoadBranch(ByVal dt As DataTable, ByVal columns As String(), ByVal values As Object(), ByVal pageRows As Integer, ByVal page As Integer)
             dt.Save()
             dt.BaseTable.Clear()
-            DataTable.FillTable(Command(dt._Adapter.SelectCommand.CommandText & " WHERE " & If(values.Length = 0, "0", String.Join(" AND ", columns.Take(values.Length).Select(Function(c) c & " IS ?"))), values), dt.BaseTable)
+            DataTable.FillTable(Command(dt._Adapter.SelectCommand.CommandText & " WHERE " & If(values.Length = 0, "0", String.Join(" AND ", columns.Take(values.Length).Select(Function(c) c & " IS ?"))) & If(pageRows > 0, " LIMIT ? OFFSET ?", ""),
+                                        If(pageRows > 0, values.Concat({pageRows, page * pageRows}).ToArray(), values)), dt.BaseTable)
             dt.Refresh()
         End Sub
 
