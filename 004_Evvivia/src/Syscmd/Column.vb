@@ -278,7 +278,9 @@ Public Module Column
 
     ''' <summary>
     ''' Puts the columns' settings in force in the table's grid: caption, editing, default value,
-    ''' decimals and thousands separator of numbers, and the text the data map shows for a value.
+    ''' decimals, thousands separator, percent and currency of numbers, date and logical formats,
+    ''' alignment of cells and headers, the text the data map shows for a value, the 输入掩码 and
+    ''' 启用输入助手 (the column's values offered) of a cell edited, and 禁止重复 (a repeated value refused).
     ''' </summary>
     Friend Sub ApplySettings(ByVal t As Evvivia.Table)
         Dim dt As System.Data.DataTable = t.DataTable.BaseTable
@@ -306,7 +308,11 @@ Public Module Column
                 Next
             End If
             If settings.DefaultValue <> "" Then dc.DefaultValue = Convert.ChangeType(settings.DefaultValue, dc.DataType, Globalization.CultureInfo.InvariantCulture)
-            If (settings.Decimals > 0 OrElse settings.ThousandSeparator) AndAlso dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then c.DefaultCellStyle.Format = If(settings.ThousandSeparator, "N", "F") & settings.Decimals
+            If (settings.Decimals > 0 OrElse settings.ThousandSeparator OrElse settings.PercentStyle OrElse settings.ShowCurrencySymbol) AndAlso dc.DataType IsNot GetType(String) AndAlso dc.DataType IsNot GetType(Date) Then c.DefaultCellStyle.Format = If(settings.PercentStyle, "P", If(settings.ShowCurrencySymbol, "C", If(settings.ThousandSeparator, "N", "F"))) & settings.Decimals
+            c.DefaultCellStyle.FormatProvider = New Globalization.NumberFormatInfo With {.CurrencySymbol = If(settings.CurrencySymbol = "", "¥", settings.CurrencySymbol), .PercentPositivePattern = 1, .PercentNegativePattern = 1}
+            If dc.DataType Is GetType(Date) AndAlso settings.DateTimeFormat <> DateTimeFormatEnum.DD Then c.DefaultCellStyle.Format = DateEditor.DateTimeFormats(settings.DateTimeFormat)
+            If settings.TextAlign <> TextAlignEnum.General Then t.Grid.Cols(c.Index).TextAlign = settings.TextAlign - 1
+            If settings.TextAlignFixed <> TextAlignEnum.General Then c.HeaderCell.Style.Alignment = CType(1 << ((settings.TextAlignFixed - 1) \ 3 Mod 3 + 4 * ((settings.TextAlignFixed - 1) Mod 3)), DataGridViewContentAlignment)
         Next
         AddHandler t.Grid.CellFormatting, Sub(s As Object, e As DataGridViewCellFormattingEventArgs)
                                               Dim name As String = t.Grid.Columns(e.ColumnIndex).DataPropertyName
@@ -317,7 +323,53 @@ Public Module Column
                                                   e.FormattingApplied = True
                                               End If
                                           End Sub
+        AddHandler t.Grid.CellPainting, Sub(s As Object, e As DataGridViewCellPaintingEventArgs)
+                                            Dim settings As ColumnProperties = If(e.RowIndex < 0, Nothing, ColumnSettings(t.Grid, e.ColumnIndex))
+                                            If settings Is Nothing OrElse settings.BooleanFormat = "" OrElse TypeOf e.Value IsNot Boolean Then Return
+                                            e.PaintBackground(e.CellBounds, True)
+                                            TextRenderer.DrawText(e.Graphics, (settings.BooleanFormat & ";").Split(";"c)(If(CBool(e.Value), 0, 1)), e.CellStyle.Font, e.CellBounds, e.CellStyle.ForeColor, TextFormatFlags.VerticalCenter)
+                                            e.Handled = True
+                                        End Sub
         AddHandler t.Grid.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs) EditCell(t, e)
+        AddHandler t.Grid.EditingControlShowing, Sub(s As Object, e As DataGridViewEditingControlShowingEventArgs)
+                                                     Dim box As TextBox = TryCast(e.Control, TextBox), settings As ColumnProperties = ColumnSettings(t.Grid, t.Grid.CurrentCell.Col)
+                                                     If box Is Nothing Then Return
+                                                     RemoveHandler box.KeyPress, AddressOf MaskKeyPress
+                                                     If settings IsNot Nothing AndAlso settings.EditMask <> "" Then AddHandler box.KeyPress, AddressOf MaskKeyPress
+                                                     box.AutoCompleteMode = If(settings IsNot Nothing AndAlso settings.AutoComplete, System.Windows.Forms.AutoCompleteMode.SuggestAppend, System.Windows.Forms.AutoCompleteMode.None)
+                                                     If box.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None Then Return
+                                                     box.AutoCompleteCustomSource = New AutoCompleteStringCollection
+                                                     box.AutoCompleteCustomSource.AddRange(dt.Rows.Cast(Of System.Data.DataRow)().Where(Function(r) r.RowState <> System.Data.DataRowState.Deleted).Select(Function(r) Convert.ToString(r(t.Grid.Columns(t.Grid.CurrentCell.Col).DataPropertyName))).Where(Function(v) v <> "").Distinct().ToArray())
+                                                     box.AutoCompleteSource = AutoCompleteSource.CustomSource
+                                                 End Sub
+        AddHandler t.Grid.CellValidating, Sub(s As Object, e As DataGridViewCellValidatingEventArgs)
+                                              Dim settings As ColumnProperties = ColumnSettings(t.Grid, e.ColumnIndex), drv As DataRowView = t.Grid.RowView(e.RowIndex + t.Grid.Rows.Fixed)
+                                              Dim name As String = t.Grid.Columns(e.ColumnIndex).DataPropertyName
+                                              If settings Is Nothing OrElse Not settings.Unique OrElse drv Is Nothing OrElse Convert.ToString(e.FormattedValue) = "" OrElse Convert.ToString(e.FormattedValue) = Convert.ToString(drv(name)) Then Return
+                                              If Not dt.Rows.Cast(Of System.Data.DataRow)().Any(Function(r) r.RowState <> System.Data.DataRowState.Deleted AndAlso r IsNot drv.Row AndAlso Convert.ToString(r(name)) = Convert.ToString(e.FormattedValue)) Then Return
+                                              MessageBox.Show("""" & dt.Columns(name).Caption & """列禁止重复，""" & Convert.ToString(e.FormattedValue) & """已经存在。", "禁止重复", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                              e.Cancel = True
+                                          End Sub
+    End Sub
+
+    ''' <summary>
+    ''' The settings (ColumnProperties) of the data column the table grid's column shows; Nothing
+    ''' for none.
+    ''' </summary>
+    Private Function ColumnSettings(ByVal g As FlexGridEx, ByVal index As Integer) As ColumnProperties
+        Dim dt As System.Data.DataTable = g.Table.DataTable.BaseTable, name As String = If(index < 0, "", g.Columns(index).DataPropertyName)
+        Return If(name = "" OrElse Not dt.Columns.Contains(name), Nothing, TryCast(dt.Columns(name).ExtendedProperties("ColumnProperties"), ColumnProperties))
+    End Function
+
+    ''' <summary>
+    ''' A key typed into a cell of a column with an 输入掩码 is refused where the text would no longer
+    ''' fit the mask.
+    ''' </summary>
+    Private Sub MaskKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim box As DataGridViewTextBoxEditingControl = DirectCast(sender, DataGridViewTextBoxEditingControl)
+        Dim settings As ColumnProperties = ColumnSettings(DirectCast(box.EditingControlDataGridView, FlexGridEx), box.EditingControlDataGridView.CurrentCell.ColumnIndex)
+        Dim text As String = box.Text.Remove(box.SelectionStart, box.SelectionLength).Insert(box.SelectionStart, e.KeyChar)
+        If settings IsNot Nothing AndAlso Not Char.IsControl(e.KeyChar) AndAlso Not New System.ComponentModel.MaskedTextProvider(settings.EditMask).VerifyString(text) Then e.Handled = True
     End Sub
 
     ''' <summary>
@@ -473,11 +525,19 @@ Public Module Column
     ''' The editor the column's settings choose for its cells: a list (ComboBoxEditor) of the 自定义项目
     ''' or of the 数据表's rows (a checked list, CheckedListDropDown2, of several values joined by the
     ''' 多值分隔符 when one other than the default "," is given), a tree
-    ''' (DropTreeBuilder) of a 目录树表's 目录树列, a calendar (DateEditEx) for a date column with 使用内置输入器; Nothing
+    ''' (DropTreeBuilder) of a 目录树表's 目录树列, a calendar (DateEditEx) for a date column with 使用内置输入器, the
+    ''' column's file manager or picture viewer (Col.FileManager/PictureViewer) for a file or picture column; Nothing
     ''' leaves the cell to the grid's own text box.
     ''' </summary>
-    Friend Function CellEditor(ByVal settings As ColumnProperties, ByVal dc As System.Data.DataColumn) As C1.Win.C1Input.C1DropDownControl
+    Friend Function CellEditor(ByVal settings As ColumnProperties, ByVal dc As System.Data.DataColumn, ByVal t As Evvivia.Table) As C1.Win.C1Input.C1DropDownControl
         If settings Is Nothing Then Return Nothing
+        If settings.ExtendColumnType = ExtendColumnTypeEnum.File OrElse settings.ExtendColumnType = ExtendColumnTypeEnum.Image Then
+            Dim window As Control = If(settings.ExtendColumnType = ExtendColumnTypeEnum.File, DirectCast(t.Cols(dc.ColumnName).FileManager, WinForm.Control), t.Cols(dc.ColumnName).PictureViewer).BaseControl
+            Dim drop As New C1.Win.C1Input.C1DropDownControl With {.AllowEditValue = False, .DropDownForm = New C1.Win.C1Input.DropDownForm With {.ClientSize = window.Size}}
+            window.Dock = DockStyle.Fill
+            drop.DropDownForm.Controls.Add(window)
+            Return drop
+        End If
         If (settings.ComboList <> "" OrElse settings.DataSource <> "") AndAlso settings.Separator <> "," AndAlso settings.Separator <> "" Then
             Dim checked As New CheckedListDropDown2 With {.Separator = settings.Separator, .AllowEditValue = settings.AllowEditValue}
             If settings.DataSource = "" Then
@@ -524,7 +584,7 @@ Public Module Column
         Dim drv As DataRowView = t.Grid.RowView(e.RowIndex + t.Grid.Rows.Fixed)
         If e.Cancel OrElse drv Is Nothing OrElse field = "" OrElse Not drv.Row.Table.Columns.Contains(field) Then Return
         Dim dc As System.Data.DataColumn = drv.Row.Table.Columns(field)
-        Dim editor As C1.Win.C1Input.C1DropDownControl = CellEditor(TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties), dc)
+        Dim editor As C1.Win.C1Input.C1DropDownControl = CellEditor(TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties), dc, t)
         If editor Is Nothing Then Return
         e.Cancel = True
         If TypeOf editor Is BuildInDropTree Then DirectCast(editor, BuildInDropTree).Row = New Evvivia.Row(t, e.RowIndex + t.Grid.Rows.Fixed)

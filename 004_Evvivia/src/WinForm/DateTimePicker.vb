@@ -234,7 +234,7 @@ Partial Class DateEditor
     End Property
 #End Region
 
-    Private Shared ReadOnly DateTimeFormats() As String = {"d", "yy-M-d", "t", "T", "g", "G", "yy-M-d H:mm", "yy-M-d H:mm:ss"}
+    Friend Shared ReadOnly DateTimeFormats() As String = {"d", "yy-M-d", "t", "T", "g", "G", "yy-M-d H:mm", "yy-M-d H:mm:ss"}
 
     Protected Overrides Function FormatValue(ByVal value As Object) As String
         If Not TypeOf value Is Date Then Return MyBase.FormatValue(value)

@@ -62,7 +62,7 @@ Namespace WinForm
                 For Each dc As System.Data.DataColumn In _table.DataTable.BaseTable.Columns
                     Dim s As ColumnProperties = TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties)
                     If dc.ColumnName = "_Identify" OrElse (names.Length > 0 AndAlso Not names.Contains(dc.ColumnName)) OrElse (s IsNot Nothing AndAlso s.ShowInRecordGrid = BooleanEnum.False) Then Continue For
-                    Dim i As Integer = _grid.Rows.Add(dc.Caption, r.BaseDataRow(dc))
+                    Dim i As Integer = _grid.Rows.Add(If(s IsNot Nothing AndAlso s.ShortCaption <> "", s.ShortCaption, dc.Caption), r.BaseDataRow(dc))
                     _grid.Rows(i).Tag = dc
                     _grid.Rows(i).ReadOnly = Not _table.AllowEdit OrElse r.Locked OrElse dc.ReadOnly OrElse dc.Expression <> "" OrElse (s IsNot Nothing AndAlso Not s.AllowEdit)
                 Next

@@ -164,7 +164,7 @@ Namespace C1.Win.C1FlexGrid
             _dropped.Remove(old.DataPropertyName)
             Dim c As DataGridViewColumn = e.Column
             c.HeaderText = old.HeaderText : c.Width = old.Width : c.Visible = old.Visible : c.SortMode = old.SortMode
-            c.DefaultCellStyle = old.DefaultCellStyle : c.ReadOnly = old.ReadOnly : c.Frozen = old.Frozen
+            c.DefaultCellStyle = old.DefaultCellStyle : c.HeaderCell.Style = old.HeaderCell.Style : c.ReadOnly = old.ReadOnly : c.Frozen = old.Frozen
             Dim col As Column = TryCast(old.Tag, Column)
             If col IsNot Nothing Then col._gridColumn = c : c.Tag = col
         End Sub
