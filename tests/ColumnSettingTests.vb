@@ -119,4 +119,35 @@ Public Class ColumnSettingTests
         Next
         Assert.Equal("", Errors)
     End Sub
+
+    ''' <summary>
+    ''' Enter and Tab pressed in a cell edited move across; 表属性's 按回车键向下移动 and 按Tab键向下移动, kept after a reopen, move
+    ''' both down to the next row.
+    ''' </summary>
+    <Fact>
+    Public Sub EnterAndTabMoveAsTheTableSets()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        Dim press = Function(key As Keys) As String
+                        Dim g As DataGridView = t.Grid
+                        g.Focus()
+                        g.CurrentCell = CellEditorTests.Cell(t, "GD0001", "客户姓名")
+                        g.BeginEdit(True)
+                        g.EditingControl.PreProcessMessage(Message.Create(g.EditingControl.Handle, &H100, New IntPtr(key), IntPtr.Zero))
+                        Return g.Columns(g.CurrentCell.ColumnIndex).DataPropertyName & "," & CStr(t.Rows(g.CurrentCell.RowIndex)("工单编号"))
+                    End Function
+        Assert.Equal({"客户电话,GD0001", "客户电话,GD0001"}, {press(Keys.Enter), press(Keys.Tab)})
+        GlobalProperties.CurrentTable = t
+        TableTests.OnDialog(Of PropertyEditorForm)(Sub(f)
+                                                       Dim s As GridTable = DirectCast(f.PropertyGrid1.SelectedObject, GridTable)
+                                                       s.EnterKeyActionDown = True
+                                                       s.TabKeyActionDown = True
+                                                       f.btnOK.PerformClick()
+                                                   End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "表属性")
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        t = GlobalProperties.Tables("维修工单")
+        Dim below As String = "客户姓名," & CStr(t.Rows(CellEditorTests.Cell(t, "GD0001", "客户姓名").RowIndex + 1)("工单编号"))
+        Assert.Equal({below, below}, {press(Keys.Enter), press(Keys.Tab)})
+    End Sub
 End Class

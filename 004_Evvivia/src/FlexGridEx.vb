@@ -105,6 +105,20 @@ Partial Public Class FlexGridEx
     End Sub
 
     ''' <summary>
+    ''' Enter and Tab move down to the next row where the table's 按回车键向下移动 / 按Tab键向下移动 say so
+    ''' (DataTable.EnterKeyActionDown/TabKeyActionDown), else across to the next cell; Enter comes here
+    ''' whether a cell is edited or not.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If Table Is Nothing OrElse (keyData <> Keys.Enter AndAlso keyData <> Keys.Tab) Then Return MyBase.ProcessDialogKey(keyData)
+        Return If(If(keyData = Keys.Enter, Table.DataTable.EnterKeyActionDown, Table.DataTable.TabKeyActionDown), ProcessEnterKey(Keys.Enter), ProcessTabKey(Keys.Tab))
+    End Function
+
+    Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
+        Return keyData <> Keys.Enter AndAlso MyBase.IsInputKey(keyData)
+    End Function
+
+    ''' <summary>
     ''' The view the grid shows. While it shows group rows (ShowRows) the grid holds its rows
     ''' itself, and _rowViews gives each grid data row its view row (Nothing for a group row).
     ''' </summary>
