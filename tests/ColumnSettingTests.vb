@@ -150,4 +150,32 @@ Public Class ColumnSettingTests
         Dim below As String = "客户姓名," & CStr(t.Rows(CellEditorTests.Cell(t, "GD0001", "客户姓名").RowIndex + 1)("工单编号"))
         Assert.Equal({below, below}, {press(Keys.Enter), press(Keys.Tab)})
     End Sub
+
+    ''' <summary>
+    ''' 页面设置's 分栏 of 2: the rows of 维修工单 flow down two columns side by side, on half the pages of
+    ''' the preview.
+    ''' </summary>
+    <Fact>
+    Public Sub PageColumnsPutTheRowsSideBySide()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        GlobalProperties.CurrentTable = t
+        For i As Integer = 1 To 120
+            t.DataTable.BaseTable.LoadDataRow({Nothing, "GX" & i}, False)
+        Next
+        For Each c As Col In t.Cols.Cast(Of Col)().Where(Function(x) x.Name <> "工单编号" AndAlso x.Name <> "客户姓名")
+            c.Visible = False
+        Next
+        Dim pages As List(Of Image) = PrintTests.PreviewPages()
+        CommandMenuTests.ClickEntry(_form, "数据表", "打印预览")
+        Dim one As Integer = pages.Count
+        TableTests.OnDialog(Of frmPageSetting)(Sub(f)
+                                                   f.txtPageColumns.Text = "2"
+                                                   f.btnOK.PerformClick()
+                                               End Sub)
+        CommandMenuTests.ClickEntry(_form, "数据表", "页面设置")
+        pages = PrintTests.PreviewPages()
+        CommandMenuTests.ClickEntry(_form, "数据表", "打印预览")
+        Assert.True(one > 2)
+        Assert.Equal((one + 1) \ 2, pages.Count)
+    End Sub
 End Class

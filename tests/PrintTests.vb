@@ -21,7 +21,7 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>The pages of the next print preview, which is closed.</summary>
-    Private Shared Function PreviewPages() As List(Of Image)
+    Friend Shared Function PreviewPages() As List(Of Image)
         Dim pages As New List(Of Image)
         JobTablesTests.Later(Function()
                                  Dim preview As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Text = "Print Preview")

@@ -75,7 +75,8 @@ Friend Class PrintRenderer
     ''' <summary>
     ''' The table laid out for printing by its PrintInfo: the page, the title and subtitle, the page
     ''' header and footer (each "left|center|right"), the watermark and the visible columns of the rows
-    ''' the grid shows, while frmPrintProcess shows the progress; Nothing when its 取消 was pressed.
+    ''' the grid shows, in the page columns of 分栏, while frmPrintProcess shows the progress; Nothing when
+    ''' its 取消 was pressed.
     ''' </summary>
     Friend Function CreateDocument() As C1PrintDocument
         Dim pi As PrintInfo = _printInfo, t As Table = pi.Table
@@ -88,6 +89,10 @@ Friend Class PrintRenderer
         ps.LeftMargin = pi.LeftMargin : ps.TopMargin = pi.TopMargin : ps.RightMargin = pi.RightMargin : ps.BottomMargin = pi.BottomMargin
         _doc.PaperSource = pi.PaperSource
         If Not String.IsNullOrEmpty(pi.PrinterName) Then _doc.DocumentPrinterSettings.PrinterName = pi.PrinterName
+        ' 分栏: the rows flow down as many columns side by side on each page.
+        For i As Integer = 1 To If(pi.PageColumns > 1, pi.PageColumns, 0)
+            _doc.Columns.Add(New PageColumnDef())
+        Next
 
         Dim head As New RenderArea(), titles As New List(Of RenderObject)
         If pi.PrintTitle Then

@@ -25,8 +25,13 @@ Namespace C1.C1Preview
         Public ReadOnly Property PageSettings As New C1PageSettings
     End Class
 
-    ' Page column definitions (type only: the body is laid out in one column).
+    ' Page column definitions: with more than one the body flows in as many columns of equal width side by side
+    ' on each page, a quarter inch apart.
     Public Class PageColumnDefCollection
+        Inherits System.Collections.ObjectModel.Collection(Of PageColumnDef)
+    End Class
+
+    Public Class PageColumnDef
     End Class
 
     Public Class C1PrintDocument
@@ -132,9 +137,10 @@ Namespace C1.C1Preview
             If _flow Is Nothing Then
                 _headerHeight = If(PageHeader Is Nothing, 0, PageHeader.Measure(g, m.Width))
                 _footerHeight = If(PageFooter Is Nothing, 0, PageFooter.Measure(g, m.Width))
-                _flow = New Flow With {.G = g, .Top = m.Top + _headerHeight, .Bottom = m.Bottom - _footerHeight}
+                Dim n = Math.Max(1, Columns.Count)
+                _flow = New Flow With {.G = g, .Top = m.Top + _headerHeight, .Bottom = m.Bottom - _footerHeight, .Columns = n, .ColumnStep = (m.Width + 25) / n}
                 _flow.NewPage()
-                Body.Flow(_flow, m.Left, m.Width)
+                Body.Flow(_flow, m.Left, (m.Width + 25) / n - 25)
                 _flow.G = Nothing
             End If
             RenderObject.PageNo = _pageIndex + 1

@@ -200,6 +200,8 @@ Namespace C1.C1Preview
     Friend Class Flow
         Friend G As Graphics
         Friend Top, Bottom, Y As Single
+        ' The page columns, the one filled and its offset from the first (X).
+        Friend Columns As Integer = 1, Column As Integer, ColumnStep, X As Single
         Friend ReadOnly Pages As New List(Of List(Of Action(Of Graphics)))
 
         Friend ReadOnly Property Page As List(Of Action(Of Graphics))
@@ -208,8 +210,11 @@ Namespace C1.C1Preview
             End Get
         End Property
 
+        ' The next page column, else a new page.
         Friend Sub NewPage()
-            Pages.Add(New List(Of Action(Of Graphics)))
+            Column = If(Pages.Count > 0 AndAlso Column < Columns - 1, Column + 1, 0)
+            If Column = 0 Then Pages.Add(New List(Of Action(Of Graphics)))
+            X = Column * ColumnStep
             Y = Top
         End Sub
     End Class
@@ -242,7 +247,7 @@ Namespace C1.C1Preview
             Dim w = OwnWidth(width)
             Dim h = Measure(f.G, w)
             If f.Y + h > f.Bottom AndAlso f.Y > f.Top Then f.NewPage()
-            Dim r As New RectangleF(x, f.Y, w, h)
+            Dim r As New RectangleF(x + f.X, f.Y, w, h)
             f.Page.Add(Sub(g) Draw(g, r))
             f.Y += h
         End Sub
@@ -502,8 +507,8 @@ Namespace C1.C1Preview
         End Sub
 
         Private Sub AddRow(f As Flow, r As Integer, x As Single, w As Single(), h As Single)
-            Dim y = f.Y
-            f.Page.Add(Sub(g) DrawRow(g, r, x, y, w, h))
+            Dim y = f.Y, left = x + f.X
+            f.Page.Add(Sub(g) DrawRow(g, r, left, y, w, h))
             f.Y += h
         End Sub
     End Class
