@@ -30,8 +30,9 @@ Public Class ColumnSettingTests
     End Function
 
     ''' <summary>
-    ''' Currency with its own symbol, percent, a date format, an 输入掩码 (a letter refused, a digit
-    ''' taken) and the alignment of cells and header, each in force after the reopen.
+    ''' Currency with its own symbol, percent, a date format, the 逻辑格式 of a logical column added (its
+    ''' cell drawn as text), an 输入掩码 (a letter refused, a digit taken) and the alignment of cells and
+    ''' header, each in force after the reopen.
     ''' </summary>
     <Fact>
     Public Sub FormatsMaskAndAlignmentAreInForce()
@@ -45,6 +46,13 @@ Public Class ColumnSettingTests
                               p.Decimals = 0
                           End Sub)
         SetColumn("建单时间", Sub(p) p.DateTimeFormat = DateTimeFormatEnum.SimpleDateTime)
+        TableTests.OnDialog(Of ColumnEditorForm)(Sub(f)
+                                                     f.txtName.Text = "已回访"
+                                                     f.TypeList.SelectedItem = f.TypeList.Items.Cast(Of DataTypePair)().First(Function(p) p.DataType = ColumnDataTypeEnum.Boolean)
+                                                     f.Button1.PerformClick()
+                                                 End Sub)
+        CommandMenuTests.ClickEntry(_form, "列", "追加数据列")
+        SetColumn("已回访", Sub(p) p.BooleanFormat = "是;否")
         Dim t As Table = SetColumn("客户电话", Sub(p)
                                                 p.EditMask = "00000000000"
                                                 p.TextAlign = TextAlignEnum.CenterCenter
@@ -56,6 +64,13 @@ Public Class ColumnSettingTests
         Dim phone As DataGridViewCell = CellEditorTests.Cell(t, "GD0002", "客户电话")
         Assert.Equal(DataGridViewContentAlignment.MiddleCenter, phone.InheritedStyle.Alignment)
         Assert.Equal(DataGridViewContentAlignment.MiddleRight, phone.OwningColumn.HeaderCell.InheritedStyle.Alignment)
+        Dim answered As DataGridViewCell = CellEditorTests.Cell(t, "GD0002", "已回访")
+        answered.Value = True
+        Using b As New Bitmap(100, 30), gr As Graphics = Graphics.FromImage(b)
+            Dim paint As New DataGridViewCellPaintingEventArgs(t.Grid, gr, New Rectangle(0, 0, 100, 30), New Rectangle(0, 0, 100, 30), answered.RowIndex, answered.ColumnIndex, DataGridViewElementStates.None, True, True, "", answered.InheritedStyle, New DataGridViewAdvancedBorderStyle(), DataGridViewPaintParts.All)
+            JobFormTests.Raise(t.Grid, "OnCellPainting", paint)
+            Assert.True(paint.Handled)
+        End Using
         Dim box As TextBox = Edit(t, "GD0002", "客户电话")
         Dim letter As New KeyPressEventArgs("a"c), digit As New KeyPressEventArgs("5"c)
         JobFormTests.Raise(box, "OnKeyPress", letter)

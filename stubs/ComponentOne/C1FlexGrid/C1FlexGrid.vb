@@ -219,6 +219,13 @@ Namespace C1.Win.C1FlexGrid
         ' A merged block is drawn as one cell: its text in the first row, no lines between its rows.
         Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
+            ' Mono draws a column header's text at its left whatever the alignment of its own style: drawn here as aligned.
+            If Not e.Handled AndAlso e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 AndAlso Columns(e.ColumnIndex).HeaderCell.HasStyle AndAlso Columns(e.ColumnIndex).HeaderCell.Style.Alignment <> DataGridViewContentAlignment.NotSet Then
+                e.Paint(e.CellBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)
+                Dim k As Integer = CInt(Math.Log(e.CellStyle.Alignment, 2))
+                TextRenderer.DrawText(e.Graphics, Convert.ToString(e.FormattedValue), e.CellStyle.Font, e.CellBounds, e.CellStyle.ForeColor, CType((k Mod 4) Or (k \ 4 * 4) Or TextFormatFlags.EndEllipsis, TextFormatFlags))
+                e.Handled = True
+            End If
             If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _allowMerging = AllowMergingEnum.None Then Return
             Dim range As CellRange = GetMergedRange(e.RowIndex + _rows.Fixed, e.ColumnIndex)
             If range.TopRow = range.BottomRow Then Return
