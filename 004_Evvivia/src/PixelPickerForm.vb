@@ -248,27 +248,33 @@ Partial Friend Class PixelPickerForm
     End Sub
 
     ''' <summary>
-    ''' The property sheet of a control: the sheet of its kind (ControlPropertyBase for the others)
-    ''' acting on its panel, with its name, text and bound field.
+    ''' The property sheet of a control: the sheet of its kind (the class named after it, kind &
+    ''' "Property"; TableGridProperty for a grid; ControlPropertyBase for a kind with none) acting on
+    ''' its panel, with its name and the entries kept in its row (SheetColumns).
     ''' </summary>
-    Friend Function Sheet(ByVal p As ControlPanel) As ControlPropertyBase
+    Friend Function Sheet(ByVal p As ControlPanel) As PropertyBase
         If Not _propertyDefinitions.ContainsKey(p.Key) Then
-            Dim s As ControlPropertyBase
-            Select Case p.ControlType
-                Case ControlTypeEnum.TextBox : s = New TextBoxProperty With {.BindingField = p.DataRow("BindingField")}
-                Case ControlTypeEnum.Label : s = New LabelProperty With {.Text = p.Text, .BindingField = p.DataRow("BindingField")}
-                Case ControlTypeEnum.Button : s = New ButtonProperty
-                Case ControlTypeEnum.DropDownBox : s = New DropDownBoxProperty With {.BindingField = p.DataRow("BindingField"), .DropFormName = p.DataRow("DropForm")}
-                Case Else : s = New ControlPropertyBase
-            End Select
-            s.ChildCtl = p.ChildControl
+            Dim kind As String = If(p.ControlType = ControlTypeEnum.Table, "TableGrid", p.ControlType.ToString())
+            Dim sheetType As Type = GetType(PropertyBase).Assembly.GetType("Evvivia." & kind & "Property", False, True)
+            Dim s As PropertyBase = If(sheetType IsNot Nothing AndAlso GetType(PropertyBase).IsAssignableFrom(sheetType), CType(Activator.CreateInstance(sheetType, True), PropertyBase), New ControlPropertyBase)
+            If TypeOf s Is ControlPropertyBase Then DirectCast(s, ControlPropertyBase).ChildCtl = p.ChildControl
             s._Holder = p
             s.Name = p.Name
+            Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
+            For Each entry As String() In SheetColumns.Where(Function(x) props(x(0)) IsNot Nothing AndAlso Not props(x(0)).IsReadOnly)
+                props(entry(0)).SetValue(s, p.DataRow(entry(1)).ToString())
+            Next
             ProjectCode.ReadObjectEvents(s, p.DataRow("Id").ToString())
             _propertyDefinitions(p.Key) = s
         End If
-        Return DirectCast(_propertyDefinitions(p.Key), ControlPropertyBase)
+        Return _propertyDefinitions(p.Key)
     End Function
+
+    ''' <summary>
+    ''' The sheets' entries kept in the control's row: its caption, its bound field (a grid's or a
+    ''' record grid's table) and its drop form.
+    ''' </summary>
+    Private Shared ReadOnly SheetColumns As String()() = {({"Text", "Text"}), ({"BindingField", "BindingField"}), ({"RelationTable", "BindingField"}), ({"TableName", "BindingField"}), ({"DropFormName", "DropForm"})}
 
     ''' <summary>
     ''' The grid shows the selected controls' sheets, or the form's when none is selected.
@@ -349,18 +355,16 @@ Partial Friend Class PixelPickerForm
             Me.ClientSize = New Size(_formProperty.Width, _formProperty.Height)
         End If
         For Each p As ControlPanel In _selectedPanels
-            Dim s As ControlPropertyBase = Sheet(p)
+            Dim s As PropertyBase = Sheet(p)
             Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
             If s.Name <> "" Then
                 p.Name = s.Name
                 p.DataRow("Name") = s.Name
             End If
-            If props("BindingField") IsNot Nothing Then p.DataRow("BindingField") = If(props("BindingField").GetValue(s), "")
-            If props("DropFormName") IsNot Nothing Then p.DataRow("DropForm") = If(props("DropFormName").GetValue(s), "")
-            If props("Text") IsNot Nothing Then
-                p.Text = CStr(props("Text").GetValue(s))
-                p.DataRow("Text") = p.Text
-            End If
+            For Each entry As String() In SheetColumns.Where(Function(x) props(x(0)) IsNot Nothing)
+                p.DataRow(entry(1)) = If(props(entry(0)).GetValue(s), "")
+            Next
+            If props("Text") IsNot Nothing Then p.Text = p.DataRow("Text").ToString()
         Next
     End Sub
 

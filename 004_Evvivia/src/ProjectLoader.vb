@@ -425,7 +425,9 @@ Friend Module ProjectLoader
     ''' </summary>
     Private Function NewControl(ByVal r As System.Data.DataRow, ByVal form As String, ByVal tables As System.Data.DataTable) As WinForm.Control
         Dim name As String = r("Name").ToString(), text As String = r("Text").ToString()
-        Select Case CType(CInt(r("Type")), ControlTypeEnum)
+        ' A grid whose sheet names no table yet shows as a label.
+        Dim kind As ControlTypeEnum = If(CInt(r("Type")) = ControlTypeEnum.Table AndAlso r("BindingField").ToString() = "", ControlTypeEnum.Label, CType(CInt(r("Type")), ControlTypeEnum))
+        Select Case kind
             Case ControlTypeEnum.TextBox : Return New WinForm.TextBox(name)
             Case ControlTypeEnum.ComboBox : Return New WinForm.ComboBox(name) With {.ComboList = text}
             Case ControlTypeEnum.NumericComboBox : Return New WinForm.NumericComboBox(name)
@@ -443,7 +445,7 @@ Friend Module ProjectLoader
                 Return New WinForm.Table(name, t)
         End Select
         Dim c As WinForm.Control
-        Select Case CType(CInt(r("Type")), ControlTypeEnum)
+        Select Case kind
             Case ControlTypeEnum.Button : c = New WinForm.Button(name)
             Case ControlTypeEnum.CheckBox : c = New WinForm.CheckBox(name)
             Case Else : c = New WinForm.Label(name)
@@ -484,7 +486,9 @@ Friend Module ProjectLoader
     ''' </summary>
     Private Sub BindField(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal table As String, ByVal column As String)
         Dim t As Table = GlobalProperties.Tables(table)
-        Dim box As C1.Win.C1Input.C1TextBox = TryCast(c.BaseControl, C1.Win.C1Input.C1TextBox)
+        ' The value shown: a box's or a bar's Value, a check box's or radio button's Checked, else Text.
+        Dim box As System.Windows.Forms.Control = c.BaseControl
+        Dim member As String = If(TypeOf box Is ButtonBase, "Checked", If(box.GetType().GetProperties().Any(Function(x) x.Name = "Value"), "Value", "Text"))
         c.BindingField = table & "." & column
         Dim showing As Boolean
         ' The current data row; Nothing while there is none (or the grid is between rows).
@@ -496,20 +500,21 @@ Friend Module ProjectLoader
         Dim show = Sub()
                        showing = True
                        Dim row As System.Data.DataRow = current()
-                       box.Value = If(row Is Nothing, Nothing, row(column))
+                       CallByName(box, member, CallType.Let, If(row Is Nothing, Nothing, WinForm.Control.NullToNothing(row(column))))
                        showing = False
                    End Sub
-        AddHandler box.ValueChanged, Sub()
+        box.GetType().GetEvent(member & "Changed")?.AddEventHandler(box, New EventHandler(Sub()
                                          Dim row As System.Data.DataRow = current()
                                          If showing OrElse row Is Nothing Then Return
-                                         Dim value As Object = If(box.Value Is Nothing OrElse "".Equals(box.Value), DBNull.Value, box.Value)
+                                         Dim value As Object = CallByName(box, member, CallType.Get)
+                                         If value Is Nothing OrElse "".Equals(value) Then value = DBNull.Value
                                          If Convert.ToString(row(column)) = Convert.ToString(value) Then Return
                                          Try
                                              row(column) = value
                                          Catch ex As ArgumentException
                                              show()
                                          End Try
-                                     End Sub
+                                     End Sub))
         AddHandler t.Grid.CurrentCellChanged, Sub() show()
         AddHandler t.DataTable.BaseTable.DefaultView.ListChanged, Sub() show()
         AddHandler f.AfterLoad, Sub() show()

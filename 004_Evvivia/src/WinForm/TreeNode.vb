@@ -26,8 +26,9 @@ Public Class TreeNode
     Private _baseNode As System.Windows.Forms.TreeNode
 
     Friend Sub New(ByVal node As System.Windows.Forms.TreeNode)
-        ' Wraps an existing node and overwrites its Tag, so any earlier Tag value is lost.
+        ' Wraps an existing node and overwrites its Tag, keeping the row of the wrapper it had.
         Me._baseNode = node
+        _row = TryCast(node.Tag, TreeNode)?._row
         node.Tag = Me
         Me.Name = node.Name
         Me.Text = node.Text
@@ -141,9 +142,15 @@ Public Class TreeNode
         End Get
     End Property
 
+    ''' <summary>
+    ''' The row of the table a tree built from a table (TreeView.BuildTree) made this node for: the
+    ''' first row with the node's values.
+    ''' </summary>
+    Friend _row As System.Data.DataRow
+
     Public ReadOnly Property DataRow() As DataRow
         Get
-            Return Nothing
+            Return If(_row Is Nothing, Nothing, New DataRow(_row))
         End Get
     End Property
 

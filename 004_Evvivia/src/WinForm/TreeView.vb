@@ -204,7 +204,7 @@ Public Class TreeView
                 If row.IsNull(col) OrElse CStr(row(col)) = "" Then Exit For
                 Dim v As String = CStr(row(col))
                 Dim node As System.Windows.Forms.TreeNode = nodes(v)
-                If node Is Nothing Then node = New TreeNode(nodes.Add(v, v)).BaseNode
+                If node Is Nothing Then node = (New TreeNode(nodes.Add(v, v)) With {._row = row}).BaseNode
                 nodes = node.Nodes
             Next
         Next

@@ -1,0 +1,112 @@
+Imports Evvivia
+Imports System.Reflection
+
+''' <summary>
+''' The control kinds of the form designer (项目|主窗体设计): each placed from the toolbox, edited on
+''' its own property sheet, saved and built at run time; the run-time members they rest on.
+''' </summary>
+Public Class FormDesignerKindTests
+    Inherits JobTests
+
+    Public Overrides Sub Dispose()
+        For Each d As frmMdi In Application.OpenForms.OfType(Of frmMdi)().ToList()
+            d.Close()
+        Next
+        ProjectLoader.CloseProject(_form)
+        MyBase.Dispose()
+    End Sub
+
+    ''' <summary>A new form in the designer with the kinds double-clicked in the toolbox on it.</summary>
+    Private Function NewForm(ByVal ParamArray kinds() As String) As frmMdi
+        CommandMenuTests.ClickEntry(_form, "项目", "主窗体设计")
+        Dim d As frmMdi = Application.OpenForms.OfType(Of frmMdi)().Last()
+        d.objList.SelectedItem = "(新建窗体)"
+        Application.DoEvents()
+        For Each kind As String In kinds
+            GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.ControlTree, {New TreeNodeMouseClickEventArgs(d.ControlTree.Nodes(kind), MouseButtons.Left, 2, 0, 0)})
+            Application.DoEvents()
+        Next
+        Return d
+    End Function
+
+    ''' <summary>The sheet of the control named, selected alone, as the property grid shows it.</summary>
+    Private Shared Function SheetOf(ByVal d As frmMdi, ByVal name As String) As Object
+        Dim s As PixelPickerForm = DirectCast(d.ActiveMdiChild, PixelPickerForm)
+        s.SelectOnly(s.Panels.First(Function(p) p.Name = name))
+        Return d.ControlPropertyGrid.SelectedObject
+    End Function
+
+    ''' <summary>Sets entries of the sheet of the control named as the property grid does, then 保存.</summary>
+    Private Shared Sub Edit(ByVal d As frmMdi, ByVal name As String, ByVal ParamArray entries() As Object)
+        Dim sheet As Object = SheetOf(d, name)
+        For i As Integer = 0 To entries.Length - 1 Step 2
+            ComponentModel.TypeDescriptor.GetProperties(sheet)(CStr(entries(i))).SetValue(sheet, entries(i + 1))
+        Next
+        JobFormTests.Raise(d.ControlPropertyGrid, "OnPropertyValueChanged", New PropertyValueChangedEventArgs(d.ControlPropertyGrid.SelectedGridItem, ""))
+    End Sub
+
+    Private Shared Function RunTime(ByVal name As String) As WinForm.Control
+        Return DirectCast(GlobalProperties.Forms("窗体1").Controls(name), WinForm.Control)
+    End Function
+
+    ''' <summary>
+    ''' A grid's sheet (TableGridProperty) lists the project's tables; the table chosen is saved and
+    ''' the run-time grid shows its rows, also after the project is opened again. A grid with no
+    ''' table chosen yet is saved too and the project still opens.
+    ''' </summary>
+    <Fact>
+    Public Sub GridShowsTheTableItsSheetNames()
+        Dim d As frmMdi = NewForm("Table", "Table")
+        Dim sheet As TableGridProperty = DirectCast(SheetOf(d, "Table1"), TableGridProperty)
+        Assert.Contains("维修工单", ComponentModel.TypeDescriptor.GetProperties(sheet)("RelationTable").Converter.GetStandardValues().Cast(Of String)())
+        Edit(d, "Table1", "RelationTable", "维修工单")
+        d.C1ToolBar1.Items("CommandSave").PerformClick()
+        d.Close()
+        Assert.Equal("维修工单", Scalar("SELECT BindingField FROM SysForm WHERE Form = '窗体1' AND Name = 'Table1'"))
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Assert.IsType(Of WinForm.Table)(RunTime("Table1"))
+        Assert.Equal(GlobalProperties.Tables("维修工单").Rows.Count, GlobalProperties.Tables("窗体1_Table1").Rows.Count)
+        Assert.True(GlobalProperties.Tables("窗体1_Table1").Rows.Count > 0)
+        Assert.IsType(Of WinForm.Label)(RunTime("Table2"))
+    End Sub
+
+    ''' <summary>
+    ''' Each kind gets the sheet of its own kind; a check box's caption and bound field set there
+    ''' are saved, and the run-time check box shows the caption and follows the field both ways.
+    ''' </summary>
+    <Fact>
+    Public Sub EachKindGetsItsOwnSheet()
+        Dim d As frmMdi = NewForm("CheckBox", "ComboBox", "NumericComboBox", "DateTimePicker", "PictureBox", "TabControl", "TreeView", "WebBrowser")
+        Assert.Equal({"CheckBoxProperty", "ComboboxProperty", "NumericComboBoxProperty", "DateTimePickerProperty", "PictureBoxProperty", "TabControlProperty", "TreeViewProperty", "WebBrowserProperty"},
+                     {"CheckBox1", "ComboBox1", "NumericComboBox1", "DateTimePicker1", "PictureBox1", "TabControl1", "TreeView1", "WebBrowser1"}.Select(Function(n) SheetOf(d, n).GetType().Name))
+        Edit(d, "CheckBox1", "Text", "已超时", "BindingField", "维修工单.是否超时")
+        Assert.Equal("已超时", DirectCast(d.ActiveMdiChild, PixelPickerForm).Panels(0).ChildControl.Text)
+        d.C1ToolBar1.Items("CommandSave").PerformClick()
+        d.Close()
+        Assert.Equal("已超时", Scalar("SELECT Text FROM SysForm WHERE Form = '窗体1' AND Name = 'CheckBox1'"))
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        t.Current("是否超时") = "True"
+        Dim box As System.Windows.Forms.CheckBox = DirectCast(RunTime("CheckBox1").BaseControl, System.Windows.Forms.CheckBox)
+        GlobalProperties.Forms("窗体1").Show()
+        Application.DoEvents()
+        Assert.Equal("已超时", box.Text)
+        Assert.True(box.Checked)
+        box.Checked = False
+        Assert.Equal("False", t.Current("是否超时"))
+        Assert.Equal("", Errors)
+    End Sub
+
+    ''' <summary>The nodes of a tree built from a table give the row they were made for.</summary>
+    <Fact>
+    Public Sub TreeNodeOfATableTreeGivesItsRow()
+        Dim f As WinForm.Form = GlobalProperties.Forms("选择配件")
+        f.Show()
+        Application.DoEvents()
+        Dim tree As TreeView = DirectCast(DirectCast(f.Controls("TreeView1"), WinForm.Control).BaseControl, TreeView)
+        Dim leaf As System.Windows.Forms.TreeNode = tree.Nodes(0).Nodes(0).Nodes(0)
+        Dim row As Evvivia.DataRow = New WinForm.TreeNode(leaf).DataRow
+        Assert.Equal({tree.Nodes(0).Text, leaf.Parent.Text, leaf.Text}, {"产品属性", "适用品牌", "产品种类"}.Select(Function(c) CStr(row(c))))
+        f.Close()
+    End Sub
+End Class
