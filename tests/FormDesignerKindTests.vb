@@ -97,6 +97,41 @@ Public Class FormDesignerKindTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' The kinds with a wrapper are placed from the toolbox, get their sheets and are built at run
+    ''' time as their wrappers: a radio button and a group box with the caption set, a track bar and
+    ''' a progress bar bound to a number column, a record grid over the table its sheet names, a nav
+    ''' bar with its panels.
+    ''' </summary>
+    <Fact>
+    Public Sub WrappedKindsArePlacedEditedAndBuilt()
+        Dim kinds() As String = {"RadioButton", "GroupBox", "Panel", "SplitContainer", "TopicBar", "NavBar", "ProgressBar", "TrackBar", "Chart", "PictureViewer", "FileManager", "Painter", "Line", "BarCode", "RecordGrid", "TimeSpanBox"}
+        Dim d As frmMdi = NewForm(kinds)
+        Assert.Equal({"RadioButtonProperty", "GroupBoxProperty", "PanelProperty", "SplitContainerProperty", "ControlPropertyBase", "NavBarProperty", "ProgressBarProperty", "TrackBarProperty", "ChartProperty", "PictureViewerProperty",
+                      "FileManagerProperty", "PainterProperty", "LineProperty", "BarCodeProperty", "RecordGridProperty", "TimeSpanBoxProperty"}, kinds.Select(Function(k) SheetOf(d, k & "1").GetType().Name))
+        Edit(d, "RadioButton1", "Text", "上门")
+        Edit(d, "GroupBox1", "Text", "费用")
+        Edit(d, "TrackBar1", "BindingField", "维修工单.上门费用")
+        Edit(d, "ProgressBar1", "BindingField", "维修工单.上门费用")
+        Edit(d, "RecordGrid1", "TableName", "维修工单", "Columns", "客户姓名|客户电话")
+        d.C1ToolBar1.Items("CommandSave").PerformClick()
+        d.Close()
+        Assert.Equal(kinds.Select(Function(k) "WinForm." & k), kinds.Select(Function(k) RunTime(k & "1").GetType().FullName.Replace("Evvivia.", "")))
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        t.Current("上门费用") = 8
+        GlobalProperties.Forms("窗体1").Show()
+        Application.DoEvents()
+        Assert.Equal({"上门", "费用"}, {RunTime("RadioButton1").BaseControl.Text, RunTime("GroupBox1").BaseControl.Text})
+        Assert.Equal(8, DirectCast(RunTime("ProgressBar1").BaseControl, ProgressBar).Value)
+        Dim bar As TrackBar = DirectCast(RunTime("TrackBar1").BaseControl, TrackBar)
+        Assert.Equal(8, bar.Value)
+        bar.Value = 5
+        Assert.Equal(5.0, CDbl(t.Current("上门费用")))
+        Assert.Equal({"客户姓名", "客户电话"}, DirectCast(RunTime("RecordGrid1").BaseControl, DataGridView).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal({"NavPage1", "NavPage2"}, RunTime("NavBar1").BaseControl.Controls.Cast(Of Control)().Select(Function(c) c.Text))
+        Assert.Equal("", Errors)
+    End Sub
+
     ''' <summary>The nodes of a tree built from a table give the row they were made for.</summary>
     <Fact>
     Public Sub TreeNodeOfATableTreeGivesItsRow()

@@ -172,6 +172,11 @@ Partial Friend Class PixelPickerForm
                 Next
                 Return tab
             Case ControlTypeEnum.TreeView : Return New System.Windows.Forms.TreeView()
+            Case ControlTypeEnum.RadioButton : Return New System.Windows.Forms.RadioButton()
+            Case ControlTypeEnum.GroupBox : Return New System.Windows.Forms.GroupBox()
+            Case ControlTypeEnum.ProgressBar : Return New System.Windows.Forms.ProgressBar With {.Value = 50}
+            Case ControlTypeEnum.TrackBar : Return New System.Windows.Forms.TrackBar()
+            Case ControlTypeEnum.Line : Return New LineControl()
         End Select
         Return New System.Windows.Forms.Label With {.BorderStyle = BorderStyle.FixedSingle, .Text = kind.ToString(), .TextAlign = ContentAlignment.MiddleCenter}
     End Function
@@ -202,9 +207,10 @@ Partial Friend Class PixelPickerForm
             n += 1
         End While
         Dim name As String = kind.ToString() & n
-        Dim big As Boolean = {ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.Table, ControlTypeEnum.PictureBox, ControlTypeEnum.WebBrowser}.Contains(kind)
+        Dim big As Boolean = {ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.Table, ControlTypeEnum.PictureBox, ControlTypeEnum.WebBrowser, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer,
+                               ControlTypeEnum.TopicBar, ControlTypeEnum.NavBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.Painter, ControlTypeEnum.RecordGrid}.Contains(kind)
         Dim y As Integer = _controlPanels.Where(Function(c) c.Parent Is Me).Select(Function(c) c.Bottom + 6).DefaultIfEmpty(12).Max()
-        Dim text As String = If({ControlTypeEnum.Label, ControlTypeEnum.Button, ControlTypeEnum.CheckBox}.Contains(kind), name, If(kind = ControlTypeEnum.TabControl, "TabPage1|TabPage2", ""))
+        Dim text As String = If({ControlTypeEnum.Label, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.GroupBox}.Contains(kind), name, If(kind = ControlTypeEnum.TabControl, "TabPage1|TabPage2", If(kind = ControlTypeEnum.NavBar, "NavPage1|NavPage2", "")))
         Dim r As System.Data.DataRow = _rows.Rows.Add(NewId(_rows), Me.Text, name, CInt(kind), text, 12, y, If(big, 240, 120), If(big, 160, 24), field, "", "")
         Dim p As ControlPanel = AddPanel(r)
         Me.SelectOnly(p)
@@ -271,10 +277,10 @@ Partial Friend Class PixelPickerForm
     End Function
 
     ''' <summary>
-    ''' The sheets' entries kept in the control's row: its caption, its bound field (a grid's or a
-    ''' record grid's table) and its drop form.
+    ''' The sheets' entries kept in the control's row: its caption (a nav bar's panels, a record
+    ''' grid's columns), its bound field (a grid's or a record grid's table) and its drop form.
     ''' </summary>
-    Private Shared ReadOnly SheetColumns As String()() = {({"Text", "Text"}), ({"BindingField", "BindingField"}), ({"RelationTable", "BindingField"}), ({"TableName", "BindingField"}), ({"DropFormName", "DropForm"})}
+    Private Shared ReadOnly SheetColumns As String()() = {({"Text", "Text"}), ({"Panels", "Text"}), ({"Columns", "Text"}), ({"BindingField", "BindingField"}), ({"RelationTable", "BindingField"}), ({"TableName", "BindingField"}), ({"DropFormName", "DropForm"})}
 
     ''' <summary>
     ''' The grid shows the selected controls' sheets, or the form's when none is selected.

@@ -5,20 +5,20 @@ Imports System.Design
 Imports System.Drawing
 
 ''' <summary>
-''' Hides the base Value with an untyped store, so any object can be assigned. The getter
-''' converts that store with CInt on every read.
+''' Hides the base Value with an untyped store, so any object can be assigned; the bar shows it.
+''' The getter converts that store with CInt on every read.
 ''' </summary>
 Friend Class InternalProgressBar
     Inherits System.Windows.Forms.ProgressBar
     Dim _Value
     Public Shadows Property Value() As Object
         Get
-            ' CInt turns Nothing into 0 and throws InvalidCastException for non-numeric text,
-            ' so a bad value fails when it is read, not when it is assigned.
+            ' CInt turns Nothing into 0 and throws InvalidCastException for non-numeric text.
             Return CInt(_Value)
         End Get
         Set(ByVal value As Object)
             _Value = value
+            MyBase.Value = CInt(value)
         End Set
     End Property
 End Class
@@ -31,6 +31,11 @@ Namespace WinForm
 #Region "私有变量"
         Private _InnerProgressBar As Evvivia.InternalProgressBar
         Private _bindingField As String
+
+        Friend Sub New(ByVal name As String)
+            _InnerProgressBar = New Evvivia.InternalProgressBar()
+            Attach(name, _InnerProgressBar)
+        End Sub
 
         Private Function GetBindingField() As String
             Return _bindingField
@@ -74,6 +79,7 @@ Namespace WinForm
 
         Public WriteOnly Property Minimum() As Integer
             Set(ByVal value As Integer)
+                _InnerProgressBar.Minimum = value
             End Set
         End Property
 

@@ -425,8 +425,8 @@ Friend Module ProjectLoader
     ''' </summary>
     Private Function NewControl(ByVal r As System.Data.DataRow, ByVal form As String, ByVal tables As System.Data.DataTable) As WinForm.Control
         Dim name As String = r("Name").ToString(), text As String = r("Text").ToString()
-        ' A grid whose sheet names no table yet shows as a label.
-        Dim kind As ControlTypeEnum = If(CInt(r("Type")) = ControlTypeEnum.Table AndAlso r("BindingField").ToString() = "", ControlTypeEnum.Label, CType(CInt(r("Type")), ControlTypeEnum))
+        ' A grid or a record grid whose sheet names no table yet shows as a label.
+        Dim kind As ControlTypeEnum = If({ControlTypeEnum.Table, ControlTypeEnum.RecordGrid}.Contains(CType(CInt(r("Type")), ControlTypeEnum)) AndAlso r("BindingField").ToString() = "", ControlTypeEnum.Label, CType(CInt(r("Type")), ControlTypeEnum))
         Select Case kind
             Case ControlTypeEnum.TextBox : Return New WinForm.TextBox(name)
             Case ControlTypeEnum.ComboBox : Return New WinForm.ComboBox(name) With {.ComboList = text}
@@ -437,6 +437,8 @@ Friend Module ProjectLoader
             Case ControlTypeEnum.TabControl : Return New WinForm.TabControl(name) With {.Pages = text}
             Case ControlTypeEnum.TreeView : Return New WinForm.TreeView(name) With {.NodesSettingString = If(text.StartsWith("<"), text, Nothing)}
             Case ControlTypeEnum.WebBrowser : Return New WinForm.WebBrowser(name)
+            Case ControlTypeEnum.NavBar : Return New WinForm.NavBar(name) With {.Panels = text}
+            Case ControlTypeEnum.RecordGrid : Return New WinForm.RecordGrid(name) With {.Columns = text, .TableName = r("BindingField").ToString()}
             Case ControlTypeEnum.Table
                 Dim t As New Table(form & "_" & name, r("BindingField").ToString())
                 GlobalProperties.Tables.Add(t)
@@ -448,6 +450,20 @@ Friend Module ProjectLoader
         Select Case kind
             Case ControlTypeEnum.Button : c = New WinForm.Button(name)
             Case ControlTypeEnum.CheckBox : c = New WinForm.CheckBox(name)
+            Case ControlTypeEnum.RadioButton : c = New WinForm.RadioButton(name)
+            Case ControlTypeEnum.GroupBox : c = New WinForm.GroupBox(name)
+            Case ControlTypeEnum.Panel : c = New WinForm.Panel(name)
+            Case ControlTypeEnum.SplitContainer : c = New WinForm.SplitContainer(name)
+            Case ControlTypeEnum.TopicBar : c = New WinForm.TopicBar(name)
+            Case ControlTypeEnum.ProgressBar : c = New WinForm.ProgressBar(name)
+            Case ControlTypeEnum.TrackBar : c = New WinForm.TrackBar(name)
+            Case ControlTypeEnum.Chart : c = New WinForm.Chart(name)
+            Case ControlTypeEnum.PictureViewer : c = New WinForm.PictureViewer(name)
+            Case ControlTypeEnum.FileManager : c = New WinForm.FileManager(name)
+            Case ControlTypeEnum.Painter : c = New WinForm.Painter(name)
+            Case ControlTypeEnum.Line : c = New WinForm.Line(name)
+            Case ControlTypeEnum.BarCode : c = New WinForm.BarCode(name)
+            Case ControlTypeEnum.TimeSpanBox : c = New WinForm.TimeSpanBox(name)
             Case Else : c = New WinForm.Label(name)
         End Select
         c.BaseControl.Text = text
@@ -486,9 +502,10 @@ Friend Module ProjectLoader
     ''' </summary>
     Private Sub BindField(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal table As String, ByVal column As String)
         Dim t As Table = GlobalProperties.Tables(table)
-        ' The value shown: a box's or a bar's Value, a check box's or radio button's Checked, else Text.
+        ' The value shown: a box's or a bar's Value, a check box's or radio button's Checked, a barcode's
+        ' Code, else Text.
         Dim box As System.Windows.Forms.Control = c.BaseControl
-        Dim member As String = If(TypeOf box Is ButtonBase, "Checked", If(box.GetType().GetProperties().Any(Function(x) x.Name = "Value"), "Value", "Text"))
+        Dim member As String = If(TypeOf box Is ButtonBase, "Checked", If(TypeOf box Is BarcodeEngine, "Code", If(box.GetType().GetProperties().Any(Function(x) x.Name = "Value"), "Value", "Text")))
         c.BindingField = table & "." & column
         Dim showing As Boolean
         ' The current data row; Nothing while there is none (or the grid is between rows).

@@ -35,6 +35,11 @@ Namespace WinForm
         Private _InnerTrackBar As System.Windows.Forms.TrackBar
         Private _bindingField As String
 
+        Friend Sub New(ByVal name As String)
+            _InnerTrackBar = New Evvivia.InternalTrackBar()
+            Attach(name, _InnerTrackBar)
+        End Sub
+
         Private Function GetBindingField() As String
             Return _bindingField
         End Function

@@ -113,7 +113,10 @@ Partial Friend Class frmMdi
         Next
         For Each kind As ControlTypeEnum In {ControlTypeEnum.Label, ControlTypeEnum.TextBox, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.ComboBox,
                                              ControlTypeEnum.NumericComboBox, ControlTypeEnum.DateTimePicker, ControlTypeEnum.DropDownBox, ControlTypeEnum.PictureBox,
-                                             ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.WebBrowser, ControlTypeEnum.Table}
+                                             ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.WebBrowser, ControlTypeEnum.Table, ControlTypeEnum.RadioButton, ControlTypeEnum.GroupBox,
+                                             ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer, ControlTypeEnum.TopicBar, ControlTypeEnum.NavBar, ControlTypeEnum.ProgressBar, ControlTypeEnum.TrackBar,
+                                             ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.Painter, ControlTypeEnum.Line, ControlTypeEnum.BarCode,
+                                             ControlTypeEnum.RecordGrid, ControlTypeEnum.TimeSpanBox}
             ControlTree.Nodes.Add(kind.ToString(), kind.ToString()).Tag = kind
         Next
         For Each t As DataTable In If(GlobalProperties.DataTables, New DataTableCollection)

@@ -107,11 +107,22 @@ Public Class NavBar
 
     Private _navBar As C1NavBar
 
+    Friend Sub New(ByVal name As String)
+        _navBar = New C1NavBar()
+        Attach(name, _navBar)
+    End Sub
+
 #Region "运行时"
+    ''' <summary>
+    ''' The panels of the bar, their captions split by "|" (NavPage1|NavPage2), in place of those it had.
+    ''' </summary>
     <Browsable(False)> _
     Public Shadows WriteOnly Property Panels() As String
         Set(ByVal value As String)
-
+            _navBar.Controls.Clear()
+            For Each text As String In value.Split("|"c)
+                _navBar.Controls.Add(New C1.Win.C1Command.C1NavBarPanel With {.Text = text})
+            Next
         End Set
     End Property
 
@@ -198,6 +209,11 @@ Public Class TopicBar
 
     Private _topicBar As C1TopicBar
     Private _pages As TopicPageCollection
+
+    Friend Sub New(ByVal name As String)
+        _topicBar = New C1TopicBar()
+        Attach(name, _topicBar)
+    End Sub
 End Class
 
 Public Class Label
@@ -256,6 +272,11 @@ Public Class Line
     Inherits Control
 
     Private _line As LineControl
+
+    Friend Sub New(ByVal name As String)
+        _line = New LineControl()
+        Attach(name, _line)
+    End Sub
 End Class
 
 Partial Public Class TextBox
@@ -326,6 +347,11 @@ Public Class TimeSpanBox
     Private _editor As TextBoxEditor
     Private _stringValue As String
 
+    Friend Sub New(ByVal name As String)
+        _editor = New TextBoxEditor()
+        Attach(name, _editor)
+    End Sub
+
     Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
         BindingField=value
     End Sub
@@ -347,6 +373,11 @@ Public Class RadioButton
     Implements DynaBnd
 
     Private _editor As RadioButtonEditor
+
+    Friend Sub New(ByVal name As String)
+        _editor = New RadioButtonEditor()
+        Attach(name, _editor)
+    End Sub
 
     Public Sub SetindField(Byval value as string) Implements DynaBnd.SetindField
         BindingField=value

@@ -13,6 +13,11 @@ Public Class GroupBox
 
     Private _groupBox As System.Windows.Forms.GroupBox
 
+    Friend Sub New(ByVal name As String)
+        _groupBox = New System.Windows.Forms.GroupBox()
+        Attach(name, _groupBox)
+    End Sub
+
     ''' <summary>
     ''' Forwards to the inner GroupBox caption. The wrapper's own Text is left untouched.
     ''' </summary>

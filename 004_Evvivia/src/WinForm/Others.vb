@@ -14,6 +14,11 @@ Namespace WinForm
 #Region "设计时"
 
         Private _panel As ExtendPanel
+
+        Friend Sub New(ByVal name As String)
+            _panel = New ExtendPanel()
+            Attach(name, _panel)
+        End Sub
         Friend Shadows ReadOnly Property BaseControl() As ExtendPanel
             Get
                 Return _panel
@@ -75,6 +80,11 @@ Namespace WinForm
 #Region "设计时"
 
         Private _splitContainer As System.Windows.Forms.SplitContainer
+
+        Friend Sub New(ByVal name As String)
+            _splitContainer = New System.Windows.Forms.SplitContainer()
+            Attach(name, _splitContainer)
+        End Sub
 
 
         Private _splitterDistance2 As Integer

@@ -16,6 +16,11 @@ Namespace WinForm
 #Region "私有变量"
         Private _Surface As Evvivia.PainterSurface
 
+        Friend Sub New(ByVal name As String)
+            _Surface = New Evvivia.PainterSurface()
+            Attach(name, _Surface)
+        End Sub
+
 #End Region
 
 #Region "公共属性"

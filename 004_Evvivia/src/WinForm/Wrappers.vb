@@ -96,6 +96,14 @@ Namespace WinForm
     ''' </summary>
     Public Class Chart
         Inherits Control
+
+        Friend Sub New(ByVal name As String)
+            Attach(name, New C1.Win.C1Chart.C1Chart())
+        End Sub
+
+        Public Sub New()
+            Me.New("Chart")
+        End Sub
     End Class
 
     ''' <summary>
