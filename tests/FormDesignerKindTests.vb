@@ -132,6 +132,82 @@ Public Class FormDesignerKindTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>Names the file in the open file dialog and presses Open.</summary>
+    Private Shared Sub OpenFile(ByVal file As String)
+        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.GetType().Name = "DialogForm")
+        dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = file
+        dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' 另存为文件 writes the form's design to a file and 从文件创建 makes a new form of it; 模板 makes
+    ''' the form the template new forms copy. Each copy has the controls with their captions.
+    ''' </summary>
+    <Fact>
+    Public Sub FormsAreSavedToAFileAndCreatedFromIt()
+        Dim d As frmMdi = NewForm("Button", "CheckBox")
+        Edit(d, "CheckBox1", "Text", "已超时")
+        Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "窗体1.xml")
+        JobFormTests.Answering(DialogResult.OK, Sub() d.CommandSaveAsFile.PerformClick(), Sub() JobFormTests.SaveAs(file))
+        JobFormTests.Answering(DialogResult.OK, Sub() d.CommandCreateFromFile.PerformClick(), Sub() OpenFile(file))
+        Assert.Equal("窗体2", d.ActiveMdiChild.Text)
+        Dim controls = Function() DirectCast(d.ActiveMdiChild, PixelPickerForm).Panels.Select(Function(p) p.Name & ":" & p.Text)
+        Assert.Equal({"Button1:Button1", "CheckBox1:已超时"}, controls())
+        d.CommandTemplate.PerformClick()
+        d.objList.SelectedItem = "(新建窗体)"
+        Application.DoEvents()
+        Assert.Equal("窗体3", d.ActiveMdiChild.Text)
+        Assert.Equal({"Button1:Button1", "CheckBox1:已超时"}, controls())
+        d.C1ToolBar1.Items("CommandSave").PerformClick()
+        Assert.Equal(3, CInt(Scalar("SELECT COUNT(*) FROM SysForm WHERE Form = '窗体3'")))
+    End Sub
+
+    ''' <summary>
+    ''' 页面设置 edits the form's page in PageSetupForm; 保存 keeps it with the form, and the dialog
+    ''' shows it when the designer opens the form again. 导出代码 writes the form's event code.
+    ''' </summary>
+    <Fact>
+    Public Sub PageSetupIsKeptAndEventCodeExported()
+        Dim d As frmMdi = NewForm("Button")
+        DirectCast(SheetOf(d, "Button1"), ControlPropertyBase).Click = New EventString("MessageBox.Show(""点击"")")
+        JobFormTests.Answering(DialogResult.OK, Sub() d.cmdPageSetup.PerformClick(),
+                               Sub()
+                                   Dim page As PageSetupForm = Application.OpenForms.OfType(Of PageSetupForm)().Single()
+                                   page.rdoLandScape.Checked = True
+                                   page.txtLeftMargin.Text = "10"
+                                   page.btnOK.PerformClick()
+                               End Sub)
+        d.C1ToolBar1.Items("CommandSave").PerformClick()
+        Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "代码.txt")
+        JobFormTests.Answering(DialogResult.OK, Sub() d.cmdExportCode.PerformClick(), Sub() JobFormTests.SaveAs(file))
+        Assert.Contains("' Button1.Click" & vbCrLf & "MessageBox.Show(""点击"")", IO.File.ReadAllText(file).Replace(vbLf, vbCrLf).Replace(vbCr & vbCrLf, vbCrLf))
+        d.Close()
+        d = Nothing
+        CommandMenuTests.ClickEntry(_form, "项目", "主窗体设计")
+        d = Application.OpenForms.OfType(Of frmMdi)().Last()
+        d.objList.SelectedItem = "窗体1"
+        Application.DoEvents()
+        Dim shown As String = Nothing
+        JobFormTests.Answering(DialogResult.OK, Sub() d.cmdPageSetup.PerformClick(),
+                               Sub()
+                                   Dim page As PageSetupForm = Application.OpenForms.OfType(Of PageSetupForm)().Single()
+                                   shown = page.rdoLandScape.Checked & "," & page.txtLeftMargin.Text & "," & page.txtRightMargin.Text
+                                   page.Button2.PerformClick()
+                               End Sub)
+        Assert.Equal("True,10,25.4", shown)
+    End Sub
+
+    ''' <summary>关于 names the program and its version; 帮助 opens the program's help file.</summary>
+    <Fact>
+    Public Sub AboutAndHelp()
+        Dim d As frmMdi = NewForm()
+        Assert.Equal({Application.ProductName & " " & Application.ProductVersion}, JobFormTests.Answering(DialogResult.OK, Sub() d.CommandAbout.PerformClick()))
+        _helpFilePath = IO.Path.Combine(ProjectLoader.ProgramPath, "Evvivia.chm")
+        ' Mono has no help viewer here, so it says so, naming the file.
+        Assert.Contains(_helpFilePath, JobFormTests.Answering(DialogResult.OK, Sub() d.CommandHelp.PerformClick()).Single())
+        _helpFilePath = Nothing
+    End Sub
+
     ''' <summary>The nodes of a tree built from a table give the row they were made for.</summary>
     <Fact>
     Public Sub TreeNodeOfATableTreeGivesItsRow()

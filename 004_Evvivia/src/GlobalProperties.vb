@@ -595,7 +595,8 @@ Public Module GlobalProperties
 
     ''' <summary>
     ''' Writes the project's code to a file the user chooses: the shared code (Functions) and the event
-    ''' code of the project and of the tables (of objectName only, when given), each under its name.
+    ''' code of the project and of the tables (of objectName only, when given), each under its name;
+    ''' for Form, the event code of the form objectName and its controls.
     ''' </summary>
     Friend Sub ExportEventCode(Optional ByVal viewType As ViewCodeType = ViewCodeType.All, Optional ByVal objectName As String = "")
         Dim lines As New List(Of String)
@@ -605,6 +606,12 @@ Public Module GlobalProperties
             For Each p As Reflection.PropertyInfo In ProjectCode.EventProperties(o.Target)
                 Dim code As String = CType(DirectCast(p.GetValue(o.Target), EventString), String)
                 If code <> "" Then lines.AddRange({"' " & o.Name & "." & p.Name, code, ""})
+            Next
+        Next
+        ' The form objectName's event code and its controls' (as the form designer keeps it).
+        For Each r As System.Data.DataRow In If(viewType = ViewCodeType.Form, ProjectLoader.FormRows().Select("Form = '" & objectName.Replace("'", "''") & "'"), {})
+            For Each code As KeyValuePair(Of String, String) In ProjectCode.ObjectEventCode(r("Id").ToString()).Where(Function(x) x.Value <> "")
+                lines.AddRange({"' " & r("Name").ToString() & "." & code.Key.Substring(0, code.Key.LastIndexOf("_"c)), code.Value, ""})
             Next
         Next
         ProjectCode.SaveText("事件代码", lines)

@@ -143,14 +143,41 @@ Partial Friend Class PixelPickerForm
     End Function
 
     ''' <summary>
-    ''' The row of a new form (Type 229), named 窗体 and the first number no form has.
+    ''' The row of a new form (Type 229), named 窗体 and the first number no form has; with the
+    ''' designer's template (FormTemplateFile, in the project's folder, 模板) a copy of its form.
     ''' </summary>
     Friend Shared Function NewForm(ByVal rows As System.Data.DataTable) As System.Data.DataRow
+        Dim template As String = IO.Path.Combine(ProjectPath, FormTemplateFile)
+        If IO.File.Exists(template) Then Return NewForm(rows, template)
+        Dim name As String = NewFormName(rows)
+        Return rows.Rows.Add(NewId(rows), name, name, CInt(ControlTypeEnum.Form), name, 0, 0, 400, 300, "", "", "")
+    End Function
+
+    Private Shared Function NewFormName(ByVal rows As System.Data.DataTable) As String
         Dim n As Integer = 1
         While rows.Rows.Cast(Of System.Data.DataRow)().Any(Function(r) r.RowState <> DataRowState.Deleted AndAlso r("Form").ToString() = "窗体" & n)
             n += 1
         End While
-        Return rows.Rows.Add(NewId(rows), "窗体" & n, "窗体" & n, CInt(ControlTypeEnum.Form), "窗体" & n, 0, 0, 400, 300, "", "", "")
+        Return "窗体" & n
+    End Function
+
+    ''' <summary>
+    ''' 从文件创建: a form named as a new one with the text, size and controls of the form kept in
+    ''' file (SaveToFile), each row with a new id.
+    ''' </summary>
+    Friend Shared Function NewForm(ByVal rows As System.Data.DataTable, ByVal file As String) As System.Data.DataRow
+        Dim kept As New System.Data.DataTable
+        kept.ReadXml(file)
+        Dim name As String = NewFormName(rows)
+        Dim formRow As System.Data.DataRow = Nothing
+        For Each r As System.Data.DataRow In kept.Rows
+            Dim copy As System.Data.DataRow = rows.Rows.Add(r.ItemArray)
+            copy("Id") = NewId(rows)
+            copy("Form") = name
+            If CInt(r("Type")) = ControlTypeEnum.Form Then formRow = copy
+        Next
+        formRow("Name") = name
+        Return formRow
     End Function
 
     ''' <summary>
@@ -288,7 +315,7 @@ Partial Friend Class PixelPickerForm
     Friend Sub ShowSheets()
         Dim grid As PropertyGrid = DirectCast(Me.MdiParent, frmMdi).ControlPropertyGrid
         If _formProperty Is Nothing Then
-            _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
+            _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height"), .PageSetting = GetConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), "")}
             ProjectCode.ReadObjectEvents(_formProperty, _dataRow("Id").ToString())
         End If
         grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
@@ -428,12 +455,47 @@ Partial Friend Class PixelPickerForm
     ''' own window.
     ''' </summary>
     Friend Sub Preview()
+        Dim rows As System.Data.DataTable = DesignedRows()
+        ProjectLoader.DesignedForm(rows.Rows(0), rows).Show()
+    End Sub
+
+    ''' <summary>
+    ''' The rows of the form as designed so far: its own, then its controls'.
+    ''' </summary>
+    Private Function DesignedRows() As System.Data.DataTable
         Dim rows As System.Data.DataTable = _rows.Clone()
         rows.ImportRow(_dataRow.BaseDataRow)
         For Each p As ControlPanel In Me.Panels
             rows.ImportRow(p.DataRow.BaseDataRow)
         Next
-        ProjectLoader.DesignedForm(rows.Rows(0), rows).Show()
+        Return rows
+    End Function
+
+    ''' <summary>
+    ''' The SysProject row that keeps a form's page settings (页面设置) is this and the form's id.
+    ''' </summary>
+    Private Const PageSettingPrefix As String = "PageSetting|"
+
+    ''' <summary>
+    ''' 页面设置: the form's page settings (its sheet's PageSetting) edited in PageSetupForm; 保存
+    ''' keeps them.
+    ''' </summary>
+    Friend Sub PageSetup()
+        ShowSheets()
+        Dim page As PrintPageProperty = PrintPageProperty.Parse(If(_formProperty.PageSetting, ""))
+        Using dialog As New PageSetupForm(page)
+            If dialog.ShowDialog(Me) = DialogResult.OK Then _formProperty.PageSetting = page.ToString()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 另存为文件 and 模板: the form as designed so far written to file, its rows as the table
+    ''' FormTemplateTable.
+    ''' </summary>
+    Friend Sub SaveToFile(ByVal file As String)
+        Dim rows As System.Data.DataTable = DesignedRows()
+        rows.TableName = FormTemplateTable
+        rows.WriteXml(file, XmlWriteMode.WriteSchema)
     End Sub
 
     ''' <summary>
@@ -472,6 +534,7 @@ Partial Friend Class PixelPickerForm
     ''' </summary>
     Friend Sub Save()
         If _formProperty IsNot Nothing Then ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
+        If _formProperty IsNot Nothing Then SaveConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), _formProperty.PageSetting)
         For Each p As ControlPanel In Me.Panels.Where(Function(x) _propertyDefinitions.ContainsKey(x.Key))
             ProjectCode.SaveObjectEvents(_propertyDefinitions(p.Key), p.DataRow("Id").ToString())
         Next

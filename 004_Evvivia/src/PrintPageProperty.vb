@@ -86,4 +86,23 @@ Public Class PrintPageProperty
 
     Private _printerSettings As PrinterSettings
 
+    ''' <summary>
+    ''' The settings as name=value pairs split by "|", as a form keeps them (its PageSetting).
+    ''' </summary>
+    Public Overrides Function ToString() As String
+        Return String.Join("|", TypeDescriptor.GetProperties(Me).Cast(Of PropertyDescriptor)().Select(Function(p) p.Name & "=" & p.Converter.ConvertToInvariantString(p.GetValue(Me))))
+    End Function
+
+    ''' <summary>
+    ''' The page of the settings ToString gave; A4 with margins of 25.4 mm for the others.
+    ''' </summary>
+    Friend Shared Function Parse(ByVal text As String) As PrintPageProperty
+        Dim page As New PrintPageProperty With {.PaperKind = PaperKind.A4, .PaperSourceKind = PaperSourceKind.FormSource, .LeftMargin = 25.4, .RightMargin = 25.4, .TopMargin = 25.4, .BottomMargin = 25.4}
+        For Each pair As String In text.Split("|"c).Where(Function(x) x.Contains("="))
+            Dim p As PropertyDescriptor = TypeDescriptor.GetProperties(page)(pair.Substring(0, pair.IndexOf("="c)))
+            p.SetValue(page, p.Converter.ConvertFromInvariantString(pair.Substring(pair.IndexOf("="c) + 1)))
+        Next
+        Return page
+    End Function
+
 End Class

@@ -17,22 +17,49 @@ Partial Friend Class frmMdi
     Private Sub Command_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles CommandSave.Click, CommandDelete.Click, CommandUndo.Click,
             CommandAlignLeft.Click, CommandAlignRight.Click, CommandAlignTop.Click, CommandAlignBottom.Click, CommandSameWidth.Click, CommandSameHeight.Click,
             CommandSameSize.Click, CommandSameVerticalSpace.Click, CommandSameHorizontalSpace.Click, CommandSameFont.Click, CommandExit.Click, CommandSetTabIndex.Click,
-            CommandPreview.Click, CommandDouble.Click
+            CommandPreview.Click, CommandDouble.Click, CommandSaveAsFile.Click, CommandCreateFromFile.Click, CommandTemplate.Click, cmdPageSetup.Click, cmdExportCode.Click,
+            CommandHelp.Click, CommandAbout.Click
         OOlO(DirectCast(sender, C1Command))
     End Sub
 
     ''' <summary>
     ''' The designer's commands on the form in front (the active surface): 保存, 删除, 撤销 (the one
-    ''' recorded step, which is then gone), the align and same-size commands, 退出.
+    ''' recorded step, which is then gone), the align and same-size commands, 另存为文件 and 模板
+    ''' (its design to a file; 模板 to the project's template, which new forms copy), 页面设置,
+    ''' 导出代码 (its saved event code); 从文件创建 (a form from such a file), 帮助, 关于, 退出.
     ''' </summary>
     Private Sub OOlO(ByVal command As C1Command)
         Dim surface As PixelPickerForm = TryCast(Me.ActiveMdiChild, PixelPickerForm)
-        If command Is CommandExit Then
-            Me.Close()
-            Return
-        End If
+        Select Case command.Name
+            Case "CommandExit"
+                Me.Close()
+                Return
+            Case "CommandHelp"
+                Help.ShowHelp(Me, _helpFilePath)
+                Return
+            Case "CommandAbout"
+                MessageBox.Show(Me, Application.ProductName & " " & Application.ProductVersion, CommandAbout.Text)
+                Return
+            Case "CommandCreateFromFile"
+                Using dialog As New OpenFileDialog With {.Filter = "窗体文件|*.xml"}
+                    If dialog.ShowDialog(Me) <> DialogResult.OK Then Return
+                    objList.Items.Add(PixelPickerForm.NewForm(_rows, dialog.FileName)("Name").ToString())
+                    objList.SelectedIndex = objList.Items.Count - 1
+                End Using
+                Return
+        End Select
         If surface Is Nothing Then Return
         Select Case command.Name
+            Case "CommandSaveAsFile"
+                Using dialog As New SaveFileDialog With {.Filter = "窗体文件|*.xml"}
+                    If dialog.ShowDialog(Me) = DialogResult.OK Then surface.SaveToFile(dialog.FileName)
+                End Using
+            Case "CommandTemplate"
+                surface.SaveToFile(IO.Path.Combine(ProjectPath, FormTemplateFile))
+            Case "cmdPageSetup"
+                surface.PageSetup()
+            Case "cmdExportCode"
+                ExportEventCode(ViewCodeType.Form, surface.Text)
             Case "CommandUndo"
                 If _undoRecord Is Nothing Then Return
                 _undoRecord.Undo()

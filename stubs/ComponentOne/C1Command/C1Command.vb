@@ -122,7 +122,8 @@ Namespace C1.Win.C1Command
             Next
         End Sub
 
-        ' A button (or a menu item) that runs the command; a C1CommandMenu drops down its own links.
+        ' A button (or a menu item) that runs the command; a C1CommandMenu drops down its own links
+        ' (and raises Click too).
         Friend Shared Function LinkItem(command As C1Command, inMenu As Boolean) As ToolStripItem
             Dim item As ToolStripItem
             Dim menu As C1CommandMenu = TryCast(command, C1CommandMenu)
@@ -135,8 +136,8 @@ Namespace C1.Win.C1Command
                 item = drop
             Else
                 item = If(inMenu, CType(New ToolStripMenuItem(command.Text), ToolStripItem), New ToolStripButton(command.Text))
-                AddHandler item.Click, Sub() command.PerformClick()
             End If
+            AddHandler item.Click, Sub() command.PerformClick()
             item.Name = command.Name
             item.Enabled = command.Enabled
             item.ToolTipText = command.TooltipText
