@@ -534,7 +534,7 @@ Partial Friend Class PixelPickerForm
     ''' </summary>
     Friend Sub Save()
         If _formProperty IsNot Nothing Then ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
-        If _formProperty IsNot Nothing Then SaveConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), _formProperty.PageSetting)
+        If _formProperty IsNot Nothing AndAlso _formProperty.PageSetting <> "" Then SaveConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), _formProperty.PageSetting)
         For Each p As ControlPanel In Me.Panels.Where(Function(x) _propertyDefinitions.ContainsKey(x.Key))
             ProjectCode.SaveObjectEvents(_propertyDefinitions(p.Key), p.DataRow("Id").ToString())
         Next
