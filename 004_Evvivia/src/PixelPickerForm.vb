@@ -143,14 +143,41 @@ Partial Friend Class PixelPickerForm
     End Function
 
     ''' <summary>
-    ''' The row of a new form (Type 229), named 窗体 and the first number no form has.
+    ''' The row of a new form (Type 229), named 窗体 and the first number no form has; with the
+    ''' designer's template (FormTemplateFile, in the project's folder, 模板) a copy of its form.
     ''' </summary>
     Friend Shared Function NewForm(ByVal rows As System.Data.DataTable) As System.Data.DataRow
+        Dim template As String = IO.Path.Combine(ProjectPath, FormTemplateFile)
+        If IO.File.Exists(template) Then Return NewForm(rows, template)
+        Dim name As String = NewFormName(rows)
+        Return rows.Rows.Add(NewId(rows), name, name, CInt(ControlTypeEnum.Form), name, 0, 0, 400, 300, "", "", "")
+    End Function
+
+    Private Shared Function NewFormName(ByVal rows As System.Data.DataTable) As String
         Dim n As Integer = 1
         While rows.Rows.Cast(Of System.Data.DataRow)().Any(Function(r) r.RowState <> DataRowState.Deleted AndAlso r("Form").ToString() = "窗体" & n)
             n += 1
         End While
-        Return rows.Rows.Add(NewId(rows), "窗体" & n, "窗体" & n, CInt(ControlTypeEnum.Form), "窗体" & n, 0, 0, 400, 300, "", "", "")
+        Return "窗体" & n
+    End Function
+
+    ''' <summary>
+    ''' 从文件创建: a form named as a new one with the text, size and controls of the form kept in
+    ''' file (SaveToFile), each row with a new id.
+    ''' </summary>
+    Friend Shared Function NewForm(ByVal rows As System.Data.DataTable, ByVal file As String) As System.Data.DataRow
+        Dim kept As New System.Data.DataTable
+        kept.ReadXml(file)
+        Dim name As String = NewFormName(rows)
+        Dim formRow As System.Data.DataRow = Nothing
+        For Each r As System.Data.DataRow In kept.Rows
+            Dim copy As System.Data.DataRow = rows.Rows.Add(r.ItemArray)
+            copy("Id") = NewId(rows)
+            copy("Form") = name
+            If CInt(r("Type")) = ControlTypeEnum.Form Then formRow = copy
+        Next
+        formRow("Name") = name
+        Return formRow
     End Function
 
     ''' <summary>
@@ -172,6 +199,11 @@ Partial Friend Class PixelPickerForm
                 Next
                 Return tab
             Case ControlTypeEnum.TreeView : Return New System.Windows.Forms.TreeView()
+            Case ControlTypeEnum.RadioButton : Return New System.Windows.Forms.RadioButton()
+            Case ControlTypeEnum.GroupBox : Return New System.Windows.Forms.GroupBox()
+            Case ControlTypeEnum.ProgressBar : Return New System.Windows.Forms.ProgressBar With {.Value = 50}
+            Case ControlTypeEnum.TrackBar : Return New System.Windows.Forms.TrackBar()
+            Case ControlTypeEnum.Line : Return New LineControl()
         End Select
         Return New System.Windows.Forms.Label With {.BorderStyle = BorderStyle.FixedSingle, .Text = kind.ToString(), .TextAlign = ContentAlignment.MiddleCenter}
     End Function
@@ -202,9 +234,10 @@ Partial Friend Class PixelPickerForm
             n += 1
         End While
         Dim name As String = kind.ToString() & n
-        Dim big As Boolean = {ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.Table, ControlTypeEnum.PictureBox, ControlTypeEnum.WebBrowser}.Contains(kind)
+        Dim big As Boolean = {ControlTypeEnum.TabControl, ControlTypeEnum.TreeView, ControlTypeEnum.Table, ControlTypeEnum.PictureBox, ControlTypeEnum.WebBrowser, ControlTypeEnum.GroupBox, ControlTypeEnum.Panel, ControlTypeEnum.SplitContainer,
+                               ControlTypeEnum.TopicBar, ControlTypeEnum.NavBar, ControlTypeEnum.Chart, ControlTypeEnum.PictureViewer, ControlTypeEnum.FileManager, ControlTypeEnum.Painter, ControlTypeEnum.RecordGrid}.Contains(kind)
         Dim y As Integer = _controlPanels.Where(Function(c) c.Parent Is Me).Select(Function(c) c.Bottom + 6).DefaultIfEmpty(12).Max()
-        Dim text As String = If({ControlTypeEnum.Label, ControlTypeEnum.Button, ControlTypeEnum.CheckBox}.Contains(kind), name, If(kind = ControlTypeEnum.TabControl, "TabPage1|TabPage2", ""))
+        Dim text As String = If({ControlTypeEnum.Label, ControlTypeEnum.Button, ControlTypeEnum.CheckBox, ControlTypeEnum.RadioButton, ControlTypeEnum.GroupBox}.Contains(kind), name, If(kind = ControlTypeEnum.TabControl, "TabPage1|TabPage2", If(kind = ControlTypeEnum.NavBar, "NavPage1|NavPage2", "")))
         Dim r As System.Data.DataRow = _rows.Rows.Add(NewId(_rows), Me.Text, name, CInt(kind), text, 12, y, If(big, 240, 120), If(big, 160, 24), field, "", "")
         Dim p As ControlPanel = AddPanel(r)
         Me.SelectOnly(p)
@@ -248,27 +281,33 @@ Partial Friend Class PixelPickerForm
     End Sub
 
     ''' <summary>
-    ''' The property sheet of a control: the sheet of its kind (ControlPropertyBase for the others)
-    ''' acting on its panel, with its name, text and bound field.
+    ''' The property sheet of a control: the sheet of its kind (the class named after it, kind &
+    ''' "Property"; TableGridProperty for a grid; ControlPropertyBase for a kind with none) acting on
+    ''' its panel, with its name and the entries kept in its row (SheetColumns).
     ''' </summary>
-    Friend Function Sheet(ByVal p As ControlPanel) As ControlPropertyBase
+    Friend Function Sheet(ByVal p As ControlPanel) As PropertyBase
         If Not _propertyDefinitions.ContainsKey(p.Key) Then
-            Dim s As ControlPropertyBase
-            Select Case p.ControlType
-                Case ControlTypeEnum.TextBox : s = New TextBoxProperty With {.BindingField = p.DataRow("BindingField")}
-                Case ControlTypeEnum.Label : s = New LabelProperty With {.Text = p.Text, .BindingField = p.DataRow("BindingField")}
-                Case ControlTypeEnum.Button : s = New ButtonProperty
-                Case ControlTypeEnum.DropDownBox : s = New DropDownBoxProperty With {.BindingField = p.DataRow("BindingField"), .DropFormName = p.DataRow("DropForm")}
-                Case Else : s = New ControlPropertyBase
-            End Select
-            s.ChildCtl = p.ChildControl
+            Dim kind As String = If(p.ControlType = ControlTypeEnum.Table, "TableGrid", p.ControlType.ToString())
+            Dim sheetType As Type = GetType(PropertyBase).Assembly.GetType("Evvivia." & kind & "Property", False, True)
+            Dim s As PropertyBase = If(sheetType IsNot Nothing AndAlso GetType(PropertyBase).IsAssignableFrom(sheetType), CType(Activator.CreateInstance(sheetType, True), PropertyBase), New ControlPropertyBase)
+            If TypeOf s Is ControlPropertyBase Then DirectCast(s, ControlPropertyBase).ChildCtl = p.ChildControl
             s._Holder = p
             s.Name = p.Name
+            Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
+            For Each entry As String() In SheetColumns.Where(Function(x) props(x(0)) IsNot Nothing AndAlso Not props(x(0)).IsReadOnly)
+                props(entry(0)).SetValue(s, p.DataRow(entry(1)).ToString())
+            Next
             ProjectCode.ReadObjectEvents(s, p.DataRow("Id").ToString())
             _propertyDefinitions(p.Key) = s
         End If
-        Return DirectCast(_propertyDefinitions(p.Key), ControlPropertyBase)
+        Return _propertyDefinitions(p.Key)
     End Function
+
+    ''' <summary>
+    ''' The sheets' entries kept in the control's row: its caption (a nav bar's panels, a record
+    ''' grid's columns), its bound field (a grid's or a record grid's table) and its drop form.
+    ''' </summary>
+    Private Shared ReadOnly SheetColumns As String()() = {({"Text", "Text"}), ({"Panels", "Text"}), ({"Columns", "Text"}), ({"BindingField", "BindingField"}), ({"RelationTable", "BindingField"}), ({"TableName", "BindingField"}), ({"DropFormName", "DropForm"})}
 
     ''' <summary>
     ''' The grid shows the selected controls' sheets, or the form's when none is selected.
@@ -276,7 +315,7 @@ Partial Friend Class PixelPickerForm
     Friend Sub ShowSheets()
         Dim grid As PropertyGrid = DirectCast(Me.MdiParent, frmMdi).ControlPropertyGrid
         If _formProperty Is Nothing Then
-            _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
+            _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height"), .PageSetting = GetConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), "")}
             ProjectCode.ReadObjectEvents(_formProperty, _dataRow("Id").ToString())
         End If
         grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
@@ -349,18 +388,16 @@ Partial Friend Class PixelPickerForm
             Me.ClientSize = New Size(_formProperty.Width, _formProperty.Height)
         End If
         For Each p As ControlPanel In _selectedPanels
-            Dim s As ControlPropertyBase = Sheet(p)
+            Dim s As PropertyBase = Sheet(p)
             Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
             If s.Name <> "" Then
                 p.Name = s.Name
                 p.DataRow("Name") = s.Name
             End If
-            If props("BindingField") IsNot Nothing Then p.DataRow("BindingField") = If(props("BindingField").GetValue(s), "")
-            If props("DropFormName") IsNot Nothing Then p.DataRow("DropForm") = If(props("DropFormName").GetValue(s), "")
-            If props("Text") IsNot Nothing Then
-                p.Text = CStr(props("Text").GetValue(s))
-                p.DataRow("Text") = p.Text
-            End If
+            For Each entry As String() In SheetColumns.Where(Function(x) props(x(0)) IsNot Nothing)
+                p.DataRow(entry(1)) = If(props(entry(0)).GetValue(s), "")
+            Next
+            If props("Text") IsNot Nothing Then p.Text = p.DataRow("Text").ToString()
         Next
     End Sub
 
@@ -418,12 +455,47 @@ Partial Friend Class PixelPickerForm
     ''' own window.
     ''' </summary>
     Friend Sub Preview()
+        Dim rows As System.Data.DataTable = DesignedRows()
+        ProjectLoader.DesignedForm(rows.Rows(0), rows).Show()
+    End Sub
+
+    ''' <summary>
+    ''' The rows of the form as designed so far: its own, then its controls'.
+    ''' </summary>
+    Private Function DesignedRows() As System.Data.DataTable
         Dim rows As System.Data.DataTable = _rows.Clone()
         rows.ImportRow(_dataRow.BaseDataRow)
         For Each p As ControlPanel In Me.Panels
             rows.ImportRow(p.DataRow.BaseDataRow)
         Next
-        ProjectLoader.DesignedForm(rows.Rows(0), rows).Show()
+        Return rows
+    End Function
+
+    ''' <summary>
+    ''' The SysProject row that keeps a form's page settings (页面设置) is this and the form's id.
+    ''' </summary>
+    Private Const PageSettingPrefix As String = "PageSetting|"
+
+    ''' <summary>
+    ''' 页面设置: the form's page settings (its sheet's PageSetting) edited in PageSetupForm; 保存
+    ''' keeps them.
+    ''' </summary>
+    Friend Sub PageSetup()
+        ShowSheets()
+        Dim page As PrintPageProperty = PrintPageProperty.Parse(If(_formProperty.PageSetting, ""))
+        Using dialog As New PageSetupForm(page)
+            If dialog.ShowDialog(Me) = DialogResult.OK Then _formProperty.PageSetting = page.ToString()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 另存为文件 and 模板: the form as designed so far written to file, its rows as the table
+    ''' FormTemplateTable.
+    ''' </summary>
+    Friend Sub SaveToFile(ByVal file As String)
+        Dim rows As System.Data.DataTable = DesignedRows()
+        rows.TableName = FormTemplateTable
+        rows.WriteXml(file, XmlWriteMode.WriteSchema)
     End Sub
 
     ''' <summary>
@@ -462,6 +534,7 @@ Partial Friend Class PixelPickerForm
     ''' </summary>
     Friend Sub Save()
         If _formProperty IsNot Nothing Then ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
+        If _formProperty IsNot Nothing AndAlso _formProperty.PageSetting <> "" Then SaveConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), _formProperty.PageSetting)
         For Each p As ControlPanel In Me.Panels.Where(Function(x) _propertyDefinitions.ContainsKey(x.Key))
             ProjectCode.SaveObjectEvents(_propertyDefinitions(p.Key), p.DataRow("Id").ToString())
         Next
