@@ -56,6 +56,28 @@ Partial Class PropertyPagesForm
     Me.btnOK = New System.Windows.Forms.Button()
     Me.btnCancel = New System.Windows.Forms.Button()
     Me.Button1 = New System.Windows.Forms.Button()
+    Me.C1DockingTabPage2 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.C1DockingTabPage3 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.C1DockingTabPage4 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.C1DockingTabPage5 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.C1DockingTabPage6 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.C1DockingTabPage7 = New C1.Win.C1Command.C1DockingTabPage()
+    Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
+    Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
+    Me.SplitContainer3 = New System.Windows.Forms.SplitContainer()
+    Me.SplitContainer4 = New System.Windows.Forms.SplitContainer()
+    Me.SplitContainer5 = New System.Windows.Forms.SplitContainer()
+    Me.PropertyGrid2 = New System.Windows.Forms.PropertyGrid()
+    Me.PropertyGrid3 = New System.Windows.Forms.PropertyGrid()
+    Me.PropertyGrid4 = New System.Windows.Forms.PropertyGrid()
+    Me.PropertyGrid5 = New System.Windows.Forms.PropertyGrid()
+    Me.PropertyGrid6 = New System.Windows.Forms.PropertyGrid()
+    Me.PropertyGrid7 = New System.Windows.Forms.PropertyGrid()
+    Me.txtCode2 = New System.Windows.Forms.RichTextBox()
+    Me.txtCode3 = New System.Windows.Forms.RichTextBox()
+    Me.txtCode4 = New System.Windows.Forms.RichTextBox()
+    Me.txtCode5 = New System.Windows.Forms.RichTextBox()
+    Me.txtCode7 = New System.Windows.Forms.RichTextBox()
     Me.SuspendLayout()
     Me.PropertyGrid1.Name = "PropertyGrid1"
     Me.PropertyGrid1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -66,6 +88,34 @@ Partial Class PropertyPagesForm
     Me.C1DockingTab1.Location = New System.Drawing.Point(8, 8)
     Me.C1DockingTab1.Size = New System.Drawing.Size(464, 440)
     Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage1)
+    Me.C1DockingTab1.MultiLine = True
+    Me.C1DockingTabPage2.Text = "项目事件"
+    Me.C1DockingTabPage3.Text = "表事件"
+    Me.C1DockingTabPage4.Text = "报表事件"
+    Me.C1DockingTabPage5.Text = "文件监视器"
+    Me.C1DockingTabPage6.Text = "设备事件"
+    Me.C1DockingTabPage7.Text = "监视器事件"
+    Me.C1DockingTabPage5.Controls.Add(Me.PropertyGrid6)
+    Me.PropertyGrid6.Name = "PropertyGrid6"
+    Me.PropertyGrid6.Dock = System.Windows.Forms.DockStyle.Fill
+    For Each page In {(Me.C1DockingTabPage2, Me.SplitContainer1, Me.PropertyGrid2, Me.txtCode2), (Me.C1DockingTabPage3, Me.SplitContainer2, Me.PropertyGrid3, Me.txtCode3), (Me.C1DockingTabPage4, Me.SplitContainer3, Me.PropertyGrid4, Me.txtCode4), (Me.C1DockingTabPage6, Me.SplitContainer4, Me.PropertyGrid5, Me.txtCode5), (Me.C1DockingTabPage7, Me.SplitContainer5, Me.PropertyGrid7, Me.txtCode7)}
+      page.Item3.Dock = System.Windows.Forms.DockStyle.Fill
+      page.Item4.Dock = System.Windows.Forms.DockStyle.Fill
+      page.Item4.ReadOnly = True
+      page.Item4.WordWrap = False
+      page.Item2.Dock = System.Windows.Forms.DockStyle.Fill
+      page.Item2.Orientation = System.Windows.Forms.Orientation.Horizontal
+      page.Item2.SplitterDistance = 240
+      page.Item2.Panel1.Controls.Add(page.Item3)
+      page.Item2.Panel2.Controls.Add(page.Item4)
+      page.Item1.Controls.Add(page.Item2)
+    Next
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage2)
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage3)
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage4)
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage5)
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage6)
+    Me.C1DockingTab1.TabPages.Add(Me.C1DockingTabPage7)
     Me.btnOK.Name = "btnOK"
     Me.btnOK.Text = "确定"
     Me.btnOK.Location = New System.Drawing.Point(220, 458)

@@ -34,6 +34,14 @@ Partial Friend Class DescriptorWrapper
 #End Region
 
   ''' <summary>
+  ''' The object with only the properties named.
+  ''' </summary>
+  Friend Sub New(ByVal obj As Object, ByVal names() As String)
+    _obj = obj
+    _names = names
+  End Sub
+
+  ''' <summary>
   ''' Returns the object being wrapped, not this wrapper.
   ''' </summary>
   Public ReadOnly Property InnerObject() As Object
