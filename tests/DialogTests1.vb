@@ -66,4 +66,47 @@ Public Class DialogTests1
         Assert.Equal(900, CurrentSettings.FWDelay)
         Assert.Equal("", Errors)
     End Sub
+
+    ''' <summary>
+    ''' 图表 with the axis, line and mark options: the Y axis' range and units, grids and ticks, a
+    ''' spline with red marks of 12 points, drawn with depth and turned (the categories up the side).
+    ''' </summary>
+    <Fact>
+    Public Sub ChartOptionsActOnTheChartDrawn()
+        Dim chart As C1.Win.C1Chart.C1Chart = Nothing, image As Bitmap = Nothing
+        StatisticsTests.Answer("ChartOptionsForm", Sub(form)
+                                                       Dim f As ChartOptionsForm = form
+                                                       f.lstX.Text = "客户姓名"
+                                                       f.lstY.Text = "上门费用"
+                                                       f.lstYType.SelectedIndex = 1
+                                                       f.AxisYMax.Value = 1000
+                                                       f.AxixYMajor.Value = 250
+                                                       f.AxixYMinor.Value = 50
+                                                       f.AxixYMinorMark.Checked = True
+                                                       f.AxixXMajorGrid.Checked = True
+                                                       f.AxixXMajor.Value = 1
+                                                       f.FitType.SelectedIndex = 1
+                                                       f.MarkSize.Value = 12
+                                                       f.MarkBackColor.BackColor = Color.Red
+                                                       f.chkVisual.Checked = True
+                                                       f.chkInverted.Checked = True
+                                                       f.Button1.PerformClick()
+                                                   End Sub)
+        StatisticsTests.Answer("frmChart", Sub(f)
+                                               chart = StatisticsTests.Find(Of C1.Win.C1Chart.C1Chart)(f, "C1Chart1")
+                                               image = chart.GetImage()
+                                               f.Close()
+                                           End Sub)
+        GlobalProperties.Tables("维修工单").Grid.Focus()
+        CommandMenuTests.ClickEntry(_form, "数据表", "图表")
+        Dim y As C1.Win.C1Chart.Axis = chart.ChartArea.AxisY
+        Assert.Equal({0.0, 1000, 250, 50}, {y.Min, y.Max, y.UnitMajor, y.UnitMinor})
+        Assert.False(y.AutoMin OrElse y.AutoMajor OrElse y.AutoMinor)
+        Assert.True(chart.ChartGroups.Group0.Use3D)
+        Dim s As C1.Win.C1Chart.ChartDataSeries = Assert.Single(chart.ChartGroups.Group0.ChartData.SeriesList)
+        Assert.Equal(C1.Win.C1Chart.FitTypeEnum.Spline, s.FitType)
+        Dim red = Enumerable.Range(0, image.Width * image.Height).Where(Function(i) image.GetPixel(i Mod image.Width, i \ image.Width).ToArgb() = Color.Red.ToArgb()).Select(Function(i) New Point(i Mod image.Width, i \ image.Width)).ToList()
+        Assert.NotEmpty(red)
+        Assert.True(red.Max(Function(p) p.Y) - red.Min(Function(p) p.Y) > red.Max(Function(p) p.X) - red.Min(Function(p) p.X))
+    End Sub
 End Class

@@ -154,11 +154,59 @@ Partial Class ChartOptionsForm
         Me.Label26 = New System.Windows.Forms.Label With {.Name = "Label26", .Text = "图例标题:", .Location = New System.Drawing.Point(10, 82), .AutoSize = True}
         Me.LegendText = New System.Windows.Forms.TextBox With {.Name = "LegendText", .Location = New System.Drawing.Point(90, 79), .Size = New System.Drawing.Size(155, 21), .TabIndex = 2}
         Me.GroupBox5.Controls.AddRange({Me.chkLegendVisible, Me.Label25, Me.lstLegendCompass, Me.Label26, Me.LegendText})
-        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "确定", .Location = New System.Drawing.Point(470, 375), .Size = New System.Drawing.Size(75, 25), .TabIndex = 5}
+        Me.GroupBox7 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox7", .Text = "X轴与Y轴", .Location = New System.Drawing.Point(558, 12), .Size = New System.Drawing.Size(260, 232), .TabIndex = 5}
+        Me.Label7 = New System.Windows.Forms.Label With {.Name = "Label7", .Text = "X最小值:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.AxisXMin = New System.Windows.Forms.NumericUpDown With {.Name = "AxisXMin", .Minimum = -1000000000, .Maximum = 1000000000, .DecimalPlaces = 0, .Location = New System.Drawing.Point(70, 22), .Size = New System.Drawing.Size(55, 21), .TabIndex = 0}
+        Me.Label8 = New System.Windows.Forms.Label With {.Name = "Label8", .Text = "X最大值:", .Location = New System.Drawing.Point(132, 25), .AutoSize = True}
+        Me.AxisXMax = New System.Windows.Forms.NumericUpDown With {.Name = "AxisXMax", .Minimum = -1000000000, .Maximum = 1000000000, .DecimalPlaces = 0, .Location = New System.Drawing.Point(192, 22), .Size = New System.Drawing.Size(55, 21), .TabIndex = 1}
+        Me.Label9 = New System.Windows.Forms.Label With {.Name = "Label9", .Text = "X主单位:", .Location = New System.Drawing.Point(10, 53), .AutoSize = True}
+        Me.AxixXMajor = New System.Windows.Forms.NumericUpDown With {.Name = "AxixXMajor", .Minimum = 0, .Maximum = 1000000000, .DecimalPlaces = 1, .Location = New System.Drawing.Point(70, 50), .Size = New System.Drawing.Size(55, 21), .TabIndex = 2}
+        Me.Label10 = New System.Windows.Forms.Label With {.Name = "Label10", .Text = "X次单位:", .Location = New System.Drawing.Point(132, 53), .AutoSize = True}
+        Me.AxixXMinor = New System.Windows.Forms.NumericUpDown With {.Name = "AxixXMinor", .Minimum = 0, .Maximum = 1000000000, .DecimalPlaces = 1, .Location = New System.Drawing.Point(192, 50), .Size = New System.Drawing.Size(55, 21), .TabIndex = 3}
+        Me.AxixXMajorGrid = New System.Windows.Forms.CheckBox With {.Name = "AxixXMajorGrid", .Text = "X主网格", .Location = New System.Drawing.Point(12, 78), .AutoSize = True, .TabIndex = 4}
+        Me.AxixXMinorGrid = New System.Windows.Forms.CheckBox With {.Name = "AxixXMinorGrid", .Text = "X次网格", .Location = New System.Drawing.Point(134, 78), .AutoSize = True, .TabIndex = 5}
+        Me.Label14 = New System.Windows.Forms.Label With {.Name = "Label14", .Text = "Y最小值:", .Location = New System.Drawing.Point(10, 113), .AutoSize = True}
+        Me.AxisYMin = New System.Windows.Forms.NumericUpDown With {.Name = "AxisYMin", .Minimum = -1000000000, .Maximum = 1000000000, .DecimalPlaces = 0, .Location = New System.Drawing.Point(70, 110), .Size = New System.Drawing.Size(55, 21), .TabIndex = 6}
+        Me.Label12 = New System.Windows.Forms.Label With {.Name = "Label12", .Text = "Y最大值:", .Location = New System.Drawing.Point(132, 113), .AutoSize = True}
+        Me.AxisYMax = New System.Windows.Forms.NumericUpDown With {.Name = "AxisYMax", .Minimum = -1000000000, .Maximum = 1000000000, .DecimalPlaces = 0, .Location = New System.Drawing.Point(192, 110), .Size = New System.Drawing.Size(55, 21), .TabIndex = 7}
+        Me.Label15 = New System.Windows.Forms.Label With {.Name = "Label15", .Text = "Y主单位:", .Location = New System.Drawing.Point(10, 141), .AutoSize = True}
+        Me.AxixYMajor = New System.Windows.Forms.NumericUpDown With {.Name = "AxixYMajor", .Minimum = 0, .Maximum = 1000000000, .DecimalPlaces = 1, .Location = New System.Drawing.Point(70, 138), .Size = New System.Drawing.Size(55, 21), .TabIndex = 8}
+        Me.Label13 = New System.Windows.Forms.Label With {.Name = "Label13", .Text = "Y次单位:", .Location = New System.Drawing.Point(132, 141), .AutoSize = True}
+        Me.AxixYMinor = New System.Windows.Forms.NumericUpDown With {.Name = "AxixYMinor", .Minimum = 0, .Maximum = 1000000000, .DecimalPlaces = 1, .Location = New System.Drawing.Point(192, 138), .Size = New System.Drawing.Size(55, 21), .TabIndex = 9}
+        Me.AxixYMajorG = New System.Windows.Forms.CheckBox With {.Name = "AxixYMajorG", .Text = "Y主网格", .Location = New System.Drawing.Point(12, 166), .AutoSize = True, .TabIndex = 10, .Checked = True}
+        Me.AxixYMinorMark = New System.Windows.Forms.CheckBox With {.Name = "AxixYMinorMark", .Text = "Y次刻度", .Location = New System.Drawing.Point(134, 166), .AutoSize = True, .TabIndex = 11}
+        Me.Label16 = New System.Windows.Forms.Label With {.Name = "Label16", .Text = "Y线型:", .Location = New System.Drawing.Point(10, 199), .AutoSize = True}
+        Me.FitType = New System.Windows.Forms.ComboBox With {.Name = "FitType", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New System.Drawing.Point(70, 196), .Size = New System.Drawing.Size(175, 21), .TabIndex = 12}
+        Me.GroupBox7.Controls.AddRange({Me.Label7, Me.AxisXMin, Me.Label8, Me.AxisXMax, Me.Label9, Me.AxixXMajor, Me.Label10, Me.AxixXMinor, Me.AxixXMajorGrid, Me.AxixXMinorGrid, Me.Label14, Me.AxisYMin, Me.Label12, Me.AxisYMax, Me.Label15, Me.AxixYMajor, Me.Label13, Me.AxixYMinor, Me.AxixYMajorG, Me.AxixYMinorMark, Me.Label16, Me.FitType})
+        Me.groupbox111 = New System.Windows.Forms.GroupBox With {.Name = "groupbox111", .Text = "Y2轴", .Location = New System.Drawing.Point(558, 252), .Size = New System.Drawing.Size(260, 140), .TabIndex = 6}
+        Me.Label17 = New System.Windows.Forms.Label With {.Name = "Label17", .Text = "最小值:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.AxisY2Min = New System.Windows.Forms.NumericUpDown With {.Name = "AxisY2Min", .Minimum = -1000000000, .Maximum = 1000000000, .DecimalPlaces = 0, .Location = New System.Drawing.Point(70, 22), .Size = New System.Drawing.Size(55, 21), .TabIndex = 0}
+        Me.Label18 = New System.Windows.Forms.Label With {.Name = "Label18", .Text = "最大值:", .Location = New System.Drawing.Point(132, 25), .AutoSize = True}
+        Me.AxisY2Max = New System.Windows.Forms.NumericUpDown With {.Name = "AxisY2Max", .Minimum = -1000000000, .Maximum = 1000000000, .DecimalPlaces = 0, .Location = New System.Drawing.Point(192, 22), .Size = New System.Drawing.Size(55, 21), .TabIndex = 1}
+        Me.Label19 = New System.Windows.Forms.Label With {.Name = "Label19", .Text = "主单位:", .Location = New System.Drawing.Point(10, 53), .AutoSize = True}
+        Me.AxixY2Major = New System.Windows.Forms.NumericUpDown With {.Name = "AxixY2Major", .Minimum = 0, .Maximum = 1000000000, .DecimalPlaces = 1, .Location = New System.Drawing.Point(70, 50), .Size = New System.Drawing.Size(55, 21), .TabIndex = 2}
+        Me.Label20 = New System.Windows.Forms.Label With {.Name = "Label20", .Text = "次单位:", .Location = New System.Drawing.Point(132, 53), .AutoSize = True}
+        Me.AxixY2Minor = New System.Windows.Forms.NumericUpDown With {.Name = "AxixY2Minor", .Minimum = 0, .Maximum = 1000000000, .DecimalPlaces = 1, .Location = New System.Drawing.Point(192, 50), .Size = New System.Drawing.Size(55, 21), .TabIndex = 3}
+        Me.AxixY2MajorMark = New System.Windows.Forms.CheckBox With {.Name = "AxixY2MajorMark", .Text = "主刻度", .Location = New System.Drawing.Point(12, 78), .AutoSize = True, .TabIndex = 4, .Checked = True}
+        Me.AxixY2MinorMark = New System.Windows.Forms.CheckBox With {.Name = "AxixY2MinorMark", .Text = "次刻度", .Location = New System.Drawing.Point(134, 78), .AutoSize = True, .TabIndex = 5}
+        Me.Label30 = New System.Windows.Forms.Label With {.Name = "Label30", .Text = "线型:", .Location = New System.Drawing.Point(10, 111), .AutoSize = True}
+        Me.FitType2 = New System.Windows.Forms.ComboBox With {.Name = "FitType2", .DropDownStyle = ComboBoxStyle.DropDownList, .Location = New System.Drawing.Point(70, 108), .Size = New System.Drawing.Size(175, 21), .TabIndex = 6}
+        Me.groupbox111.Controls.AddRange({Me.Label17, Me.AxisY2Min, Me.Label18, Me.AxisY2Max, Me.Label19, Me.AxixY2Major, Me.Label20, Me.AxixY2Minor, Me.AxixY2MajorMark, Me.AxixY2MinorMark, Me.Label30, Me.FitType2})
+        Me.GroupBox8 = New System.Windows.Forms.GroupBox With {.Name = "GroupBox8", .Text = "标记与效果", .Location = New System.Drawing.Point(12, 372), .Size = New System.Drawing.Size(533, 56), .TabIndex = 7}
+        Me.Label31 = New System.Windows.Forms.Label With {.Name = "Label31", .Text = "标记大小:", .Location = New System.Drawing.Point(10, 25), .AutoSize = True}
+        Me.MarkSize = New System.Windows.Forms.NumericUpDown With {.Name = "MarkSize", .Maximum = 30, .Value = 6, .Location = New System.Drawing.Point(75, 22), .Size = New System.Drawing.Size(50, 21), .TabIndex = 0}
+        Me.Label32 = New System.Windows.Forms.Label With {.Name = "Label32", .Text = "填充色:", .Location = New System.Drawing.Point(140, 25), .AutoSize = True}
+        Me.MarkBackColor = New System.Windows.Forms.Label With {.Name = "MarkBackColor", .BackColor = System.Drawing.Color.Transparent, .BorderStyle = BorderStyle.FixedSingle, .Cursor = Cursors.Hand, .Location = New System.Drawing.Point(190, 22), .Size = New System.Drawing.Size(30, 20)}
+        Me.Label35 = New System.Windows.Forms.Label With {.Name = "Label35", .Text = "边框色:", .Location = New System.Drawing.Point(235, 25), .AutoSize = True}
+        Me.MarkForeColor = New System.Windows.Forms.Label With {.Name = "MarkForeColor", .BackColor = System.Drawing.Color.Transparent, .BorderStyle = BorderStyle.FixedSingle, .Cursor = Cursors.Hand, .Location = New System.Drawing.Point(285, 22), .Size = New System.Drawing.Size(30, 20)}
+        Me.chkVisual = New System.Windows.Forms.CheckBox With {.Name = "chkVisual", .Text = "3D效果", .Location = New System.Drawing.Point(335, 23), .AutoSize = True, .TabIndex = 1}
+        Me.chkInverted = New System.Windows.Forms.CheckBox With {.Name = "chkInverted", .Text = "转置", .Location = New System.Drawing.Point(425, 23), .AutoSize = True, .TabIndex = 2}
+        Me.GroupBox8.Controls.AddRange({Me.Label31, Me.MarkSize, Me.Label32, Me.MarkBackColor, Me.Label35, Me.MarkForeColor, Me.chkVisual, Me.chkInverted})
+        Me.Button1 = New System.Windows.Forms.Button With {.Name = "Button1", .Text = "确定", .Location = New System.Drawing.Point(743, 405), .Size = New System.Drawing.Size(75, 25), .TabIndex = 8}
         Me.SuspendLayout()
-        Me.Controls.AddRange({Me.GroupBox1, Me.GroupBox2, Me.GroupBox4, Me.GroupBox3, Me.GroupBox5, Me.Button1})
+        Me.Controls.AddRange({Me.GroupBox1, Me.GroupBox2, Me.GroupBox4, Me.GroupBox3, Me.GroupBox5, Me.GroupBox7, Me.groupbox111, Me.GroupBox8, Me.Button1})
         Me.AcceptButton = Me.Button1
-        Me.ClientSize = New System.Drawing.Size(557, 412)
+        Me.ClientSize = New System.Drawing.Size(830, 440)
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -18,6 +18,8 @@ Partial Public Class ChartOptionsForm
   Private Shared ReadOnly ChartTypes As C1.Win.C1Chart.Chart2DTypeEnum() = {C1.Win.C1Chart.Chart2DTypeEnum.Bar, C1.Win.C1Chart.Chart2DTypeEnum.XYPlot, C1.Win.C1Chart.Chart2DTypeEnum.Area, C1.Win.C1Chart.Chart2DTypeEnum.Pie}
   Private Shared ReadOnly ChartTypeNames As String() = {"柱形图", "折线图", "面积图", "饼图"}
   Private Shared ReadOnly Compasses As String() = {"上", "下", "右", "左"}
+  ' The line kinds, in the order of FitTypeEnum.
+  Private Shared ReadOnly FitTypeNames As String() = {"直线", "样条曲线", "贝塞尔曲线"}
 
   ''' <summary>
   ''' A chart of the table's rows as shown: the X axis column (a category for each row) and the
@@ -42,6 +44,10 @@ Partial Public Class ChartOptionsForm
     lstYType.Items.AddRange(ChartTypeNames)
     lstY2Type.Items.AddRange(ChartTypeNames)
     lstLegendCompass.Items.AddRange(Compasses)
+    FitType.Items.AddRange(FitTypeNames)
+    FitType2.Items.AddRange(FitTypeNames)
+    FitType.SelectedIndex = 0
+    FitType2.SelectedIndex = 0
     lstX.SelectedIndex = Math.Max(0, nameMap.Values.ToList().FindIndex(Function(n) source.Columns(n).DataType Is GetType(String)))
     If lstY.Items.Count > 0 Then lstY.SelectedIndex = 0
     lstYType.SelectedIndex = 0
@@ -79,6 +85,30 @@ Partial Public Class ChartOptionsForm
   End Sub
 
   ''' <summary>
+  ''' 填充色, 边框色: the colour of the point marks (clear: the series' colour).
+  ''' </summary>
+  Private Sub MarkColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MarkBackColor.Click, MarkForeColor.Click
+    Using dlg As New ColorDialog With {.Color = sender.BackColor}
+      If dlg.ShowDialog(Me) = DialogResult.OK Then sender.BackColor = dlg.Color
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The axis' range (found by the chart while the lowest and highest are equal) and units (found
+  ''' by the chart while 0).
+  ''' </summary>
+  Private Shared Sub SetAxis(ByVal axis As C1.Win.C1Chart.Axis, ByVal min As NumericUpDown, ByVal max As NumericUpDown, ByVal major As NumericUpDown, ByVal minor As NumericUpDown)
+    axis.AutoMin = min.Value = max.Value
+    axis.AutoMax = axis.AutoMin
+    axis.Min = min.Value
+    axis.Max = max.Value
+    axis.AutoMajor = major.Value = 0
+    axis.UnitMajor = major.Value
+    axis.AutoMinor = minor.Value = 0
+    axis.UnitMinor = minor.Value
+  End Sub
+
+  ''' <summary>
   ''' Gives the chart the options and a series for each Y (and Y2) column over the rows the table
   ''' shows, in their order, the X column's values as the categories.
   ''' </summary>
@@ -94,20 +124,35 @@ Partial Public Class ChartOptionsForm
     chart.ChartArea.AxisX.AnnoRotation = CInt(AnnoRotation.Value)
     chart.ChartArea.AxisY.AnnoFormatString = AnnoFormatString.Text
     chart.ChartArea.AxisY2.AnnoFormatString = AnnoFormatString.Text
+    SetAxis(chart.ChartArea.AxisX, AxisXMin, AxisXMax, AxixXMajor, AxixXMinor)
+    SetAxis(chart.ChartArea.AxisY, AxisYMin, AxisYMax, AxixYMajor, AxixYMinor)
+    SetAxis(chart.ChartArea.AxisY2, AxisY2Min, AxisY2Max, AxixY2Major, AxixY2Minor)
+    chart.ChartArea.AxisX.GridMajor.Visible = AxixXMajorGrid.Checked
+    chart.ChartArea.AxisX.GridMinor.Visible = AxixXMinorGrid.Checked
+    chart.ChartArea.AxisY.GridMajor.Visible = AxixYMajorG.Checked
+    chart.ChartArea.AxisY.TickMinor = If(AxixYMinorMark.Checked, C1.Win.C1Chart.TickMarksEnum.Outside, C1.Win.C1Chart.TickMarksEnum.None)
+    chart.ChartArea.AxisY2.TickMajor = If(AxixY2MajorMark.Checked, C1.Win.C1Chart.TickMarksEnum.Outside, C1.Win.C1Chart.TickMarksEnum.None)
+    chart.ChartArea.AxisY2.TickMinor = If(AxixY2MinorMark.Checked, C1.Win.C1Chart.TickMarksEnum.Outside, C1.Win.C1Chart.TickMarksEnum.None)
+    chart.ChartArea.Inverted = chkInverted.Checked
     Dim rows As List(Of DataRowView) = chartTable.View.Cast(Of DataRowView)().ToList()
     Dim x As Object() = rows.Select(Function(r) r(nameMap(lstX.Text))).ToArray()
-    For Each g In {New With {.Group = chart.ChartGroups.Group0, .Y = lstY.Text, .Type = lstYType, .Stacked = chkStacked, .Label = chkLabel, .Width = BarClusterWidth},
-                   New With {.Group = chart.ChartGroups.Group1, .Y = lstY2.Text, .Type = lstY2Type, .Stacked = chkStacked2, .Label = chkLabel2, .Width = BarClusterWidth2}}
+    For Each g In {New With {.Group = chart.ChartGroups.Group0, .Y = lstY.Text, .Type = lstYType, .Stacked = chkStacked, .Label = chkLabel, .Width = BarClusterWidth, .Fit = FitType},
+                   New With {.Group = chart.ChartGroups.Group1, .Y = lstY2.Text, .Type = lstY2Type, .Stacked = chkStacked2, .Label = chkLabel2, .Width = BarClusterWidth2, .Fit = FitType2}}
       g.Group.ChartType = ChartTypes(g.Type.SelectedIndex)
       g.Group.Stacked = g.Stacked.Checked
       g.Group.ShowValueLabels = g.Label.Checked
       g.Group.Bar.ClusterWidth = CInt(g.Width.Value)
+      g.Group.Use3D = chkVisual.Checked
       g.Group.ChartData.SeriesList.Clear()
       For Each caption As String In Columns(g.Y)
         Dim s As C1.Win.C1Chart.ChartDataSeries = g.Group.ChartData.SeriesList.AddNewSeries()
         s.Label = caption
         s.X.CopyDataIn(x)
         s.Y.CopyDataIn(rows.Select(Function(r) r(nameMap(caption))).ToArray())
+        s.FitType = CType(g.Fit.SelectedIndex, C1.Win.C1Chart.FitTypeEnum)
+        s.SymbolStyle.Size = CInt(MarkSize.Value)
+        If MarkBackColor.BackColor <> Color.Transparent Then s.SymbolStyle.Color = MarkBackColor.BackColor
+        If MarkForeColor.BackColor <> Color.Transparent Then s.SymbolStyle.OutlineColor = MarkForeColor.BackColor
       Next
     Next
     chart.Invalidate()

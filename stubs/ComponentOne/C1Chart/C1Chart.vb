@@ -21,6 +21,30 @@ Namespace C1.Win.C1Chart
         West = 3
     End Enum
 
+    Public Enum FitTypeEnum
+        Line = 0
+        Spline = 1
+        Beziers = 2
+    End Enum
+
+    Public Enum TickMarksEnum
+        None = 0
+        Cross = 1
+        Inside = 2
+        Outside = 3
+    End Enum
+
+    Public Class ChartGridStyle
+        Public Property Visible As Boolean
+    End Class
+
+    ''' <summary>The point marks of a series: their size and fill and outline colours (Empty: the series' colour).</summary>
+    Public Class ChartSymbolStyle
+        Public Property Size As Integer = 6
+        Public Property Color As Color = Color.Empty
+        Public Property OutlineColor As Color = Color.Empty
+    End Class
+
     Public Class Title
         Public Property Text As String = ""
     End Class
@@ -37,12 +61,31 @@ Namespace C1.Win.C1Chart
         Public Property AnnoRotation As Integer
         ''' <summary>The .NET format of the axis' value labels ("" for the plain number).</summary>
         Public Property AnnoFormatString As String = ""
+        ''' <summary>
+        ''' The axis' range and its major and minor units; while the Auto flag is on the chart finds
+        ''' them. On the X axis they count categories (the first is 1).
+        ''' </summary>
+        Public Property AutoMin As Boolean = True
+        Public Property AutoMax As Boolean = True
+        Public Property AutoMajor As Boolean = True
+        Public Property AutoMinor As Boolean = True
+        Public Property Min As Double
+        Public Property Max As Double
+        Public Property UnitMajor As Double
+        Public Property UnitMinor As Double
+        ''' <summary>Lines across the plot at the major and minor units (the major ones on at first).</summary>
+        Public ReadOnly Property GridMajor As New ChartGridStyle With {.Visible = True}
+        Public ReadOnly Property GridMinor As New ChartGridStyle
+        Public Property TickMajor As TickMarksEnum = TickMarksEnum.Outside
+        Public Property TickMinor As TickMarksEnum = TickMarksEnum.None
     End Class
 
     Public Class Area
         Public ReadOnly Property AxisX As New Axis
         Public ReadOnly Property AxisY As New Axis
         Public ReadOnly Property AxisY2 As New Axis
+        ''' <summary>The plot turned a quarter: the categories up the side, the values along the bottom.</summary>
+        Public Property Inverted As Boolean
     End Class
 
     ''' <summary>The values of a series along one axis.</summary>
@@ -70,6 +113,9 @@ Namespace C1.Win.C1Chart
         Public Property Label As String = ""
         Public ReadOnly Property X As New ChartDataArray
         Public ReadOnly Property Y As New ChartDataArray
+        ''' <summary>How the line through the points is drawn: straight, a spline or Bezier curves.</summary>
+        Public Property FitType As FitTypeEnum = FitTypeEnum.Line
+        Public ReadOnly Property SymbolStyle As New ChartSymbolStyle
     End Class
 
     Public Class ChartDataSeriesCollection
@@ -96,6 +142,8 @@ Namespace C1.Win.C1Chart
         Public Property Stacked As Boolean
         ''' <summary>Whether each point's value is written beside it.</summary>
         Public Property ShowValueLabels As Boolean
+        ''' <summary>Bars and lines drawn with depth.</summary>
+        Public Property Use3D As Boolean
         Public ReadOnly Property Bar As New BarStyle
         Public ReadOnly Property ChartData As New ChartData
     End Class
@@ -164,6 +212,12 @@ Namespace C1.Win.C1Chart
             Dim pie As ChartGroup = groups.FirstOrDefault(Function(cg) cg.ChartType = Chart2DTypeEnum.Pie AndAlso cg.ChartData.SeriesList.Count > 0)
             If pie IsNot Nothing Then
                 DrawPie(g, pie, area)
+            ElseIf series.Count > 0 AndAlso ChartArea.Inverted Then
+                Dim state As GraphicsState = g.Save()
+                g.TranslateTransform(area.Right, area.Top)
+                g.RotateTransform(90)
+                DrawPlot(g, groups, New RectangleF(0, 0, area.Height, area.Width))
+                g.Restore(state)
             ElseIf series.Count > 0 Then
                 DrawPlot(g, groups, area)
             End If
@@ -239,7 +293,7 @@ Namespace C1.Win.C1Chart
             Dim first As ChartDataSeries = groups.SelectMany(Function(cg) cg.ChartData.SeriesList).First()
             Dim categories As String() = first.X.Values.Select(Function(v) Convert.ToString(v)).ToArray()
             Dim count As Integer = Math.Max(1, groups.Max(Function(cg) If(cg.ChartData.SeriesList.Count = 0, 0, cg.ChartData.SeriesList.Max(Function(s) s.Y.Length))))
-            Dim ranges As Double()() = groups.Select(Function(cg) Range(cg, count)).ToArray()
+            Dim ranges As Double()() = {Range(groups(0), count, ChartArea.AxisY), Range(groups(1), count, ChartArea.AxisY2)}
             Dim labelHeight As Single = Font.GetHeight(g) + 4
             Dim plot As New RectangleF(area.Left + 60, area.Top + labelHeight, area.Width - 60 - If(groups(1).ChartData.SeriesList.Count > 0, 60, 10), area.Height - labelHeight * 3 - If(ChartArea.AxisX.AnnoRotation <> 0, 30, 0))
             If plot.Width < 10 OrElse plot.Height < 10 Then Return
@@ -247,12 +301,21 @@ Namespace C1.Win.C1Chart
                 g.DrawRectangle(Pens.Gray, plot.X, plot.Y, plot.Width, plot.Height)
                 DrawValueAxis(g, brush, ranges(0), ChartArea.AxisY, plot, plot.Left, True)
                 If groups(1).ChartData.SeriesList.Count > 0 Then DrawValueAxis(g, brush, ranges(1), ChartArea.AxisY2, plot, plot.Right, False)
-                Dim slot As Single = plot.Width / count
-                For i As Integer = 0 To count - 1
+                Dim x As Axis = ChartArea.AxisX
+                Dim lo As Integer = If(x.AutoMin, 0, Math.Max(0, CInt(x.Min) - 1)), hi As Integer = If(x.AutoMax, count - 1, Math.Min(count - 1, CInt(x.Max) - 1))
+                Dim slot As Single = plot.Width / Math.Max(1, hi - lo + 1), origin As Single = plot.Left - slot * lo
+                For Each grid In {(x.GridMinor, If(x.AutoMinor, 0, x.UnitMinor), Pens.WhiteSmoke), (x.GridMajor, If(x.AutoMajor, 0, x.UnitMajor), Pens.Gainsboro)}
+                    If Not grid.Item1.Visible OrElse grid.Item2 <= 0 Then Continue For
+                    For v As Double = 0 To hi - lo + 1 Step grid.Item2
+                        g.DrawLine(grid.Item3, CSng(plot.Left + slot * v), plot.Top, CSng(plot.Left + slot * v), plot.Bottom)
+                    Next
+                Next
+                For i As Integer = lo To hi
+                    If Not x.AutoMajor AndAlso x.UnitMajor >= 1 AndAlso (i - lo) Mod CInt(x.UnitMajor) <> 0 Then Continue For
                     Dim text As String = If(i < categories.Length, categories(i), "")
                     Dim size As SizeF = g.MeasureString(text, Font)
                     Dim state As GraphicsState = g.Save()
-                    g.TranslateTransform(plot.Left + slot * (i + 0.5F), plot.Bottom + 2)
+                    g.TranslateTransform(origin + slot * (i + 0.5F), plot.Bottom + 2)
                     g.RotateTransform(ChartArea.AxisX.AnnoRotation)
                     g.DrawString(text, Font, brush, If(ChartArea.AxisX.AnnoRotation = 0, -size.Width / 2, 0), 0)
                     g.Restore(state)
@@ -260,15 +323,18 @@ Namespace C1.Win.C1Chart
                 Dim axisText As SizeF = g.MeasureString(ChartArea.AxisX.Text, Font)
                 g.DrawString(ChartArea.AxisX.Text, Font, brush, plot.Left + (plot.Width - axisText.Width) / 2, area.Bottom - labelHeight)
                 Dim colorIndex As Integer = 0
+                Dim clip As Region = g.Clip
+                g.SetClip(plot)
                 For k As Integer = 0 To 1
-                    DrawGroup(g, brush, groups(k), ranges(k), plot, count, colorIndex)
+                    DrawGroup(g, brush, groups(k), ranges(k), plot, count, colorIndex, slot, origin)
                     colorIndex += groups(k).ChartData.SeriesList.Count
                 Next
+                g.Clip = clip
             End Using
         End Sub
 
         ''' <summary>The lowest and highest value the group's axis shows (0 always among them).</summary>
-        Private Shared Function Range(ByVal group As ChartGroup, ByVal count As Integer) As Double()
+        Private Shared Function Range(ByVal group As ChartGroup, ByVal count As Integer, ByVal axis As Axis) As Double()
             Dim list As ChartDataSeriesCollection = group.ChartData.SeriesList
             If list.Count = 0 Then Return {0, 1}
             Dim values As IEnumerable(Of Double)
@@ -279,8 +345,11 @@ Namespace C1.Win.C1Chart
             End If
             Dim low As Double = Math.Min(0, values.DefaultIfEmpty(0).Min()), high As Double = Math.Max(0, values.DefaultIfEmpty(0).Max())
             If high = low Then high = low + 1
-            Dim [step] As Double = NiceStep((high - low) / 5)
-            Return {Math.Floor(low / [step]) * [step], Math.Ceiling(high / [step]) * [step], [step]}
+            If Not axis.AutoMin Then low = axis.Min
+            If Not axis.AutoMax Then high = axis.Max
+            If high <= low Then high = low + 1
+            Dim [step] As Double = If(axis.AutoMajor OrElse axis.UnitMajor <= 0, NiceStep((high - low) / 5), axis.UnitMajor)
+            Return {If(axis.AutoMin, Math.Floor(low / [step]) * [step], low), If(axis.AutoMax, Math.Ceiling(high / [step]) * [step], high), [step]}
         End Function
 
         ''' <summary>1, 2 or 5 times a power of ten, at least the value.</summary>
@@ -294,13 +363,21 @@ Namespace C1.Win.C1Chart
 
         Private Function DrawValueAxis(ByVal g As Graphics, ByVal brush As Brush, ByVal range As Double(), ByVal axis As Axis, ByVal plot As RectangleF, ByVal x As Single, ByVal left As Boolean) As Boolean
             If range.Length < 3 Then Return False
+            Dim minor As Double = If(axis.AutoMinor OrElse axis.UnitMinor <= 0, range(2) / 2, axis.UnitMinor)
+            Dim side As Single = If(left, -1, 1)
+            For m As Double = range(0) To range(1) + minor / 2 Step minor
+                Dim y As Single = ToY(m, range, plot)
+                If axis.GridMinor.Visible Then g.DrawLine(Pens.WhiteSmoke, plot.Left, y, plot.Right, y)
+                If axis.TickMinor <> TickMarksEnum.None Then g.DrawLine(Pens.Gray, x, y, x + side * 3, y)
+            Next
             Dim v As Double = range(0)
             While v <= range(1) + range(2) / 2
                 Dim y As Single = ToY(v, range, plot)
                 Dim text As String = If(String.IsNullOrEmpty(axis.AnnoFormatString), v.ToString(), v.ToString(axis.AnnoFormatString))
                 Dim size As SizeF = g.MeasureString(text, Font)
-                g.DrawLine(Pens.Gainsboro, plot.Left, y, plot.Right, y)
-                g.DrawString(text, Font, brush, If(left, x - size.Width - 2, x + 2), y - size.Height / 2)
+                If axis.GridMajor.Visible Then g.DrawLine(Pens.Gainsboro, plot.Left, y, plot.Right, y)
+                If axis.TickMajor <> TickMarksEnum.None Then g.DrawLine(Pens.Gray, x, y, x + side * 6, y)
+                g.DrawString(text, Font, brush, If(left, x - size.Width - 6, x + 6), y - size.Height / 2)
                 v += range(2)
             End While
             If Not String.IsNullOrEmpty(axis.Text) Then g.DrawString(axis.Text, Font, brush, If(left, x - 58, x + 4), plot.Top - Font.GetHeight(g) - 4)
@@ -311,10 +388,10 @@ Namespace C1.Win.C1Chart
             Return CSng(plot.Bottom - (value - range(0)) / (range(1) - range(0)) * plot.Height)
         End Function
 
-        Private Sub DrawGroup(ByVal g As Graphics, ByVal brush As Brush, ByVal group As ChartGroup, ByVal range As Double(), ByVal plot As RectangleF, ByVal count As Integer, ByVal colorIndex As Integer)
+        Private Sub DrawGroup(ByVal g As Graphics, ByVal brush As Brush, ByVal group As ChartGroup, ByVal range As Double(), ByVal plot As RectangleF, ByVal count As Integer, ByVal colorIndex As Integer, ByVal slot As Single, ByVal origin As Single)
             Dim list As ChartDataSeriesCollection = group.ChartData.SeriesList
             If list.Count = 0 OrElse range.Length < 3 Then Return
-            Dim slot As Single = plot.Width / count
+            Dim depth As Single = If(group.Use3D, slot / 8, 0)
             Dim below(count - 1) As Double, above(count - 1) As Double
             For k As Integer = 0 To list.Count - 1
                 Dim s As ChartDataSeries = list(k)
@@ -327,13 +404,19 @@ Namespace C1.Win.C1Chart
                         If value >= 0 Then above(i) += value Else below(i) += value
                     End If
                     Dim top As Single = ToY(start + value, range, plot), bottom As Single = ToY(start, range, plot)
-                    Dim center As Single = plot.Left + slot * (i + 0.5F)
+                    Dim center As Single = origin + slot * (i + 0.5F)
                     If group.ChartType = Chart2DTypeEnum.Bar Then
                         Dim width As Single = slot * group.Bar.ClusterWidth / 100
                         Dim barWidth As Single = If(group.Stacked, width, width / list.Count)
                         Dim x As Single = center - width / 2 + If(group.Stacked, 0, barWidth * k)
+                        Dim y As Single = Math.Min(top, bottom), h As Single = Math.Abs(bottom - top)
+                        If depth > 0 Then
+                            Using side As New SolidBrush(ControlPaint.Dark(color))
+                                g.FillPolygon(side, {New PointF(x, y), New PointF(x + depth, y - depth), New PointF(x + barWidth + depth, y - depth), New PointF(x + barWidth + depth, y + h - depth), New PointF(x + barWidth, y + h), New PointF(x + barWidth, y)})
+                            End Using
+                        End If
                         Using fill As New SolidBrush(color)
-                            g.FillRectangle(fill, x, Math.Min(top, bottom), barWidth, Math.Abs(bottom - top))
+                            g.FillRectangle(fill, x, y, barWidth, h)
                         End Using
                         If group.ShowValueLabels Then g.DrawString(value.ToString(), Font, brush, x, Math.Min(top, bottom) - Font.GetHeight(g))
                     Else
@@ -348,13 +431,30 @@ Namespace C1.Win.C1Chart
                         g.FillPolygon(fill, points.Concat(bases).ToArray())
                     End Using
                 End If
-                Using pen As New Pen(color, 2)
-                    If points.Count > 1 Then g.DrawLines(pen, points.ToArray())
-                    For Each p As PointF In points
-                        g.FillEllipse(pen.Brush, p.X - 3, p.Y - 3, 6, 6)
-                    Next
+                Using pen As New Pen(color, 2), shade As New Pen(ControlPaint.Dark(color), 2)
+                    If depth > 0 Then DrawLine(g, shade, s.FitType, points.Select(Function(p) New PointF(p.X + depth, p.Y - depth)).ToArray())
+                    DrawLine(g, pen, s.FitType, points.ToArray())
+                    Dim mark As Integer = s.SymbolStyle.Size
+                    Using fill As New SolidBrush(If(s.SymbolStyle.Color.IsEmpty, color, s.SymbolStyle.Color)), outline As New Pen(If(s.SymbolStyle.OutlineColor.IsEmpty, color, s.SymbolStyle.OutlineColor))
+                        For Each p As PointF In points
+                            g.FillEllipse(fill, p.X - mark / 2.0F, p.Y - mark / 2.0F, mark, mark)
+                            g.DrawEllipse(outline, p.X - mark / 2.0F, p.Y - mark / 2.0F, mark, mark)
+                        Next
+                    End Using
                 End Using
             Next
+        End Sub
+
+        ''' <summary>The line through the points as the series' FitType draws it.</summary>
+        Private Shared Sub DrawLine(ByVal g As Graphics, ByVal pen As Pen, ByVal fit As FitTypeEnum, ByVal points As PointF())
+            If points.Length < 2 Then Return
+            If fit = FitTypeEnum.Spline Then
+                g.DrawCurve(pen, points)
+            ElseIf fit = FitTypeEnum.Beziers AndAlso points.Length Mod 3 = 1 Then
+                g.DrawBeziers(pen, points)
+            Else
+                g.DrawLines(pen, points)
+            End If
         End Sub
 
     End Class
