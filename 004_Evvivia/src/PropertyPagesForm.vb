@@ -6,7 +6,6 @@ Friend Class PropertyPagesForm
   Private panel As ProjectSettings
   Private modified As Boolean
   Private loaded As Boolean
-  Private codeModified As Boolean
 
   ''' <summary>
   ''' Settings reach the project only here; editing the property grids alone changes nothing.
@@ -45,7 +44,7 @@ Friend Class PropertyPagesForm
   ''' <summary>
   ''' The code of the event chosen in the grid, in the box beside it.
   ''' </summary>
-  Private Sub PropertyGrid_SelectedGridItemChanged(ByVal sender As Object, ByVal e As EventArgs) Handles PropertyGrid2.SelectedGridItemChanged, PropertyGrid3.SelectedGridItemChanged, PropertyGrid4.SelectedGridItemChanged, PropertyGrid5.SelectedGridItemChanged, PropertyGrid7.SelectedGridItemChanged, PropertyGrid2.SelectedObjectsChanged, PropertyGrid3.SelectedObjectsChanged, PropertyGrid4.SelectedObjectsChanged, PropertyGrid5.SelectedObjectsChanged, PropertyGrid7.SelectedObjectsChanged
+  Private Sub PropertyGrid_SelectedGridItemChanged(ByVal sender As Object, ByVal e As EventArgs) Handles PropertyGrid2.SelectedGridItemChanged, PropertyGrid3.SelectedGridItemChanged, PropertyGrid4.SelectedGridItemChanged, PropertyGrid5.SelectedGridItemChanged, PropertyGrid7.SelectedGridItemChanged, PropertyGrid2.SelectedObjectsChanged, PropertyGrid3.SelectedObjectsChanged, PropertyGrid4.SelectedObjectsChanged, PropertyGrid5.SelectedObjectsChanged, PropertyGrid7.SelectedObjectsChanged, PropertyGrid2.PropertyValueChanged, PropertyGrid3.PropertyValueChanged, PropertyGrid4.PropertyValueChanged, PropertyGrid5.PropertyValueChanged, PropertyGrid7.PropertyValueChanged
     Dim box As RichTextBox = DirectCast(DirectCast(sender, Control).Parent.Parent, SplitContainer).Panel2.Controls(0)
     Dim p As ComponentModel.PropertyDescriptor = DirectCast(sender, PropertyGrid).SelectedGridItem?.PropertyDescriptor
     box.Tag = Nothing
@@ -59,7 +58,6 @@ Friend Class PropertyPagesForm
     If p Is Nothing Then Return
     p.SetValue(panel, New EventString(DirectCast(sender, Control).Text))
     modified = True
-    codeModified = True
   End Sub
 
   ''' <summary>
@@ -82,12 +80,11 @@ Friend Class PropertyPagesForm
     ProjectGlobals.CurrentSettings = panel
     SaveSettings(panel)
     ProjectCode.SaveEvents()
-    If codeModified Then ProjectCode.Compile()
+    ProjectCode.Compile()
     Syscmd.Project.ApplySettings(_mainForm)
     panel = CopyOf(panel)
     ShowPages()
     modified = False
-    codeModified = False
   End Sub
 
   Private Sub PropertyGrid_PropertyValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGrid1.PropertyValueChanged, PropertyGrid2.PropertyValueChanged, PropertyGrid3.PropertyValueChanged, PropertyGrid4.PropertyValueChanged, PropertyGrid5.PropertyValueChanged, PropertyGrid6.PropertyValueChanged, PropertyGrid7.PropertyValueChanged
