@@ -36,6 +36,8 @@ Friend Module ProjectCode
     ' The module of each function column's value code ("table.column"), and the tables whose changes recalculate them.
     Private ReadOnly ColumnModules As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Private ReadOnly Watched As New HashSet(Of System.Data.DataTable)
+    ' The module of each table's event code, by the table's name.
+    Friend ReadOnly TableModules As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
     Private ReadOnly GlobalImports As String() = {"Microsoft.VisualBasic", "System", "System.Collections", "System.Collections.Generic", "System.Drawing", "System.Linq", "System.Windows.Forms", "Evvivia"}
 
@@ -178,13 +180,14 @@ Friend Module ProjectCode
     ''' </summary>
     Friend Function Compile() As List(Of String)
         Dim pieces As New List(Of (Place As String, Header As String, Code As String, Footer As String)) From {("VB代码", "Public Module SharedCode", GetConfigValue(SharedCodeKey, ""), "End Module")}
-        Dim modules As New Dictionary(Of String, String)
+        Dim modules As Dictionary(Of String, String) = TableModules
+        modules.Clear()
         For Each o In EventObjects()
             For Each p As PropertyInfo In EventProperties(o.Target)
                 Dim code As String = CType(DirectCast(p.GetValue(o.Target), EventString), String)
                 If code Is Nothing OrElse code.Trim() = "" Then Continue For
                 If Not modules.ContainsKey(o.Name) Then modules(o.Name) = If(o.Name = "Project", "ProjectEvents", "TableEvents" & modules.Count)
-                pieces.Add((o.Name & "." & p.Name, "Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
+                pieces.Add((o.Name & "." & p.Name, "Partial Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
             Next
         Next
         For Each pair As KeyValuePair(Of String, String) In ObjectEventCode("").Where(Function(x) x.Value.Trim() <> "")
@@ -213,7 +216,9 @@ Friend Module ProjectCode
         ScriptAssembly = asm
         If asm IsNot Nothing Then
             For Each m In modules.Where(Function(x) x.Key <> "Project" AndAlso GlobalProperties.Tables(x.Key) IsNot Nothing)
+                Dim part As Assembly = GlobalProperties.Tables(m.Key)._assembly
                 BindTable(GlobalProperties.Tables(m.Key), asm.GetType(m.Value))
+                If part IsNot Nothing AndAlso Not Loaded.ContainsValue(part) Then GlobalProperties.Tables(m.Key)._assembly = part
             Next
         End If
         If Errors.Count > 0 Then MessageBox.Show(String.Join(vbCrLf, Errors), "项目代码有错误", MessageBoxButtons.OK, MessageBoxIcon.Error)

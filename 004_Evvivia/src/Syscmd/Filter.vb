@@ -328,8 +328,7 @@ Namespace Syscmd
         ''' </summary>
         Friend Function ApplyFilter(ByVal t As Evvivia.Table, ByVal filter As String) As Boolean
             Dim e As New FilterEventArgs(t, filter)
-            Dim before As Reflection.MethodInfo = TableHandler(t, "BeforeFilter"), after As Reflection.MethodInfo = TableHandler(t, "AfterFilter")
-            If before IsNot Nothing Then ProjectLoader.RunUserCode(before, e)
+            RunTableHandlers(t, "BeforeFilter", e)
             If e.Canceled Then Return False
             Try
                 Dim check As New DataView(t.View.Table) With {.RowFilter = e.Filter}
@@ -338,18 +337,21 @@ Namespace Syscmd
                 MessageBox.Show(ex.Message, "筛选", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End Try
-            If after IsNot Nothing Then ProjectLoader.RunUserCode(after, New FilterEventArgs(t, e.Filter))
+            RunTableHandlers(t, "AfterFilter", New FilterEventArgs(t, e.Filter))
             Return True
         End Function
 
         ''' <summary>
-        ''' The handler of the event in the code of the table's part (bound by name as ProjectLoader
-        ''' binds the table's events); Nothing when the table has no part or the part no handler.
+        ''' Runs the handlers of the event in the code of the table's part and in its event code
+        ''' (bound by name as ProjectLoader binds the table's events).
         ''' </summary>
-        Friend Function TableHandler(ByVal t As Evvivia.Table, ByVal name As String) As Reflection.MethodInfo
-            If t._assembly Is Nothing Then Return Nothing
-            Return ProjectLoader.Handler(t._assembly.GetType("UserCode", True), name)
-        End Function
+        Friend Sub RunTableHandlers(ByVal t As Evvivia.Table, ByVal name As String, ByVal e As Object)
+            Dim m As String = Nothing
+            For Each code As Type In {t._assembly?.GetType("UserCode", False), If(ProjectCode.TableModules.TryGetValue(t._name, m), ScriptAssembly?.GetType(m), Nothing)}.Where(Function(x) x IsNot Nothing)
+                Dim handler As Reflection.MethodInfo = ProjectLoader.Handler(code, name)
+                If handler IsNot Nothing Then ProjectLoader.RunUserCode(handler, e)
+            Next
+        End Sub
 
         ''' <summary>
         ''' The column's caption, or its name when it has none, as the dialogs show it.
