@@ -537,7 +537,7 @@ Public Class DataTable
         Get
             ' A table with no select command reports no changes, and _DataTable is not touched
             ' in that case.
-            If _Adapter.SelectCommand Is Nothing Then
+            If _Adapter?.SelectCommand Is Nothing Then
                 Return False
             End If
             ' GetChanges returns Nothing when no rows were added, modified or deleted.

@@ -26,6 +26,7 @@ Public Class fxDataSource
         Dim t As New Table(name, name)
         GlobalProperties.Tables.Add(t)
         t.AllowEdit = False
+        Syscmd.Column.ApplySettings(t)
         t.Grid.Dock = DockStyle.Fill
         Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Name = name, .Text = If(caption <> "", caption, name)}
         page.Controls.Add(t.Grid)
