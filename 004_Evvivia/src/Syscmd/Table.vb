@@ -219,9 +219,11 @@ Namespace Syscmd
         ''' <summary>
         ''' Makes the table anew with the columns given (name, declaration, and the expression over
         ''' the old table that fills it, Nothing for none), copies the rows, drops the old table and
-        ''' gives the new one its name; with the other commands, in one transaction.
+        ''' gives the new one its name; with the other commands, in one transaction. The table's
+        ''' changed rows are saved first, under the old names.
         ''' </summary>
         Friend Sub RebuildTable(ByVal table As String, ByVal columns As List(Of String()), ByVal ParamArray others As OdbcCommand())
+            GlobalProperties.DataTables(table).Save()
             Dim temp As String = TemporaryTableName & "_" & Guid.NewGuid().ToString("N")
             Dim filled As List(Of String()) = columns.Where(Function(c) c(2) IsNot Nothing).ToList()
             Dim commands As New List(Of OdbcCommand) From {
