@@ -223,7 +223,7 @@ Public Module Column
             If f.ShowDialog() <> DialogResult.OK Then Return
             Dim setting As String = WriteSettings(f.Properties, f.MapRows)
             Syscmd.Table.RunCommands(Syscmd.Table.Command("INSERT INTO [" & ColumnExpressionTableName & "] (TableName, Name) SELECT ?, ? WHERE NOT EXISTS (SELECT 1 FROM [" & ColumnExpressionTableName & "] WHERE TableName = ? AND Name = ?)", table, current, table, current),
-                                     Syscmd.Table.Command("UPDATE [" & ColumnExpressionTableName & "] SET Setting = ? WHERE TableName = ? AND Name = ?", setting, table, current))
+                                     Syscmd.Table.Command("UPDATE [" & ColumnExpressionTableName & "] SET Setting = ?, Caption = ? WHERE TableName = ? AND Name = ?", setting, If(f.Properties.Caption = "" OrElse f.Properties.Caption = current, Nothing, f.Properties.Caption), table, current))
         End Using
         Syscmd.Table.Reopen(table)
     End Sub
