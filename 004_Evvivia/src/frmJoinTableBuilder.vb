@@ -50,12 +50,26 @@ Partial Public Class frmJoinTableBuilder
         chkDistinct.Checked = settings("Distinct") = "True" : chkSysColumns.Checked = settings("SysColumns") = "True"
     End Sub
 
+    ''' <summary>
+    ''' Each grid keeps a blank row last to type a table or a column in.
+    ''' </summary>
+    Private Sub frmJoinTableBuilder_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        For Each t As System.Data.DataTable In {Tables, Columns}
+            t.Rows.Add()
+            AddHandler t.ColumnChanged, Sub(s, c) If c.Row Is t.Rows(t.Rows.Count - 1) AndAlso Not Blank(c.Row) Then t.Rows.Add()
+        Next
+    End Sub
+
+    Private Shared Function Blank(ByVal r As System.Data.DataRow) As Boolean
+        Return r.ItemArray.All(Function(v) v.ToString().Trim() = "")
+    End Function
+
     Private Sub cmbDataSource_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDataSource.SelectedIndexChanged
         connection = If(cmbDataSource.SelectedIndex = 0, NewConnection(), Syscmd.Table.OuterConnection(CStr(cmbDataSource.SelectedItem)))
     End Sub
 
     Private Function Current() As Dictionary(Of String, String)
-        Dim text = Function(t As System.Data.DataTable) String.Join(";", t.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) v.ToString().Trim()))))
+        Dim text = Function(t As System.Data.DataTable) String.Join(";", t.Rows.Cast(Of System.Data.DataRow)().Where(Function(r) Not Blank(r)).Select(Function(r) String.Join(",", r.ItemArray.Select(Function(v) v.ToString().Trim()))))
         Dim s As New Dictionary(Of String, String) From {{"Source", CStr(cmbDataSource.SelectedItem)}, {"Tables", text(Tables)}, {"Columns", text(Columns)},
             {"Filter", txtFilter.Text.Trim()}, {"Order", txtOrder.Text.Trim()}, {"Top", txtTop.Text.Trim()}, {"Distinct", chkDistinct.Checked.ToString()}, {"SysColumns", chkSysColumns.Checked.ToString()}}
         s("Sql") = SelectText(s)
@@ -66,7 +80,7 @@ Partial Public Class frmJoinTableBuilder
     ''' The SELECT of the settings; a column name two tables share is named 表.列 in the result.
     ''' </summary>
     Private Function SelectText(ByVal s As Dictionary(Of String, String)) As String
-        Dim rows As List(Of String()) = Tables.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r.ItemArray.Select(Function(v) v.ToString().Trim()).ToArray()).ToList()
+        Dim rows As List(Of String()) = Tables.Rows.Cast(Of System.Data.DataRow)().Where(Function(r) Not Blank(r)).Select(Function(r) r.ItemArray.Select(Function(v) v.ToString().Trim()).ToArray()).ToList()
         If rows.Count = 0 OrElse rows(0)(0) = "" Then Throw New ArgumentException("请在第一行输入基础表。")
         Dim picked As New List(Of String())
         For Each r As System.Data.DataRow In Columns.Rows
