@@ -138,7 +138,8 @@ Public Class FaultTests1
                                Dim cells As List(Of DataGridViewColumn) = g.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.DataPropertyName <> "").ToList()
                                For i As Integer = 0 To r.Length - 1
                                    g.CurrentCell = g.Rows(at).Cells(cells(i).Index)
-                                   TypeIn(g, r(i))
+                                   ' a 列 cell takes the column picked from its tree (DialogTests2), here its value
+                                   If cells(i).DataPropertyName = "列" Then g.CurrentCell.Value = r(i) Else TypeIn(g, r(i))
                                    g.EndEdit()
                                Next
                            Next
