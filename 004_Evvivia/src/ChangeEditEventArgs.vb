@@ -8,6 +8,10 @@ Public Class ChangeEditEventArgs
     Private m_Text As String
     Private m_RecordGrid As Evvivia.WinForm.RecordGrid
 
+    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col, ByVal text As String)
+        m_Table = table : m_Row = row : m_Col = col : m_Text = text
+    End Sub
+
 #Region "对象公开属性"
     Public ReadOnly Property Table() As Table
         Get

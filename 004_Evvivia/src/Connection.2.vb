@@ -110,6 +110,16 @@ End Class
 ''' </summary>
 Public Class DataRowEventArgs
 
+    Friend Sub New(ByVal table As DataTable, ByVal row As DataRow)
+        dataTableValue = table : dataRowValue = row
+    End Sub
+
+    Friend ReadOnly Property Canceled As Boolean
+        Get
+            Return cancelValue
+        End Get
+    End Property
+
     ''' <summary>
     ''' 获取数据表
     ''' </summary>

@@ -62,6 +62,16 @@ End Class
 ''' </summary>
 Public Class DataColEventArgs
 
+    Friend Sub New(ByVal table As DataTable, ByVal row As DataRow, ByVal col As DataCol, ByVal newValue As Object, ByVal oldValue As Object)
+        dataTableValue = table : dataRowValue = row : dataColValue = col : newValueObject = newValue : oldValueObject = oldValue
+    End Sub
+
+    Friend ReadOnly Property Canceled As Boolean
+        Get
+            Return cancelValue
+        End Get
+    End Property
+
     ''' <summary>
     ''' 获取数据表
     ''' </summary>

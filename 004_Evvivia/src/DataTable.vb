@@ -616,9 +616,12 @@ Public Class DataTable
     ''' <summary>
     ''' Reads the rows (those of LoadFilter) from the database again. With overwrite unsaved changes
     ''' are dropped; without it the rows with unsaved changes stay as they are (the rows read for
-    ''' them, found by KeyColumns, are left out).
+    ''' them, found by KeyColumns, are left out). The table's BeforeLoad may cancel.
     ''' </summary>
     Public Sub Load(ByVal overwrite As Boolean)
+        Dim before As New LoadEventArgs(Me)
+        ProjectLoader.RaiseTableEvent(GlobalProperties.Tables?(Name), "BeforeLoad", before)
+        If before.Cancel Then Return
         Dim sql As String = _Adapter.SelectCommand.CommandText
         If _loadFilter <> "" Then sql = "SELECT * FROM (" & sql & ") WHERE " & _loadFilter
         Dim fresh As System.Data.DataTable = _DataTable.Clone()
@@ -655,9 +658,15 @@ Public Class DataTable
 
     ''' <summary>
     ''' Writes the given rows of this table to the database through the adapter, which accepts
-    ''' their changes; a failure is shown to the user and leaves the rows unsaved.
+    ''' their changes; a failure is shown to the user and leaves the rows unsaved. A row whose
+    ''' BeforeSaveDataRow (of the table's code) cancels is not saved.
     ''' </summary>
     Friend Sub SaveRows(ByVal rows As System.Data.DataRow())
+        rows = rows.Where(Function(r)
+                              Dim e As New DataRowEventArgs(Me, New DataRow(r))
+                              ProjectLoader.RaiseTableEvent(GlobalProperties.Tables?(Name), "BeforeSaveDataRow", e)
+                              Return Not e.Canceled
+                          End Function).ToArray()
         If rows.Length = 0 Then Return
         Try
             If _Adapter.InsertCommand Is Nothing Then BuildCommands()

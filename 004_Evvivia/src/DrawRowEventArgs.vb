@@ -6,6 +6,17 @@ Public Class DrawRowEventArgs
     Private m_Row As Row
     Private m_Height As Integer
 
+    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal height As Integer)
+        m_Table = table : m_Row = row : m_Height = height
+    End Sub
+
+    ''' <summary>The height the handler set (else the row's own).</summary>
+    Friend ReadOnly Property NewHeight As Integer
+        Get
+            Return m_Height
+        End Get
+    End Property
+
 #Region "对象公开属性"
 
     Public ReadOnly Property Table() As Table

@@ -10,6 +10,10 @@ Public Class KeyPressEditEventArgs
     Private m_Cancel As Boolean
     Private m_TextBox As System.Windows.Forms.TextBox
     Private m_RecordGrid As Evvivia.WinForm.RecordGrid
+
+    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col, ByVal keyChar As Char, ByVal textBox As System.Windows.Forms.TextBox)
+        m_Table = table : m_Row = row : m_Col = col : m_KeyChar = keyChar : m_TextBox = textBox
+    End Sub
 #Region "对象公开属性"
     Public ReadOnly Property Table() As Table
         Get

@@ -243,6 +243,8 @@ Friend Module ProjectLoader
     ''' </summary>
     Friend Sub BindTable(ByVal t As Table, ByVal code As Type)
         t._assembly = code.Assembly
+        t._codes.Add(code)
+        If t._codes.Count = 1 Then BindGridEvents(t)
         Dim dt As DataTable = t.DataTable
         dt._pluginAssembly = code.Assembly
         dt.LoadedMethod = If(Handler(code, "AfterLoad"), dt.LoadedMethod)
@@ -304,6 +306,97 @@ Friend Module ProjectLoader
         If doubleClick IsNot Nothing Then
             AddHandler g.DoubleClick, Sub() RunUserCode(doubleClick, New RowColEventArgs(t, t.Current, If(g.CurrentCell.Col < g.Cols.Fixed, Nothing, colAt(g.CurrentCell.Col))))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Raises a table event: the handler of that name in each code bound to the table (its part, its
+    ''' data table's event code), all with the same args, so that a Cancel or a value set is seen by
+    ''' the caller.
+    ''' </summary>
+    Friend Sub RaiseTableEvent(ByVal t As Table, ByVal name As String, ByVal e As Object)
+        If t Is Nothing Then Return
+        For Each code As Type In t._codes.ToList()
+            Dim m As MethodInfo = Handler(code, name)
+            If m IsNot Nothing Then RunUserCode(m, e)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Raises the table's events where its grid and its data table do each thing: the edit of a cell
+    ''' (StartEdit, SetupEditor, and in the editor ChangeEdit, KeyPressEdit, KeyDownEdit, KeyUpEdit, then
+    ''' ValidateEdit), a change of a value (DataColChanging, DataColChanged), the mouse and the keys on
+    ''' the grid (Click, MouseEnterCell, MouseLeaveCell, KeyDown, KeyUp), its scrolling (AfterScroll) and
+    ''' the drawing of a row (BeforeDrawRow). A Cancel cancels what the event comes before.
+    ''' </summary>
+    Private Sub BindGridEvents(ByVal t As Table)
+        Dim g As FlexGridEx = t.Grid
+        Dim colAt = Function(i As Integer) If(i < g.Cols.Fixed, Nothing, DirectCast(g.Cols(i).UserData, Col))
+        Dim current = Function() colAt(g.CurrentCell.Col)
+        AddHandler g.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
+                                        If e.Cancel Then Return
+                                        Dim args As New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex))
+                                        RaiseTableEvent(t, "StartEdit", args)
+                                        e.Cancel = args.Cancel
+                                    End Sub
+        Dim editors As New HashSet(Of Control)
+        AddHandler g.EditingControlShowing, Sub(s As Object, e As DataGridViewEditingControlShowingEventArgs)
+                                                Dim editor As Control = e.Control
+                                                Dim args As New SetupEditorEventArgs(t, t.Current, current(), editor)
+                                                RaiseTableEvent(t, "SetupEditor", args)
+                                                If args.Cancel Then g.BeginInvoke(New Action(Sub()
+                                                                                                 g.CancelEdit()
+                                                                                                 g.EndEdit()
+                                                                                             End Sub))
+                                                If Not editors.Add(editor) Then Return
+                                                AddHandler editor.TextChanged, Sub() If g.EditingControl Is editor Then RaiseTableEvent(t, "ChangeEdit", New ChangeEditEventArgs(t, t.Current, current(), editor.Text))
+                                                AddHandler editor.KeyPress, Sub(o As Object, k As KeyPressEventArgs)
+                                                                                Dim a As New KeyPressEditEventArgs(t, t.Current, current(), k.KeyChar, TryCast(editor, TextBox))
+                                                                                RaiseTableEvent(t, "KeyPressEdit", a)
+                                                                                k.Handled = a.Cancel
+                                                                                If a.KeyChar <> "" Then k.KeyChar = a.KeyChar(0)
+                                                                            End Sub
+                                                For Each name As String In {"KeyDownEdit", "KeyUpEdit"}
+                                                    Dim key As KeyEventHandler = Sub(o As Object, k As System.Windows.Forms.KeyEventArgs)
+                                                                                     Dim a As New KeyEditEventArgs(k)
+                                                                                     RaiseTableEvent(t, name, a)
+                                                                                     k.Handled = a.Handled : k.SuppressKeyPress = a.SuppressKeyPress
+                                                                                 End Sub
+                                                    If name = "KeyDownEdit" Then AddHandler editor.KeyDown, key Else AddHandler editor.KeyUp, key
+                                                Next
+                                            End Sub
+        AddHandler g.CellValidating, Sub(s As Object, e As DataGridViewCellValidatingEventArgs)
+                                         If Not g.IsCurrentCellInEditMode Then Return
+                                         Dim args As New ValidateEditEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex), Convert.ToString(e.FormattedValue))
+                                         RaiseTableEvent(t, "ValidateEdit", args)
+                                         e.Cancel = args.Cancel
+                                     End Sub
+        Dim dt As DataTable = t.DataTable
+        AddHandler dt.BaseTable.ColumnChanging, Sub(s As Object, e As DataColumnChangeEventArgs)
+                                                    If dt.DataCols(e.Column.ColumnName) Is Nothing Then Return
+                                                    Dim args As New DataColEventArgs(dt, New DataRow(e.Row), dt.DataCols(e.Column.ColumnName), e.ProposedValue, e.Row(e.Column))
+                                                    RaiseTableEvent(t, "DataColChanging", args)
+                                                    e.ProposedValue = If(args.Canceled, args.OldValue, args.NewValue)
+                                                End Sub
+        AddHandler dt.BaseTable.ColumnChanged, Sub(s As Object, e As DataColumnChangeEventArgs)
+                                                   If dt.DataCols(e.Column.ColumnName) IsNot Nothing Then RaiseTableEvent(t, "DataColChanged", New DataColEventArgs(dt, New DataRow(e.Row), dt.DataCols(e.Column.ColumnName), e.ProposedValue, e.ProposedValue))
+                                               End Sub
+        AddHandler g.CellClick, Sub(s As Object, e As DataGridViewCellEventArgs) If e.RowIndex >= 0 Then RaiseTableEvent(t, "Click", New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex)))
+        AddHandler g.CellMouseEnter, Sub(s As Object, e As DataGridViewCellEventArgs) If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then RaiseTableEvent(t, "MouseEnterCell", New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex)))
+        AddHandler g.CellMouseLeave, Sub(s As Object, e As DataGridViewCellEventArgs) If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then RaiseTableEvent(t, "MouseLeaveCell", New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex)))
+        For Each name As String In {"KeyDown", "KeyUp"}
+            Dim key As KeyEventHandler = Sub(o As Object, k As System.Windows.Forms.KeyEventArgs)
+                                             Dim a As New KeyEventArgs(k)
+                                             RaiseTableEvent(t, name, a)
+                                             k.Handled = a.Handled : k.SuppressKeyPress = a.SuppressKeyPress
+                                         End Sub
+            If name = "KeyDown" Then AddHandler g.KeyDown, key Else AddHandler g.KeyUp, key
+        Next
+        AddHandler g.Scroll, Sub() RaiseTableEvent(t, "AfterScroll", New TableEventArgs(t))
+        AddHandler g.RowPrePaint, Sub(s As Object, e As DataGridViewRowPrePaintEventArgs)
+                                      Dim args As New DrawRowEventArgs(t, t.Rows(e.RowIndex), e.RowBounds.Height)
+                                      RaiseTableEvent(t, "BeforeDrawRow", args)
+                                      If args.NewHeight <> e.RowBounds.Height Then DirectCast(g, DataGridView).Rows(e.RowIndex).Height = args.NewHeight
+                                  End Sub
     End Sub
 
     ''' <summary>

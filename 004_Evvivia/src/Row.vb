@@ -177,7 +177,11 @@ Partial Public Class Row
             Return Me._table.Grid.Rows(Me.GetPosition).IsSelected
         End Get
         Set(ByVal value As Boolean)
+            Dim e As New DataRowEventArgs(Me._table.DataTable, Me.DataRow)
+            ProjectLoader.RaiseTableEvent(Me._table, "DataRowLockedChanging", e)
+            If e.Canceled Then Return
             Me._table.Grid.Rows(Me.GetPosition).IsSelected = value
+            ProjectLoader.RaiseTableEvent(Me._table, "DataRowLockedChanged", New DataRowEventArgs(Me._table.DataTable, Me.DataRow))
             ' When a row is locked and _acs is Nothing, the grid scrolls the current cell's row
             ' into view.
             If value AndAlso Me._table.Grid._acs Is Nothing Then
@@ -210,7 +214,11 @@ Partial Public Class Row
             Return Me._table.Grid.GetRowChecked(Me.GetPosition)
         End Get
         Set(ByVal value As Boolean)
+            Dim e As New RowColEventArgs(Me._table, Me, Nothing)
+            ProjectLoader.RaiseTableEvent(Me._table, "BeforeCheckRow", e)
+            If e.Cancel Then Return
             Me._table.Grid.SetRowChecked(Me.GetPosition, value)
+            ProjectLoader.RaiseTableEvent(Me._table, "AfterCheckRow", New RowColEventArgs(Me._table, Me, Nothing))
         End Set
     End Property
 #End Region
@@ -255,7 +263,7 @@ Partial Public Class Row
     ''' Marks this row deleted (a new row is removed at once); saving removes it from the database.
     ''' </summary>
     Public Sub Delete()
-        Me.BaseDataRow.Delete()
+        Me._table.DeleteRow(Me.BaseDataRow)
     End Sub
 
     ''' <summary>

@@ -8,6 +8,10 @@ Public Class SetupEditorEventArgs
     Private m_Editor As System.Windows.Forms.Control
     Private m_Cancel As Boolean
     Private m_RecordGrid As Evvivia.WinForm.RecordGrid
+
+    Friend Sub New(ByVal table As Table, ByVal row As Row, ByVal col As Col, ByVal editor As System.Windows.Forms.Control)
+        m_Table = table : m_Row = row : m_Col = col : m_Editor = editor
+    End Sub
 #Region "对象公开属性"
     Public ReadOnly Property Table() As Table
         Get

@@ -94,6 +94,9 @@ Partial Public Class Table
 #End Region
 
     Friend _assembly As System.Reflection.Assembly
+    ' The code bound to the table (its part's UserCode, the project's event code of its data table):
+    ' ProjectLoader.RaiseTableEvent runs each one's handler of the event's name.
+    Friend _codes As New List(Of Type)
 
     Private _printProcess As frmPrintProcess
     Private _printCount As Integer
@@ -326,20 +329,39 @@ Partial Public Class Table
 
     ''' <summary>
     ''' Adds a row to the data table (a child table's row with the parent row's values in the
-    ''' child columns) and makes it current; the new row, or Nothing when the view does not show it.
+    ''' child columns) and makes it current; the new row, or Nothing when the view does not show it
+    ''' or the table's BeforeAddDataRow cancels. DataRowAdding sees the row before it is added,
+    ''' DataRowAdded after.
     ''' </summary>
     Public Function AddNew() As Row
+        Dim before As New DataRowEventArgs(DataTable, Nothing)
+        ProjectLoader.RaiseTableEvent(Me, "BeforeAddDataRow", before)
+        If before.Canceled Then Return Nothing
         Dim dr As System.Data.DataRow = DataTable.BaseTable.NewRow()
         Dim p As System.Data.DataRow = If(_relation Is Nothing, Nothing, ParentRow())
         For k As Integer = 0 To If(p Is Nothing, -1, _relation.ChildColumns.Length - 1)
             dr(_relation.ChildColumns(k)) = p(_relation.ParentColumns(k))
         Next
+        ProjectLoader.RaiseTableEvent(Me, "DataRowAdding", New DataRowEventArgs(DataTable, New DataRow(dr)))
         DataTable.BaseTable.Rows.Add(dr)
+        ProjectLoader.RaiseTableEvent(Me, "DataRowAdded", New DataRowEventArgs(DataTable, New DataRow(dr)))
         Dim i As Integer = FindRow(New DataRow(dr))
         If i < 0 Then Return Nothing
         Position = i
         Return Rows(i)
     End Function
+
+    ''' <summary>
+    ''' Deletes the data row between the table's DataRowDeleting, whose Cancel keeps it, and
+    ''' DataRowDeleted.
+    ''' </summary>
+    Friend Sub DeleteRow(ByVal dr As System.Data.DataRow)
+        Dim e As New DataRowEventArgs(DataTable, New DataRow(dr))
+        ProjectLoader.RaiseTableEvent(Me, "DataRowDeleting", e)
+        If e.Canceled Then Return
+        dr.Delete()
+        ProjectLoader.RaiseTableEvent(Me, "DataRowDeleted", New DataRowEventArgs(DataTable, New DataRow(dr)))
+    End Sub
 
     ''' <summary>
     ''' The index of the row that shows the data row; -1 when none does.

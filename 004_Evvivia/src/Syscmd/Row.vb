@@ -73,7 +73,7 @@ Partial Public Module Row
             Return
         End If
         For i As Integer = 1 To count
-            t.DataTable.BaseTable.Rows.Add(t.DataTable.BaseTable.NewRow())
+            t.AddNew()
         Next
     End Sub
 
@@ -153,8 +153,8 @@ Partial Public Module Row
 
     ''' <summary>
     ''' 删除行: deletes the selected rows of the current table (else its current row), asking first
-    ''' when its data table's DeleteRowPrompt is on; refused when its AllowDelete is off. Saving
-    ''' removes them from the database.
+    ''' when its data table's DeleteRowPrompt is on; refused when its AllowDelete is off. The table's
+    ''' BeforeDeleteDataRow may keep a row (Cancel) before the question. Saving removes them from the database.
     ''' </summary>
     Public Sub Delete()
         Dim t As Evvivia.Table = GlobalProperties.CurrentTable
@@ -166,10 +166,15 @@ Partial Public Module Row
         Dim positions As List(Of Integer) = DirectCast(t.Grid, DataGridView).SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) c.RowIndex).Distinct().ToList()
         If positions.Count = 0 AndAlso t.Position >= 0 Then positions.Add(t.Position)
         Dim rows As List(Of System.Data.DataRow) = positions.Select(Function(i) t.Rows(i).BaseDataRow).Where(Function(r) r IsNot Nothing).ToList()
+        rows = rows.Where(Function(r)
+                              Dim e As New DataRowEventArgs(t.DataTable, New DataRow(r))
+                              ProjectLoader.RaiseTableEvent(t, "BeforeDeleteDataRow", e)
+                              Return Not e.Canceled
+                          End Function).ToList()
         If rows.Count = 0 Then Return
         If t.DataTable.DeleteRowPrompt AndAlso MessageBox.Show("确定要删除选定的" & rows.Count & "行吗？", "删除行", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
         For Each r As System.Data.DataRow In rows
-            r.Delete()
+            t.DeleteRow(r)
         Next
     End Sub
 End Module

@@ -1,0 +1,77 @@
+Imports Evvivia
+
+''' <summary>
+''' The table events of the event code written for 维修工单 (its data table's event properties, kept
+''' with the project as the VB代码 dialog keeps them) run where the grid and the data layer do each
+''' thing; each handler here notes its event in the status bar, and a Cancel cancels.
+''' </summary>
+Public Class TableEventTests
+    Inherits JobTests
+
+    Private ReadOnly _table As Table = GlobalProperties.Tables("维修工单")
+
+    Public Sub New()
+        _mainForm = _form
+    End Sub
+
+    Public Overrides Sub Dispose()
+        _mainForm = Nothing
+        MyBase.Dispose()
+    End Sub
+
+    ''' <summary>Keeps the event code (name, code, name, code, ...) and compiles it, as VB代码's 确定 does.</summary>
+    Private Sub Code(ByVal ParamArray events() As String)
+        For i As Integer = 0 To events.Length - 1 Step 2
+            CallByName(_table.DataTable._frdSetting, events(i), CallType.Let, New EventString(events(i + 1) & vbLf & "RibbonMenu.StatusBar.Message1 &= """ & events(i) & ";"""))
+        Next
+        ProjectCode.SaveEvents()
+        Assert.Empty(JobFormTests.Answering(DialogResult.OK, Sub() ProjectCode.Compile()))
+        RibbonMenu.StatusBar.Message1 = ""
+    End Sub
+
+    Private ReadOnly Property Seen As String
+        Get
+            Return RibbonMenu.StatusBar.Message1
+        End Get
+    End Property
+
+    Private Function Cell(ByVal column As String) As DataGridViewCell
+        Dim g As DataGridView = _table.Grid
+        g.Focus()
+        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = column).Index)
+        Application.DoEvents()
+        Return g.CurrentCell
+    End Function
+
+    ''' <summary>
+    ''' Editing a cell: StartEdit, SetupEditor with the editor, then in the editor KeyDownEdit,
+    ''' KeyPressEdit (whose KeyChar is taken back, a Cancel drops the key) and ChangeEdit, and
+    ''' ValidateEdit, whose Cancel keeps the cell in edit; DataColChanging may change the value written.
+    ''' </summary>
+    <Fact>
+    Public Sub EditEventsRunInTheirOrderAndTheirChangesAreTakenBack()
+        Code("StartEdit", "", "SetupEditor", "If e.Editor Is Nothing Then e.Cancel = True", "KeyDownEdit", "", "ChangeEdit", "",
+             "KeyPressEdit", "If e.KeyChar = ""x"" Then e.Cancel = True Else e.KeyChar = e.KeyChar.ToUpper()",
+             "ValidateEdit", "e.Cancel = e.Text = ""坏""", "DataColChanging", "e.NewValue = e.NewValue & ""!""", "DataColChanged", "")
+        Dim g As DataGridView = _table.Grid
+        Cell("工程师")
+        Assert.True(g.BeginEdit(True))
+        Dim editor As Control = g.EditingControl
+        Assert.Equal("StartEdit;SetupEditor;", Seen)
+        JobFormTests.Raise(editor, "OnKeyDown", New System.Windows.Forms.KeyEventArgs(Keys.A))
+        Dim a As New KeyPressEventArgs("a"c), x As New KeyPressEventArgs("x"c)
+        JobFormTests.Raise(editor, "OnKeyPress", a)
+        JobFormTests.Raise(editor, "OnKeyPress", x)
+        Assert.Equal({"A"c, "x"c}, {a.KeyChar, x.KeyChar})
+        Assert.Equal({False, True}, {a.Handled, x.Handled})
+        editor.Text = "坏"
+        g.EndEdit()
+        Assert.True(g.IsCurrentCellInEditMode)
+        editor.Text = "孙工"
+        g.EndEdit()
+        Assert.Equal("孙工!", _table.Current("工程师"))
+        Assert.Equal("StartEdit;SetupEditor;KeyDownEdit;KeyPressEdit;KeyPressEdit;ChangeEdit;ValidateEdit;ChangeEdit;ValidateEdit;DataColChanging;DataColChanged;", Seen)
+        Assert.Equal("", Errors)
+    End Sub
+
+End Class
