@@ -74,4 +74,37 @@ Public Class TableEventTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' 增加行, 锁定行, 删除行 and saving: BeforeAddDataRow may cancel the add, DataRowAdding fills the new
+    ''' row; DataRowLockedChanging, BeforeDeleteDataRow and BeforeSaveDataRow may keep a row as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub RowEventsMayCancelTheAddTheLockTheDeleteAndTheSave()
+        Code("BeforeAddDataRow", "e.Cancel = RibbonMenu.StatusBar.Message2 = ""不增""", "DataRowAdding", "e.DataRow(""客户姓名"") = ""新客户""", "DataRowAdded", "",
+             "DataRowLockedChanging", "e.Cancel = e.DataRow(""客户姓名"") = ""新客户""", "DataRowLockedChanged", "",
+             "BeforeDeleteDataRow", "e.Cancel = e.DataRow(""客户姓名"") = ""王先生""", "DataRowDeleting", "", "DataRowDeleted", "",
+             "BeforeSaveDataRow", "e.Cancel = e.DataRow.RowState = DataRowState.Added")
+        GlobalProperties.CurrentTable = _table
+        RibbonMenu.StatusBar.Message2 = "不增"
+        CommandMenuTests.ClickEntry(_form, "行", "增加行")
+        Assert.Equal(3, _table.Rows.Count)
+        RibbonMenu.StatusBar.Message2 = ""
+        CommandMenuTests.ClickEntry(_form, "行", "增加行")
+        Assert.Equal("新客户", _table.Current("客户姓名"))
+        CommandMenuTests.ClickEntry(_form, "行", "锁定行")
+        Assert.False(_table.Current.Locked)
+        _table.Position = 0
+        CommandMenuTests.ClickEntry(_form, "行", "锁定行")
+        Assert.True(_table.Rows(0).Locked)
+        Assert.Empty(JobFormTests.Answering(DialogResult.Yes, Sub() CommandMenuTests.ClickEntry(_form, "行", "删除行")))
+        _table.Position = 1
+        JobFormTests.Answering(DialogResult.Yes, Sub() CommandMenuTests.ClickEntry(_form, "行", "删除行"))
+        Assert.Equal({"王先生", "刘先生", "新客户"}, _table.Rows.Cast(Of Row)().Select(Function(r) CStr(r("客户姓名"))))
+        _table.DataTable.Save()
+        Assert.Equal({2L, 0L}, {CLng(Scalar("SELECT COUNT(*) FROM 维修工单")), CLng(Scalar("SELECT COUNT(*) FROM 维修工单 WHERE 客户姓名 = '新客户'"))})
+        Assert.Equal("BeforeAddDataRow;BeforeAddDataRow;DataRowAdding;DataRowAdded;DataRowLockedChanging;DataRowLockedChanging;DataRowLockedChanged;" &
+                     "BeforeDeleteDataRow;BeforeDeleteDataRow;DataRowDeleting;DataRowDeleted;BeforeSaveDataRow;BeforeSaveDataRow;", Seen)
+        Assert.Equal("", Errors)
+    End Sub
+
 End Class
