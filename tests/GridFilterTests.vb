@@ -146,8 +146,7 @@ Public Class GridFilterTests
     ''' </summary>
     <Fact>
     Public Sub SortAndFiltersRaiseTheirEventsToTheTablesCode()
-        Dim part As Reflection.Assembly = _table._assembly
-        _table._assembly = GetType(GridFilterTests).Assembly
+        _table._codes.Add(GetType(Global.UserCode))
         Try
             Global.UserCode.Seen.Clear()
             Cell("客户姓名")
@@ -161,7 +160,7 @@ Public Class GridFilterTests
                           "BeforeFilter [客户姓名] IS NOT NULL", "AfterFilter [客户姓名] IS NOT NULL"}, Global.UserCode.Seen)
             Assert.All(Global.UserCode.Tables, Sub(t) Assert.Same(_table, t))
         Finally
-            _table._assembly = part
+            _table._codes.Remove(GetType(Global.UserCode))
         End Try
     End Sub
 End Class

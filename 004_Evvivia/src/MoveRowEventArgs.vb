@@ -6,6 +6,16 @@ Option Compare Text
 ''' <remarks></remarks>
 Public Class MoveRowEventArgs
 
+    Friend Sub New(ByVal table As Table, ByVal oldIndex As Integer, ByVal newIndex As Integer)
+        _Table = table : _OldIndex = oldIndex : _NewIndex = newIndex
+    End Sub
+
+    Friend ReadOnly Property Canceled As Boolean
+        Get
+            Return _Cancel
+        End Get
+    End Property
+
     Private _Table As Table
     ''' <summary>
     ''' 获取触发事件的表

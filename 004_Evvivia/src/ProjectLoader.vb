@@ -129,6 +129,9 @@ Friend Module ProjectLoader
         ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
         If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
         If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
+        For Each t As Table In GlobalProperties.Tables.ToList()
+            RaiseTableEvent(t, "AfterLoadTableSetting", New TableEventArgs(t))
+        Next
         For Each dt As DataTable In tables
             If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
@@ -391,6 +394,28 @@ Friend Module ProjectLoader
                                          End Sub
             If name = "KeyDown" Then AddHandler g.KeyDown, key Else AddHandler g.KeyUp, key
         Next
+        ' A width or height changed while the mouse is pressed on the grid is the user's: BeforeResizeColumn
+        ' or BeforeResizeRow (Position: the column's or row's index) may put it back.
+        Dim sizes As Dictionary(Of Object, Integer) = Nothing
+        AddHandler g.MouseDown, Sub()
+                                    Dim grid As DataGridView = g
+                                    sizes = grid.Columns.Cast(Of DataGridViewColumn)().ToDictionary(Function(c) CObj(c), Function(c) c.Width)
+                                    For i As Integer = Math.Max(0, grid.FirstDisplayedScrollingRowIndex) To Math.Min(grid.Rows.Count, Math.Max(0, grid.FirstDisplayedScrollingRowIndex) + grid.DisplayedRowCount(True) + 1) - 1
+                                        sizes(grid.Rows(i)) = grid.Rows(i).Height
+                                    Next
+                                End Sub
+        AddHandler g.MouseUp, Sub() g.BeginInvoke(New Action(Sub() sizes = Nothing))
+        Dim resize = Sub(item As Object, index As Integer, size As Integer, name As String, restore As Action(Of Integer))
+                         Dim old As Integer
+                         If sizes Is Nothing OrElse Not sizes.TryGetValue(item, old) OrElse old = size Then Return
+                         Dim before As New RowColPositionEventArgs(t, index)
+                         RaiseTableEvent(t, "BeforeResize" & name, before)
+                         If before.Canceled Then restore(old) : Return
+                         sizes(item) = size
+                         RaiseTableEvent(t, "AfterResize" & name, New RowColPositionEventArgs(t, index))
+                     End Sub
+        AddHandler g.ColumnWidthChanged, Sub(s As Object, e As DataGridViewColumnEventArgs) resize(e.Column, e.Column.Index - g.Cols.Fixed, e.Column.Width, "Column", Sub(w) e.Column.Width = w)
+        AddHandler g.RowHeightChanged, Sub(s As Object, e As DataGridViewRowEventArgs) resize(e.Row, e.Row.Index, e.Row.Height, "Row", Sub(h) e.Row.Height = h)
         AddHandler g.Scroll, Sub() RaiseTableEvent(t, "AfterScroll", New TableEventArgs(t))
         AddHandler g.RowPrePaint, Sub(s As Object, e As DataGridViewRowPrePaintEventArgs)
                                       Dim args As New DrawRowEventArgs(t, t.Rows(e.RowIndex), e.RowBounds.Height)

@@ -6,6 +6,16 @@ Public Class RowColPositionEventArgs
     Private m_Position As Integer
     Private m_Cancel As Boolean
 
+    Friend Sub New(ByVal table As Table, ByVal position As Integer)
+        m_Table = table : m_Position = position
+    End Sub
+
+    Friend ReadOnly Property Canceled As Boolean
+        Get
+            Return m_Cancel
+        End Get
+    End Property
+
 #Region "对象公开属性"
     Public ReadOnly Property Table() As Table
         Get

@@ -396,15 +396,20 @@ Public Module Column
 
     ''' <summary>
     ''' 冻结列: the columns of the current table up to its current column stay in place as the
-    ''' others scroll (ColCollection.Frozen); on columns frozen just so, none stays.
+    ''' others scroll (ColCollection.Frozen); on columns frozen just so, none stays. The table's
+    ''' BeforeFreezeColumn (Position: the columns to freeze) may cancel; AfterFreezeColumn follows.
     ''' </summary>
     Public Sub Freeze()
         Dim t As Evvivia.Table = GlobalProperties.CurrentTable
         If t Is Nothing OrElse t.Grid.CurrentCell.Col < t.Grid.Cols.Fixed Then Return
         Dim n As Integer = t.Grid.CurrentCell.Col - t.Grid.Cols.Fixed + 1
+        Dim before As New RowColPositionEventArgs(t, If(t.Cols.Frozen = n, 0, n))
+        ProjectLoader.RaiseTableEvent(t, "BeforeFreezeColumn", before)
+        If before.Canceled Then Return
         Dim undo As New TableViewUndo(t)
-        t.Grid.Cols.Frozen = If(t.Cols.Frozen = n, 0, n)
+        t.Grid.Cols.Frozen = before.Position
         t.AddUndo(undo)
+        ProjectLoader.RaiseTableEvent(t, "AfterFreezeColumn", New RowColPositionEventArgs(t, before.Position))
     End Sub
 
     ''' <summary>

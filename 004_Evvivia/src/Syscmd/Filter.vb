@@ -328,8 +328,7 @@ Namespace Syscmd
         ''' </summary>
         Friend Function ApplyFilter(ByVal t As Evvivia.Table, ByVal filter As String) As Boolean
             Dim e As New FilterEventArgs(t, filter)
-            Dim before As Reflection.MethodInfo = TableHandler(t, "BeforeFilter"), after As Reflection.MethodInfo = TableHandler(t, "AfterFilter")
-            If before IsNot Nothing Then ProjectLoader.RunUserCode(before, e)
+            ProjectLoader.RaiseTableEvent(t, "BeforeFilter", e)
             If e.Canceled Then Return False
             Try
                 Dim check As New DataView(t.View.Table) With {.RowFilter = e.Filter}
@@ -338,17 +337,8 @@ Namespace Syscmd
                 MessageBox.Show(ex.Message, "筛选", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End Try
-            If after IsNot Nothing Then ProjectLoader.RunUserCode(after, New FilterEventArgs(t, e.Filter))
+            ProjectLoader.RaiseTableEvent(t, "AfterFilter", New FilterEventArgs(t, e.Filter))
             Return True
-        End Function
-
-        ''' <summary>
-        ''' The handler of the event in the code of the table's part (bound by name as ProjectLoader
-        ''' binds the table's events); Nothing when the table has no part or the part no handler.
-        ''' </summary>
-        Friend Function TableHandler(ByVal t As Evvivia.Table, ByVal name As String) As Reflection.MethodInfo
-            If t._assembly Is Nothing Then Return Nothing
-            Return ProjectLoader.Handler(t._assembly.GetType("UserCode", True), name)
         End Function
 
         ''' <summary>

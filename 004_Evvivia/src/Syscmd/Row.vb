@@ -35,7 +35,8 @@ Partial Public Module Row
     ''' Moves the current row of the current table one place up (-1) or down (1). The rows stand in
     ''' the order of the view's sort columns, so the row swaps its values of those columns (keys,
     ''' counters and expressions excepted) with its neighbour's and the new order is saved with the
-    ''' data; a view without a sort has no order to change. The moved row stays current.
+    ''' data; a view without a sort has no order to change. The moved row stays current. The table's
+    ''' BeforeMoveRow may cancel; AfterMoveRow follows.
     ''' </summary>
     Private Sub Move(ByVal offset As Integer)
         Dim t As Evvivia.Table = GlobalProperties.CurrentTable
@@ -45,6 +46,9 @@ Partial Public Module Row
         Dim view As DataView = t.DataTable.BaseTable.DefaultView
         Dim i As Integer = t.Grid.CurrentCell.Row - t.Grid.Rows.Fixed, j As Integer = i + offset
         If j < 0 OrElse j >= view.Count Then Return
+        Dim before As New MoveRowEventArgs(t, i, j)
+        ProjectLoader.RaiseTableEvent(t, "BeforeMoveRow", before)
+        If before.Canceled Then Return
         Dim col As Integer = grid.CurrentCell.ColumnIndex
         view(i).EndEdit()
         Dim a As System.Data.DataRow = view(i).Row, b As System.Data.DataRow = view(j).Row
@@ -60,6 +64,7 @@ Partial Public Module Row
         For k As Integer = 0 To view.Count - 1
             If view(k).Row Is a Then grid.CurrentCell = grid.Rows(k).Cells(col)
         Next
+        ProjectLoader.RaiseTableEvent(t, "AfterMoveRow", New MoveRowEventArgs(t, i, j))
     End Sub
 
     ''' <summary>

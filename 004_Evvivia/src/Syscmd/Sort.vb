@@ -34,11 +34,10 @@ Namespace Syscmd
             Dim c As Evvivia.Col = Filter.CurrentCol(t)
             If c Is Nothing Then Return
             Dim e As New SortEventArgs(t, Filter.FieldName(c) & If(descending, " DESC", " ASC"))
-            Dim before As Reflection.MethodInfo = Filter.TableHandler(t, "BeforeSort"), after As Reflection.MethodInfo = Filter.TableHandler(t, "AfterSort")
-            If before IsNot Nothing Then ProjectLoader.RunUserCode(before, e)
+            ProjectLoader.RaiseTableEvent(t, "BeforeSort", e)
             If e.Cancel Then Return
             t.View.Sort = e.Sort
-            If after IsNot Nothing Then ProjectLoader.RunUserCode(after, New SortEventArgs(t, e.Sort))
+            ProjectLoader.RaiseTableEvent(t, "AfterSort", New SortEventArgs(t, e.Sort))
         End Sub
 
     End Module
