@@ -107,4 +107,44 @@ Public Class TableEventTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' Moving about the grid: BeforeSelChange may keep the current cell; the keys (whose Handled is
+    ''' taken back), the mouse over a cell, a click and scrolling raise theirs; 上移, 冻结列, a column
+    ''' widened with the mouse and a row checked raise their Before (which may cancel) and After events.
+    ''' </summary>
+    <Fact>
+    Public Sub SelectionKeyMouseAndLayoutEventsRunAndMayCancel()
+        Dim g As DataGridView = _table.Grid
+        Dim column As DataGridViewColumn = Cell("客户姓名").OwningColumn
+        Code("BeforeSelChange", "e.Cancel = e.NewRange.r1 = 2", "AfterSelChange", "", "AfterSelRangeChange", "", "KeyDown", "e.SuppressKeyPress = True",
+             "MouseEnterCell", "", "Click", "", "AfterScroll", "", "BeforeMoveRow", "", "AfterMoveRow", "",
+             "BeforeFreezeColumn", "e.Cancel = e.Position = 0", "AfterFreezeColumn", "", "BeforeResizeColumn", "", "AfterResizeColumn", "",
+             "BeforeCheckRow", "e.Cancel = e.Row(""客户姓名"") = ""刘先生""", "AfterCheckRow", "")
+        g.CurrentCell = g.Rows(1).Cells(column.Index)
+        g.CurrentCell = g.Rows(2).Cells(column.Index)
+        Application.DoEvents()
+        Assert.Equal({1, 1}, {_table.Position, g.SelectedCells.Count})
+        Dim key As New System.Windows.Forms.KeyEventArgs(Keys.F5)
+        JobFormTests.Raise(g, "OnKeyDown", key)
+        Assert.True(key.SuppressKeyPress)
+        JobFormTests.Raise(g, "OnCellMouseEnter", New DataGridViewCellEventArgs(column.Index, 0))
+        JobFormTests.Raise(g, "OnCellClick", New DataGridViewCellEventArgs(column.Index, 0))
+        JobFormTests.Raise(g, "OnScroll", New ScrollEventArgs(ScrollEventType.SmallIncrement, 1))
+        Assert.Equal("BeforeSelChange;AfterSelRangeChange;AfterSelChange;AfterSelRangeChange;BeforeSelChange;KeyDown;MouseEnterCell;Click;AfterScroll;", Seen)
+        RibbonMenu.StatusBar.Message1 = ""
+        CommandMenuTests.ClickEntry(_form, "行", "上移")
+        CommandMenuTests.ClickEntry(_form, "列", "冻结列")
+        CommandMenuTests.ClickEntry(_form, "列", "冻结列")
+        Assert.Equal(column.Index, _table.Grid.Cols.Frozen)
+        JobFormTests.Raise(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        column.Width += 30
+        JobFormTests.Raise(g, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        column.Width += 10
+        _table.Rows(0).Checked = True
+        _table.Rows(2).Checked = True
+        Assert.Equal({True, False}, {_table.Rows(0).Checked, _table.Rows(2).Checked})
+        Assert.Equal("BeforeMoveRow;AfterSelRangeChange;AfterMoveRow;BeforeFreezeColumn;AfterFreezeColumn;BeforeFreezeColumn;BeforeResizeColumn;AfterResizeColumn;BeforeCheckRow;AfterCheckRow;BeforeCheckRow;", Seen)
+        Assert.Equal("", Errors)
+    End Sub
+
 End Class

@@ -6,6 +6,16 @@ Public Class CellRangeChangeEventArgs
     Private m_OldRange As CellRange
     Private m_NewRange As CellRange
     Private m_Cancel As Boolean
+
+    Friend Sub New(ByVal table As Table, ByVal oldRange As CellRange, ByVal newRange As CellRange)
+        m_Table = table : m_OldRange = oldRange : m_NewRange = newRange
+    End Sub
+
+    Friend ReadOnly Property Canceled As Boolean
+        Get
+            Return m_Cancel
+        End Get
+    End Property
 #Region "对象公开属性"
     Public ReadOnly Property Table() As Table
         Get

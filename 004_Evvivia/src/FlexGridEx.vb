@@ -73,6 +73,22 @@ Partial Public Class FlexGridEx
     End Property
 
     ''' <summary>
+    ''' A move of the current cell to another: the table's BeforeSelChange (its ranges as Rows and Cols
+    ''' count) may keep it where it is; AfterSelChange follows.
+    ''' </summary>
+    Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+        Dim old As GridCell = CurrentCell
+        If Table Is Nothing OrElse old.Row < 0 OrElse rowIndex < 0 OrElse (old.Row - Rows.Fixed = rowIndex AndAlso old.Col = columnIndex) Then Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        Dim e As New CellRangeChangeEventArgs(Table, New CellRange(Table, old.Row - Rows.Fixed, old.Col - Cols.Fixed, old.Row - Rows.Fixed, old.Col - Cols.Fixed), New CellRange(Table, rowIndex, columnIndex - Cols.Fixed, rowIndex, columnIndex - Cols.Fixed))
+        ProjectLoader.RaiseTableEvent(Table, "BeforeSelChange", e)
+        ' (Mono's grid lets go of the selection as it moves.)
+        If e.Canceled AndAlso IsHandleCreated Then BeginInvoke(New Action(Sub() If MyBase.CurrentCell IsNot Nothing Then MyBase.CurrentCell.Selected = True))
+        If e.Canceled OrElse Not MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick) Then Return False
+        ProjectLoader.RaiseTableEvent(Table, "AfterSelChange", New CellRangeChangeEventArgs(Table, e.OldRange, e.NewRange))
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Scrolls the data row at the grid position into view; with toTop it becomes the first
     ''' shown row even when it is already visible.
     ''' </summary>

@@ -332,7 +332,7 @@ Friend Module ProjectLoader
     ''' the drawing of a row (BeforeDrawRow). A Cancel cancels what the event comes before.
     ''' </summary>
     Private Sub BindGridEvents(ByVal t As Table)
-        Dim g As FlexGridEx = t.Grid
+        Dim g As FlexGridEx = t.Grid, grid As DataGridView = t.Grid
         Dim colAt = Function(i As Integer) If(i < g.Cols.Fixed, Nothing, DirectCast(g.Cols(i).UserData, Col))
         Dim current = Function() colAt(g.CurrentCell.Col)
         AddHandler g.CellBeginEdit, Sub(s As Object, e As DataGridViewCellCancelEventArgs)
@@ -398,7 +398,6 @@ Friend Module ProjectLoader
         ' or BeforeResizeRow (Position: the column's or row's index) may put it back.
         Dim sizes As Dictionary(Of Object, Integer) = Nothing
         AddHandler g.MouseDown, Sub()
-                                    Dim grid As DataGridView = g
                                     sizes = grid.Columns.Cast(Of DataGridViewColumn)().ToDictionary(Function(c) CObj(c), Function(c) c.Width)
                                     For i As Integer = Math.Max(0, grid.FirstDisplayedScrollingRowIndex) To Math.Min(grid.Rows.Count, Math.Max(0, grid.FirstDisplayedScrollingRowIndex) + grid.DisplayedRowCount(True) + 1) - 1
                                         sizes(grid.Rows(i)) = grid.Rows(i).Height
@@ -416,6 +415,28 @@ Friend Module ProjectLoader
                      End Sub
         AddHandler g.ColumnWidthChanged, Sub(s As Object, e As DataGridViewColumnEventArgs) resize(e.Column, e.Column.Index - g.Cols.Fixed, e.Column.Width, "Column", Sub(w) e.Column.Width = w)
         AddHandler g.RowHeightChanged, Sub(s As Object, e As DataGridViewRowEventArgs) resize(e.Row, e.Row.Index, e.Row.Height, "Row", Sub(h) e.Row.Height = h)
+        ' A change of the selected block of cells: BeforeSelRangeChange may put the old block back.
+        Dim selected As CellRange = Nothing, restoring As Boolean
+        AddHandler g.SelectionChanged, Sub()
+                                           If restoring Then Return
+                                           Dim cells As List(Of DataGridViewCell) = grid.SelectedCells.Cast(Of DataGridViewCell)().ToList()
+                                           Dim now As CellRange = If(cells.Count = 0, Nothing, New CellRange(t, cells.Min(Function(c) c.RowIndex), cells.Min(Function(c) c.ColumnIndex) - g.Cols.Fixed, cells.Max(Function(c) c.RowIndex), cells.Max(Function(c) c.ColumnIndex) - g.Cols.Fixed))
+                                           Dim e As New CellRangeChangeEventArgs(t, selected, now)
+                                           RaiseTableEvent(t, "BeforeSelRangeChange", e)
+                                           If e.Canceled AndAlso selected IsNot Nothing Then
+                                               restoring = True
+                                               grid.ClearSelection()
+                                               For r As Integer = selected.r1 To selected.r2
+                                                   For c As Integer = selected.c1 To selected.c2
+                                                       grid.Rows(r).Cells(c + g.Cols.Fixed).Selected = True
+                                                   Next
+                                               Next
+                                               restoring = False
+                                               Return
+                                           End If
+                                           selected = now
+                                           RaiseTableEvent(t, "AfterSelRangeChange", New CellRangeChangeEventArgs(t, e.OldRange, now))
+                                       End Sub
         AddHandler g.Scroll, Sub() RaiseTableEvent(t, "AfterScroll", New TableEventArgs(t))
         AddHandler g.RowPrePaint, Sub(s As Object, e As DataGridViewRowPrePaintEventArgs)
                                       Dim args As New DrawRowEventArgs(t, t.Rows(e.RowIndex), e.RowBounds.Height)
