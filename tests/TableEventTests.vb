@@ -147,4 +147,42 @@ Public Class TableEventTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' AfterLoadTableSetting runs as the project opens and BeforeDrawRow sets a row's height; BeforeLoad
+    ''' may keep the rows as they are; a part's FilterRow leaves out the rows it makes invisible.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadDrawRowAndFilterRowEvents()
+        Code("AfterLoadTableSetting", "", "BeforeLoad", "e.Cancel = RibbonMenu.StatusBar.Message2 = ""不加载""", "BeforeDrawRow", "If e.Row(""客户姓名"") = ""王先生"" Then e.Height = 40")
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Assert.Contains("AfterLoadTableSetting;", Seen)
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        t.Grid.Refresh()
+        Assert.Equal(40, DirectCast(t.Grid, DataGridView).Rows(0).Height)
+        Dim first = Function() t.DataTable.BaseTable.Rows(0)("客户姓名")
+        t.DataTable.BaseTable.Rows(0)("客户姓名") = "改"
+        RibbonMenu.StatusBar.Message2 = "不加载"
+        t.DataTable.Load(True)
+        Assert.Equal("改", first())
+        RibbonMenu.StatusBar.Message2 = ""
+        t.DataTable.Load(True)
+        Assert.Equal("王先生", first())
+        ProjectLoader.BindTable(t, GetType(TableEventPart))
+        GlobalProperties.CurrentTable = t
+        Dim g As DataGridView = t.Grid
+        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "客户姓名").Index)
+        CommandMenuTests.ClickEntry(_form, "筛选", "非空")
+        Assert.DoesNotContain("刘先生", t.Rows.Cast(Of Row)().Select(Function(r) CStr(r("客户姓名"))))
+        Assert.Equal(2, t.Rows.Count)
+        Assert.Equal("", Errors)
+    End Sub
+
 End Class
+
+''' <summary>A table's part (bound as the loader binds one): FilterRow hides 刘先生's rows.</summary>
+Public Module TableEventPart
+    Public Sub FilterRow(ByVal e As FilterRowEventArgs)
+        If CStr(e.Row("客户姓名")) = "刘先生" Then e.Visible = False
+    End Sub
+End Module

@@ -37,7 +37,17 @@ Public Class FilterRowEventArgs
     ''' <summary>
     ''' Write-only, so a handler cannot see an earlier handler's choice, and the last write wins.
     ''' </summary>
-    Private _Visible As Boolean
+    Private _Visible As Boolean = True
+
+    Friend Sub New(ByVal table As Table, ByVal row As Row)
+        _Table = table : _Row = row
+    End Sub
+
+    Friend ReadOnly Property Shown As Boolean
+        Get
+            Return _Visible
+        End Get
+    End Property
     ''' <summary>
     ''' 获取或设置行可见
     ''' </summary>

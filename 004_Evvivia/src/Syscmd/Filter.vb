@@ -324,7 +324,8 @@ Namespace Syscmd
         ''' <summary>
         ''' Applies the filter to the view the table's grid shows, between the BeforeFilter (which may
         ''' change the filter or cancel) and AfterFilter handlers of the table's code; an expression
-        ''' the view rejects is reported and the old filter kept. Whether the filter was applied.
+        ''' the view rejects is reported and the old filter kept; the rows whose FilterRow sets Visible to
+        ''' False are left out. Whether the filter was applied.
         ''' </summary>
         Friend Function ApplyFilter(ByVal t As Evvivia.Table, ByVal filter As String) As Boolean
             Dim e As New FilterEventArgs(t, filter)
@@ -333,6 +334,15 @@ Namespace Syscmd
             Try
                 Dim check As New DataView(t.View.Table) With {.RowFilter = e.Filter}
                 t.Filter = e.Filter
+                ' FilterRow of the table's code may hide a row the filter shows (Visible = False).
+                Dim hidden As New List(Of System.Data.DataRow)
+                For Each r As Evvivia.Row In t.Rows
+                    Dim row As New FilterRowEventArgs(t, r)
+                    ProjectLoader.RaiseTableEvent(t, "FilterRow", row)
+                    If Not row.Shown AndAlso r.BaseDataRow IsNot Nothing Then hidden.Add(r.BaseDataRow)
+                Next
+                Dim key As String = If(hidden.Count = 0, "", "[" & t.DataTable.KeyColumns()(0).ColumnName & "] NOT IN (" & String.Join(", ", hidden.Select(Function(r) Literal(r(t.DataTable.KeyColumns()(0))))) & ")")
+                If key <> "" Then t.Filter = If(e.Filter = "", key, "(" & e.Filter & ") AND " & key)
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "筛选", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
