@@ -148,15 +148,21 @@ Public Class TableEventTests
     End Sub
 
     ''' <summary>
-    ''' AfterLoadTableSetting runs as the project opens and BeforeDrawRow sets a row's height; BeforeLoad
-    ''' may keep the rows as they are; a part's FilterRow leaves out the rows it makes invisible.
+    ''' AfterLoadTableSetting runs as the project opens and BeforeDrawRow sets a row's height; a designed
+    ''' TabControl's TabPageChanging may keep its page; BeforeLoad may keep the rows as they are; a
+    ''' part's FilterRow leaves out the rows it makes invisible.
     ''' </summary>
     <Fact>
-    Public Sub LoadDrawRowAndFilterRowEvents()
+    Public Sub LoadDrawRowFilterRowAndTabPageEvents()
         Code("AfterLoadTableSetting", "", "BeforeLoad", "e.Cancel = RibbonMenu.StatusBar.Message2 = ""不加载""", "BeforeDrawRow", "If e.Row(""客户姓名"") = ""王先生"" Then e.Height = 40")
+        SaveConfigValue("ObjectEvent.TabPageChanging_" & CStr(Scalar("SELECT Id FROM SysForm WHERE Form = '日常工作窗口' AND Name = 'TabControl1'")), "e.Cancel = e.Form.Name = ""日常工作窗口""")
         ProjectLoader.CloseProject(_form)
         ProjectLoader.OpenProject(_form, _file)
         Assert.Contains("AfterLoadTableSetting;", Seen)
+        JobFormTests.Show("日常工作窗口")
+        Dim pages As C1.Win.C1Command.C1DockingTab = FormTests.Ctl("日常工作窗口", "TabControl1").BaseControl
+        pages.SelectedTabIndex = 1
+        Assert.Equal(0, pages.SelectedTabIndex)
         Dim t As Table = GlobalProperties.Tables("维修工单")
         t.Grid.Refresh()
         Assert.Equal(40, DirectCast(t.Grid, DataGridView).Rows(0).Height)

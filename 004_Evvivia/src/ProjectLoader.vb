@@ -613,6 +613,12 @@ Friend Module ProjectLoader
                 AddHandler DirectCast(b, System.Windows.Forms.TreeView).NodeMouseClick,
                     Sub(s As Object, e As TreeNodeMouseClickEventArgs) RunUserCode(m, New TreeViewEventArgs(New WinForm.TreeNode(e.Node), b, f))
             Case "BeforeGetImage" : AddHandler DirectCast(c, WinForm.PictureBox).BeforeGetImage, Sub(e) RunUserCode(m, e)
+            Case "TabPageChanging"
+                AddHandler DirectCast(b, C1.Win.C1Command.C1DockingTab).SelectedIndexChanging, Sub(s As Object, e As C1.Win.C1Command.SelectedIndexChangingEventArgs)
+                                                                                                   Dim args As New TabPageChangingEventArgs(b, f)
+                                                                                                   RunUserCode(m, args)
+                                                                                                   e.Cancel = args.Cancel
+                                                                                               End Sub
         End Select
     End Sub
 

@@ -55,6 +55,19 @@ Namespace C1.Win.C1Command
         End Sub
     End Class
 
+    ' The page about to be selected; Cancel keeps the selected one.
+    Public Class SelectedIndexChangingEventArgs
+        Inherits System.ComponentModel.CancelEventArgs
+
+        Public Sub New(ByVal newIndex As Integer)
+            Me.NewIndex = newIndex
+        End Sub
+
+        Public ReadOnly Property NewIndex As Integer
+    End Class
+
+    Public Delegate Sub SelectedIndexChangingEventHandler(ByVal sender As Object, ByVal e As SelectedIndexChangingEventArgs)
+
     Public Class C1DockingTab
         Inherits Control
 
@@ -69,6 +82,7 @@ Namespace C1.Win.C1Command
         Private _textDirection As TabTextDirectionEnum = TabTextDirectionEnum.Horizontal
 
         Public Event SelectedIndexChanged As EventHandler
+        Public Event SelectedIndexChanging As SelectedIndexChangingEventHandler
 
         Public Sub New()
             TabPages = New C1DockingTabPages(Me)
@@ -86,6 +100,9 @@ Namespace C1.Win.C1Command
             Set(value As Integer)
                 If value < -1 OrElse value >= TabPages.Count Then Throw New ArgumentOutOfRangeException(NameOf(value))
                 If value = _selected Then Return
+                Dim changing As New SelectedIndexChangingEventArgs(value)
+                RaiseEvent SelectedIndexChanging(Me, changing)
+                If changing.Cancel Then Return
                 _selected = value
                 ShowSelected()
                 OnSelectedIndexChanged(EventArgs.Empty)
