@@ -324,34 +324,32 @@ Namespace Syscmd
         ''' <summary>
         ''' Applies the filter to the view the table's grid shows, between the BeforeFilter (which may
         ''' change the filter or cancel) and AfterFilter handlers of the table's code; an expression
-        ''' the view rejects is reported and the old filter kept. Whether the filter was applied.
+        ''' the view rejects is reported and the old filter kept; the rows whose FilterRow sets Visible to
+        ''' False are left out. Whether the filter was applied.
         ''' </summary>
         Friend Function ApplyFilter(ByVal t As Evvivia.Table, ByVal filter As String) As Boolean
             Dim e As New FilterEventArgs(t, filter)
-            RunTableHandlers(t, "BeforeFilter", e)
+            ProjectLoader.RaiseTableEvent(t, "BeforeFilter", e)
             If e.Canceled Then Return False
             Try
                 Dim check As New DataView(t.View.Table) With {.RowFilter = e.Filter}
                 t.Filter = e.Filter
+                ' FilterRow of the table's code may hide a row the filter shows (Visible = False).
+                Dim hidden As New List(Of System.Data.DataRow)
+                For Each r As Evvivia.Row In t.Rows
+                    Dim row As New FilterRowEventArgs(t, r)
+                    ProjectLoader.RaiseTableEvent(t, "FilterRow", row)
+                    If Not row.Shown AndAlso r.BaseDataRow IsNot Nothing Then hidden.Add(r.BaseDataRow)
+                Next
+                Dim key As String = If(hidden.Count = 0, "", "[" & t.DataTable.KeyColumns()(0).ColumnName & "] NOT IN (" & String.Join(", ", hidden.Select(Function(r) Literal(r(t.DataTable.KeyColumns()(0))))) & ")")
+                If key <> "" Then t.Filter = If(e.Filter = "", key, "(" & e.Filter & ") AND " & key)
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "筛选", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End Try
-            RunTableHandlers(t, "AfterFilter", New FilterEventArgs(t, e.Filter))
+            ProjectLoader.RaiseTableEvent(t, "AfterFilter", New FilterEventArgs(t, e.Filter))
             Return True
         End Function
-
-        ''' <summary>
-        ''' Runs the handlers of the event in the code of the table's part and in its event code
-        ''' (bound by name as ProjectLoader binds the table's events).
-        ''' </summary>
-        Friend Sub RunTableHandlers(ByVal t As Evvivia.Table, ByVal name As String, ByVal e As Object)
-            Dim m As String = Nothing
-            For Each code As Type In {t._assembly?.GetType("UserCode", False), If(ProjectCode.TableModules.TryGetValue(t._name, m), ScriptAssembly?.GetType(m), Nothing)}.Where(Function(x) x IsNot Nothing)
-                Dim handler As Reflection.MethodInfo = ProjectLoader.Handler(code, name)
-                If handler IsNot Nothing Then ProjectLoader.RunUserCode(handler, e)
-            Next
-        End Sub
 
         ''' <summary>
         ''' The column's caption, or its name when it has none, as the dialogs show it.

@@ -34,10 +34,10 @@ Namespace Syscmd
             Dim c As Evvivia.Col = Filter.CurrentCol(t)
             If c Is Nothing Then Return
             Dim e As New SortEventArgs(t, Filter.FieldName(c) & If(descending, " DESC", " ASC"))
-            Filter.RunTableHandlers(t, "BeforeSort", e)
+            ProjectLoader.RaiseTableEvent(t, "BeforeSort", e)
             If e.Cancel Then Return
             t.View.Sort = e.Sort
-            Filter.RunTableHandlers(t, "AfterSort", New SortEventArgs(t, e.Sort))
+            ProjectLoader.RaiseTableEvent(t, "AfterSort", New SortEventArgs(t, e.Sort))
         End Sub
 
     End Module
