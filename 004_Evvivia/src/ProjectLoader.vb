@@ -355,7 +355,7 @@ Friend Module ProjectLoader
                                                 AddHandler editor.KeyPress, Sub(o As Object, k As KeyPressEventArgs)
                                                                                 Dim a As New KeyPressEditEventArgs(t, t.Current, current(), k.KeyChar, TryCast(editor, TextBox))
                                                                                 RaiseTableEvent(t, "KeyPressEdit", a)
-                                                                                k.Handled = a.Cancel
+                                                                                k.Handled = k.Handled OrElse a.Cancel
                                                                                 If a.KeyChar <> "" Then k.KeyChar = a.KeyChar(0)
                                                                             End Sub
                                                 For Each name As String In {"KeyDownEdit", "KeyUpEdit"}
@@ -371,7 +371,7 @@ Friend Module ProjectLoader
                                          If Not g.IsCurrentCellInEditMode Then Return
                                          Dim args As New ValidateEditEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex), Convert.ToString(e.FormattedValue))
                                          RaiseTableEvent(t, "ValidateEdit", args)
-                                         e.Cancel = args.Cancel
+                                         e.Cancel = e.Cancel OrElse args.Cancel
                                      End Sub
         Dim dt As DataTable = t.DataTable
         AddHandler dt.BaseTable.ColumnChanging, Sub(s As Object, e As DataColumnChangeEventArgs)
