@@ -21,6 +21,12 @@ Public Class BeforeConnectOuterDataSourceEventArgs
     ''' </summary>
     Private connectionStringValue As String
 
+    Friend Sub New(ByVal name As String, ByVal connectionString As String, ByVal user As UserInfo)
+        nameValue = name
+        connectionStringValue = connectionString
+        userValue = user
+    End Sub
+
     ''' <summary>
     ''' 获取数据源名称
     ''' </summary>

@@ -88,4 +88,16 @@ Public Class BeforeLoadInnerTableEventArgs
     ''' </summary>
     Private cancelValue As Boolean
 
+    Friend Sub New(ByVal dataTableName As String, ByVal user As UserInfo)
+        dataTableNameValue = dataTableName
+        fieldsValue = "*"
+        userValue = user
+    End Sub
+
+    Friend ReadOnly Property Cancelled() As Boolean
+        Get
+            Return cancelValue
+        End Get
+    End Property
+
 End Class

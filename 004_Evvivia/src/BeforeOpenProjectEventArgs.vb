@@ -19,5 +19,9 @@ Public Class BeforeOpenProjectEventArgs
     ''' </summary>
     Private fileValue As String
 
+    Friend Sub New(ByVal file As String)
+        fileValue = file
+    End Sub
+
 
 End Class

@@ -18,5 +18,11 @@ Public Class CancelEventArgs
     End Property
     Private cancelValue As Boolean
 
+    Friend ReadOnly Property Cancelled() As Boolean
+        Get
+            Return cancelValue
+        End Get
+    End Property
+
 
 End Class

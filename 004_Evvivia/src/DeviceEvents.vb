@@ -3,11 +3,12 @@ Imports System.Net.NetworkInformation
 
 ''' <summary>
 ''' The events of the devices and system services, raised to the project's code while a project is
-''' open: each runs the handler of its name in the project's parts (public in their UserCode, found
-''' by name as ProjectLoader finds the tables' handlers), with the program's own event data:
-''' DataReceived (a watched serial port has data, DataReceivedEventArgs), Tick_name (a timer of the
-''' project ticks, the Timer), SystemIdle (the program is idle), NetworkAvailabilityChanged
-''' (NetworkAvailabilityEventArgs) and NetworkAddressChanged.
+''' open: each runs the project's event code of its name and the handler of its name in the project's
+''' parts (public in their UserCode, found by name as ProjectLoader finds the tables' handlers), with
+''' the program's own event data: DataReceived (a watched serial port has data, DataReceivedEventArgs),
+''' Tick_name (a timer of the project ticks, the Timer), SystemIdle (the program is idle),
+''' NetworkAvailabilityChanged (NetworkAvailabilityEventArgs), NetworkAddressChanged and the folder
+''' watcher's FileCreated, FileDeleted and FileChanged (FileWatchEventArgs).
 ''' </summary>
 Friend Module DeviceEvents
 
@@ -26,7 +27,7 @@ Friend Module DeviceEvents
     ''' <summary>
     ''' Starts the project's devices: its parts' handlers, its watched serial ports (the SysProject
     ''' row "Ports": name:baud, ...), its timers (rows "Timer:name", TimerSettings), the idle and
-    ''' network events.
+    ''' network events, the folder watcher of its settings (FWEnabled, FWPath, FWFilter, FWDelay).
     ''' </summary>
     Friend Sub Start(ByVal form As Control, ByVal sys As DataSet)
         [Stop]()
@@ -46,6 +47,12 @@ Friend Module DeviceEvents
         AddHandler Application.Idle, AddressOf Idle
         AddHandler NetworkChange.NetworkAvailabilityChanged, AddressOf AvailabilityChanged
         AddHandler NetworkChange.NetworkAddressChanged, AddressOf AddressChanged
+        Dim s As ProjectSettings = CurrentSettings
+        If s Is Nothing OrElse Not s.FWEnabled OrElse s.FWPath = "" Then Return
+        GlobalProperties.FileWatcher.Enabled = True
+        GlobalProperties.FileWatcher.Path = s.FWPath
+        GlobalProperties.FileWatcher.Filter = s.FWFilter
+        If s.FWDelay > 0 Then GlobalProperties.FileWatcher.Delay = s.FWDelay
     End Sub
 
     ''' <summary>
@@ -56,6 +63,7 @@ Friend Module DeviceEvents
         RemoveHandler NetworkChange.NetworkAvailabilityChanged, AddressOf AvailabilityChanged
         RemoveHandler NetworkChange.NetworkAddressChanged, AddressOf AddressChanged
         WatchPorts("")
+        GlobalProperties.FileWatcher.Enabled = False
         If GlobalProperties.MyTimers IsNot Nothing Then
             For Each t As Timer In GlobalProperties.MyTimers.Values
                 t.Dispose()
@@ -105,10 +113,12 @@ Friend Module DeviceEvents
     End Sub
 
     ''' <summary>
-    ''' Runs the handler of that name of each of the project's parts that has one.
+    ''' Runs the project's own code of that name (its event code, ProjectEvents, or a Sub of its
+    ''' shared code such as Tick_name), then the handler of that name of each of the project's parts.
     ''' </summary>
     Friend Sub Raise(ByVal name As String, ByVal e As Object)
-        For Each part As Type In Code.ToList()
+        Dim script As Type() = If(ScriptAssembly Is Nothing, {}, {ScriptAssembly.GetType("ProjectEvents"), ScriptAssembly.GetType("SharedCode")})
+        For Each part As Type In script.Where(Function(t) t IsNot Nothing).Concat(Code.ToList())
             Dim m As MethodInfo = part.GetMethod(name, BindingFlags.Public Or BindingFlags.Static Or BindingFlags.IgnoreCase)
             If m IsNot Nothing Then RunUserCode(m, e)
         Next

@@ -239,6 +239,10 @@ Public Module GlobalProperties
 
         Set(ByVal value As Table)
             If _MainTable IsNot value Then
+                ' The project's MainTableChanging may keep the main table.
+                Dim changing As New MaintableChangingEventArgs(_MainTable?._name, value?._name)
+                ProjectCode.RaiseProjectEvent("MainTableChanging", changing)
+                If changing.Cancelled Then Return
                 _MainTable = value
                 OnMainTableChanged(New EventArgs())
             End If
@@ -286,6 +290,10 @@ Public Module GlobalProperties
                 ' 64 KB is the largest buffer FileSystemWatcher accepts. A larger buffer makes
                 ' overflow, which drops change events, less likely than the 8 KB default.
                 _FileWatcher.InternalBufferSize = 64 * 1024
+                ' Its events are the project's FileCreated, FileDeleted and FileChanged.
+                AddHandler _FileWatcher.Created, Sub(s, e) DeviceEvents.Raise("FileCreated", e)
+                AddHandler _FileWatcher.Deleted, Sub(s, e) DeviceEvents.Raise("FileDeleted", e)
+                AddHandler _FileWatcher.Changed, Sub(s, e) DeviceEvents.Raise("FileChanged", e)
             End If
             Return _FileWatcher
         End Get

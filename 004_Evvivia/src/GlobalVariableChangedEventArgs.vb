@@ -11,6 +11,10 @@ Public Class GlobalVariableChangedEventArgs
     ''' data.
     ''' </summary>
     Private _Name As String
+
+    Friend Sub New(ByVal name As String)
+        _Name = name
+    End Sub
     ''' <summary>
     ''' 获取更改值的全局变量名
     ''' </summary>

@@ -12,6 +12,17 @@ Public Class MaintableChangingEventArgs
     ''' </summary>
     Private _Cancel As Boolean
 
+    Friend Sub New(ByVal oldTable As String, ByVal newTable As String)
+        _OldTable = oldTable
+        _NewTableName = newTable
+    End Sub
+
+    Friend ReadOnly Property Cancelled() As Boolean
+        Get
+            Return _Cancel
+        End Get
+    End Property
+
     ''' <summary>
     ''' The field is named _OldTable while the property is OldTableName. Both hold the previous main
     ''' table's name.

@@ -184,7 +184,7 @@ Friend Module ProjectCode
                 Dim code As String = CType(DirectCast(p.GetValue(o.Target), EventString), String)
                 If code Is Nothing OrElse code.Trim() = "" Then Continue For
                 If Not modules.ContainsKey(o.Name) Then modules(o.Name) = If(o.Name = "Project", "ProjectEvents", "TableEvents" & modules.Count)
-                pieces.Add((o.Name & "." & p.Name, "Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
+                pieces.Add((o.Name & "." & p.Name, "Partial Public Module " & modules(o.Name) & vbLf & "Public Sub " & p.Name & "(ByVal e)", code, "End Sub" & vbLf & "End Module"))
             Next
         Next
         For Each pair As KeyValuePair(Of String, String) In ObjectEventCode("").Where(Function(x) x.Value.Trim() <> "")

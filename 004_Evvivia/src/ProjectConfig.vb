@@ -75,7 +75,7 @@ Public Module ProjectConfig
         Next
         GlobalProperties.Vars.VariableTable = New DataTable
         For Each v As KeyValuePair(Of String, String) In kept.Where(Function(k) k.Key.StartsWith(VariablePrefix))
-            GlobalProperties.Vars(v.Key.Substring(VariablePrefix.Length)) = v.Value
+            GlobalProperties.Vars.VariableTable.AddVar(v.Key.Substring(VariablePrefix.Length), v.Value)
         Next
     End Sub
 

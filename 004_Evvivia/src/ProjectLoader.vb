@@ -34,7 +34,8 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
-    ''' Opens the project file into the main window and sets SystemReady.
+    ''' Opens the project file into the main window and sets SystemReady; the project's
+    ''' BeforeOpenProject, once its data and code are there, may cancel it (it is closed again).
     ''' </summary>
     Friend Sub OpenProject(ByVal form As frmMain, ByVal file As String)
         file = IO.Path.GetFullPath(file)
@@ -51,28 +52,41 @@ Friend Module ProjectLoader
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
         ReadSettings(CurrentSettings, sys.Tables(ProjectConfigTableName))
+        ' The project's code of the events before its tables load runs before they are there: it is
+        ' compiled first without theirs.
+        GlobalProperties.DataTables = Nothing
+        If {"BeforeConnectOuterDataSource", "BeforeLoadInnerTable"}.Any(Function(n) setting(ProjectCode.EventKeyPrefix & "Project." & n) <> "") Then ProjectCode.Load()
 
-        ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder.
+        ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder;
+        ' BeforeConnectOuterDataSource may change the connection string.
         Dim outer As New Dictionary(Of String, OdbcConnection)(StringComparer.OrdinalIgnoreCase)
         Dim connections As New ConnectionCollection
         For Each r As System.Data.DataRow In sys.Tables(OuterDataSourceTableName).Rows
-            Dim cs As String = r("Config").ToString().Replace("{ProjectPath}", ProjectPath)
+            Dim connecting As New BeforeConnectOuterDataSourceEventArgs(r("Name").ToString(), r("Config").ToString().Replace("{ProjectPath}", ProjectPath), GlobalProperties.User)
+            ProjectCode.RaiseProjectEvent("BeforeConnectOuterDataSource", connecting)
+            Dim cs As String = connecting.ConnectionString
             outer(r("Name").ToString()) = New OdbcConnection(OdbcText(cs))
             connections.Add(New Connection(r("Name").ToString(), cs))
         Next
         OuterDataConnections = outer
         GlobalProperties.Connections = connections
 
-        ' The user tables (Sort > 0, in that order) and their relations.
+        ' The user tables (Sort > 0, in that order) and their relations. BeforeLoadInnerTable may
+        ' change a table's fields, filter (its LoadFilter) or select string ([] the table), or
+        ' cancel the loading of its rows.
         Dim data As New DataSet("Data")
         Dim tables As New DataTableCollection
         ProjectGlobals.TableNames = New List(Of String)
         Dim tableRows As System.Data.DataRow() = sys.Tables(DataConfigTableName).Select("Sort > 0", "Sort")
         For Each r As System.Data.DataRow In tableRows
             Dim name As String = r("Name").ToString()
-            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter("SELECT * FROM [" & name & "]", connection), .Caption = r("Caption").ToString(),
-                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'")}
-            DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
+            Dim loading As New BeforeLoadInnerTableEventArgs(name, GlobalProperties.User)
+            ProjectCode.RaiseProjectEvent("BeforeLoadInnerTable", loading)
+            Dim sql As String = If(loading.SelectString <> "", loading.SelectString, "SELECT " & loading.Fields & " FROM []").Replace("[]", "[" & name & "]")
+            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter(sql, connection), .Caption = r("Caption").ToString(),
+                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'"), .LoadFilter = If(loading.Cancelled, "0", loading.Filter)}
+            dt.Load(True)
+            dt.LoadFilter = loading.Filter
             tables.Add(dt)
             ProjectGlobals.TableNames.Add(name)
         Next
@@ -126,6 +140,12 @@ Friend Module ProjectLoader
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
         ProjectCode.Load()
+        Dim opening As New BeforeOpenProjectEventArgs(file)
+        ProjectCode.RaiseProjectEvent("BeforeOpenProject", opening)
+        If opening.Cancelled Then
+            CloseProject(form, False)
+            Return
+        End If
         ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
         If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
         If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
@@ -158,12 +178,13 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' 关闭项目: closes the project's forms, takes its pages, child tables and ribbon tabs out of the
-    ''' main window (the built-in tabs stay) and lets go of its database and user.
+    ''' main window (the built-in tabs stay) and lets go of its database and user; with ask the
+    ''' project's BeforeCloseProject may cancel it first.
     ''' </summary>
-    Friend Sub CloseProject(ByVal form As frmMain)
+    Friend Sub CloseProject(ByVal form As frmMain, Optional ByVal ask As Boolean = True)
         If Not SystemReady Then Return
         Dim closing As New BeforeCloseProjectEventArgs
-        ProjectCode.RaiseProjectEvent("BeforeCloseProject", closing)
+        If ask Then ProjectCode.RaiseProjectEvent("BeforeCloseProject", closing)
         If closing.Cancel Then Return
         For Each f As WinForm.Form In GlobalProperties.Forms
             f.Close()
@@ -222,8 +243,9 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
-    ''' Runs a user-code handler; an error in it is reported and does not stop the program. Of the
-    ''' project's code replaced by a later compile only a designed object's handler runs, in its new version.
+    ''' Runs a user-code handler; an error in it is reported (unless the project's BeforeShowErrorMessage
+    ''' cancels that) and does not stop the program. Of the project's code replaced by a later compile
+    ''' only a designed object's handler runs, in its new version.
     ''' </summary>
     Friend Sub RunUserCode(ByVal method As MethodInfo, ByVal e As Object)
         If ProjectCode.IsReplaced(method) Then method = ProjectCode.Renewed(method)
@@ -231,7 +253,9 @@ Friend Module ProjectLoader
         Try
             method.Invoke(Nothing, {e})
         Catch ex As TargetInvocationException
-            Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
+            Dim showing As New ShowErrorMessageEventArgs(ex.InnerException, method.Name, ex.InnerException.Message, ex.InnerException.StackTrace)
+            If method.Name <> "BeforeShowErrorMessage" Then ProjectCode.RaiseProjectEvent("BeforeShowErrorMessage", showing)
+            If Not showing.Cancel Then Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
         End Try
     End Sub
 

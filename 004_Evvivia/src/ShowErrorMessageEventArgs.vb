@@ -11,6 +11,13 @@ Public Class ShowErrorMessageEventArgs
     ''' handler sees an earlier choice.
     ''' </summary>
     Private _Cancel As Boolean
+
+    Friend Sub New(ByVal ex As Exception, ByVal [event] As String, ByVal message1 As String, ByVal message2 As String)
+        _ex = ex
+        _Event = [event]
+        _Message1 = message1
+        _Message2 = message2
+    End Sub
     ''' <summary>
     ''' 获取或设置显示出错消息，True取消显示，False显示错误消息
     ''' </summary>

@@ -6,7 +6,7 @@ Public Class VarsCollection
 
     ''' <summary>
     ''' Default property: coll(name) reads through ColumnFilter.GetVarValue and writes through
-    ''' AddVar on VariableTable.
+    ''' AddVar on VariableTable, then raises the project's GlobalVariableChanged.
     ''' </summary>
     Default Public Property Var(ByVal name As String) As Object
         Get
@@ -14,6 +14,7 @@ Public Class VarsCollection
         End Get
         Set(ByVal Value As Object)
             Me.VariableTable.AddVar(name, Value)
+            ProjectCode.RaiseProjectEvent("GlobalVariableChanged", New GlobalVariableChangedEventArgs(name))
         End Set
     End Property
 

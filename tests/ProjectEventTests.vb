@@ -1,0 +1,142 @@
+Imports Evvivia
+
+''' <summary>
+''' Behind the key check: the project's events, each written as the project's own code in the
+''' program's editors (项目|VB代码 and its 事件代码 page), raised where the program does that thing
+''' (issue 34: project, device, report and form events), on a temp copy of the shipped project. The
+''' code adds what it saw to the shared field Seen.
+''' </summary>
+Public Class ProjectEventTests
+    Inherits JobTests
+
+    Private Const SharedCode As String = "Public Seen As String"
+
+    Public Overrides Sub Dispose()
+        ProjectLoader.CloseProject(_form, False)
+        MyBase.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' 项目|VB代码: the shared code, then the project's event code (pairs of event and code) on the
+    ''' 事件代码 page, then 确定; no error is shown.
+    ''' </summary>
+    Private Sub WriteCode(ByVal code As String, ParamArray events() As String)
+        Assert.Empty(JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "项目", "VB代码"),
+                                            Sub()
+                                                Dim f As CodeEditorForm = ProjectCodeTests.Dialog(Of CodeEditorForm)()
+                                                f.txtCode.Text = code
+                                                For i As Integer = 0 To events.Length - 1 Step 2
+                                                    ComponentModel.TypeDescriptor.GetProperties(f.PropertyGrid1.SelectedObject)(events(i)).SetValue(f.PropertyGrid1.SelectedObject, New EventString(events(i + 1)))
+                                                Next
+                                                f.btnOK.PerformClick()
+                                            End Sub))
+    End Sub
+
+    ''' <summary>What the project's code saw.</summary>
+    Private Shared Function Seen() As String
+        Return CStr(ProjectCode.RunCommand("Seen"))
+    End Function
+
+    Private Sub Reopen()
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+    End Sub
+
+    ''' <summary>Pumps the window's messages until done or for the time given.</summary>
+    Private Shared Sub Pump(ByVal milliseconds As Integer, ByVal done As Func(Of Boolean))
+        Dim deadline As Date = Now.AddMilliseconds(milliseconds)
+        While Now < deadline AndAlso Not done()
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+#Region "2. project events"
+
+    ''' <summary>
+    ''' At the open: BeforeConnectOuterDataSource changes a source's connection string,
+    ''' BeforeLoadInnerTable a table's filter, and BeforeOpenProject's Cancel keeps the project closed.
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningEventsChangeWhatIsLoadedAndMayCancel()
+        Dim other As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "外部.db")
+        ProjectTests.Scalar(other, "CREATE TABLE 零件 (编号 INTEGER PRIMARY KEY)")
+        WriteCode(SharedCode,
+                  "BeforeConnectOuterDataSource", "e.ConnectionString = e.ConnectionString.Replace(""维修工单.db"", ""外部.db"")",
+                  "BeforeLoadInnerTable", "If e.DataTableName = ""维修工单"" Then e.Filter = ""_Identify = 1""",
+                  "BeforeOpenProject", "e.Cancel = IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(e.File), ""关闭""))")
+        Reopen()
+        Assert.Equal(0L, Convert.ToInt64(New SQLCommand With {.ConnectionName = "pridalia", .CommandText = "SELECT COUNT(*) FROM 零件"}.ExecuteScalar()))
+        Assert.Equal(1, GlobalProperties.DataTables("维修工单").BaseTable.Rows.Count)
+        Assert.Equal(4, GlobalProperties.DataTables("配件").BaseTable.Rows.Count)
+        IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetDirectoryName(_file), "关闭"), "")
+        Reopen()
+        Assert.False(SystemReady)
+        Assert.Equal(0, _form.MainPages.TabPages.Count)
+        Assert.Equal("", Errors)
+    End Sub
+
+    ''' <summary>
+    ''' MainTableChanging may keep the main table; GlobalVariableChanged follows a change of Vars; an
+    ''' error of event code reaches BeforeShowErrorMessage, whose Cancel keeps it from being reported.
+    ''' </summary>
+    <Fact>
+    Public Sub MainTableVariableAndErrorEvents()
+        WriteCode(SharedCode,
+                  "MainTableChanging", "e.Cancel = e.NewTableName = ""配件""",
+                  "GlobalVariableChanged", "If e.Name = ""坏"" Then Throw New InvalidOperationException(""变量坏"")" & vbLf & "Seen &= e.Name & "";""",
+                  "BeforeShowErrorMessage", "Seen &= e.Event & "":"" & e.Message1 & "";""" & vbLf & "e.Cancel = True")
+        GlobalProperties.MainTable = GlobalProperties.Tables("维修工单")
+        GlobalProperties.MainTable = GlobalProperties.Tables("配件")
+        Assert.Equal("维修工单", GlobalProperties.MainTable._name)
+        GlobalProperties.Vars("折扣") = 0.9
+        GlobalProperties.Vars("坏") = 1
+        Assert.Equal("折扣;GlobalVariableChanged:变量坏;", Seen())
+        Assert.Equal("", Errors)
+    End Sub
+
+    ''' <summary>
+    ''' The folder watcher of the project's settings (监视器) runs the project's FileCreated or
+    ''' FileChanged (the last change of a burst) for a file written in the folder, FileDeleted when it goes.
+    ''' </summary>
+    <Fact>
+    Public Sub FolderWatcherOfTheSettingsRunsFileEvents()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "收件")
+        IO.Directory.CreateDirectory(folder)
+        WriteCode(SharedCode, "FileCreated", "Seen &= e.Name & "";""", "FileChanged", "Seen &= e.Name & "";""", "FileDeleted", "Seen &= ""删除"" & e.Name & "";""")
+        CurrentSettings.FWEnabled = True
+        CurrentSettings.FWPath = folder
+        CurrentSettings.FWDelay = 100
+        ProjectConfig.SaveSettings(CurrentSettings)
+        Reopen()
+        IO.File.WriteAllText(IO.Path.Combine(folder, "a.txt"), "1")
+        Pump(5000, Function() Seen() <> "")
+        IO.File.Delete(IO.Path.Combine(folder, "a.txt"))
+        Pump(5000, Function() Seen().Contains("删除"))
+        Assert.Equal("a.txt;删除a.txt;", Seen())
+    End Sub
+#End Region
+
+#Region "5. device events reach the project's code"
+
+    ''' <summary>
+    ''' A timer's Tick_name written in the shared code and NetworkAvailabilityChanged written as event
+    ''' code run as the parts' handlers do.
+    ''' </summary>
+    <Fact>
+    Public Sub TimerAndNetworkEventsRunTheProjectsCode()
+        WriteCode(SharedCode & vbLf & "Public Sub Tick_心跳(ByVal t As Evvivia.Timer)" & vbLf & "If Seen = """" Then Seen = t.Name & "";""" & vbLf & "End Sub",
+                  "NetworkAvailabilityChanged", "Seen &= ""网络"" & e.IsAvailable & "";""")
+        SaveConfigValue("Timer:心跳", "50|True|True")
+        Reopen()
+        Pump(3000, Function() Seen() <> "")
+        Dim args = DirectCast(Activator.CreateInstance(GetType(Net.NetworkInformation.NetworkAvailabilityEventArgs), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {False}, Nothing), Net.NetworkInformation.NetworkAvailabilityEventArgs)
+        Threading.Tasks.Task.Run(Sub() DeviceEvents.AvailabilityChanged(Nothing, args)).Wait()
+        Pump(3000, Function() Seen().Contains("网络"))
+        Assert.Equal("心跳;网络False;", Seen())
+        Assert.Equal("", Errors)
+    End Sub
+
+#End Region
+
+End Class
