@@ -11,7 +11,16 @@ Public Class ProjectEventTests
 
     Private Const SharedCode As String = "Public Seen As String"
 
+    ''' <summary>The status bar the code writes to is the main window's.</summary>
+    Public Sub New()
+        _mainForm = _form
+    End Sub
+
     Public Overrides Sub Dispose()
+        _mainForm = Nothing
+        For Each d As frmMdi In Application.OpenForms.OfType(Of frmMdi)().ToList()
+            d.Close()
+        Next
         ProjectLoader.CloseProject(_form, False)
         MyBase.Dispose()
     End Sub
@@ -115,6 +124,55 @@ Public Class ProjectEventTests
         Pump(5000, Function() Seen().Contains("删除"))
         Assert.Equal("a.txt;删除a.txt;", Seen())
     End Sub
+#End Region
+
+#Region "4. events of designed forms and controls"
+
+    ''' <summary>
+    ''' 主窗体设计: a new form's timer (TimerEnabled, TimerInterval) and TimerTick, a TextBox's KeyPress
+    ''' (the key typed instead) and Validating (Cancel keeps the focus), written on the 事件 page and
+    ''' saved, run on the run-time form.
+    ''' </summary>
+    <Fact>
+    Public Sub FormTimerAndControlKeyEventsWrittenInTheDesignerRun()
+        CommandMenuTests.ClickEntry(_form, "项目", "主窗体设计")
+        Dim d As frmMdi = Application.OpenForms.OfType(Of frmMdi)().Last()
+        d.objList.SelectedItem = "(新建窗体)"
+        Application.DoEvents()
+        ' A click on the form's empty surface shows the form's sheet.
+        JobFormTests.Raise(d.ActiveMdiChild, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        JobFormTests.Raise(d.ActiveMdiChild, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        Dim sheet As FormProperty = Assert.IsType(Of FormProperty)(d.ControlEventGrid.SelectedObject)
+        sheet.TimerEnabled = True
+        sheet.TimerInterval = 100
+        EventCodeTests.ChooseEvent(d.ControlEventGrid, "TimerTick")
+        d.txtEventCode.Text = "RibbonMenu.StatusBar.Message1 = ""计时"""
+        GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.ControlTree, {New TreeNodeMouseClickEventArgs(d.ControlTree.Nodes("TextBox"), MouseButtons.Left, 2, 0, 0)})
+        Application.DoEvents()
+        EventCodeTests.ChooseEvent(d.ControlEventGrid, "KeyPress")
+        d.txtEventCode.Text = "e.KeyChar = ""X"""
+        EventCodeTests.ChooseEvent(d.ControlEventGrid, "Validating")
+        d.txtEventCode.Text = "e.Cancel = e.Sender.Text = ""X"""
+        d.C1ToolBar1.Items("CommandSave").PerformClick()
+        d.Close()
+        Assert.Equal("True|100", Scalar("SELECT Config FROM SysProject WHERE Name LIKE 'FormTimer.%'"))
+        Dim f As WinForm.Form = GlobalProperties.Forms("窗体1")
+        f.Show()
+        Application.DoEvents()
+        Dim box As Control = DirectCast(f.Controls("TextBox1"), WinForm.Control).BaseControl
+        Dim press As New KeyPressEventArgs("a"c)
+        JobFormTests.Raise(box, "OnKeyPress", press)
+        Assert.Equal("X"c, press.KeyChar)
+        box.Text = "X"
+        Dim validating As New ComponentModel.CancelEventArgs
+        JobFormTests.Raise(box, "OnValidating", validating)
+        Assert.True(validating.Cancel)
+        Pump(3000, Function() RibbonMenu.StatusBar.Message1 = "计时")
+        Assert.Equal("计时", RibbonMenu.StatusBar.Message1)
+        f.Close()
+        Assert.Equal("", Errors)
+    End Sub
+
 #End Region
 
 #Region "5. device events reach the project's code"

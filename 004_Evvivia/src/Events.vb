@@ -72,7 +72,10 @@ Public Class ControlKeyPressEventArgs
     ''' <summary>
     ''' 引发 KeyPress 事件的字符。
     ''' </summary>
-    Public WriteOnly Property KeyChar() As String
+    Public Property KeyChar() As String
+        Friend Get
+            Return _KeyChar
+        End Get
         Set(ByVal value As String)
             _KeyChar = value
         End Set

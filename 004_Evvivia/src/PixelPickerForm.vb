@@ -278,6 +278,9 @@ Partial Friend Class PixelPickerForm
         If _formProperty Is Nothing Then
             _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height")}
             ProjectCode.ReadObjectEvents(_formProperty, _dataRow("Id").ToString())
+            Dim timer() As String = GetConfigValue(ProjectLoader.FormTimerPrefix & _dataRow("Id").ToString(), "False|1000").Split("|"c)
+            _formProperty.TimerEnabled = CBool(timer(0))
+            _formProperty.TimerInterval = CInt(timer(1))
         End If
         grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
         DirectCast(Me.MdiParent, frmMdi).ControlEventGrid.SelectedObjects = grid.SelectedObjects
@@ -461,7 +464,10 @@ Partial Friend Class PixelPickerForm
     ''' run-time form is built from them again.
     ''' </summary>
     Friend Sub Save()
-        If _formProperty IsNot Nothing Then ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
+        If _formProperty IsNot Nothing Then
+            ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
+            SaveConfigValue(ProjectLoader.FormTimerPrefix & _dataRow("Id").ToString(), _formProperty.TimerEnabled & "|" & _formProperty.TimerInterval)
+        End If
         For Each p As ControlPanel In Me.Panels.Where(Function(x) _propertyDefinitions.ContainsKey(x.Key))
             ProjectCode.SaveObjectEvents(_propertyDefinitions(p.Key), p.DataRow("Id").ToString())
         Next

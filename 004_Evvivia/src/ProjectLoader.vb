@@ -343,7 +343,14 @@ Friend Module ProjectLoader
     End Sub
 
     ''' <summary>
-    ''' Builds the form of one Type 229 row of the SysForm rows (see BuildForms).
+    ''' The form's timer as FormProperty sets it (TimerEnabled, TimerInterval), kept in SysProject as
+    ''' FormTimer.id = enabled|interval.
+    ''' </summary>
+    Friend Const FormTimerPrefix As String = "FormTimer."
+
+    ''' <summary>
+    ''' Builds the form of one Type 229 row of the SysForm rows (see BuildForms); its timer ticks
+    ''' TimerTick while it is open in a window.
     ''' </summary>
     Private Function BuildForm(ByVal formRow As System.Data.DataRow, ByVal rows As System.Data.DataTable, ByVal code As Type, ByVal tables As System.Data.DataTable) As WinForm.Form
         Dim handlers As ILookup(Of String, MethodInfo) = code.GetMethods(BindingFlags.Public Or BindingFlags.Static).Concat(ProjectCode.ObjectHandlers()).Where(Function(m) m.Name.Contains("_")) _
@@ -377,8 +384,11 @@ Friend Module ProjectLoader
                 Case "BeforeClose" : AddHandler f.BeforeClose, Sub(e) RunUserCode(method, e)
                 Case "AfterClose" : AddHandler f.AfterClose, Sub(e) RunUserCode(method, e)
                 Case "Click" : AddHandler f.Pane.Click, Sub() RunUserCode(method, New ControlEventArgs(f.Pane, f))
+                Case "TimerTick" : AddHandler f.TimerTick, Sub(e) RunUserCode(method, e)
             End Select
         Next
+        Dim timer() As String = GetConfigValue(FormTimerPrefix & formRow("Id").ToString(), "False|1000").Split("|"c)
+        f.SetTimer(CBool(timer(0)), CInt(timer(1)))
         Return f
     End Function
 
@@ -478,7 +488,9 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' Joins one event of the control to its handler (the method's name is the event's and the
-    ''' id's) with the event-args the handler takes.
+    ''' id's) with the event-args the handler takes; what the handler sets is taken back: the Cancel
+    ''' of Validating (the focus stays) and KeyPress (the key is dropped), KeyPress's KeyChar (the key
+    ''' typed instead), KeyDown's and KeyUp's Handled and SuppressKeyPress.
     ''' </summary>
     Private Sub BindControlEvent(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal m As MethodInfo)
         Dim b As System.Windows.Forms.Control = c.BaseControl
@@ -490,6 +502,32 @@ Friend Module ProjectLoader
             Case "TextChanged" : AddHandler b.TextChanged, run
             Case "Enter" : AddHandler b.Enter, run
             Case "MouseEnter" : AddHandler b.MouseEnter, run
+            Case "Leave" : AddHandler b.Leave, run
+            Case "MouseLeave" : AddHandler b.MouseLeave, run
+            Case "MouseHover" : AddHandler b.MouseHover, run
+            Case "MouseMove" : AddHandler b.MouseMove, mouse
+            Case "CheckedChanged" : AddHandler DirectCast(b, System.Windows.Forms.CheckBox).CheckedChanged, run
+            Case "Validating"
+                AddHandler b.Validating, Sub(s As Object, e As System.ComponentModel.CancelEventArgs)
+                                             Dim args As New ControlEventArgs(b, f)
+                                             RunUserCode(m, args)
+                                             e.Cancel = args.Cancel
+                                         End Sub
+            Case "KeyPress"
+                AddHandler b.KeyPress, Sub(s As Object, e As KeyPressEventArgs)
+                                           Dim args As New ControlKeyPressEventArgs(b, f)
+                                           RunUserCode(m, args)
+                                           If args.KeyChar <> "" Then e.KeyChar = args.KeyChar(0)
+                                           e.Handled = args.Cancel
+                                       End Sub
+            Case "KeyDown", "KeyUp"
+                Dim key As KeyEventHandler = Sub(s As Object, e As System.Windows.Forms.KeyEventArgs)
+                                                 Dim args As New ControlKeyEventArgs(e)
+                                                 RunUserCode(m, args)
+                                                 e.Handled = args.Handled
+                                                 e.SuppressKeyPress = args.SuppressKeyPress
+                                             End Sub
+                If m.Name.StartsWith("KeyDown") Then AddHandler b.KeyDown, key Else AddHandler b.KeyUp, key
             Case "ValueChanged" : AddHandler DirectCast(b, C1.Win.C1Input.C1TextBox).ValueChanged, run
             Case "SelectedIndexChanged" : AddHandler DirectCast(c, WinForm.ComboBox).BaseControl.ListBox.SelectedIndexChanged, run
             Case "MouseDown" : AddHandler b.MouseDown, mouse

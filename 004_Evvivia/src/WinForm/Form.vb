@@ -65,6 +65,7 @@ Namespace WinForm
         Friend Event AfterLoad(ByVal e As FormEventArgs)
         Friend Event BeforeClose(ByVal e As FormEventArgs)
         Friend Event AfterClose(ByVal e As FormEventArgs)
+        Friend Event TimerTick(ByVal e As FormEventArgs)
 
         Friend Sub New(ByVal name As String, ByVal text As String, ByVal width As Integer, ByVal height As Integer)
             _formKey = name
@@ -184,6 +185,20 @@ Namespace WinForm
 
         Private Sub _window_Load(ByVal sender As Object, ByVal e As EventArgs) Handles _window.Load
             RaiseEvent AfterLoad(New FormEventArgs(Me))
+            If _TimerEnabled Then Timer = New System.Windows.Forms.Timer With {.Interval = _timerTick, .Enabled = True}
+        End Sub
+
+        ''' <summary>
+        ''' The timer of the form's window: with enabled it raises TimerTick every interval
+        ''' milliseconds while the window is open.
+        ''' </summary>
+        Friend Sub SetTimer(ByVal enabled As Boolean, ByVal interval As Integer)
+            _TimerEnabled = enabled
+            _timerTick = interval
+        End Sub
+
+        Private Sub Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer.Tick
+            RaiseEvent TimerTick(New FormEventArgs(Me))
         End Sub
 
         Private Sub _window_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles _window.FormClosing
@@ -198,6 +213,8 @@ Namespace WinForm
         Private Sub _window_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles _window.FormClosed
             Pane.Parent = Nothing
             _window = Nothing
+            Timer?.Dispose()
+            Timer = Nothing
             RaiseEvent AfterClose(New FormEventArgs(Me))
         End Sub
 
