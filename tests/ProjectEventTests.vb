@@ -126,6 +126,29 @@ Public Class ProjectEventTests
     End Sub
 #End Region
 
+#Region "3. report building"
+
+    ''' <summary>
+    ''' A template grouped by 网点 built (XLS.Book.Build) runs the project's BeforeBuild, the sheet's
+    ''' page header and footer, a group footer after each group's rows and AfterBuild.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportBuildRaisesPageGroupAndBuildEvents()
+        WriteCode(SharedCode, "BeforeBuild", "Seen = ""开始;""", "BuildPageHeader", "Seen &= ""页首;""",
+                  "BuildGroupFooter", "Seen &= e.ColumnName & e.GroupRows(0)(""网点"") & e.GroupRows.Count & ""/"" & e.TotalRows.Count & "";""",
+                  "BuildPageFooter", "Seen &= ""页尾"" & e.PageRows.Count & "";""", "AfterBuild", "Seen &= ""结束"" & e.Book.Sheets(0)(1, 1).Text")
+        Dim template As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "模板.xlsx")
+        Dim b As New XLS.Book()
+        b.Sheets(0)(1, 0).Value = "<维修工单,网点>" : b.Sheets(0)(1, 1).Value = "网点：[网点]"
+        b.Sheets(0)(2, 0).Value = "<维修工单>" : b.Sheets(0)(2, 1).Value = "[工单编号]"
+        b.Save(template)
+        Call New XLS.Book(template).Build()
+        Assert.Equal("开始;页首;网点张江网点1/1;网点徐汇网点1/2;网点张江网点1/3;页尾3;结束网点：张江网点", Seen())
+        Assert.Equal("", Errors)
+    End Sub
+
+#End Region
+
 #Region "4. events of designed forms and controls"
 
     ''' <summary>

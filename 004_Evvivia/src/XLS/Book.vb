@@ -106,17 +106,33 @@ Public Class Book
     Public Event BuildDetail(ByVal sender As Object, ByVal e As DetailEventArgs)
     ''' <summary>Raised after each group header is filled, with the first data row of the group.</summary>
     Public Event BuildGroupHeader(ByVal sender As Object, ByVal e As GroupHeaderEventArgs)
+    ''' <summary>Raised after the last detail row of each group, with the group's rows and the table's so far.</summary>
+    Public Event BuildGroupFooter(ByVal sender As Object, ByVal e As GroupFooterEventArgs)
+    ''' <summary>Raised before a sheet (a page of the report) is filled.</summary>
+    Public Event BuildPageHeader(ByVal sender As Object, ByVal e As PageHeaderEventArgs)
+    ''' <summary>Raised after a sheet is filled, with its rows and the report's so far.</summary>
+    Public Event BuildPageFooter(ByVal sender As Object, ByVal e As PageFooterEventArgs)
+    ' The data rows of the sheet being filled and of the report so far.
+    Private _pageRows, _totalRows As List(Of Evvivia.DataRow)
 
     ''' <summary>
     ''' Fills the book as a report template. A row whose first cell is &lt;表名&gt; is the detail
     ''' region of that table: it is repeated for each row the table shows, its [列名] fields filled
     ''' from the row. A row above it whose first cell is &lt;表名,列名&gt; is a group header: it is
     ''' repeated before each run of rows with the same value in that column, filled from the run's
-    ''' first row. [%名称%] anywhere is replaced by Marks(名称).
+    ''' first row. [%名称%] anywhere is replaced by Marks(名称). Each step is raised as its event and as
+    ''' the project's (BeforeBuild, BuildPageHeader, BuildGroupHeader, BuildDetail, BuildGroupFooter,
+    ''' BuildPageFooter, AfterBuild), a sheet being a page.
     ''' </summary>
     Public Sub Build()
+        ProjectCode.RaiseProjectEvent("BeforeBuild", New BuildEventArgs(Me))
+        _totalRows = New List(Of Evvivia.DataRow)
         For s As Integer = 0 To Book.Sheets.Count - 1
             DefaultSheet = s
+            _pageRows = New List(Of Evvivia.DataRow)
+            Dim header As New PageHeaderEventArgs(Me)
+            RaiseEvent BuildPageHeader(Me, header)
+            ProjectCode.RaiseProjectEvent("BuildPageHeader", header)
             Dim sheet As C1.C1Excel.XLSheet = Book.Sheets(s)
             DetailRIndex = New Dictionary(Of String, Integer)
             GroupRGN = New Dictionary(Of String, String)
@@ -148,7 +164,11 @@ Public Class Book
                     sheet(r, c).Value = text
                 Next
             Next
+            Dim footer As New PageFooterEventArgs(Me, _pageRows, _totalRows)
+            RaiseEvent BuildPageFooter(Me, footer)
+            ProjectCode.RaiseProjectEvent("BuildPageFooter", footer)
         Next
+        ProjectCode.RaiseProjectEvent("AfterBuild", New BuildEventArgs(Me))
     End Sub
 
     ''' <summary>
@@ -177,12 +197,28 @@ Public Class Book
             sheet.Rows.Insert(detail + 1)
         Next
         CurrentR = start
-        For Each m As KeyValuePair(Of System.Data.DataRow, Boolean) In made
+        Dim groupRows As New List(Of Evvivia.DataRow), tableRows As New List(Of Evvivia.DataRow)
+        For i As Integer = 0 To made.Count - 1
+            Dim m As KeyValuePair(Of System.Data.DataRow, Boolean) = made(i)
             Put(sheet, CurrentR, If(m.Value, headerCells, detailCells), m.Key)
+            Dim row As New Evvivia.DataRow(m.Key)
             If m.Value Then
-                RaiseEvent BuildGroupHeader(Me, New GroupHeaderEventArgs(Me, region, groupCol, New Evvivia.DataRow(m.Key), False))
+                Dim e As New GroupHeaderEventArgs(Me, region, groupCol, row, False)
+                RaiseEvent BuildGroupHeader(Me, e)
+                ProjectCode.RaiseProjectEvent("BuildGroupHeader", e)
             Else
-                RaiseEvent BuildDetail(Me, New DetailEventArgs(Me, New Evvivia.DataRow(m.Key), region))
+                Dim e As New DetailEventArgs(Me, row, region)
+                RaiseEvent BuildDetail(Me, e)
+                ProjectCode.RaiseProjectEvent("BuildDetail", e)
+                For Each list As List(Of Evvivia.DataRow) In {groupRows, tableRows, _pageRows, _totalRows}
+                    list.Add(row)
+                Next
+            End If
+            If groupCol IsNot Nothing AndAlso Not m.Value AndAlso (i = made.Count - 1 OrElse made(i + 1).Value) Then
+                Dim e As New GroupFooterEventArgs(Me, region, groupCol, groupRows, tableRows)
+                RaiseEvent BuildGroupFooter(Me, e)
+                ProjectCode.RaiseProjectEvent("BuildGroupFooter", e)
+                groupRows = New List(Of Evvivia.DataRow)
             End If
             CurrentR += 1
         Next
