@@ -196,6 +196,28 @@ Public Class ProjectEventTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' 选择配件's tree: its BeforeSelectNode (Cancel keeps the node selected) and AfterSelectNode, kept
+    ''' as the designer keeps a control's event code, run when a node is selected on the run-time form.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeNodeEventsRunOnTheRunTimeForm()
+        WriteCode(SharedCode)
+        SaveConfigValue(ProjectCode.ObjectEventPrefix & "BeforeSelectNode_cdf1d35c", "e.Cancel = Seen <> """"")
+        SaveConfigValue(ProjectCode.ObjectEventPrefix & "AfterSelectNode_cdf1d35c", "Seen &= e.Node.Text & "";""")
+        Reopen()
+        Dim f As WinForm.Form = GlobalProperties.Forms("选择配件")
+        f.Show()
+        Application.DoEvents()
+        Dim tree As TreeView = DirectCast(DirectCast(f.Controls("TreeView1"), WinForm.Control).BaseControl, TreeView)
+        tree.SelectedNode = tree.Nodes(0)
+        tree.SelectedNode = tree.Nodes(1)
+        Assert.Same(tree.Nodes(0), tree.SelectedNode)
+        Assert.Equal(tree.Nodes(0).Text & ";", Seen())
+        f.Close()
+        Assert.Equal("", Errors)
+    End Sub
+
 #End Region
 
 #Region "5. device events reach the project's code"

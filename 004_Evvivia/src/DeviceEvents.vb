@@ -48,7 +48,7 @@ Friend Module DeviceEvents
         AddHandler NetworkChange.NetworkAvailabilityChanged, AddressOf AvailabilityChanged
         AddHandler NetworkChange.NetworkAddressChanged, AddressOf AddressChanged
         Dim s As ProjectSettings = CurrentSettings
-        If s Is Nothing OrElse Not s.FWEnabled OrElse s.FWPath = "" Then Return
+        If Not s.FWEnabled OrElse s.FWPath = "" Then Return
         GlobalProperties.FileWatcher.Enabled = True
         GlobalProperties.FileWatcher.Path = s.FWPath
         GlobalProperties.FileWatcher.Filter = s.FWFilter

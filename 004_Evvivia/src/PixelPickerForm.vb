@@ -459,9 +459,9 @@ Partial Friend Class PixelPickerForm
     End Function
 
     ''' <summary>
-    ''' 保存: the event code of the form and its controls is kept and compiled, the form's rows (its
-    ''' own, then its controls' in their order) take the place of its rows in SysForm, and the
-    ''' run-time form is built from them again.
+    ''' 保存: the event code of the form and its controls and the form's timer (FormTimer.id) are kept,
+    ''' the code compiled, the form's rows (its own, then its controls' in their order) take the place
+    ''' of its rows in SysForm, and the run-time form is built from them again.
     ''' </summary>
     Friend Sub Save()
         If _formProperty IsNot Nothing Then

@@ -53,8 +53,9 @@ Friend Module ProjectLoader
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
         ReadSettings(CurrentSettings, sys.Tables(ProjectConfigTableName))
         ' The project's code of the events before its tables load runs before they are there: it is
-        ' compiled first without theirs.
+        ' compiled first without theirs (no other project's code runs meanwhile).
         GlobalProperties.DataTables = Nothing
+        ScriptAssembly = Nothing
         If {"BeforeConnectOuterDataSource", "BeforeLoadInnerTable"}.Any(Function(n) setting(ProjectCode.EventKeyPrefix & "Project." & n) <> "") Then ProjectCode.Load()
 
         ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder;
@@ -490,7 +491,8 @@ Friend Module ProjectLoader
     ''' Joins one event of the control to its handler (the method's name is the event's and the
     ''' id's) with the event-args the handler takes; what the handler sets is taken back: the Cancel
     ''' of Validating (the focus stays) and KeyPress (the key is dropped), KeyPress's KeyChar (the key
-    ''' typed instead), KeyDown's and KeyUp's Handled and SuppressKeyPress.
+    ''' typed instead), KeyDown's and KeyUp's Handled and SuppressKeyPress, the Cancel of a tree's
+    ''' BeforeSelectNode and BeforeExpandNode and of its Before/AfterEditNode (the label stays).
     ''' </summary>
     Private Sub BindControlEvent(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal m As MethodInfo)
         Dim b As System.Windows.Forms.Control = c.BaseControl
@@ -528,6 +530,30 @@ Friend Module ProjectLoader
                                                  e.SuppressKeyPress = args.SuppressKeyPress
                                              End Sub
                 If m.Name.StartsWith("KeyDown") Then AddHandler b.KeyDown, key Else AddHandler b.KeyUp, key
+            Case "NodeMouseDoubleClick", "NodeMouseHover", "AfterSelectNode", "AfterExpandNode", "AfterCheckNode", "BeforeSelectNode", "BeforeExpandNode", "BeforeEditNode", "AfterEditNode"
+                Dim tree As System.Windows.Forms.TreeView = DirectCast(b, System.Windows.Forms.TreeView)
+                Dim node = Sub(n As System.Windows.Forms.TreeNode) RunUserCode(m, New TreeViewEventArgs(New WinForm.TreeNode(n), b, f))
+                Dim before As TreeViewCancelEventHandler = Sub(s As Object, e As TreeViewCancelEventArgs)
+                                                               Dim args As New TreeViewEventArgs(New WinForm.TreeNode(e.Node), b, f)
+                                                               RunUserCode(m, args)
+                                                               e.Cancel = args.Cancel
+                                                           End Sub
+                Dim edit As NodeLabelEditEventHandler = Sub(s As Object, e As NodeLabelEditEventArgs)
+                                                            Dim args As New TreeNodeEditEventArgs(New WinForm.TreeNode(e.Node), e.Label, b, f)
+                                                            RunUserCode(m, args)
+                                                            e.CancelEdit = args.Cancel
+                                                        End Sub
+                Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+                    Case "NodeMouseDoubleClick" : AddHandler tree.NodeMouseDoubleClick, Sub(s As Object, e As TreeNodeMouseClickEventArgs) node(e.Node)
+                    Case "NodeMouseHover" : AddHandler tree.NodeMouseHover, Sub(s As Object, e As TreeNodeMouseHoverEventArgs) node(e.Node)
+                    Case "AfterSelectNode" : AddHandler tree.AfterSelect, Sub(s As Object, e As System.Windows.Forms.TreeViewEventArgs) node(e.Node)
+                    Case "AfterExpandNode" : AddHandler tree.AfterExpand, Sub(s As Object, e As System.Windows.Forms.TreeViewEventArgs) node(e.Node)
+                    Case "AfterCheckNode" : AddHandler tree.AfterCheck, Sub(s As Object, e As System.Windows.Forms.TreeViewEventArgs) node(e.Node)
+                    Case "BeforeSelectNode" : AddHandler tree.BeforeSelect, before
+                    Case "BeforeExpandNode" : AddHandler tree.BeforeExpand, before
+                    Case "BeforeEditNode" : AddHandler tree.BeforeLabelEdit, edit
+                    Case "AfterEditNode" : AddHandler tree.AfterLabelEdit, edit
+                End Select
             Case "ValueChanged" : AddHandler DirectCast(b, C1.Win.C1Input.C1TextBox).ValueChanged, run
             Case "SelectedIndexChanged" : AddHandler DirectCast(c, WinForm.ComboBox).BaseControl.ListBox.SelectedIndexChanged, run
             Case "MouseDown" : AddHandler b.MouseDown, mouse
