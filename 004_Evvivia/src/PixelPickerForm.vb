@@ -317,6 +317,9 @@ Partial Friend Class PixelPickerForm
         If _formProperty Is Nothing Then
             _formProperty = New FormProperty With {.Text = _dataRow("Text"), .Width = _dataRow("Width"), .Height = _dataRow("Height"), .PageSetting = GetConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), "")}
             ProjectCode.ReadObjectEvents(_formProperty, _dataRow("Id").ToString())
+            Dim timer() As String = GetConfigValue(ProjectLoader.FormTimerPrefix & _dataRow("Id").ToString(), "False|1000").Split("|"c)
+            _formProperty.TimerEnabled = CBool(timer(0))
+            _formProperty.TimerInterval = CInt(timer(1))
         End If
         grid.SelectedObjects = If(_selectedPanels.Count = 0, {_formProperty}, _selectedPanels.Select(Function(p) CObj(Sheet(p))).ToArray())
         DirectCast(Me.MdiParent, frmMdi).ControlEventGrid.SelectedObjects = grid.SelectedObjects
@@ -528,13 +531,16 @@ Partial Friend Class PixelPickerForm
     End Function
 
     ''' <summary>
-    ''' 保存: the event code of the form and its controls is kept and compiled, the form's rows (its
-    ''' own, then its controls' in their order) take the place of its rows in SysForm, and the
-    ''' run-time form is built from them again.
+    ''' 保存: the event code of the form and its controls and the form's timer (FormTimer.id) are kept,
+    ''' the code compiled, the form's rows (its own, then its controls' in their order) take the place
+    ''' of its rows in SysForm, and the run-time form is built from them again.
     ''' </summary>
     Friend Sub Save()
-        If _formProperty IsNot Nothing Then ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
-        If _formProperty IsNot Nothing AndAlso _formProperty.PageSetting <> "" Then SaveConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), _formProperty.PageSetting)
+        If _formProperty IsNot Nothing Then
+            ProjectCode.SaveObjectEvents(_formProperty, _dataRow("Id").ToString())
+            SaveConfigValue(ProjectLoader.FormTimerPrefix & _dataRow("Id").ToString(), _formProperty.TimerEnabled & "|" & _formProperty.TimerInterval)
+            If _formProperty.PageSetting <> "" Then SaveConfigValue(PageSettingPrefix & _dataRow("Id").ToString(), _formProperty.PageSetting)
+        End If
         For Each p As ControlPanel In Me.Panels.Where(Function(x) _propertyDefinitions.ContainsKey(x.Key))
             ProjectCode.SaveObjectEvents(_propertyDefinitions(p.Key), p.DataRow("Id").ToString())
         Next

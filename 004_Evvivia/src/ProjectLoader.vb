@@ -34,7 +34,8 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
-    ''' Opens the project file into the main window and sets SystemReady.
+    ''' Opens the project file into the main window and sets SystemReady; the project's
+    ''' BeforeOpenProject, once its data and code are there, may cancel it (it is closed again).
     ''' </summary>
     Friend Sub OpenProject(ByVal form As frmMain, ByVal file As String)
         file = IO.Path.GetFullPath(file)
@@ -51,28 +52,42 @@ Friend Module ProjectLoader
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
         ReadSettings(CurrentSettings, sys.Tables(ProjectConfigTableName))
+        ' The project's code of the events before its tables load runs before they are there: it is
+        ' compiled first without theirs (no other project's code runs meanwhile).
+        GlobalProperties.DataTables = Nothing
+        ScriptAssembly = Nothing
+        If {"BeforeConnectOuterDataSource", "BeforeLoadInnerTable"}.Any(Function(n) setting(ProjectCode.EventKeyPrefix & "Project." & n) <> "") Then ProjectCode.Load()
 
-        ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder.
+        ' Outer data sources by name; {ProjectPath} in a connection string is the project's folder;
+        ' BeforeConnectOuterDataSource may change the connection string.
         Dim outer As New Dictionary(Of String, OdbcConnection)(StringComparer.OrdinalIgnoreCase)
         Dim connections As New ConnectionCollection
         For Each r As System.Data.DataRow In sys.Tables(OuterDataSourceTableName).Rows
-            Dim cs As String = r("Config").ToString().Replace("{ProjectPath}", ProjectPath)
+            Dim connecting As New BeforeConnectOuterDataSourceEventArgs(r("Name").ToString(), r("Config").ToString().Replace("{ProjectPath}", ProjectPath), GlobalProperties.User)
+            ProjectCode.RaiseProjectEvent("BeforeConnectOuterDataSource", connecting)
+            Dim cs As String = connecting.ConnectionString
             outer(r("Name").ToString()) = New OdbcConnection(OdbcText(cs))
             connections.Add(New Connection(r("Name").ToString(), cs))
         Next
         OuterDataConnections = outer
         GlobalProperties.Connections = connections
 
-        ' The user tables (Sort > 0, in that order) and their relations.
+        ' The user tables (Sort > 0, in that order) and their relations. BeforeLoadInnerTable may
+        ' change a table's fields, filter (its LoadFilter) or select string ([] the table), or
+        ' cancel the loading of its rows.
         Dim data As New DataSet("Data")
         Dim tables As New DataTableCollection
         ProjectGlobals.TableNames = New List(Of String)
         Dim tableRows As System.Data.DataRow() = sys.Tables(DataConfigTableName).Select("Sort > 0", "Sort")
         For Each r As System.Data.DataRow In tableRows
             Dim name As String = r("Name").ToString()
-            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter("SELECT * FROM [" & name & "]", connection), .Caption = r("Caption").ToString(),
-                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'")}
-            DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
+            Dim loading As New BeforeLoadInnerTableEventArgs(name, GlobalProperties.User)
+            ProjectCode.RaiseProjectEvent("BeforeLoadInnerTable", loading)
+            Dim sql As String = If(loading.SelectString <> "", loading.SelectString, "SELECT " & loading.Fields & " FROM []").Replace("[]", "[" & name & "]")
+            Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter(sql, connection), .Caption = r("Caption").ToString(),
+                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'"), .LoadFilter = If(loading.Cancelled, "0", loading.Filter)}
+            dt.Load(True)
+            dt.LoadFilter = loading.Filter
             tables.Add(dt)
             ProjectGlobals.TableNames.Add(name)
         Next
@@ -126,6 +141,12 @@ Friend Module ProjectLoader
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
         ProjectCode.Load()
+        Dim opening As New BeforeOpenProjectEventArgs(file)
+        ProjectCode.RaiseProjectEvent("BeforeOpenProject", opening)
+        If opening.Cancelled Then
+            CloseProject(form, False)
+            Return
+        End If
         ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
         If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
         If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
@@ -161,12 +182,13 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' 关闭项目: closes the project's forms, takes its pages, child tables and ribbon tabs out of the
-    ''' main window (the built-in tabs stay) and lets go of its database and user.
+    ''' main window (the built-in tabs stay) and lets go of its database and user; with ask the
+    ''' project's BeforeCloseProject may cancel it first.
     ''' </summary>
-    Friend Sub CloseProject(ByVal form As frmMain)
+    Friend Sub CloseProject(ByVal form As frmMain, Optional ByVal ask As Boolean = True)
         If Not SystemReady Then Return
         Dim closing As New BeforeCloseProjectEventArgs
-        ProjectCode.RaiseProjectEvent("BeforeCloseProject", closing)
+        If ask Then ProjectCode.RaiseProjectEvent("BeforeCloseProject", closing)
         If closing.Cancel Then Return
         For Each f As WinForm.Form In GlobalProperties.Forms
             f.Close()
@@ -225,8 +247,9 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
-    ''' Runs a user-code handler; an error in it is reported and does not stop the program. Of the
-    ''' project's code replaced by a later compile only a designed object's handler runs, in its new version.
+    ''' Runs a user-code handler; an error in it is reported (unless the project's BeforeShowErrorMessage
+    ''' cancels that) and does not stop the program. Of the project's code replaced by a later compile
+    ''' only a designed object's handler runs, in its new version.
     ''' </summary>
     Friend Sub RunUserCode(ByVal method As MethodInfo, ByVal e As Object)
         If ProjectCode.IsReplaced(method) Then method = ProjectCode.Renewed(method)
@@ -234,7 +257,9 @@ Friend Module ProjectLoader
         Try
             method.Invoke(Nothing, {e})
         Catch ex As TargetInvocationException
-            Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
+            Dim showing As New ShowErrorMessageEventArgs(ex.InnerException, method.Name, ex.InnerException.Message, ex.InnerException.StackTrace)
+            If method.Name <> "BeforeShowErrorMessage" Then ProjectCode.RaiseProjectEvent("BeforeShowErrorMessage", showing)
+            If Not showing.Cancel Then Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
         End Try
     End Sub
 
@@ -458,7 +483,14 @@ Friend Module ProjectLoader
     End Sub
 
     ''' <summary>
-    ''' Builds the form of one Type 229 row of the SysForm rows (see BuildForms).
+    ''' The form's timer as FormProperty sets it (TimerEnabled, TimerInterval), kept in SysProject as
+    ''' FormTimer.id = enabled|interval.
+    ''' </summary>
+    Friend Const FormTimerPrefix As String = "FormTimer."
+
+    ''' <summary>
+    ''' Builds the form of one Type 229 row of the SysForm rows (see BuildForms); its timer ticks
+    ''' TimerTick while it is open in a window.
     ''' </summary>
     Private Function BuildForm(ByVal formRow As System.Data.DataRow, ByVal rows As System.Data.DataTable, ByVal code As Type, ByVal tables As System.Data.DataTable) As WinForm.Form
         Dim handlers As ILookup(Of String, MethodInfo) = code.GetMethods(BindingFlags.Public Or BindingFlags.Static).Concat(ProjectCode.ObjectHandlers()).Where(Function(m) m.Name.Contains("_")) _
@@ -492,8 +524,11 @@ Friend Module ProjectLoader
                 Case "BeforeClose" : AddHandler f.BeforeClose, Sub(e) RunUserCode(method, e)
                 Case "AfterClose" : AddHandler f.AfterClose, Sub(e) RunUserCode(method, e)
                 Case "Click" : AddHandler f.Pane.Click, Sub() RunUserCode(method, New ControlEventArgs(f.Pane, f))
+                Case "TimerTick" : AddHandler f.TimerTick, Sub(e) RunUserCode(method, e)
             End Select
         Next
+        Dim timer() As String = GetConfigValue(FormTimerPrefix & formRow("Id").ToString(), "False|1000").Split("|"c)
+        f.SetTimer(CBool(timer(0)), CInt(timer(1)))
         Return f
     End Function
 
@@ -611,7 +646,10 @@ Friend Module ProjectLoader
 
     ''' <summary>
     ''' Joins one event of the control to its handler (the method's name is the event's and the
-    ''' id's) with the event-args the handler takes.
+    ''' id's) with the event-args the handler takes; what the handler sets is taken back: the Cancel
+    ''' of Validating (the focus stays) and KeyPress (the key is dropped), KeyPress's KeyChar (the key
+    ''' typed instead), KeyDown's and KeyUp's Handled and SuppressKeyPress, the Cancel of a tree's
+    ''' BeforeSelectNode and BeforeExpandNode and of its Before/AfterEditNode (the label stays).
     ''' </summary>
     Private Sub BindControlEvent(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal m As MethodInfo)
         Dim b As System.Windows.Forms.Control = c.BaseControl
@@ -623,6 +661,56 @@ Friend Module ProjectLoader
             Case "TextChanged" : AddHandler b.TextChanged, run
             Case "Enter" : AddHandler b.Enter, run
             Case "MouseEnter" : AddHandler b.MouseEnter, run
+            Case "Leave" : AddHandler b.Leave, run
+            Case "MouseLeave" : AddHandler b.MouseLeave, run
+            Case "MouseHover" : AddHandler b.MouseHover, run
+            Case "MouseMove" : AddHandler b.MouseMove, mouse
+            Case "CheckedChanged" : AddHandler DirectCast(b, System.Windows.Forms.CheckBox).CheckedChanged, run
+            Case "Validating"
+                AddHandler b.Validating, Sub(s As Object, e As System.ComponentModel.CancelEventArgs)
+                                             Dim args As New ControlEventArgs(b, f)
+                                             RunUserCode(m, args)
+                                             e.Cancel = args.Cancel
+                                         End Sub
+            Case "KeyPress"
+                AddHandler b.KeyPress, Sub(s As Object, e As KeyPressEventArgs)
+                                           Dim args As New ControlKeyPressEventArgs(b, f)
+                                           RunUserCode(m, args)
+                                           If args.KeyChar <> "" Then e.KeyChar = args.KeyChar(0)
+                                           e.Handled = args.Cancel
+                                       End Sub
+            Case "KeyDown", "KeyUp"
+                Dim key As KeyEventHandler = Sub(s As Object, e As System.Windows.Forms.KeyEventArgs)
+                                                 Dim args As New ControlKeyEventArgs(e)
+                                                 RunUserCode(m, args)
+                                                 e.Handled = args.Handled
+                                                 e.SuppressKeyPress = args.SuppressKeyPress
+                                             End Sub
+                If m.Name.StartsWith("KeyDown") Then AddHandler b.KeyDown, key Else AddHandler b.KeyUp, key
+            Case "NodeMouseDoubleClick", "NodeMouseHover", "AfterSelectNode", "AfterExpandNode", "AfterCheckNode", "BeforeSelectNode", "BeforeExpandNode", "BeforeEditNode", "AfterEditNode"
+                Dim tree As System.Windows.Forms.TreeView = DirectCast(b, System.Windows.Forms.TreeView)
+                Dim node = Sub(n As System.Windows.Forms.TreeNode) RunUserCode(m, New TreeViewEventArgs(New WinForm.TreeNode(n), b, f))
+                Dim before As TreeViewCancelEventHandler = Sub(s As Object, e As TreeViewCancelEventArgs)
+                                                               Dim args As New TreeViewEventArgs(New WinForm.TreeNode(e.Node), b, f)
+                                                               RunUserCode(m, args)
+                                                               e.Cancel = args.Cancel
+                                                           End Sub
+                Dim edit As NodeLabelEditEventHandler = Sub(s As Object, e As NodeLabelEditEventArgs)
+                                                            Dim args As New TreeNodeEditEventArgs(New WinForm.TreeNode(e.Node), e.Label, b, f)
+                                                            RunUserCode(m, args)
+                                                            e.CancelEdit = args.Cancel
+                                                        End Sub
+                Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+                    Case "NodeMouseDoubleClick" : AddHandler tree.NodeMouseDoubleClick, Sub(s As Object, e As TreeNodeMouseClickEventArgs) node(e.Node)
+                    Case "NodeMouseHover" : AddHandler tree.NodeMouseHover, Sub(s As Object, e As TreeNodeMouseHoverEventArgs) node(e.Node)
+                    Case "AfterSelectNode" : AddHandler tree.AfterSelect, Sub(s As Object, e As System.Windows.Forms.TreeViewEventArgs) node(e.Node)
+                    Case "AfterExpandNode" : AddHandler tree.AfterExpand, Sub(s As Object, e As System.Windows.Forms.TreeViewEventArgs) node(e.Node)
+                    Case "AfterCheckNode" : AddHandler tree.AfterCheck, Sub(s As Object, e As System.Windows.Forms.TreeViewEventArgs) node(e.Node)
+                    Case "BeforeSelectNode" : AddHandler tree.BeforeSelect, before
+                    Case "BeforeExpandNode" : AddHandler tree.BeforeExpand, before
+                    Case "BeforeEditNode" : AddHandler tree.BeforeLabelEdit, edit
+                    Case "AfterEditNode" : AddHandler tree.AfterLabelEdit, edit
+                End Select
             Case "ValueChanged" : AddHandler DirectCast(b, C1.Win.C1Input.C1TextBox).ValueChanged, run
             Case "SelectedIndexChanged" : AddHandler DirectCast(c, WinForm.ComboBox).BaseControl.ListBox.SelectedIndexChanged, run
             Case "MouseDown" : AddHandler b.MouseDown, mouse
