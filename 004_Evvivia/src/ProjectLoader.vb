@@ -214,6 +214,7 @@ Friend Module ProjectLoader
     Private Sub RemoveProjectTabs(ByVal form As frmMain)
         For Each tab As C1.Win.C1Ribbon.RibbonTab In form.RibbonMenuStrip1.Tabs.Where(Function(t) t IsNot form.RibbonTab1 AndAlso Not form.DevelopTabs.Contains(t)).ToList()
             form.RibbonMenuStrip1.Tabs.Remove(tab)
+            tab.Dispose()
         Next
     End Sub
 

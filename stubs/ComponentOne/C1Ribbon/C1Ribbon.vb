@@ -41,6 +41,16 @@ Namespace C1.Win.C1Ribbon
 
         Public ReadOnly Property Tabs As RibbonTabCollection
 
+        ' The tabs go with the ribbon: the panels of those not shown are on no form.
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then
+                For Each t In Tabs.ToList()
+                    t.Dispose()
+                Next
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
         ' Shown before the tab buttons.
         Public Property ApplicationMenu As RibbonApplicationMenu
 

@@ -134,6 +134,12 @@ Namespace C1.Win.C1Ribbon
             Return New ToolStripButton()
         End Function
 
+        ' The tool item (and a box's control) goes with the item, not left to the finalizer.
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso _tool IsNot Nothing Then _tool.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+
         Protected Overridable Sub OnClick(e As EventArgs)
             RaiseEvent Click(Me, e)
         End Sub
@@ -456,6 +462,15 @@ Namespace C1.Win.C1Ribbon
             If Ribbon IsNot Nothing Then Ribbon.SelectedTab = Me
             MyBase.OnClick(e)
         End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then
+                For Each g In Groups.ToList()
+                    g.Dispose()
+                Next
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
     End Class
 
     Public Class RibbonGroup
@@ -470,6 +485,17 @@ Namespace C1.Win.C1Ribbon
 
         ' Raised when the mouse enters the group's panel (its items or caption included) from outside it.
         Public Event MouseEnter As EventHandler
+
+        ' The group's items and panel go with it (the panel of a tab not shown is on no form).
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then
+                For Each it In Items.ToList()
+                    it.Dispose()
+                Next
+                If _panel IsNot Nothing Then _panel.Dispose()
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
 
         ' The panel that shows the group: its items in a ToolStrip over a caption with the group's Text.
         Friend Function GroupPanel() As Panel
