@@ -53,8 +53,9 @@ Friend Module ProjectLoader
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
         ReadSettings(CurrentSettings, sys.Tables(ProjectConfigTableName))
         ' The project's code of the events before its tables load runs before they are there: it is
-        ' compiled first without theirs (no other project's code runs meanwhile).
+        ' compiled first without theirs (no other project's code or table runs meanwhile).
         GlobalProperties.DataTables = Nothing
+        GlobalProperties.Tables = Nothing
         ScriptAssembly = Nothing
         If {"BeforeConnectOuterDataSource", "BeforeLoadInnerTable"}.Any(Function(n) setting(ProjectCode.EventKeyPrefix & "Project." & n) <> "") Then ProjectCode.Load()
 
