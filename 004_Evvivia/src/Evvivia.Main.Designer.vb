@@ -96,7 +96,44 @@ Partial Friend Class CodeHelpPanel
     Friend WithEvents Button6 As System.Windows.Forms.Button
 
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.Editor = New Evvivia.MyRichTextBoxEditor()
+        Me.EditMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.CutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CopyMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PasteMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.UndoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RedoMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SelectAllMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.zhushiMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UndozhushiMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.C1DockingTab1 = New C1.Win.C1Command.C1DockingTab()
+        Me.FieldsPage = New C1.Win.C1Command.C1DockingTabPage()
+        Me.cmbDataTables = New System.Windows.Forms.ComboBox()
+        Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
+        Me.rdoSingle = New System.Windows.Forms.RadioButton()
+        Me.rdoDouble = New System.Windows.Forms.RadioButton()
+        Me.rdoNone = New System.Windows.Forms.RadioButton()
+        Me.lstFields = New System.Windows.Forms.ListBox()
+        Me.FormPage = New C1.Win.C1Command.C1DockingTabPage()
+        Me.cmbForms = New System.Windows.Forms.ComboBox()
+        Me.lstControlType = New System.Windows.Forms.ComboBox()
+        Me.lstControls = New System.Windows.Forms.ListBox()
+        Me.chkDimctl = New System.Windows.Forms.CheckBox()
+        Me.chkDirectCtl = New System.Windows.Forms.CheckBox()
+        Me.MenuPage = New C1.Win.C1Command.C1DockingTabPage()
+        Me.MenuTree = New System.Windows.Forms.TreeView()
+        Me.chkMenuDim = New System.Windows.Forms.CheckBox()
+        Me.chkMenuDirect = New System.Windows.Forms.CheckBox()
+        Me.EventPage = New C1.Win.C1Command.C1DockingTabPage()
+        Me.lstEvents = New System.Windows.Forms.ListBox()
+        Me.VarsPage = New C1.Win.C1Command.C1DockingTabPage()
+        Me.lstVars = New System.Windows.Forms.ListBox()
+        Me.FunctionPage = New C1.Win.C1Command.C1DockingTabPage()
+        Me.lstFunctions = New System.Windows.Forms.ListBox()
         Me.Button6 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         Me.Editor.Dock = System.Windows.Forms.DockStyle.Fill
@@ -104,11 +141,81 @@ Partial Friend Class CodeHelpPanel
         Me.Editor.AcceptsTab = True
         Me.Editor.WordWrap = False
         Me.Editor.TabIndex = 0
+        Me.Editor.ContextMenuStrip = Me.EditMenu
+        'EditMenu
+        Me.CutMenuItem.Text = "剪切"
+        Me.CopyMenuItem.Text = "复制"
+        Me.PasteMenuItem.Text = "粘贴"
+        Me.UndoMenuItem.Text = "撤销"
+        Me.RedoMenuItem.Text = "重做"
+        Me.SelectAllMenuItem.Text = "全选"
+        Me.zhushiMenuItem.Text = "注释"
+        Me.UndozhushiMenuItem.Text = "取消注释"
+        Me.EditMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CutMenuItem, Me.CopyMenuItem, Me.PasteMenuItem, Me.ToolStripMenuItem1, Me.UndoMenuItem, Me.RedoMenuItem, Me.SelectAllMenuItem, Me.ToolStripSeparator1, Me.zhushiMenuItem, Me.UndozhushiMenuItem})
+        'FieldsPage: the table's columns, their names quoted as the option says
+        Me.cmbDataTables.Dock = System.Windows.Forms.DockStyle.Top
+        Me.cmbDataTables.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.rdoSingle.Text = "单引号"
+        Me.rdoDouble.Text = "双引号"
+        Me.rdoNone.Text = "无"
+        Me.rdoDouble.Checked = True
+        Me.rdoSingle.AutoSize = True
+        Me.rdoDouble.AutoSize = True
+        Me.rdoNone.AutoSize = True
+        Me.FlowLayoutPanel1.Controls.AddRange(New System.Windows.Forms.Control() {Me.rdoSingle, Me.rdoDouble, Me.rdoNone})
+        Me.FlowLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.FlowLayoutPanel1.Height = 48
+        Me.lstFields.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.FieldsPage.Controls.AddRange(New System.Windows.Forms.Control() {Me.lstFields, Me.FlowLayoutPanel1, Me.cmbDataTables})
+        Me.FieldsPage.Text = "字段"
+        'FormPage: the forms' controls, of the kind chosen
+        Me.cmbForms.Dock = System.Windows.Forms.DockStyle.Top
+        Me.cmbForms.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.lstControlType.Dock = System.Windows.Forms.DockStyle.Top
+        Me.lstControlType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.lstControls.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkDimctl.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.chkDimctl.Text = "声明变量"
+        Me.chkDirectCtl.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.chkDirectCtl.Text = "直接引用"
+        Me.FormPage.Controls.AddRange(New System.Windows.Forms.Control() {Me.lstControls, Me.chkDirectCtl, Me.chkDimctl, Me.lstControlType, Me.cmbForms})
+        Me.FormPage.Text = "窗口"
+        'MenuPage: the ribbon's tabs, groups and items
+        Me.MenuTree.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.chkMenuDim.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.chkMenuDim.Text = "声明变量"
+        Me.chkMenuDirect.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.chkMenuDirect.Text = "直接引用"
+        Me.MenuPage.Controls.AddRange(New System.Windows.Forms.Control() {Me.MenuTree, Me.chkMenuDirect, Me.chkMenuDim})
+        Me.MenuPage.Text = "菜单"
+        Me.lstEvents.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.EventPage.Controls.Add(Me.lstEvents)
+        Me.EventPage.Text = "事件"
+        Me.lstVars.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.VarsPage.Controls.Add(Me.lstVars)
+        Me.VarsPage.Text = "变量"
+        Me.lstFunctions.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.FunctionPage.Controls.Add(Me.lstFunctions)
+        Me.FunctionPage.Text = "函数"
+        Me.C1DockingTab1.TabPages.Add(Me.FieldsPage)
+        Me.C1DockingTab1.TabPages.Add(Me.FormPage)
+        Me.C1DockingTab1.TabPages.Add(Me.MenuPage)
+        Me.C1DockingTab1.TabPages.Add(Me.EventPage)
+        Me.C1DockingTab1.TabPages.Add(Me.VarsPage)
+        Me.C1DockingTab1.TabPages.Add(Me.FunctionPage)
+        Me.C1DockingTab1.Dock = System.Windows.Forms.DockStyle.Fill
+        'SplitContainer1: the editor beside the pages
+        Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainer1.Panel1.Controls.Add(Me.Editor)
+        Me.SplitContainer1.Panel2.Controls.Add(Me.C1DockingTab1)
+        Me.SplitContainer1.FixedPanel = System.Windows.Forms.FixedPanel.Panel2
+        Me.SplitContainer1.Size = New System.Drawing.Size(300, 174)
+        Me.SplitContainer1.SplitterDistance = 100
         Me.Button6.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Button6.Size = New System.Drawing.Size(300, 26)
         Me.Button6.TabIndex = 1
         Me.Button6.Text = "命令窗口"
-        Me.Controls.Add(Me.Editor)
+        Me.Controls.Add(Me.SplitContainer1)
         Me.Controls.Add(Me.Button6)
         Me.Size = New System.Drawing.Size(300, 200)
         Me.ResumeLayout(False)

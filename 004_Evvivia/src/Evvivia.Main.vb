@@ -93,4 +93,135 @@ Partial Friend Class CodeHelpPanel
     Private _configName As String
     Friend _rowsByName As Dictionary(Of String, DataRow)
 
+    Private Sub CutMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CutMenuItem.Click
+        Editor.Cut()
+    End Sub
+
+    Private Sub CopyMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyMenuItem.Click
+        Editor.Copy()
+    End Sub
+
+    Private Sub PasteMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PasteMenuItem.Click
+        Editor.Paste()
+    End Sub
+
+    Private Sub UndoMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click
+        Editor.Undo()
+    End Sub
+
+    Private Sub RedoMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RedoMenuItem.Click
+        Editor.Redo()
+    End Sub
+
+    Private Sub SelectAllMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SelectAllMenuItem.Click
+        Editor.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' 注释 / 取消注释: each line the selection touches gets the comment mark before its text, or loses
+    ''' the one it starts with; the lines stay selected.
+    ''' </summary>
+    Private Sub zhushiMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles zhushiMenuItem.Click, UndozhushiMenuItem.Click
+        Dim text As String = Editor.Text
+        Dim first As Integer = If(Editor.SelectionStart = 0, 0, text.LastIndexOf(vbLf, Editor.SelectionStart - 1) + 1)
+        Dim last As Integer = text.IndexOf(vbLf, Editor.SelectionStart + Math.Max(Editor.SelectionLength - 1, 0))
+        If last < 0 Then last = text.Length
+        Dim lines As String() = text.Substring(first, last - first).Split(vbLf)
+        For i As Integer = 0 To lines.Length - 1
+            Dim indent As Integer = lines(i).Length - lines(i).TrimStart().Length
+            If sender Is zhushiMenuItem Then
+                lines(i) = lines(i).Insert(indent, "'")
+            ElseIf lines(i).Substring(indent).StartsWith("'") Then
+                lines(i) = lines(i).Remove(indent, 1)
+            End If
+        Next
+        Editor.Select(first, last - first)
+        Editor.SelectedText = String.Join(vbLf, lines)
+        Editor.Select(first, Editor.SelectionStart - first)
+    End Sub
+
+    ''' <summary>Puts the code text at the editor's caret (over its selection).</summary>
+    Private Sub InsertCode(ByVal code As String)
+        Editor.SelectedText = code
+        Editor.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the pages from the open project: its tables, forms, ribbon, variables and shared
+    ''' functions, and the members of the argument e of the event edited (HelpID).
+    ''' </summary>
+    Private Sub CodeHelpPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        cmbDataTables.Items.AddRange(If(GlobalProperties.DataTables, New DataTableCollection).Select(Function(t) t.Name).ToArray())
+        cmbForms.Items.AddRange(If(GlobalProperties.Forms, New FormCollection).Select(Function(f) f.Name).ToArray())
+        Dim tabs = GlobalProperties.RibbonTabs
+        For i As Integer = 0 To If(tabs Is Nothing, 0, tabs.Count) - 1
+            Dim tab As C1.Win.C1Ribbon.RibbonTab = tabs(i)
+            Dim tabNode As TreeNode = MenuTree.Nodes.Add(tab.Text)
+            tabNode.Tag = "RibbonTabs(" & i & ")"
+            For Each g As C1.Win.C1Ribbon.RibbonGroup In tab.Groups
+                Dim groupNode As TreeNode = tabNode.Nodes.Add(g.Text)
+                groupNode.Tag = tabNode.Tag & ".Groups(""" & g.Name & """)"
+                For Each item As C1.Win.C1Ribbon.RibbonItem In g.Items
+                    groupNode.Nodes.Add(New TreeNode(If(item.Text, item.Name)) With {.Tag = groupNode.Tag & ".Items(""" & item.Name & """)", .Name = item.GetType().FullName})
+                Next
+            Next
+        Next
+        Dim vars As System.Data.DataTable = If(GlobalProperties.Vars.VariableTable Is Nothing, Nothing, GlobalProperties.Vars.VariableTable.BaseTable)
+        If vars IsNot Nothing Then lstVars.Items.AddRange(vars.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r("Name").ToString()).ToArray())
+        Dim sharedCode As Type = If(ScriptAssembly Is Nothing, Nothing, ScriptAssembly.GetType("SharedCode"))
+        If sharedCode IsNot Nothing Then lstFunctions.Items.AddRange(sharedCode.GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.DeclaredOnly).Select(Function(m) m.Name & "(" & String.Join(", ", m.GetParameters().Select(Function(p) p.Name)) & ")").ToArray())
+        Dim args As Type = If(HelpID Is Nothing, Nothing, GetType(CodeHelpPanel).Assembly.GetType("Evvivia." & HelpID & "EventArgs"))
+        If args IsNot Nothing Then lstEvents.Items.AddRange(args.GetProperties().Select(Function(p) "e." & p.Name).ToArray())
+    End Sub
+
+    Private Sub cmbDataTables_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDataTables.SelectedIndexChanged
+        lstFields.Items.Clear()
+        lstFields.Items.AddRange(GlobalProperties.DataTables(cmbDataTables.Text).DataCols.Select(Function(c) c.Name).ToArray())
+    End Sub
+
+    Private Sub lstFields_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstFields.DoubleClick
+        If lstFields.SelectedItem Is Nothing Then Return
+        Dim quote As String = If(rdoSingle.Checked, "'", If(rdoDouble.Checked, """", ""))
+        InsertCode(quote & lstFields.SelectedItem.ToString() & quote)
+    End Sub
+
+    ''' <summary>The kinds of the chosen form's controls, and its controls of the kind chosen.</summary>
+    Private Sub cmbForms_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbForms.SelectedIndexChanged, lstControlType.SelectedIndexChanged
+        Dim controls = GlobalProperties.Forms(cmbForms.Text).Controls
+        If sender Is cmbForms Then
+            lstControlType.Items.Clear()
+            lstControlType.Items.AddRange(controls.Select(Function(c) "WinForm." & c.GetType().Name).Distinct().ToArray())
+        End If
+        lstControls.Items.Clear()
+        lstControls.Items.AddRange(controls.Where(Function(c) lstControlType.Text = "" OrElse "WinForm." & c.GetType().Name = lstControlType.Text).Select(Function(c) c.Name).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The control as the project's code reaches it: declared in a variable of its kind (chkDimctl),
+    ''' referred to directly (chkDirectCtl), or its name.
+    ''' </summary>
+    Private Sub lstControls_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstControls.DoubleClick
+        If lstControls.SelectedItem Is Nothing Then Return
+        Dim name As String = lstControls.SelectedItem.ToString()
+        Dim ref As String = "Forms(""" & cmbForms.Text & """).Controls(""" & name & """)"
+        Dim kind As String = "WinForm." & GlobalProperties.Forms(cmbForms.Text).Controls(name).GetType().Name
+        InsertCode(If(chkDimctl.Checked, "Dim " & name & " As " & kind & " = " & ref, If(chkDirectCtl.Checked, ref, """" & name & """")))
+    End Sub
+
+    ''' <summary>A ribbon tab, group or item as lstControls puts a control (chkMenuDim, chkMenuDirect).</summary>
+    Private Sub MenuTree_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles MenuTree.NodeMouseDoubleClick
+        Dim kind As String = If(e.Node.Level = 0, "C1.Win.C1Ribbon.RibbonTab", If(e.Node.Level = 1, "C1.Win.C1Ribbon.RibbonGroup", e.Node.Name))
+        Dim name As String = If(e.Node.Level = 0, "tab" & e.Node.Index, e.Node.Tag.ToString().Split(""""c)(If(e.Node.Level = 1, 1, 3)))
+        InsertCode(If(chkMenuDim.Checked, "Dim " & name & " As " & kind & " = " & e.Node.Tag.ToString(), If(chkMenuDirect.Checked, e.Node.Tag.ToString(), """" & name & """")))
+    End Sub
+
+    Private Sub lstVars_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstVars.DoubleClick
+        If lstVars.SelectedItem IsNot Nothing Then InsertCode("Vars(""" & lstVars.SelectedItem.ToString() & """)")
+    End Sub
+
+    Private Sub lstEvents_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstEvents.DoubleClick, lstFunctions.DoubleClick
+        Dim list As ListBox = sender
+        If list.SelectedItem IsNot Nothing Then InsertCode(list.SelectedItem.ToString())
+    End Sub
+
 End Class
