@@ -204,6 +204,7 @@ Partial Friend Class CodeHelpPanel
         Me.C1DockingTab1.TabPages.Add(Me.VarsPage)
         Me.C1DockingTab1.TabPages.Add(Me.FunctionPage)
         Me.C1DockingTab1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.C1DockingTab1.MultiLine = True
         'SplitContainer1: the editor beside the pages
         Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer1.Panel1.Controls.Add(Me.Editor)

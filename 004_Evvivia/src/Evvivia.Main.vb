@@ -94,7 +94,8 @@ Partial Friend Class CodeHelpPanel
     Friend _rowsByName As Dictionary(Of String, DataRow)
 
     Private Sub CutMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CutMenuItem.Click
-        Editor.Cut()
+        Editor.Copy()
+        InsertCode("")
     End Sub
 
     Private Sub CopyMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyMenuItem.Click
@@ -102,15 +103,23 @@ Partial Friend Class CodeHelpPanel
     End Sub
 
     Private Sub PasteMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PasteMenuItem.Click
-        Editor.Paste()
+        InsertCode(Clipboard.GetText())
     End Sub
 
-    Private Sub UndoMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click
-        Editor.Undo()
-    End Sub
-
-    Private Sub RedoMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RedoMenuItem.Click
-        Editor.Redo()
+    ''' <summary>
+    ''' 撤销 / 重做: the last change the panel made (an entry of _undoList / _redoList) applied the other
+    ''' way and kept for the opposite command; the editor's own when there is none.
+    ''' </summary>
+    Private Sub UndoMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UndoMenuItem.Click, RedoMenuItem.Click
+        Dim list As List(Of UndoEntry) = If(sender Is UndoMenuItem, _undoList, _redoList)
+        If list.Count = 0 Then
+            If sender Is UndoMenuItem Then Editor.Undo() Else Editor.Redo()
+            Return
+        End If
+        Dim entry As UndoEntry = list(list.Count - 1)
+        list.RemoveAt(list.Count - 1)
+        entry.Undo(Editor)
+        If sender Is UndoMenuItem Then _redoList.Add(entry) Else _undoList.Add(entry)
     End Sub
 
     Private Sub SelectAllMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SelectAllMenuItem.Click
@@ -136,12 +145,14 @@ Partial Friend Class CodeHelpPanel
             End If
         Next
         Editor.Select(first, last - first)
-        Editor.SelectedText = String.Join(vbLf, lines)
+        InsertCode(String.Join(vbLf, lines))
         Editor.Select(first, Editor.SelectionStart - first)
     End Sub
 
-    ''' <summary>Puts the code text at the editor's caret (over its selection).</summary>
+    ''' <summary>Puts the code text at the editor's caret (over its selection), a change 撤销 takes back.</summary>
     Private Sub InsertCode(ByVal code As String)
+        _undoList.Add(New UndoEntry With {.SelectionStart = Editor.SelectionStart, .SelectionLength = code.Length, .OldText = Editor.SelectedText})
+        _redoList.Clear()
         Editor.SelectedText = code
         Editor.Focus()
     End Sub
@@ -151,13 +162,15 @@ Partial Friend Class CodeHelpPanel
     ''' functions, and the members of the argument e of the event edited (HelpID).
     ''' </summary>
     Private Sub CodeHelpPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        _undoList = New List(Of UndoEntry)
+        _redoList = New List(Of UndoEntry)
         cmbDataTables.Items.AddRange(If(GlobalProperties.DataTables, New DataTableCollection).Select(Function(t) t.Name).ToArray())
         cmbForms.Items.AddRange(If(GlobalProperties.Forms, New FormCollection).Select(Function(f) f.Name).ToArray())
         Dim tabs = GlobalProperties.RibbonTabs
         For i As Integer = 0 To If(tabs Is Nothing, 0, tabs.Count) - 1
             Dim tab As C1.Win.C1Ribbon.RibbonTab = tabs(i)
             Dim tabNode As TreeNode = MenuTree.Nodes.Add(tab.Text)
-            tabNode.Tag = "RibbonTabs(" & i & ")"
+            tabNode.Tag = "GlobalProperties.RibbonTabs(" & i & ")"
             For Each g As C1.Win.C1Ribbon.RibbonGroup In tab.Groups
                 Dim groupNode As TreeNode = tabNode.Nodes.Add(g.Text)
                 groupNode.Tag = tabNode.Tag & ".Groups(""" & g.Name & """)"
