@@ -159,7 +159,7 @@ Partial Friend Class CodeHelpPanel
 
     ''' <summary>
     ''' Fills the pages from the open project: its tables, forms, ribbon, variables and shared
-    ''' functions, and the members of the argument e of the event edited (HelpID).
+    ''' functions, and the members of the argument e of the event edited (its name the Tag).
     ''' </summary>
     Private Sub CodeHelpPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         _undoList = New List(Of UndoEntry)
@@ -183,7 +183,7 @@ Partial Friend Class CodeHelpPanel
         If vars IsNot Nothing Then lstVars.Items.AddRange(vars.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r("Name").ToString()).ToArray())
         Dim sharedCode As Type = If(ScriptAssembly Is Nothing, Nothing, ScriptAssembly.GetType("SharedCode"))
         If sharedCode IsNot Nothing Then lstFunctions.Items.AddRange(sharedCode.GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.DeclaredOnly).Select(Function(m) m.Name & "(" & String.Join(", ", m.GetParameters().Select(Function(p) p.Name)) & ")").ToArray())
-        Dim args As Type = If(HelpID Is Nothing, Nothing, GetType(CodeHelpPanel).Assembly.GetType("Evvivia." & HelpID & "EventArgs"))
+        Dim args As Type = If(Tag Is Nothing, Nothing, GetType(CodeHelpPanel).Assembly.GetType("Evvivia." & Tag.ToString() & "EventArgs"))
         If args IsNot Nothing Then lstEvents.Items.AddRange(args.GetProperties().Select(Function(p) "e." & p.Name).ToArray())
     End Sub
 
