@@ -49,10 +49,10 @@ Friend Module DeviceEvents
         AddHandler NetworkChange.NetworkAddressChanged, AddressOf AddressChanged
         Dim s As ProjectSettings = CurrentSettings
         If Not s.FWEnabled OrElse s.FWPath = "" Then Return
-        GlobalProperties.FileWatcher.Enabled = True
         GlobalProperties.FileWatcher.Path = s.FWPath
         GlobalProperties.FileWatcher.Filter = s.FWFilter
         If s.FWDelay > 0 Then GlobalProperties.FileWatcher.Delay = s.FWDelay
+        GlobalProperties.FileWatcher.Enabled = True
     End Sub
 
     ''' <summary>
