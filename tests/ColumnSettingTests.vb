@@ -32,7 +32,7 @@ Public Class ColumnSettingTests
     ''' <summary>
     ''' Currency with its own symbol, percent, a date format, the 逻辑格式 of a logical column added (its
     ''' cell drawn as text), an 输入掩码 (a letter refused, a digit taken) and the alignment of cells and
-    ''' header, each in force after the reopen.
+    ''' header, each in force after the reopen; the table is still previewed.
     ''' </summary>
     <Fact>
     Public Sub FormatsMaskAndAlignmentAreInForce()
@@ -77,6 +77,11 @@ Public Class ColumnSettingTests
         JobFormTests.Raise(box, "OnKeyPress", digit)
         Assert.True(letter.Handled)
         Assert.False(digit.Handled)
+        ' the logical column's empty cells are printed as nothing
+        GlobalProperties.CurrentTable = t
+        Dim pages As List(Of Image) = PrintTests.PreviewPages()
+        JobFormTests.Answering(DialogResult.OK, Sub() CommandMenuTests.ClickEntry(_form, "数据表", "打印预览"))
+        Assert.NotEmpty(pages)
     End Sub
 
     ''' <summary>禁止重复: a work-order number typed again is refused with a message, the cell keeps its value.</summary>

@@ -146,7 +146,7 @@ Friend Class PrintRenderer
         CurRow = 0
         While CurRow < _pageCount
             For cc As Integer = 0 To _columnNames.Count - 1
-                _workTable.Cells(CurRow + 1, cc).Text = CStr(If(t(CurRow, t.Cols(_columnNames(cc)).Index, True), ""))
+                _workTable.Cells(CurRow + 1, cc).Text = Convert.ToString(t(CurRow, t.Cols(_columnNames(cc)).Index, True))
             Next
             If CurRow Mod 20 = 0 Then
                 _progressForm.Message = String.Format("正在处理第 {0} 行，共 {1} 行", CurRow + 1, _pageCount)
