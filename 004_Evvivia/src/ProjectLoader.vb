@@ -799,7 +799,7 @@ Friend Module ProjectLoader
             Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString()}
             For Each groupRow As System.Data.DataRow In children(tabRow("Id").ToString())
                 Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = groupRow("Name").ToString(), .Text = groupRow("Text").ToString()}
-                Dim mouseEnter As MethodInfo = Handler(code, "MouseEnter_" & groupRow("Id").ToString())
+                Dim mouseEnter As MethodInfo = ItemHandler(code, "MouseEnter_" & groupRow("Id").ToString())
                 Dim groupWrapper As New RibbonMenu.Group(group)
                 If mouseEnter IsNot Nothing Then AddHandler group.MouseEnter, Sub() RunUserCode(mouseEnter, New RibbonGroupEventArgs(groupWrapper))
                 For Each itemRow As System.Data.DataRow In children(groupRow("Id").ToString())
@@ -868,7 +868,7 @@ Friend Module ProjectLoader
     ''' part the command's action (CommandHandler). A box shows the row's text as its caption (Label);
     ''' the kept icons are shown; the change of a box, check box or toggle button runs its
     ''' SelectedIndexChanged_, TextChanged_, CheckedChanged_, PressedChanged_ or ValueChanged_ and the
-    ''' id with its own args. The part's handler, else the designer's event code, runs.
+    ''' id with its own args, a combo box's list dropping down or closing DropDown_ or DropDownClosed_. The part's handler, else the designer's event code, runs.
     ''' </summary>
     Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
         Dim id As String = row("Id").ToString()
@@ -951,13 +951,16 @@ Friend Module ProjectLoader
                 Dim commandHandler As New CommandHandler(item)
             End If
         End If
-        Dim changed As MethodInfo = ItemHandler(code, If(TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox, "SelectedIndexChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox, "TextChanged",
+        Dim changed As MethodInfo = ItemHandler(code, If(TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox OrElse TypeOf item Is C1.Win.C1Ribbon.RibbonFontComboBox, "SelectedIndexChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox, "TextChanged",
             If(TypeOf item Is C1.Win.C1Ribbon.RibbonCheckBox, "CheckedChanged", If(TypeOf item Is C1.Win.C1Ribbon.RibbonToggleButton, "PressedChanged", "ValueChanged")))) & "_" & id)
         If changed IsNot Nothing Then
             Select Case True
                 Case TypeOf item Is C1.Win.C1Ribbon.RibbonComboBox
                     Dim box As C1.Win.C1Ribbon.RibbonComboBox = item
                     AddHandler box.SelectedIndexChanged, Sub() RunUserCode(changed, New RibbonComboBoxEventArgs(New RibbonMenu.ComboBox With {._nativeItem = box, .RibbonComboBox = box, .Text = box.Text, .Label = box.Label}))
+                Case TypeOf item Is C1.Win.C1Ribbon.RibbonFontComboBox
+                    Dim box As C1.Win.C1Ribbon.RibbonFontComboBox = item
+                    AddHandler box.SelectedIndexChanged, Sub() RunUserCode(changed, New RibbonFontComboBoxEventArgs(New RibbonMenu.FontComboBox With {._nativeItem = box, .RibbonFontComboBox = box, .Text = box.Text, .Label = box.Label}))
                 Case TypeOf item Is C1.Win.C1Ribbon.RibbonTextBox
                     Dim box As C1.Win.C1Ribbon.RibbonTextBox = item
                     AddHandler box.TextChanged, Sub() RunUserCode(changed, New RibbonTextBoxEventArgs(New RibbonMenu.TextBox(box) With {.Text = box.Text, .Label = box.Label}))
@@ -975,6 +978,10 @@ Friend Module ProjectLoader
                     AddHandler box.ValueChanged, Sub() RunUserCode(changed, New RibbonDatePickerEventArgs(New RibbonMenu.DatePicker With {._nativeItem = box, .RibbonDatePicker = box, .value = If(box.ValueIsNull, Nothing, CObj(box.Value)), .Label = box.Label}))
             End Select
         End If
+        Dim combo As C1.Win.C1Ribbon.RibbonComboBox = TryCast(item, C1.Win.C1Ribbon.RibbonComboBox)
+        Dim dropDown As MethodInfo = ItemHandler(code, "DropDown_" & id), dropDownClosed As MethodInfo = ItemHandler(code, "DropDownClosed_" & id)
+        If combo IsNot Nothing AndAlso dropDown IsNot Nothing Then AddHandler combo.DropDown, Sub() RunUserCode(dropDown, New RibbonComboBoxEventArgs(New RibbonMenu.ComboBox With {._nativeItem = combo, .RibbonComboBox = combo, .Text = combo.Text, .Label = combo.Label}))
+        If combo IsNot Nothing AndAlso dropDownClosed IsNot Nothing Then AddHandler combo.DropDownClosed, Sub() RunUserCode(dropDownClosed, New RibbonComboBoxEventArgs(New RibbonMenu.ComboBox With {._nativeItem = combo, .RibbonComboBox = combo, .Text = combo.Text, .Label = combo.Label}))
         Return item
     End Function
 

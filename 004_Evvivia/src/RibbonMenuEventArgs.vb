@@ -126,6 +126,9 @@ Public Class RibbonProgressBarEventArgs
     Private e As RibbonMenu.ProgressBar
 End Class
 Public Class RibbonFontComboBoxEventArgs
+    Friend Sub New(ByVal fontComboBox As RibbonMenu.FontComboBox)
+        e = fontComboBox
+    End Sub
     Public ReadOnly Property FontComboBox() As RibbonMenu.FontComboBox
         Get
             Return e

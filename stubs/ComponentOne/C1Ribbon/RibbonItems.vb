@@ -196,6 +196,8 @@ Namespace C1.Win.C1Ribbon
         Public ReadOnly Property Items As New RibbonItemCollection
 
         Public Event SelectedIndexChanged As EventHandler
+        Public Event DropDown As EventHandler
+        Public Event DropDownClosed As EventHandler
 
         ' Choosing an entry sets Text.
         Friend Overrides Function CreateToolItem() As ToolStripItem
@@ -205,7 +207,11 @@ Namespace C1.Win.C1Ribbon
                            box.Items.AddRange(Items.Select(Function(i) CObj(i.Text)).ToArray())
                        End Sub
             fill()
-            AddHandler box.DropDown, Sub() fill()
+            AddHandler box.DropDown, Sub()
+                                         fill()
+                                         RaiseEvent DropDown(Me, EventArgs.Empty)
+                                     End Sub
+            AddHandler box.DropDownClosed, Sub() RaiseEvent DropDownClosed(Me, EventArgs.Empty)
             AddHandler box.SelectedIndexChanged, Sub()
                                                      If box.SelectedIndex < 0 Then Return
                                                      Text = box.Text
@@ -218,9 +224,16 @@ Namespace C1.Win.C1Ribbon
     Public Class RibbonFontComboBox
         Inherits RibbonItem
 
+        Public Event SelectedIndexChanged As EventHandler
+
+        ' Choosing a font sets Text.
         Friend Overrides Function CreateToolItem() As ToolStripItem
             Dim box As New ToolStripComboBox()
             box.Items.AddRange(FontFamily.Families.Select(Function(f) f.Name).ToArray())
+            AddHandler box.SelectedIndexChanged, Sub()
+                                                     Text = box.Text
+                                                     RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
+                                                 End Sub
             Return box
         End Function
     End Class
