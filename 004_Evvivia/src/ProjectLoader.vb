@@ -788,7 +788,8 @@ Friend Module ProjectLoader
     ''' Builds the ribbon rows (Type a RibbonItemTypeEnum: tabs, their groups, the groups' items of
     ''' their kind, in the order of Sort) into the main window's ribbon, and the context menus
     ''' (ContextMenus: a ContextMenu row, its commands and command menus); a click runs Click_ and
-    ''' the item's id, the mouse entering a group MouseEnter_ and its id.
+    ''' the item's id, the mouse entering a group MouseEnter_ and its id, a tab's selection SelectTab_
+    ''' and its id (and DeselectTab_ of the tab left).
     ''' </summary>
     Private Sub BuildRibbon(ByVal form As frmMain, ByVal rows As System.Data.DataTable, ByVal code As Type)
         RibbonRows = rows
@@ -796,7 +797,7 @@ Friend Module ProjectLoader
         Dim children = Function(parent As String) rows.Select("[Parent] = '" & parent & "'", "Sort")
         Dim first As C1.Win.C1Ribbon.RibbonTab = Nothing
         For Each tabRow As System.Data.DataRow In children("").Where(Function(r) CInt(r("Type")) = RibbonItemTypeEnum.Tab)
-            Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString()}
+            Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString(), .UserData = tabRow("Id").ToString()}
             For Each groupRow As System.Data.DataRow In children(tabRow("Id").ToString())
                 Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = groupRow("Name").ToString(), .Text = groupRow("Text").ToString()}
                 Dim mouseEnter As MethodInfo = ItemHandler(code, "MouseEnter_" & groupRow("Id").ToString())
@@ -810,6 +811,8 @@ Friend Module ProjectLoader
             form.RibbonMenuStrip1.Tabs.Add(tab)
             If first Is Nothing Then first = tab
         Next
+        RemoveHandler form.RibbonMenuStrip1.SelectedTabChanged, AddressOf RibbonTabChanged
+        AddHandler form.RibbonMenuStrip1.SelectedTabChanged, AddressOf RibbonTabChanged
         If first IsNot Nothing Then form.RibbonMenuStrip1.SelectedTab = first
         C1ContextMenus.Clear()
         For Each menuRow As System.Data.DataRow In children("").Where(Function(r) CInt(r("Type")) = RibbonItemTypeEnum.ContextMenu)
@@ -819,6 +822,20 @@ Friend Module ProjectLoader
             If popup IsNot Nothing Then AddHandler menu.Popup, Sub() RunUserCode(popup, New ContextMenuEventArgs(wrapper))
             C1ContextMenus(menu.Name) = menu
         Next
+    End Sub
+
+    Private SelectedRibbonTab As C1.Win.C1Ribbon.RibbonTab
+
+    ''' <summary>
+    ''' The tab left runs its DeselectTab_ and its id, the tab selected its SelectTab_, with their own args.
+    ''' </summary>
+    Private Sub RibbonTabChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim selected As C1.Win.C1Ribbon.RibbonTab = DirectCast(sender, C1.Win.C1Ribbon.C1Ribbon).SelectedTab
+        For Each t In {("DeselectTab_", SelectedRibbonTab), ("SelectTab_", selected)}
+            Dim handler As MethodInfo = If(t.Item2 Is Nothing, Nothing, ItemHandler(RibbonCode, t.Item1 & CStr(t.Item2.UserData)))
+            If handler IsNot Nothing Then RunUserCode(handler, New RibbonTabEventArgs(New RibbonMenu.Tab With {.RibbonTab = t.Item2}))
+        Next
+        SelectedRibbonTab = selected
     End Sub
 
     ''' <summary>

@@ -54,13 +54,18 @@ Namespace C1.Win.C1Ribbon
         ' Shown before the tab buttons.
         Public Property ApplicationMenu As RibbonApplicationMenu
 
+        Public Event SelectedTabChanged As EventHandler
+
+        ' Setting another tab raises SelectedTabChanged.
         Public Property SelectedTab As RibbonTab
             Get
                 Return _selected
             End Get
             Set(value As RibbonTab)
+                Dim changed As Boolean = value IsNot _selected
                 _selected = value
                 Rebuild()
+                If changed Then RaiseEvent SelectedTabChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
