@@ -137,12 +137,13 @@ Public Class RibbonDesignerTests
     End Sub
 
     ''' <summary>
-    ''' A font combo box's choice, a combo box's list dropping down, a tab left and selected and the
-    ''' mouse entering a group run the code written on the designer's 事件 page with their own args.
+    ''' A font combo box's choice, the lists of a combo box, menu button and split button dropping
+    ''' down, a tab left and selected and the mouse entering a group run the code written on the designer's 事件 page with their own args.
     ''' </summary>
     <Fact>
     Public Sub FontChoiceDropDownTabSelectionAndGroupEnteringRunTheDesignersCode()
-        Scalar("INSERT INTO SysRibbon VALUES ('rf000001', 'g0000004', 15, 'Font1', '字体', 10), ('rc000001', 'g0000004', 13, 'Combo1', '型号', 11), ('rc000002', 'rc000001', 10, 'A', '甲', 1)")
+        Scalar("INSERT INTO SysRibbon VALUES ('rf000001', 'g0000004', 15, 'Font1', '字体', 10), ('rc000001', 'g0000004', 13, 'Combo1', '型号', 11), ('rc000002', 'rc000001', 10, 'A', '甲', 1)," &
+               " ('rm000001', 'g0000004', 17, 'Menu1', '菜单一', 12), ('rm000002', 'rm000001', 10, 'M', '子一', 1), ('rs000001', 'g0000004', 19, 'Split1', '拆分一', 13)")
         ProjectLoader.CloseProject(_form)
         ProjectLoader.OpenProject(_form, _file)
         Dim group As System.Data.DataRow = ProjectLoader.RibbonRows.Select("Id = 'g0000004'")(0), tab As String = ProjectLoader.RibbonRows.Select("Id = '" & group("Parent").ToString() & "'")(0)("Text").ToString()
@@ -150,7 +151,8 @@ Public Class RibbonDesignerTests
         Using d As New RibbonItemsForm(False) With {.DataTable = ProjectLoader.RibbonRows.Copy()}
             d.Show()
             For Each c In {({"字体", "SelectedIndexChanged", "RibbonMenu.StatusBar.Message1 = e.FontComboBox.Label & "":"" & e.FontComboBox.Text"}),
-                           ({"型号", "DropDown", "RibbonMenu.StatusBar.Message2 = ""下拉 "" & e.ComboBox.Label"}), ({groupText, "MouseEnter", "RibbonMenu.StatusBar.Message3 &= ""进入 "" & e.Group.Name"}),
+                           ({"型号", "DropDown", "RibbonMenu.StatusBar.Message2 &= ""下拉 "" & e.ComboBox.Label"}),
+                           ({"菜单一", "DropDown", "RibbonMenu.StatusBar.Message2 &= "";"" & e.MenuButton.Text"}), ({"拆分一", "DropDown", "RibbonMenu.StatusBar.Message2 &= "";"" & e.SplitButton.Text"}), ({groupText, "MouseEnter", "RibbonMenu.StatusBar.Message3 &= ""进入 "" & e.Group.Name"}),
                            ({tab, "SelectTab", "RibbonMenu.StatusBar.Message3 &= If(e.Tab Is Nothing, """", ""选择;"")"}), ({tab, "DeselectTab", "RibbonMenu.StatusBar.Message3 &= ""离开;"""})}
                 SelectRow(d, c(0))
                 EventCodeTests.ChooseEvent(d.PropertyGrid2, c(1))
@@ -159,16 +161,21 @@ Public Class RibbonDesignerTests
             d.btnOK.PerformClick()
         End Using
         Application.DoEvents()
+        RibbonMenu.StatusBar.Message2 = ""
         Dim boxes As List(Of ToolStripComboBox) = ProjectTests.AllControls(_form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripComboBox)()).ToList()
         Dim font As ToolStripComboBox = boxes.First(Function(b) b.Items.Count > 1)
         font.SelectedIndex = 0
         boxes.First(Function(b) b.Items.Count = 1).ComboBox.DroppedDown = True
+        For Each b As ToolStripDropDownItem In ProjectTests.AllControls(_form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownItem)()).Where(Function(i) i.Text = "菜单一" OrElse i.Text = "拆分一").ToList()
+            b.ShowDropDown()
+            b.HideDropDown()
+        Next
         RibbonMenu.StatusBar.Message3 = ""
         _form.RibbonMenuStrip1.SelectedTab = _form.RibbonTab1
         ProjectTests.AllControls(_form.RibbonMenuStrip1).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripButton)()).First(Function(b) b.Text = tab).PerformClick()
         Dim panel As Control = ProjectTests.AllControls(_form.RibbonMenuStrip1).OfType(Of Label)().First(Function(l) l.Text = groupText).Parent
         JobFormTests.Raise(panel, "OnMouseEnter", EventArgs.Empty)
-        Assert.Equal(("字体:" & font.Text, "下拉 型号", "离开;选择;进入 " & groupName), (RibbonMenu.StatusBar.Message1, RibbonMenu.StatusBar.Message2, RibbonMenu.StatusBar.Message3))
+        Assert.Equal(("字体:" & font.Text, "下拉 型号;菜单一;拆分一", "离开;选择;进入 " & groupName), (RibbonMenu.StatusBar.Message1, RibbonMenu.StatusBar.Message2, RibbonMenu.StatusBar.Message3))
         Assert.True(Errors = "", Errors)
     End Sub
 End Class

@@ -60,6 +60,9 @@ Public Class RibbonColorPickerEventArgs
     Private e As RibbonMenu.ColorPicker
 End Class
 Public Class RibbonSplitButtonEventArgs
+    Friend Sub New(ByVal splitButton As RibbonMenu.SplitButton)
+        e = splitButton
+    End Sub
     Public ReadOnly Property SplitButton() As RibbonMenu.SplitButton
         Get
             Return e
@@ -149,6 +152,9 @@ Public Class RibbonComboBoxEventArgs
     Private e As RibbonMenu.ComboBox
 End Class
 Public Class RibbonMenuButtonEventArgs
+    Friend Sub New(ByVal menuButton As RibbonMenu.MenuButton)
+        e = menuButton
+    End Sub
     Public ReadOnly Property MenuButton() As RibbonMenu.MenuButton
         Get
             Return e

@@ -415,17 +415,20 @@ Namespace C1.Win.C1Ribbon
 
         Public ReadOnly Property Items As New RibbonItemCollection
 
+        Public Event DropDown As EventHandler
+
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return DropDownOf(New ToolStripSplitButton(), Items)
+            Return DropDownOf(New ToolStripSplitButton(), Items, Sub() RaiseEvent DropDown(Me, EventArgs.Empty))
         End Function
 
-        ' The drop-down lists the items' tool items as it opens.
-        Friend Shared Function DropDownOf(button As ToolStripDropDownItem, items As RibbonItemCollection) As ToolStripItem
+        ' The drop-down lists the items' tool items as it opens (then DropDown is raised).
+        Friend Shared Function DropDownOf(button As ToolStripDropDownItem, items As RibbonItemCollection, opened As Action) As ToolStripItem
             AddHandler button.DropDownOpening, Sub()
                                                    button.DropDownItems.Clear()
                                                    For Each it In items
                                                        button.DropDownItems.Add(it.ToolItem)
                                                    Next
+                                                   opened()
                                                End Sub
             button.DropDownItems.Add(New ToolStripSeparator())
             Return button
@@ -438,8 +441,10 @@ Namespace C1.Win.C1Ribbon
 
         Public ReadOnly Property Items As New RibbonItemCollection
 
+        Public Event DropDown As EventHandler
+
         Friend Overrides Function CreateToolItem() As ToolStripItem
-            Return RibbonSplitButton.DropDownOf(New ToolStripDropDownButton(), Items)
+            Return RibbonSplitButton.DropDownOf(New ToolStripDropDownButton(), Items, Sub() RaiseEvent DropDown(Me, EventArgs.Empty))
         End Function
     End Class
 
