@@ -137,8 +137,9 @@ Public Class RibbonDesignerTests
     End Sub
 
     ''' <summary>
-    ''' A font combo box's choice, the lists of a combo box, menu button and split button dropping
-    ''' down, a tab left and selected and the mouse entering a group run the code written on the designer's 事件 page with their own args.
+    ''' A font combo box's choice and closed list, the lists of a combo box, menu button and split
+    ''' button dropping down, a tab left and selected and the mouse entering a group run the code
+    ''' written on the designer's 事件 page with their own args.
     ''' </summary>
     <Fact>
     Public Sub FontChoiceDropDownTabSelectionAndGroupEnteringRunTheDesignersCode()
@@ -151,7 +152,7 @@ Public Class RibbonDesignerTests
         Using d As New RibbonItemsForm(False) With {.DataTable = ProjectLoader.RibbonRows.Copy()}
             d.Show()
             For Each c In {({"字体", "SelectedIndexChanged", "RibbonMenu.StatusBar.Message1 = e.FontComboBox.Label & "":"" & e.FontComboBox.Text"}),
-                           ({"型号", "DropDown", "RibbonMenu.StatusBar.Message2 &= ""下拉 "" & e.ComboBox.Label"}),
+                           ({"字体", "DropDownClosed", "RibbonMenu.StatusBar.Message2 &= e.FontComboBox.Label & "";"""}), ({"型号", "DropDown", "RibbonMenu.StatusBar.Message2 &= ""下拉 "" & e.ComboBox.Label"}),
                            ({"菜单一", "DropDown", "RibbonMenu.StatusBar.Message2 &= "";"" & e.MenuButton.Text"}), ({"拆分一", "DropDown", "RibbonMenu.StatusBar.Message2 &= "";"" & e.SplitButton.Text"}), ({groupText, "MouseEnter", "RibbonMenu.StatusBar.Message3 &= ""进入 "" & e.Group.Name"}),
                            ({tab, "SelectTab", "RibbonMenu.StatusBar.Message3 &= If(e.Tab Is Nothing, """", ""选择;"")"}), ({tab, "DeselectTab", "RibbonMenu.StatusBar.Message3 &= ""离开;"""})}
                 SelectRow(d, c(0))
@@ -165,7 +166,10 @@ Public Class RibbonDesignerTests
         Dim boxes As List(Of ToolStripComboBox) = ProjectTests.AllControls(_form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripComboBox)()).ToList()
         Dim font As ToolStripComboBox = boxes.First(Function(b) b.Items.Count > 1)
         font.SelectedIndex = 0
-        boxes.First(Function(b) b.Items.Count = 1).ComboBox.DroppedDown = True
+        For Each box As ToolStripComboBox In {font, boxes.First(Function(b) b.Items.Count = 1)}
+            box.ComboBox.DroppedDown = True
+            box.ComboBox.DroppedDown = False
+        Next
         For Each b As ToolStripDropDownItem In ProjectTests.AllControls(_form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownItem)()).Where(Function(i) i.Text = "菜单一" OrElse i.Text = "拆分一").ToList()
             b.ShowDropDown()
             b.HideDropDown()
@@ -175,7 +179,7 @@ Public Class RibbonDesignerTests
         ProjectTests.AllControls(_form.RibbonMenuStrip1).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripButton)()).First(Function(b) b.Text = tab).PerformClick()
         Dim panel As Control = ProjectTests.AllControls(_form.RibbonMenuStrip1).OfType(Of Label)().First(Function(l) l.Text = groupText).Parent
         JobFormTests.Raise(panel, "OnMouseEnter", EventArgs.Empty)
-        Assert.Equal(("字体:" & font.Text, "下拉 型号;菜单一;拆分一", "离开;选择;进入 " & groupName), (RibbonMenu.StatusBar.Message1, RibbonMenu.StatusBar.Message2, RibbonMenu.StatusBar.Message3))
+        Assert.Equal(("字体:" & font.Text, "字体;下拉 型号;菜单一;拆分一", "离开;选择;进入 " & groupName), (RibbonMenu.StatusBar.Message1, RibbonMenu.StatusBar.Message2, RibbonMenu.StatusBar.Message3))
         Assert.True(Errors = "", Errors)
     End Sub
 End Class

@@ -885,7 +885,7 @@ Friend Module ProjectLoader
     ''' part the command's action (CommandHandler). A box shows the row's text as its caption (Label);
     ''' the kept icons are shown; the change of a box, check box or toggle button runs its
     ''' SelectedIndexChanged_, TextChanged_, CheckedChanged_, PressedChanged_ or ValueChanged_ and the
-    ''' id with its own args, a combo box's list dropping down or closing DropDown_ or DropDownClosed_,
+    ''' id with its own args, a (font) combo box's list dropping down or closing DropDown_ or DropDownClosed_,
     ''' a menu or split button's DropDown_. The part's handler, else the designer's event code, runs.
     ''' </summary>
     Private Function NewRibbonItem(ByVal form As frmMain, ByVal row As System.Data.DataRow, ByVal children As Func(Of String, System.Data.DataRow()), ByVal code As Type) As C1.Win.C1Ribbon.RibbonItem
@@ -1000,6 +1000,10 @@ Friend Module ProjectLoader
         Dim dropDown As MethodInfo = ItemHandler(code, "DropDown_" & id), dropDownClosed As MethodInfo = ItemHandler(code, "DropDownClosed_" & id)
         If combo IsNot Nothing AndAlso dropDown IsNot Nothing Then AddHandler combo.DropDown, Sub() RunUserCode(dropDown, New RibbonComboBoxEventArgs(New RibbonMenu.ComboBox With {._nativeItem = combo, .RibbonComboBox = combo, .Text = combo.Text, .Label = combo.Label}))
         If combo IsNot Nothing AndAlso dropDownClosed IsNot Nothing Then AddHandler combo.DropDownClosed, Sub() RunUserCode(dropDownClosed, New RibbonComboBoxEventArgs(New RibbonMenu.ComboBox With {._nativeItem = combo, .RibbonComboBox = combo, .Text = combo.Text, .Label = combo.Label}))
+        Dim font As C1.Win.C1Ribbon.RibbonFontComboBox = TryCast(item, C1.Win.C1Ribbon.RibbonFontComboBox)
+        Dim fontArgs = Function() New RibbonFontComboBoxEventArgs(New RibbonMenu.FontComboBox With {._nativeItem = font, .RibbonFontComboBox = font, .Text = font.Text, .Label = font.Label})
+        If font IsNot Nothing AndAlso dropDown IsNot Nothing Then AddHandler font.DropDown, Sub() RunUserCode(dropDown, fontArgs())
+        If font IsNot Nothing AndAlso dropDownClosed IsNot Nothing Then AddHandler font.DropDownClosed, Sub() RunUserCode(dropDownClosed, fontArgs())
         Dim split As C1.Win.C1Ribbon.RibbonSplitButton = TryCast(item, C1.Win.C1Ribbon.RibbonSplitButton), menu As C1.Win.C1Ribbon.RibbonMenu = TryCast(item, C1.Win.C1Ribbon.RibbonMenu)
         If split IsNot Nothing AndAlso dropDown IsNot Nothing Then AddHandler split.DropDown, Sub() RunUserCode(dropDown, New RibbonSplitButtonEventArgs(New RibbonMenu.SplitButton With {._nativeItem = split, .RibbonSplitButton = split, .Text = split.Text}))
         If menu IsNot Nothing AndAlso dropDown IsNot Nothing Then AddHandler menu.DropDown, Sub() RunUserCode(dropDown, New RibbonMenuButtonEventArgs(New RibbonMenu.MenuButton With {._nativeItem = menu, .RibbonMenu = menu, .Text = menu.Text}))

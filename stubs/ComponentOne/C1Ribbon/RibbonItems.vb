@@ -225,11 +225,15 @@ Namespace C1.Win.C1Ribbon
         Inherits RibbonItem
 
         Public Event SelectedIndexChanged As EventHandler
+        Public Event DropDown As EventHandler
+        Public Event DropDownClosed As EventHandler
 
         ' Choosing a font sets Text.
         Friend Overrides Function CreateToolItem() As ToolStripItem
             Dim box As New ToolStripComboBox()
             box.Items.AddRange(FontFamily.Families.Select(Function(f) f.Name).ToArray())
+            AddHandler box.DropDown, Sub() RaiseEvent DropDown(Me, EventArgs.Empty)
+            AddHandler box.DropDownClosed, Sub() RaiseEvent DropDownClosed(Me, EventArgs.Empty)
             AddHandler box.SelectedIndexChanged, Sub()
                                                      Text = box.Text
                                                      RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
