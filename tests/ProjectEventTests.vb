@@ -218,6 +218,45 @@ Public Class ProjectEventTests
         Assert.Equal("", Errors)
     End Sub
 
+    ''' <summary>
+    ''' The work-order form's events kept as the designer keeps them: its picker's DropDownOpening
+    ''' (Cancel keeps it closed), DropDownOpened and DropDownClosed, a bound box's DataFormat and
+    ''' DataParse (the value shown and the value written), and a 全局事件 of the form run by a control.
+    ''' </summary>
+    <Fact>
+    Public Sub DropDownBindingAndGlobalEventsRun()
+        WriteCode(SharedCode)
+        Dim rows As Data.DataTable = ProjectLoader.FormRows()
+        Dim save = Sub(e As String, filter As String, code As String) SaveConfigValue(ProjectCode.ObjectEventPrefix & e & "_" & rows.Select(filter)(0)("Id").ToString(), code)
+        Const Picker As String = "Type = 229 AND Name = '产品种类列表'", Box As String = "Form = '日常工作窗口' AND Name = 'TextBox18'"
+        save("DropDownOpening", Picker, "e.Cancel = Seen = """" : Seen &= ""opening;""")
+        save("DropDownOpened", Picker, "Seen &= ""opened;""")
+        save("DropDownClosed", Picker, "Seen &= ""closed "" & e.Selected & "";""")
+        save("DataFormat", Box, "e.Value = ""客户"" & e.Value")
+        save("DataParse", Box, "e.Value = CStr(e.Value).Replace(""客户"", """")")
+        save("DoubleClick", "Type = 229 AND Name = '日常工作窗口'", "Seen &= ""double;""")
+        Reopen()
+        GlobalProperties.Forms("日常工作窗口").Show()
+        Application.DoEvents()
+        Dim drop As WinForm.DropDownBox = FormTests.Ctl("日常工作窗口", "DropBox5")
+        drop.BaseControl.OpenDropDown()
+        Application.DoEvents()
+        Assert.False(GlobalProperties.Forms("产品种类列表").Opened)
+        drop.BaseControl.OpenDropDown()
+        Application.DoEvents()
+        drop.BaseControl.CloseDropDown()
+        Dim t As Table = GlobalProperties.Tables("维修工单")
+        t.Position = 1
+        Dim text As WinForm.TextBox = FormTests.Ctl("日常工作窗口", "TextBox18")
+        Assert.Equal("客户" & t.Current("客户姓名"), text.Text)
+        text.Value = "客户李四"
+        Assert.Equal("李四", t.Current("客户姓名"))
+        JobFormTests.Raise(text.BaseControl, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal("opening;opening;opened;closed False;double;", Seen())
+        GlobalProperties.Forms("日常工作窗口").Close()
+        Assert.Equal("", Errors)
+    End Sub
+
 #End Region
 
 #Region "5. device events reach the project's code"

@@ -507,7 +507,7 @@ Friend Module ProjectLoader
             Dim parent() As String = r("Parent").ToString().Split("."c)
             If parent.Length = 2 Then DirectCast(controls.First(Function(p) p.Name = parent(0)), WinForm.TabControl).BaseControl.TabPages(CInt(parent(1))).Controls.Add(c.BaseControl)
             Dim field() As String = r("BindingField").ToString().Split("."c)
-            If field.Length = 2 Then BindField(f, c, field(0), field(1))
+            If field.Length = 2 Then BindField(f, c, field(0), field(1), handlers(r("Id").ToString()))
             ' A TreeView's Text names a table, the columns of its levels and (a part with "=") the filter of
             ' its rows: the tree shows them at each load.
             Dim tree() As String = If(TypeOf c Is WinForm.TreeView, r("Text").ToString().Split("|"c), {})
@@ -521,12 +521,18 @@ Friend Module ProjectLoader
         f.Build(controls)
         For Each m As MethodInfo In handlers(formRow("Id").ToString())
             Dim method As MethodInfo = m
-            Select Case m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+            ' The form's 全局事件 (FormProperty) run for each of its controls that has the event.
+            Dim ev As String = m.Name.Substring(0, m.Name.LastIndexOf("_"c))
+            If System.ComponentModel.TypeDescriptor.GetProperties(GetType(FormProperty))(ev)?.Category = "全局事件" Then controls.Where(Function(c) c.BaseControl.GetType().GetEvent(ev) IsNot Nothing).ToList().ForEach(Sub(c) BindControlEvent(f, c, method))
+            Select Case ev
                 Case "AfterLoad" : AddHandler f.AfterLoad, Sub(e) RunUserCode(method, e)
                 Case "BeforeClose" : AddHandler f.BeforeClose, Sub(e) RunUserCode(method, e)
                 Case "AfterClose" : AddHandler f.AfterClose, Sub(e) RunUserCode(method, e)
                 Case "Click" : AddHandler f.Pane.Click, Sub() RunUserCode(method, New ControlEventArgs(f.Pane, f))
                 Case "TimerTick" : AddHandler f.TimerTick, Sub(e) RunUserCode(method, e)
+                Case "DropDownOpening" : AddHandler f.DropDownOpening, Sub(e) RunUserCode(method, e)
+                Case "DropDownOpened" : AddHandler f.DropDownOpened, Sub(e) RunUserCode(method, e)
+                Case "DropDownClosed" : AddHandler f.DropDownClosed, Sub(e) RunUserCode(method, e)
             End Select
         Next
         Dim timer() As String = GetConfigValue(FormTimerPrefix & formRow("Id").ToString(), "False|1000").Split("|"c)
@@ -667,7 +673,7 @@ Friend Module ProjectLoader
             Case "MouseLeave" : AddHandler b.MouseLeave, run
             Case "MouseHover" : AddHandler b.MouseHover, run
             Case "MouseMove" : AddHandler b.MouseMove, mouse
-            Case "CheckedChanged" : AddHandler DirectCast(b, System.Windows.Forms.CheckBox).CheckedChanged, run
+            Case "CheckedChanged", "ValueChanged" : b.GetType().GetEvent(m.Name.Substring(0, m.Name.LastIndexOf("_"c))).AddEventHandler(b, run)
             Case "Validating"
                 AddHandler b.Validating, Sub(s As Object, e As System.ComponentModel.CancelEventArgs)
                                              Dim args As New ControlEventArgs(b, f)
@@ -713,7 +719,6 @@ Friend Module ProjectLoader
                     Case "BeforeEditNode" : AddHandler tree.BeforeLabelEdit, edit
                     Case "AfterEditNode" : AddHandler tree.AfterLabelEdit, edit
                 End Select
-            Case "ValueChanged" : AddHandler DirectCast(b, C1.Win.C1Input.C1TextBox).ValueChanged, run
             Case "SelectedIndexChanged" : AddHandler DirectCast(c, WinForm.ComboBox).BaseControl.ListBox.SelectedIndexChanged, run
             Case "MouseDown" : AddHandler b.MouseDown, mouse
             Case "MouseUp" : AddHandler b.MouseUp, mouse
@@ -733,9 +738,10 @@ Friend Module ProjectLoader
     ''' <summary>
     ''' A control bound to table.column shows that column of the table's current row (when the
     ''' row changes, a value of the table changes, or the form loads) and writes a value the user
-    ''' changes back to the row; a value the column cannot take shows the row's value again.
+    ''' changes back to the row; a value the column cannot take shows the row's value again. The
+    ''' control's DataFormat handlers may change the value shown, its DataParse handlers the value written.
     ''' </summary>
-    Private Sub BindField(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal table As String, ByVal column As String)
+    Private Sub BindField(ByVal f As WinForm.Form, ByVal c As WinForm.Control, ByVal table As String, ByVal column As String, ByVal methods As IEnumerable(Of MethodInfo))
         Dim t As Table = GlobalProperties.Tables(table)
         ' The value shown: a box's or a bar's Value, a check box's or radio button's Checked, a barcode's
         ' Code, else Text.
@@ -743,6 +749,13 @@ Friend Module ProjectLoader
         Dim member As String = If(TypeOf box Is ButtonBase, "Checked", If(TypeOf box Is BarcodeEngine, "Code", If(box.GetType().GetProperties().Any(Function(x) x.Name = "Value"), "Value", "Text")))
         c.BindingField = table & "." & column
         Dim showing As Boolean
+        Dim handled = Function(name As String, value As Object, type As Type) As Object
+                          Dim e As New ConvertEventArgs(value, type)
+                          For Each m As MethodInfo In methods.Where(Function(x) x.Name.StartsWith(name & "_"))
+                              RunUserCode(m, New BindingEventArgs(e, box, f))
+                          Next
+                          Return e.Value
+                      End Function
         ' The current data row; Nothing while there is none (or the grid is between rows).
         Dim current = Function() As System.Data.DataRow
                           Dim drv As DataRowView = If(t.Position < 0, Nothing, t.Grid.RowView(t.Position + t.Grid.Rows.Fixed))
@@ -752,13 +765,14 @@ Friend Module ProjectLoader
         Dim show = Sub()
                        showing = True
                        Dim row As System.Data.DataRow = current()
-                       CallByName(box, member, CallType.Let, If(row Is Nothing, Nothing, WinForm.Control.NullToNothing(row(column))))
+                       CallByName(box, member, CallType.Let, handled("DataFormat", If(row Is Nothing, Nothing, WinForm.Control.NullToNothing(row(column))), box.GetType().GetProperties().First(Function(x) x.Name = member).PropertyType))
                        showing = False
                    End Sub
         box.GetType().GetEvent(member & "Changed")?.AddEventHandler(box, New EventHandler(Sub()
                                          Dim row As System.Data.DataRow = current()
                                          If showing OrElse row Is Nothing Then Return
                                          Dim value As Object = CallByName(box, member, CallType.Get)
+                                         value = handled("DataParse", value, t.DataTable.BaseTable.Columns(column).DataType)
                                          If value Is Nothing OrElse "".Equals(value) Then value = DBNull.Value
                                          If Convert.ToString(row(column)) = Convert.ToString(value) Then Return
                                          Try

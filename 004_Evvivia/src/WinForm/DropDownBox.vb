@@ -295,10 +295,10 @@ End Namespace
 
 Partial Friend Class DropDownEditor
     ''' <summary>
-    ''' The drop-down shows the form that DropFormName names.
+    ''' The drop-down shows the form that DropFormName names, unless its DropDownOpening cancels.
     ''' </summary>
     Public Overrides Sub OpenDropDown()
-        If Not DroppedDown AndAlso Not MyBase.ReadOnly AndAlso Not String.IsNullOrEmpty(DropFormName) Then Forms(DropFormName).DropIn(Me)
+        If Not DroppedDown AndAlso Not MyBase.ReadOnly AndAlso Not String.IsNullOrEmpty(DropFormName) AndAlso Not Forms(DropFormName).DropIn(Me) Then Return
         MyBase.OpenDropDown()
     End Sub
 End Class

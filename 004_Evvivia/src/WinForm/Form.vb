@@ -66,6 +66,15 @@ Namespace WinForm
         Friend Event BeforeClose(ByVal e As FormEventArgs)
         Friend Event AfterClose(ByVal e As FormEventArgs)
         Friend Event TimerTick(ByVal e As FormEventArgs)
+        ''' <summary>
+        ''' As a drop-down box's drop-down: before it is shown (Cancel keeps it closed), after it is
+        ''' shown and after it is closed (Selected: the box's text changed while it was open).
+        ''' </summary>
+        Friend Event DropDownOpening(ByVal e As FormEventArgs)
+        Friend Event DropDownOpened(ByVal e As FormEventArgs)
+        Friend Event DropDownClosed(ByVal e As DropDownClosedEventArgs)
+        Private WithEvents _drop As C1.Win.C1Input.DropDownForm
+        Private _dropText As String
 
         Friend Sub New(ByVal name As String, ByVal text As String, ByVal width As Integer, ByVal height As Integer)
             _formKey = name
@@ -173,14 +182,25 @@ Namespace WinForm
         End Function
 
         ''' <summary>
-        ''' Shows the form as the drop-down of a drop-down box whose DropFormName names it.
+        ''' Shows the form as the drop-down of a drop-down box whose DropFormName names it; False when
+        ''' DropDownOpening cancels.
         ''' </summary>
-        Friend Sub DropIn(ByVal editor As DropDownEditor)
+        Friend Function DropIn(ByVal editor As DropDownEditor) As Boolean
+            Dim args As New FormEventArgs(Me)
+            RaiseEvent DropDownOpening(args)
+            If args.Cancel Then Return False
             If editor.DropDownForm Is Nothing Then editor.DropDownForm = New C1.Win.C1Input.DropDownForm()
             editor.DropDownForm.ClientSize = New Size(_Width, _Height)
             Pane.OwerControl = editor
             Pane.Parent = editor.DropDownForm
+            _drop = editor.DropDownForm
+            _dropText = editor.Text
             RaiseEvent AfterLoad(New FormEventArgs(Me))
+            Return True
+        End Function
+
+        Private Sub _drop_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _drop.VisibleChanged
+            If _drop.Visible Then RaiseEvent DropDownOpened(New FormEventArgs(Me)) Else RaiseEvent DropDownClosed(New DropDownClosedEventArgs(Me, Pane.OwerControl.Text <> _dropText))
         End Sub
 
         Private Sub _window_Load(ByVal sender As Object, ByVal e As EventArgs) Handles _window.Load
