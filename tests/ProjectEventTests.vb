@@ -225,17 +225,17 @@ Public Class ProjectEventTests
     ''' </summary>
     <Fact>
     Public Sub DropDownBindingAndGlobalEventsRun()
-        WriteCode(SharedCode)
         Dim rows As Data.DataTable = ProjectLoader.FormRows()
         Dim save = Sub(e As String, filter As String, code As String) SaveConfigValue(ProjectCode.ObjectEventPrefix & e & "_" & rows.Select(filter)(0)("Id").ToString(), code)
         Const Picker As String = "Type = 229 AND Name = '产品种类列表'", Box As String = "Form = '日常工作窗口' AND Name = 'TextBox18'"
-        save("DropDownOpening", Picker, "e.Cancel = Seen = """" : Seen &= ""opening;""")
-        save("DropDownOpened", Picker, "Seen &= ""opened;""")
-        save("DropDownClosed", Picker, "Seen &= ""closed "" & e.Selected & "";""")
+        save("DropDownOpening", Picker, "e.Cancel = RibbonMenu.StatusBar.Message1 = """" : RibbonMenu.StatusBar.Message1 &= ""opening;""")
+        save("DropDownOpened", Picker, "RibbonMenu.StatusBar.Message1 &= ""opened;""")
+        save("DropDownClosed", Picker, "RibbonMenu.StatusBar.Message1 &= ""closed "" & e.Selected & "";""")
         save("DataFormat", Box, "e.Value = ""客户"" & e.Value")
         save("DataParse", Box, "e.Value = CStr(e.Value).Replace(""客户"", """")")
-        save("DoubleClick", "Type = 229 AND Name = '日常工作窗口'", "Seen &= ""double;""")
+        save("DoubleClick", "Type = 229 AND Name = '日常工作窗口'", "RibbonMenu.StatusBar.Message1 &= ""double;""")
         Reopen()
+        RibbonMenu.StatusBar.Message1 = ""
         GlobalProperties.Forms("日常工作窗口").Show()
         Application.DoEvents()
         Dim drop As WinForm.DropDownBox = FormTests.Ctl("日常工作窗口", "DropBox5")
@@ -252,7 +252,7 @@ Public Class ProjectEventTests
         text.Value = "客户李四"
         Assert.Equal("李四", t.Current("客户姓名"))
         JobFormTests.Raise(text.BaseControl, "OnDoubleClick", EventArgs.Empty)
-        Assert.Equal("opening;opening;opened;closed False;double;", Seen())
+        Assert.Equal("opening;opening;opened;closed False;double;", RibbonMenu.StatusBar.Message1)
         GlobalProperties.Forms("日常工作窗口").Close()
         Assert.Equal("", Errors)
     End Sub
