@@ -27,7 +27,7 @@ Public Class RibbonDesignerTests
         SetCaption(d, text)
     End Sub
 
-    Private Shared Sub SelectRow(ByVal d As RibbonItemsForm, ByVal text As String)
+    Friend Shared Sub SelectRow(ByVal d As RibbonItemsForm, ByVal text As String)
         d.ItemList.SelectedIndex = d.ItemList.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().Trim().StartsWith(text & " "))
     End Sub
 

@@ -793,6 +793,20 @@ Friend Module ProjectLoader
     Friend Const RibbonImagePrefix As String = "RibbonImage."
 
     ''' <summary>
+    ''' The start of the project settings' keys of the ribbon items' 可用/可见 set in 功能区设计: then the
+    ''' property (Enabled, Visible) and the item's id; an item with none kept is enabled and shown.
+    ''' </summary>
+    Friend Const RibbonStatePrefix As String = "RibbonState."
+
+    ''' <summary>
+    ''' Puts the kept 可用/可见 of the id on a tab, group, item or context command.
+    ''' </summary>
+    Private Sub SetRibbonState(ByVal item As Object, ByVal id As String)
+        item.Enabled = CBool(GetConfigValue(RibbonStatePrefix & "Enabled_" & id, "True"))
+        item.Visible = CBool(GetConfigValue(RibbonStatePrefix & "Visible_" & id, "True"))
+    End Sub
+
+    ''' <summary>
     ''' The ribbon rows the ribbon was built from (SysRibbon) and the ribbon's part.
     ''' </summary>
     Friend RibbonRows As System.Data.DataTable
@@ -812,8 +826,10 @@ Friend Module ProjectLoader
         Dim first As C1.Win.C1Ribbon.RibbonTab = Nothing
         For Each tabRow As System.Data.DataRow In children("").Where(Function(r) CInt(r("Type")) = RibbonItemTypeEnum.Tab)
             Dim tab As New C1.Win.C1Ribbon.RibbonTab With {.Name = tabRow("Name").ToString(), .Text = tabRow("Text").ToString(), .UserData = tabRow("Id").ToString()}
+            SetRibbonState(tab, tabRow("Id").ToString())
             For Each groupRow As System.Data.DataRow In children(tabRow("Id").ToString())
                 Dim group As New C1.Win.C1Ribbon.RibbonGroup With {.Name = groupRow("Name").ToString(), .Text = groupRow("Text").ToString()}
+                SetRibbonState(group, groupRow("Id").ToString())
                 Dim mouseEnter As MethodInfo = ItemHandler(code, "MouseEnter_" & groupRow("Id").ToString())
                 Dim groupWrapper As New RibbonMenu.Group(group)
                 If mouseEnter IsNot Nothing Then AddHandler group.MouseEnter, Sub() RunUserCode(mouseEnter, New RibbonGroupEventArgs(groupWrapper))
@@ -823,7 +839,7 @@ Friend Module ProjectLoader
                 tab.Groups.Add(group)
             Next
             form.RibbonMenuStrip1.Tabs.Add(tab)
-            If first Is Nothing Then first = tab
+            If first Is Nothing AndAlso tab.Visible Then first = tab
         Next
         RemoveHandler form.RibbonMenuStrip1.SelectedTabChanged, AddressOf RibbonTabChanged
         AddHandler form.RibbonMenuStrip1.SelectedTabChanged, AddressOf RibbonTabChanged
@@ -897,7 +913,7 @@ Friend Module ProjectLoader
     ''' kept group and cross tables and subtotal modes (a click opens or applies one) or Excel
     ''' reports (a click builds one); a click runs Click_ and the item's id, or with none in the
     ''' part the command's action (CommandHandler). A box shows the row's text as its caption (Label);
-    ''' the kept icons are shown; the change of a box, check box or toggle button runs its
+    ''' the kept icons are shown and the kept 可用/可见 in force; the change of a box, check box or toggle button runs its
     ''' SelectedIndexChanged_, TextChanged_, CheckedChanged_, PressedChanged_ or ValueChanged_ and the
     ''' id with its own args, a (font) combo box's list dropping down or closing DropDown_ or DropDownClosed_,
     ''' a menu or split button's DropDown_. The part's handler, else the designer's event code, runs.
@@ -959,6 +975,7 @@ Friend Module ProjectLoader
         item.Name = row("Name").ToString()
         If {RibbonItemTypeEnum.TextBox, RibbonItemTypeEnum.ComboBox, RibbonItemTypeEnum.FontComboBox, RibbonItemTypeEnum.NumericBox, RibbonItemTypeEnum.DatePicker}.Contains(CType(CInt(row("Type")), RibbonItemTypeEnum)) Then CObj(item).Label = row("Text").ToString() Else item.Text = row("Text").ToString()
         item.UserData = id
+        SetRibbonState(item, id)
         Dim large As String = GetConfigValue(RibbonImagePrefix & "LargeImage_" & id, ""), small As String = GetConfigValue(RibbonImagePrefix & "SmallImage_" & id, "")
         If IO.File.Exists(large) Then item.LargeImage = System.Drawing.Image.FromFile(large)
         If IO.File.Exists(small) Then item.SmallImage = System.Drawing.Image.FromFile(small)
@@ -1076,6 +1093,7 @@ Friend Module ProjectLoader
             Dim command As C1.Win.C1Command.C1Command = If(isMenu, New C1.Win.C1Command.C1CommandMenu, New C1.Win.C1Command.C1Command)
             command.Name = r("Name").ToString()
             command.Text = r("Text").ToString()
+            SetRibbonState(command, r("Id").ToString())
             Dim image As String = GetConfigValue(RibbonImagePrefix & "Image_" & r("Id").ToString(), "")
             If IO.File.Exists(image) Then command.Image = System.Drawing.Image.FromFile(image)
             Dim link As New C1.Win.C1Command.C1CommandLink With {.Command = command, .BeginGroup = beginGroup}

@@ -7,7 +7,7 @@ Imports Evvivia.RibbonMenu
 ''' groups and items of each kind, the lists of combo boxes and menus, and the context menus. The
 ''' list shows the rows as a tree; the property pages show the selected item's properties and events
 ''' (its designer class, found by CodeCategory) and the handler that runs an event, or its event code
-''' (kept with the project's code, ProjectCode). 确定 saves the rows and the event code to SysRibbon and
+''' (kept with the project's code, ProjectCode). 确定 saves the rows to SysRibbon, the event code, icons and 可用/可见 to
 ''' the project and builds the project's tabs again; 预览 builds them without saving.
 ''' </summary>
 Partial Friend Class RibbonItemsForm
@@ -148,6 +148,9 @@ Partial Friend Class RibbonItemsForm
             For Each p As Reflection.PropertyInfo In ImageProperties(item)
                 p.SetValue(item, GetConfigValue(RibbonImagePrefix & p.Name & "_" & selectedRow("Id").ToString(), Nothing))
             Next
+            For Each p As Reflection.PropertyInfo In StateProperties(item)
+                p.SetValue(item, CBool(GetConfigValue(RibbonStatePrefix & p.Name & "_" & selectedRow("Id").ToString(), "True")))
+            Next
             items(selectedRow) = item
         End If
         PropertyGrid1.SelectedObject = item
@@ -168,6 +171,13 @@ Partial Friend Class RibbonItemsForm
     ''' </summary>
     Private Shared Function ImageProperties(ByVal item As Object) As IEnumerable(Of Reflection.PropertyInfo)
         Return {"LargeImage", "SmallImage", "Image"}.Select(Function(n) item.GetType().GetProperty(n)).Where(Function(p) p IsNot Nothing AndAlso p.CanRead AndAlso p.CanWrite)
+    End Function
+
+    ''' <summary>
+    ''' The item's 可用/可见 (Enabled, Visible), kept with the project under RibbonStatePrefix, the property's name and the id.
+    ''' </summary>
+    Private Shared Function StateProperties(ByVal item As Object) As IEnumerable(Of Reflection.PropertyInfo)
+        Return {"Enabled", "Visible"}.Select(Function(n) item.GetType().GetProperty(n)).Where(Function(p) p IsNot Nothing AndAlso p.CanRead AndAlso p.CanWrite)
     End Function
 
     ''' <summary>
@@ -354,6 +364,10 @@ Partial Friend Class RibbonItemsForm
                 For Each p As Reflection.PropertyInfo In ImageProperties(pair.Value)
                     Dim key As String = RibbonImagePrefix & p.Name & "_" & pair.Key("Id").ToString()
                     If p.GetValue(pair.Value) <> GetConfigValue(key, "") Then SaveConfigValue(key, p.GetValue(pair.Value))
+                Next
+                For Each p As Reflection.PropertyInfo In StateProperties(pair.Value)
+                    Dim key As String = RibbonStatePrefix & p.Name & "_" & pair.Key("Id").ToString()
+                    If CStr(p.GetValue(pair.Value)) <> GetConfigValue(key, "True") Then SaveConfigValue(key, p.GetValue(pair.Value))
                 Next
             Next
             ProjectCode.Compile()

@@ -536,25 +536,26 @@ Namespace C1.Win.C1Ribbon
             End If
             _strip.Items.Clear()
             For Each it In Items
-                If it.Label <> "" Then _strip.Items.Add(New ToolStripLabel(it.Label))
+                If it.Label <> "" Then _strip.Items.Add(New ToolStripLabel(it.Label) With {.Visible = it.Visible, .Enabled = it.Enabled})
                 _strip.Items.Add(it.ToolItem)
             Next
             Sync()
             Return _panel
         End Function
 
-        ' More than two items with no large image stand in columns of two, as small ribbon buttons do.
+        ' More than two shown items with no large image stand in columns of two, as small ribbon buttons do.
         Friend Overrides Sub Sync()
             MyBase.Sync()
             If _panel Is Nothing Then Return
             _caption.Text = Text
             _panel.Visible = Visible
-            Dim stacked = Items.Count > 2 AndAlso Items.All(Function(i) i.LargeImage Is Nothing)
+            Dim shown = Items.Where(Function(i) i.Visible).ToList()
+            Dim stacked = shown.Count > 2 AndAlso shown.All(Function(i) i.LargeImage Is Nothing)
             _strip.LayoutStyle = If(stacked, ToolStripLayoutStyle.Flow, ToolStripLayoutStyle.HorizontalStackWithOverflow)
             Dim width = _strip.GetPreferredSize(Size.Empty).Width
             If stacked Then
                 DirectCast(_strip.LayoutSettings, FlowLayoutSettings).FlowDirection = FlowDirection.TopDown
-                width = Enumerable.Range(0, (Items.Count + 1) \ 2).Sum(Function(c) Items.Skip(c * 2).Take(2).Max(Function(i) i.ToolItem.GetPreferredSize(Size.Empty).Width + i.ToolItem.Margin.Horizontal))
+                width = Enumerable.Range(0, (shown.Count + 1) \ 2).Sum(Function(c) shown.Skip(c * 2).Take(2).Max(Function(i) i.ToolItem.GetPreferredSize(Size.Empty).Width + i.ToolItem.Margin.Horizontal))
             End If
             _panel.Width = Math.Max(width, TextRenderer.MeasureText(If(Text, ""), _caption.Font).Width) + 8
         End Sub
