@@ -118,6 +118,13 @@ Partial Friend Class ControlPanel
             ' The repaint is queued before handlers run, so handlers that read Selected see
             ' the same state the next paint uses.
             Me.BorderStyle = If(Value, BorderStyle.FixedSingle, BorderStyle.None)
+            ' Mono gives the panel a new window for the border, on top of the others: it goes back to
+            ' its place among them (最顶层/最底层).
+            Dim index As Integer = If(Me.Parent Is Nothing, -1, Me.Parent.Controls.GetChildIndex(Me))
+            If index >= 0 AndAlso Me.Parent.Controls.Count > 1 Then
+                Me.Parent.Controls.SetChildIndex(Me, If(index = 0, 1, 0))
+                Me.Parent.Controls.SetChildIndex(Me, index)
+            End If
             Me.Invalidate()
             RaiseEvent SelectedChanged(Me, EventArgs.Empty)
         End Set

@@ -89,7 +89,7 @@ Imports System.ComponentModel
             Placed.Dock = value
         End Set
     End Property
-    Private m_Flag2, m_Flag3, m_Flag4 As Boolean
+    Private m_Flag2, m_Flag3, m_Flag4, m_TopMost, m_BackMost, m_NewPage As Boolean
     Private m_Cursor As System.Windows.Forms.Cursor
     <Category("外观"), DisplayName("鼠标形状"), MergableProperty(True), OnlyForDesigner(True), PropertyOrder(0.9)> _
    Public Overloads Property Cursor() As System.Windows.Forms.Cursor
@@ -102,6 +102,7 @@ Imports System.ComponentModel
     End Property
 
     Private m_Flag5 As Boolean = True
+    Private m_Printable As Boolean = True
     Private m_Flag6, m_Flag1 As Boolean
     <Category("外观"), DisplayName("背景颜色"), PropertyOrder(1), MergableProperty(True)> _
     Public Overridable Overloads Property BackColor() As Color
@@ -202,44 +203,45 @@ Public Overloads Property TabStop() As Boolean
     <Category("行为"), DisplayName("最顶层"), PropertyOrder(4.001), DefaultValue(False), MergableProperty(False), Description("设置控件是否位于其它控件之上。")> _
     Overloads Property TopMost() As Boolean
         Get
-            ' Control declares no TopMost, so this call is bound at run time against ChildCtl's
-            ' actual type. A type without the member throws MissingMemberException as soon as the
-            ' grid reads this row.
-            Return CObj(ChildCtl).TopMost
+            ' The value set; True brings the placed control to the front of its container, as
+            ' WinForm.Control.TopMost does at run time.
+            Return m_TopMost
         End Get
         Set(ByVal value As Boolean)
-            CObj(ChildCtl).TopMost = value
+            m_TopMost = value
+            If value Then Placed.BringToFront()
         End Set
     End Property
     <Category("行为"), DisplayName("最底层"), PropertyOrder(4.002), DefaultValue(False), MergableProperty(False), Description("设置控件是否位于其它控件之下。")> _
 Overloads Property BackMost() As Boolean
         Get
-            ' This is bound at run time like TopMost, so ChildCtl's type must expose BackMost too.
-            Return CObj(ChildCtl).BackMost
+            ' True sends the placed control to the back, like TopMost.
+            Return m_BackMost
         End Get
         Set(ByVal value As Boolean)
-            CObj(ChildCtl).BackMost = value
+            m_BackMost = value
+            If value Then Placed.SendToBack()
         End Set
     End Property
 
     <Category("输出"), DisplayName("允许打印"), PropertyOrder(10), DefaultValue(True), MergableProperty(True), Description("打印窗口时是否打印此控件。")> _
   Overloads Property Printable() As Boolean
         Get
-            ' DirectCast requires ChildCtl to implement IPrintable. For any other control, both
-            ' print rows throw InvalidCastException when read or written.
-            Return DirectCast(ChildCtl, IPrintable).Printable
+            ' The designer's controls do not print: the print rows keep their values for the
+            ' run-time control (WinForm.Control.Printable, NewPage).
+            Return m_Printable
         End Get
         Set(ByVal value As Boolean)
-            DirectCast(ChildCtl, IPrintable).Printable = value
+            m_Printable = value
         End Set
     End Property
     <Category("输出"), DisplayName("另起一页"), PropertyOrder(10.1), DefaultValue(False), MergableProperty(True), Description("打印时是否从此控件开始另起一页。")> _
 Overloads Property NewPage() As Boolean
         Get
-            Return DirectCast(ChildCtl, IPrintable).NewPage
+            Return m_NewPage
         End Get
         Set(ByVal value As Boolean)
-            DirectCast(ChildCtl, IPrintable).NewPage = value
+            m_NewPage = value
         End Set
     End Property
     <Category("事件"), Description("单击控件后执行"), PropertyOrder(1), HelpID("0732"), Editor(GetType(CodeEditor), GetType(Drawing.Design.UITypeEditor)), IsEventProperty(True)> _
