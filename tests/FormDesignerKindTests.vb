@@ -9,16 +9,21 @@ Public Class FormDesignerKindTests
     Inherits JobTests
 
     Public Overrides Sub Dispose()
-        For Each d As frmMdi In Application.OpenForms.OfType(Of frmMdi)().ToList()
-            d.Close()
-        Next
-        ProjectLoader.CloseProject(_form)
+        CloseDesigners(_form)
         MyBase.Dispose()
     End Sub
 
+    ''' <summary>The designers left open are closed, then the project.</summary>
+    Friend Shared Sub CloseDesigners(ByVal form As frmMain)
+        For Each d As frmMdi In Application.OpenForms.OfType(Of frmMdi)().ToList()
+            d.Close()
+        Next
+        ProjectLoader.CloseProject(form)
+    End Sub
+
     ''' <summary>A new form in the designer with the kinds double-clicked in the toolbox on it.</summary>
-    Private Function NewForm(ByVal ParamArray kinds() As String) As frmMdi
-        CommandMenuTests.ClickEntry(_form, "项目", "主窗体设计")
+    Friend Shared Function NewForm(ByVal form As frmMain, ByVal ParamArray kinds() As String) As frmMdi
+        CommandMenuTests.ClickEntry(form, "项目", "主窗体设计")
         Dim d As frmMdi = Application.OpenForms.OfType(Of frmMdi)().Last()
         d.objList.SelectedItem = "(新建窗体)"
         Application.DoEvents()
@@ -30,7 +35,7 @@ Public Class FormDesignerKindTests
     End Function
 
     ''' <summary>The sheet of the control named, selected alone, as the property grid shows it.</summary>
-    Private Shared Function SheetOf(ByVal d As frmMdi, ByVal name As String) As Object
+    Friend Shared Function SheetOf(ByVal d As frmMdi, ByVal name As String) As Object
         Dim s As PixelPickerForm = DirectCast(d.ActiveMdiChild, PixelPickerForm)
         s.SelectOnly(s.Panels.First(Function(p) p.Name = name))
         Return d.ControlPropertyGrid.SelectedObject
@@ -45,7 +50,7 @@ Public Class FormDesignerKindTests
         JobFormTests.Raise(d.ControlPropertyGrid, "OnPropertyValueChanged", New PropertyValueChangedEventArgs(d.ControlPropertyGrid.SelectedGridItem, ""))
     End Sub
 
-    Private Shared Function RunTime(ByVal name As String) As WinForm.Control
+    Friend Shared Function RunTime(ByVal name As String) As WinForm.Control
         Return DirectCast(GlobalProperties.Forms("窗体1").Controls(name), WinForm.Control)
     End Function
 
@@ -56,7 +61,7 @@ Public Class FormDesignerKindTests
     ''' </summary>
     <Fact>
     Public Sub GridShowsTheTableItsSheetNames()
-        Dim d As frmMdi = NewForm("Table", "Table")
+        Dim d As frmMdi = NewForm(_form, "Table", "Table")
         Dim sheet As TableGridProperty = DirectCast(SheetOf(d, "Table1"), TableGridProperty)
         Assert.Contains("维修工单", ComponentModel.TypeDescriptor.GetProperties(sheet)("RelationTable").Converter.GetStandardValues().Cast(Of String)())
         Edit(d, "Table1", "RelationTable", "维修工单")
@@ -77,7 +82,7 @@ Public Class FormDesignerKindTests
     ''' </summary>
     <Fact>
     Public Sub EachKindGetsItsOwnSheet()
-        Dim d As frmMdi = NewForm("CheckBox", "ComboBox", "NumericComboBox", "DateTimePicker", "PictureBox", "TabControl", "TreeView", "WebBrowser")
+        Dim d As frmMdi = NewForm(_form, "CheckBox", "ComboBox", "NumericComboBox", "DateTimePicker", "PictureBox", "TabControl", "TreeView", "WebBrowser")
         Assert.Equal({"CheckBoxProperty", "ComboboxProperty", "NumericComboBoxProperty", "DateTimePickerProperty", "PictureBoxProperty", "TabControlProperty", "TreeViewProperty", "WebBrowserProperty"},
                      {"CheckBox1", "ComboBox1", "NumericComboBox1", "DateTimePicker1", "PictureBox1", "TabControl1", "TreeView1", "WebBrowser1"}.Select(Function(n) SheetOf(d, n).GetType().Name))
         Edit(d, "CheckBox1", "Text", "已超时", "BindingField", "维修工单.是否超时")
@@ -106,7 +111,7 @@ Public Class FormDesignerKindTests
     <Fact>
     Public Sub WrappedKindsArePlacedEditedAndBuilt()
         Dim kinds() As String = {"RadioButton", "GroupBox", "Panel", "SplitContainer", "TopicBar", "NavBar", "ProgressBar", "TrackBar", "Chart", "PictureViewer", "FileManager", "Painter", "Line", "BarCode", "RecordGrid", "TimeSpanBox"}
-        Dim d As frmMdi = NewForm(kinds)
+        Dim d As frmMdi = NewForm(_form, kinds)
         Assert.Equal({"RadioButtonProperty", "GroupBoxProperty", "PanelProperty", "SplitContainerProperty", "ControlPropertyBase", "NavBarProperty", "ProgressBarProperty", "TrackBarProperty", "ChartProperty", "PictureViewerProperty",
                       "FileManagerProperty", "PainterProperty", "LineProperty", "BarCodeProperty", "RecordGridProperty", "TimeSpanBoxProperty"}, kinds.Select(Function(k) SheetOf(d, k & "1").GetType().Name))
         Edit(d, "RadioButton1", "Text", "上门")
@@ -145,7 +150,7 @@ Public Class FormDesignerKindTests
     ''' </summary>
     <Fact>
     Public Sub FormsAreSavedToAFileAndCreatedFromIt()
-        Dim d As frmMdi = NewForm("Button", "CheckBox")
+        Dim d As frmMdi = NewForm(_form, "Button", "CheckBox")
         Edit(d, "CheckBox1", "Text", "已超时")
         Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "窗体1.xml")
         JobFormTests.Answering(DialogResult.OK, Sub() d.CommandSaveAsFile.PerformClick(), Sub() JobFormTests.SaveAs(file))
@@ -168,7 +173,7 @@ Public Class FormDesignerKindTests
     ''' </summary>
     <Fact>
     Public Sub PageSetupIsKeptAndEventCodeExported()
-        Dim d As frmMdi = NewForm("Button")
+        Dim d As frmMdi = NewForm(_form, "Button")
         DirectCast(SheetOf(d, "Button1"), ControlPropertyBase).Click = New EventString("MessageBox.Show(""点击"")")
         JobFormTests.Answering(DialogResult.OK, Sub() d.cmdPageSetup.PerformClick(),
                                Sub()
@@ -200,7 +205,7 @@ Public Class FormDesignerKindTests
     ''' <summary>关于 names the program and its version; 帮助 opens the program's help file.</summary>
     <Fact>
     Public Sub AboutAndHelp()
-        Dim d As frmMdi = NewForm()
+        Dim d As frmMdi = NewForm(_form)
         Assert.Equal({Application.ProductName & " " & Application.ProductVersion}, JobFormTests.Answering(DialogResult.OK, Sub() d.CommandAbout.PerformClick()))
         _helpFilePath = IO.Path.Combine(ProjectLoader.ProgramPath, "Evvivia.chm")
         ' Mono has no help viewer here, so it says so, naming the file.

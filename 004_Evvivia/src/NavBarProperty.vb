@@ -89,12 +89,22 @@ Friend Class NavBarProperty
         OnlyForDesigner(True)> _
     Public Property SelectedPageNamet() As String
 
+    ''' <summary>
+    ''' The title of the page the bar opens with, the first of Panels (the designer shows no pages).
+    ''' </summary>
     <Category("选定页面"), _
     MergableProperty(True), _
     PropertyOrder(1), _
     DisplayName("页面标题"), _
     OnlyForDesigner(True)> _
     Public Property SelectedHeaderText() As String
+        Get
+            Return If(Panels, "").Split("|"c)(0)
+        End Get
+        Set(ByVal value As String)
+            Panels = value & If(Panels, "").Substring(SelectedHeaderText.Length)
+        End Set
+    End Property
 
     <Category("选定页面"), _
     MergableProperty(True), _

@@ -125,6 +125,8 @@ Partial Friend Class PixelPickerForm
         For Each r As System.Data.DataRow In ControlRows(rows, Me.Text).ToList()
             AddPanel(r)
         Next
+        ' The values kept from each control's sheet (Setting) show on the surface, 最顶层/最底层 too.
+        _controlPanels.ForEach(Sub(p) Sheet(p))
     End Sub
 
     Private Shared Function ControlRows(ByVal rows As System.Data.DataTable, ByVal form As String) As IEnumerable(Of System.Data.DataRow)
@@ -283,7 +285,7 @@ Partial Friend Class PixelPickerForm
     ''' <summary>
     ''' The property sheet of a control: the sheet of its kind (the class named after it, kind &
     ''' "Property"; TableGridProperty for a grid; ControlPropertyBase for a kind with none) acting on
-    ''' its panel, with its name and the entries kept in its row (SheetColumns).
+    ''' its panel, with its name, the entries kept in its row (SheetColumns, Setting) and its place.
     ''' </summary>
     Friend Function Sheet(ByVal p As ControlPanel) As PropertyBase
         If Not _propertyDefinitions.ContainsKey(p.Key) Then
@@ -297,17 +299,31 @@ Partial Friend Class PixelPickerForm
             For Each entry As String() In SheetColumns.Where(Function(x) props(x(0)) IsNot Nothing AndAlso Not props(x(0)).IsReadOnly)
                 props(entry(0)).SetValue(s, p.DataRow(entry(1)).ToString())
             Next
+            For Each kept As KeyValuePair(Of String, String) In ProjectLoader.SheetSetting(p.DataRow("Setting")).Where(Function(x) props(x.Key) IsNot Nothing)
+                props(kept.Key).SetValue(s, props(kept.Key).Converter.ConvertFromInvariantString(kept.Value))
+            Next
             ProjectCode.ReadObjectEvents(s, p.DataRow("Id").ToString())
             _propertyDefinitions(p.Key) = s
         End If
+        ' A sheet with a place of its own (a grid's, a picture viewer's...) shows the control's.
+        Dim place As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(_propertyDefinitions(p.Key))
+        For Each n As String In Placement.Where(Function(x) place(x) IsNot Nothing)
+            place(n).SetValue(_propertyDefinitions(p.Key), CallByName(p, n, CallType.Get))
+        Next
         Return _propertyDefinitions(p.Key)
     End Function
 
     ''' <summary>
     ''' The sheets' entries kept in the control's row: its caption (a nav bar's panels, a record
-    ''' grid's columns), its bound field (a grid's or a record grid's table) and its drop form.
+    ''' grid's columns, a combo box's list, a tab control's pages), its bound field (a grid's or a
+    ''' record grid's table) and its drop form.
     ''' </summary>
-    Private Shared ReadOnly SheetColumns As String()() = {({"Text", "Text"}), ({"Panels", "Text"}), ({"Columns", "Text"}), ({"BindingField", "BindingField"}), ({"RelationTable", "BindingField"}), ({"TableName", "BindingField"}), ({"DropFormName", "DropForm"})}
+    Private Shared ReadOnly SheetColumns As String()() = {({"Text", "Text"}), ({"Panels", "Text"}), ({"Columns", "Text"}), ({"ComboList", "Text"}), ({"Pages", "Text"}), ({"BindingField", "BindingField"}), ({"RelationTable", "BindingField"}), ({"TableName", "BindingField"}), ({"DropFormName", "DropForm"})}
+
+    ''' <summary>
+    ''' The sheets' place entries: the control's place and size (its row's X, Y, Width, Height).
+    ''' </summary>
+    Private Shared ReadOnly Placement As String() = {"Left", "Top", "Width", "Height"}
 
     ''' <summary>
     ''' The grid shows the selected controls' sheets, or the form's when none is selected.
@@ -381,17 +397,23 @@ Partial Friend Class PixelPickerForm
 
     ''' <summary>
     ''' After an edit in the property grid: the name, text and bound field of the selected
-    ''' controls' sheets go to the controls and their rows (place and size act on them already).
+    ''' controls' sheets go to the controls and their rows (place and size act on them already, a
+    ''' sheet's own place entries move them); another entry edited is kept in the row's Setting.
     ''' </summary>
-    Friend Sub ApplySheets()
+    Friend Sub ApplySheets(ByVal changed As GridItem)
         If _selectedPanels.Count = 0 AndAlso _formProperty IsNot Nothing Then
             _dataRow("Text") = _formProperty.Text
             _dataRow("Width") = _formProperty.Width
             _dataRow("Height") = _formProperty.Height
             Me.ClientSize = New Size(_formProperty.Width, _formProperty.Height)
         End If
+        ' The entry edited (for a part of an entry, as a font's size, the entry).
+        While changed?.Parent?.GridItemType = GridItemType.Property
+            changed = changed.Parent
+        End While
+        Dim edited As String = changed?.PropertyDescriptor?.Name
         For Each p As ControlPanel In _selectedPanels
-            Dim s As PropertyBase = Sheet(p)
+            Dim s As PropertyBase = _propertyDefinitions(p.Key)
             Dim props As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(s)
             If s.Name <> "" Then
                 p.Name = s.Name
@@ -401,6 +423,17 @@ Partial Friend Class PixelPickerForm
                 p.DataRow(entry(1)) = If(props(entry(0)).GetValue(s), "")
             Next
             If props("Text") IsNot Nothing Then p.Text = p.DataRow("Text").ToString()
+            ' Not kept: the row's own entries, events and the rows of what is selected in the designer.
+            Dim d As System.ComponentModel.PropertyDescriptor = If(edited Is Nothing, Nothing, props(edited))
+            If d Is Nothing OrElse edited = "Name" OrElse d.PropertyType Is GetType(EventString) OrElse SheetColumns.Any(Function(x) x(0) = edited) OrElse
+                d.Attributes(GetType(OnlyForDesignerAttribute)) IsNot Nothing OrElse Not d.Converter.CanConvertFrom(GetType(String)) Then Continue For
+            If Placement.Contains(edited) Then
+                CallByName(p, edited, CallType.Let, d.GetValue(s))
+                Continue For
+            End If
+            Dim kept As Dictionary(Of String, String) = ProjectLoader.SheetSetting(p.DataRow("Setting"))
+            kept(edited) = d.Converter.ConvertToInvariantString(d.GetValue(s)).Replace(vbLf, " ")
+            p.DataRow("Setting") = String.Join(vbLf, kept.Select(Function(x) x.Key & "=" & x.Value))
         Next
     End Sub
 

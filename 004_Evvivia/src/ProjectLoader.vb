@@ -48,6 +48,11 @@ Friend Module ProjectLoader
         For Each name As String In {ProjectConfigTableName, DataConfigTableName, RelationTableName, OuterDataSourceTableName, RibbonTableName, ComponentTableName, TableExtendTableName}
             DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & name & "]", connection), sys.Tables.Add(name))
         Next
+        ' SysForm keeps the other values of a control's sheet in Setting; a project made without it gets it.
+        If Not sys.Tables(ComponentTableName).Columns.Contains("Setting") Then
+            Syscmd.Table.RunCommands(Syscmd.Table.Command("ALTER TABLE [" & ComponentTableName & "] ADD COLUMN Setting TEXT"))
+            sys.Tables(ComponentTableName).Columns.Add("Setting")
+        End If
         SysDataSet = sys
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}
@@ -500,7 +505,8 @@ Friend Module ProjectLoader
         Dim name As String = formRow("Name").ToString()
         Dim f As New WinForm.Form(name, formRow("Text").ToString(), CInt(formRow("Width")), CInt(formRow("Height")))
         Dim controls As New List(Of WinForm.Control)
-        For Each r As System.Data.DataRow In rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) CInt(x("Type")) <> 229 AndAlso x("Form").ToString() = name)
+        Dim controlRows As List(Of System.Data.DataRow) = rows.Rows.Cast(Of System.Data.DataRow)().Where(Function(x) CInt(x("Type")) <> 229 AndAlso x("Form").ToString() = name).ToList()
+        For Each r As System.Data.DataRow In controlRows
             Dim c As WinForm.Control = NewControl(r, name, tables)
             c.TabIndex = controls.Count
             c.BaseControl.Bounds = New Rectangle(CInt(r("X")), CInt(r("Y")), CInt(r("Width")), CInt(r("Height")))
@@ -519,6 +525,9 @@ Friend Module ProjectLoader
             controls.Add(c)
         Next
         f.Build(controls)
+        For i As Integer = 0 To controls.Count - 1
+            ApplySetting(controls(i), controlRows(i)("Setting"))
+        Next
         For Each m As MethodInfo In handlers(formRow("Id").ToString())
             Dim method As MethodInfo = m
             ' The form's 全局事件 (FormProperty) run for each of its controls that has the event.
@@ -558,7 +567,7 @@ Friend Module ProjectLoader
     ''' </summary>
     Friend Sub SaveForm(ByVal formRow As System.Data.DataRow, ByVal controls As IEnumerable(Of System.Data.DataRow))
         Dim name As String = formRow("Name").ToString()
-        Dim columns() As String = {"Id", "Form", "Name", "Type", "Text", "X", "Y", "Width", "Height", "BindingField", "DropForm", "Parent"}
+        Dim columns() As String = {"Id", "Form", "Name", "Type", "Text", "X", "Y", "Width", "Height", "BindingField", "DropForm", "Parent", "Setting"}
         Dim sys As New DataSet("Sys")
         Using connection As New OdbcConnection(ConnectionString(ProjectFile))
             connection.Open()
@@ -600,6 +609,35 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
+    ''' The values of a control's sheet kept in its SysForm row's Setting: lines name=value, as a
+    ''' column's settings are kept (Syscmd.Column.WriteSettings).
+    ''' </summary>
+    Friend Function SheetSetting(ByVal setting As Object) As Dictionary(Of String, String)
+        Return Convert.ToString(setting).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split({"="c}, 2)).ToDictionary(Function(x) x(0), Function(x) x(1))
+    End Function
+
+    ''' <summary>
+    ''' The values kept from a control's sheet, each set on its wrapper or, where the wrapper has no
+    ''' such setting, on its WinForms control (Value after the others, so its range is set first);
+    ''' TopMost and BackMost put it in front of or behind the others in its container.
+    ''' </summary>
+    Private Sub ApplySetting(ByVal c As WinForm.Control, ByVal setting As Object)
+        For Each kept As KeyValuePair(Of String, String) In SheetSetting(setting).OrderBy(Function(x) x.Key = "Value")
+            For Each target As Object In {c, c.BaseControl}
+                Dim p As PropertyInfo = target.GetType().GetProperties().FirstOrDefault(Function(x) x.Name = kept.Key AndAlso x.CanWrite)
+                If p Is Nothing Then Continue For
+                Dim converter As System.ComponentModel.TypeConverter = System.ComponentModel.TypeDescriptor.GetConverter(p.PropertyType)
+                Try
+                    p.SetValue(target, If(converter.CanConvertFrom(GetType(String)), converter.ConvertFromInvariantString(kept.Value), kept.Value))
+                Catch ex As TargetInvocationException
+                    ' A value the control refuses (a bar's value past its maximum) is left out; the form still opens.
+                End Try
+                Exit For
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The control of a SysForm row. Text is the caption (the list of a ComboBox, the pages of a
     ''' TabControl, a TreeView's designed nodes as NodesSettingString XML); a Table is the table
     ''' formname_name over the data table BindingField names, with the events of its part (its
@@ -607,8 +645,8 @@ Friend Module ProjectLoader
     ''' </summary>
     Private Function NewControl(ByVal r As System.Data.DataRow, ByVal form As String, ByVal tables As System.Data.DataTable) As WinForm.Control
         Dim name As String = r("Name").ToString(), text As String = r("Text").ToString()
-        ' A grid or a record grid whose sheet names no table yet shows as a label.
-        Dim kind As ControlTypeEnum = If({ControlTypeEnum.Table, ControlTypeEnum.RecordGrid}.Contains(CType(CInt(r("Type")), ControlTypeEnum)) AndAlso r("BindingField").ToString() = "", ControlTypeEnum.Label, CType(CInt(r("Type")), ControlTypeEnum))
+        ' A grid or a record grid whose sheet names no table (none yet, or a name typed that is none) shows as a label.
+        Dim kind As ControlTypeEnum = If({ControlTypeEnum.Table, ControlTypeEnum.RecordGrid}.Contains(CType(CInt(r("Type")), ControlTypeEnum)) AndAlso Not DataTableNames().Any(Function(t) t = r("BindingField").ToString()), ControlTypeEnum.Label, CType(CInt(r("Type")), ControlTypeEnum))
         Select Case kind
             Case ControlTypeEnum.TextBox : Return New WinForm.TextBox(name)
             Case ControlTypeEnum.ComboBox : Return New WinForm.ComboBox(name) With {.ComboList = text}

@@ -25,9 +25,16 @@ Friend Class TabControlProperty
     Private m_Pages As String
 
     ''' <summary>
-    ''' 页面
+    ''' 页面: the title of the page selected on the surface.
     ''' </summary>
     <PropertyOrderAttribute(1), MergableProperty(False), DisplayName("页面标题"), Category("选定页面"), OnlyForDesigner(True)> Public Property TextOfSelectedTab() As String
+        Get
+            Return CType(ChildCtl, System.Windows.Forms.TabControl).SelectedTab?.Text
+        End Get
+        Set(ByVal value As String)
+            CType(ChildCtl, System.Windows.Forms.TabControl).SelectedTab.Text = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Page title and page name both use order 1, so the order value does not decide which of them
@@ -88,9 +95,13 @@ Friend Class TabControlProperty
     <PropertyOrderAttribute(0.1)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("选定不同页面后执行。"), HelpID("0833")> Public Property SelectedIndexChanged() As EventString
 
     ''' <summary>
-    ''' Pages is hidden from the grid by Browsable(False).
+    ''' Pages is hidden from the grid by Browsable(False): the titles of the surface's pages, split by "|".
     ''' </summary>
-    <Browsable(False)> Public Property Pages() As String
+    <Browsable(False)> Public ReadOnly Property Pages() As String
+        Get
+            Return String.Join("|", CType(ChildCtl, System.Windows.Forms.TabControl).TabPages.Cast(Of System.Windows.Forms.TabPage)().Select(Function(t) t.Text))
+        End Get
+    End Property
 
     ''' <summary>
     ''' BackColor is hidden from the grid and marked OnlyForDesigner.

@@ -83,9 +83,9 @@ Partial Friend Class frmMdi
         surface.ShowSheets()
     End Sub
 
-    Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ControlPropertyGrid.PropertyValueChanged, ControlEventGrid.PropertyValueChanged
+    Private Sub ControlPropertyGrid_Changed(ByVal sender As Object, ByVal e As PropertyValueChangedEventArgs) Handles ControlPropertyGrid.PropertyValueChanged, ControlEventGrid.PropertyValueChanged
         _undoRecord = Nothing '有新操作记录时，都应删除以前的
-        TryCast(Me.ActiveMdiChild, PixelPickerForm)?.ApplySheets()
+        TryCast(Me.ActiveMdiChild, PixelPickerForm)?.ApplySheets(e.ChangedItem)
         ShowEventCode()
     End Sub
 
