@@ -725,3 +725,5 @@ INSERT INTO SysForm VALUES ('x0000267', '销售人列表', '销售人列表', 22
 INSERT INTO SysForm VALUES ('5f91eae1', '销售人列表', 'TreeView1', 16, '基础信息|一类|名称 = ''销售人''', 0, 0, 220, 260, '', '', '');
 INSERT INTO SysForm VALUES ('x0000268', '工程师列表', '工程师列表', 229, '工程师列表', 0, 0, 220, 260, '', '', '');
 INSERT INTO SysForm VALUES ('ae749022', '工程师列表', 'TreeView1', 16, '基础信息|一类|名称 = ''工程师''', 0, 0, 220, 260, '', '', '');
+-- Setting: the other values of a control's property sheet, lines name=value (none in this project).
+ALTER TABLE SysForm ADD COLUMN Setting TEXT;

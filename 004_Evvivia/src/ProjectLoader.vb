@@ -48,11 +48,6 @@ Friend Module ProjectLoader
         For Each name As String In {ProjectConfigTableName, DataConfigTableName, RelationTableName, OuterDataSourceTableName, RibbonTableName, ComponentTableName, TableExtendTableName}
             DataTable.FillTable(New OdbcCommand("SELECT * FROM [" & name & "]", connection), sys.Tables.Add(name))
         Next
-        ' SysForm keeps the other values of a control's sheet in Setting; a project made without it gets it.
-        If Not sys.Tables(ComponentTableName).Columns.Contains("Setting") Then
-            Syscmd.Table.RunCommands(Syscmd.Table.Command("ALTER TABLE [" & ComponentTableName & "] ADD COLUMN Setting TEXT"))
-            sys.Tables(ComponentTableName).Columns.Add("Setting")
-        End If
         SysDataSet = sys
         Dim setting = Function(key As String) sys.Tables(ProjectConfigTableName).Select("Name = '" & key & "'").Select(Function(r) r("Config").ToString()).FirstOrDefault()
         CurrentSettings = New ProjectSettings With {.HasUsers = setting("HasUsers") = "True", .ApplicationName = setting("ApplicationName"), .DisableDevelop = setting("DisableDevelop") = "True"}

@@ -52,7 +52,7 @@ Partial Public Module Project
                 "[" & TableExtendTableName & "] (TableName TEXT, Name TEXT, BackColor TEXT, ForeColor TEXT)", "[" & OuterDataSourceTableName & "] (Name TEXT PRIMARY KEY, Config TEXT)",
                 "[" & ColumnExpressionTableName & "] (TableName TEXT, Name TEXT, Expression TEXT, DataType TEXT, Caption TEXT, Sort INTEGER, Setting TEXT)",
                 "[" & RibbonTableName & "] (Id TEXT PRIMARY KEY, Parent TEXT, Type INTEGER, Name TEXT, Text TEXT, Sort INTEGER)",
-                "[" & ComponentTableName & "] (Id TEXT PRIMARY KEY, Form TEXT, Name TEXT, Type INTEGER, Text TEXT, X INTEGER, Y INTEGER, Width INTEGER, Height INTEGER, BindingField TEXT, DropForm TEXT, Parent TEXT)"}
+                "[" & ComponentTableName & "] (Id TEXT PRIMARY KEY, Form TEXT, Name TEXT, Type INTEGER, Text TEXT, X INTEGER, Y INTEGER, Width INTEGER, Height INTEGER, BindingField TEXT, DropForm TEXT, Parent TEXT, Setting TEXT)"}
         End Get
     End Property
 
