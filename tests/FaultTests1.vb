@@ -8,18 +8,8 @@ Imports Evvivia
 Public Class FaultTests1
     Inherits JobTests
 
-    ''' <summary>Shows the table's page, enters its grid and makes the column of its first row current.</summary>
-    Private Function UseCell(ByVal table As String, ByVal column As String) As DataGridView
-        Dim g As DataGridView = GlobalProperties.Tables(table).Grid
-        _form.MainPages.SelectedTab = DirectCast(g.Parent, C1.Win.C1Command.C1DockingTabPage)
-        g.Focus()
-        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = column).Index)
-        Application.DoEvents()
-        Return g
-    End Function
-
     ''' <summary>Types the value into the current cell of the grid.</summary>
-    Private Shared Sub TypeIn(ByVal g As DataGridView, ByVal value As String)
+    Friend Shared Sub TypeIn(ByVal g As DataGridView, ByVal value As String)
         Assert.True(g.BeginEdit(True))
         g.EditingControl.Text = value
     End Sub

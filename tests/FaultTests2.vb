@@ -24,7 +24,7 @@ Public Class FaultTests2
         Dim g As DataGridView = _t.Grid
         Dim count As Integer = _t.Rows.Count, first As Object = _t.Rows(0)("工单编号"), last As Object = _t.Rows(count - 1)("工单编号")
         For Each i As Integer In {0, count - 1}
-            JobFormTests.Raise(g, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, i, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+            FaultTests3.ClickCell(g, 0, i)
         Next
         Assert.True(_t.Rows(0).Checked)
         Click("行", "只显示选定行")

@@ -34,6 +34,16 @@ Public MustInherit Class JobTests
         End Get
     End Property
 
+    ''' <summary>Shows the table's page, enters its grid and makes the column of its first row current.</summary>
+    Protected Function UseCell(ByVal table As String, ByVal column As String) As DataGridView
+        Dim g As DataGridView = GlobalProperties.Tables(table).Grid
+        _form.MainPages.SelectedTab = DirectCast(g.Parent, C1.Win.C1Command.C1DockingTabPage)
+        g.Focus()
+        g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = column).Index)
+        Application.DoEvents()
+        Return g
+    End Function
+
     ''' <summary>The first value the SQL gives in the project's database file.</summary>
     Protected Function Scalar(ByVal sql As String) As Object
         Return ProjectTests.Scalar(_file, sql)

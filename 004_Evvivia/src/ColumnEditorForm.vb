@@ -35,6 +35,7 @@ Partial Friend Class ColumnEditorForm
         If column IsNot Nothing Then
             OldColName = column.Name
             OldColCaption = table.BaseTable.Columns(column.Name).Caption
+            If OldColCaption = OldColName Then OldColCaption = "" ' no caption of its own: a new name shows
             OldDataType = DataTypePair.FromDeclaration(declaration)
             Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(declaration, "\((\d+)\)")
             If m.Success Then OldDataLength = CInt(m.Groups(1).Value)

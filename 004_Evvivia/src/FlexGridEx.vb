@@ -112,11 +112,13 @@ Partial Public Class FlexGridEx
     End Sub
 
     ''' <summary>
-    ''' A click on a data row's header (its fixed cell) ticks the row, or takes its tick away.
+    ''' A click on a data row's header (its fixed cell or the strip before it, where the tick shows)
+    ''' ticks the row, or takes its tick away. Mono's grid raises only MouseClick for the strip.
     ''' </summary>
-    Protected Overrides Sub OnCellMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
-        MyBase.OnCellMouseClick(e)
-        If e.RowIndex >= 0 AndAlso e.ColumnIndex < Cols.Fixed AndAlso e.Button = MouseButtons.Left Then SetRowChecked(e.RowIndex + Rows.Fixed, Not GetRowChecked(e.RowIndex + Rows.Fixed))
+    Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+        MyBase.OnMouseClick(e)
+        Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+        If hit.RowIndex >= 0 AndAlso hit.ColumnIndex < Cols.Fixed AndAlso e.Button = MouseButtons.Left Then SetRowChecked(hit.RowIndex + Rows.Fixed, Not GetRowChecked(hit.RowIndex + Rows.Fixed))
     End Sub
 
     ''' <summary>
@@ -131,12 +133,17 @@ Partial Public Class FlexGridEx
     ''' <summary>
     ''' Enter and Tab move down to the next row where the table's 按回车键向下移动 / 按Tab键向下移动 say so
     ''' (DataTable.EnterKeyActionDown/TabKeyActionDown), else across to the next cell; Enter comes here
-    ''' whether a cell is edited or not.
+    ''' whether a cell is edited or not, and so do both keys pressed on the grid itself, which Mono's
+    ''' grid hands to OnKeyDown to move its own way.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If Table Is Nothing OrElse (keyData <> Keys.Enter AndAlso keyData <> Keys.Tab) Then Return MyBase.ProcessDialogKey(keyData)
         Return If(If(keyData = Keys.Enter, Table.DataTable.EnterKeyActionDown, Table.DataTable.TabKeyActionDown), ProcessEnterKey(Keys.Enter), ProcessTabKey(Keys.Tab))
     End Function
+
+    Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+        If Table IsNot Nothing AndAlso (e.KeyData = Keys.Enter OrElse e.KeyData = Keys.Tab) Then e.Handled = ProcessDialogKey(e.KeyData) Else MyBase.OnKeyDown(e)
+    End Sub
 
     Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
         Return keyData <> Keys.Enter AndAlso MyBase.IsInputKey(keyData)

@@ -80,15 +80,18 @@ Friend Module ProjectLoader
         Dim tables As New DataTableCollection
         ProjectGlobals.TableNames = New List(Of String)
         Dim tableRows As System.Data.DataRow() = sys.Tables(DataConfigTableName).Select("Sort > 0", "Sort")
+        Dim loads As New List(Of DataTable)
         For Each r As System.Data.DataRow In tableRows
             Dim name As String = r("Name").ToString()
             Dim loading As New BeforeLoadInnerTableEventArgs(name, GlobalProperties.User)
             ProjectCode.RaiseProjectEvent("BeforeLoadInnerTable", loading)
             Dim sql As String = If(loading.SelectString <> "", loading.SelectString, "SELECT " & loading.Fields & " FROM []").Replace("[]", "[" & name & "]")
             Dim dt As New DataTable With {.BaseTable = data.Tables.Add(name), ._Adapter = New OdbcDataAdapter(sql, connection), .Caption = r("Caption").ToString(),
-                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'"), .LoadFilter = If(loading.Cancelled, "0", loading.Filter)}
+                ._styleRows = sys.Tables(TableExtendTableName).Select("TableName = '" & name & "'"), .LoadFilter = "0"}
+            ' Its columns now; its rows once its code is bound (below), so that its BeforeLoad runs.
             dt.Load(True)
             dt.LoadFilter = loading.Filter
+            If Not loading.Cancelled Then loads.Add(dt)
             tables.Add(dt)
             ProjectGlobals.TableNames.Add(name)
         Next
@@ -125,7 +128,6 @@ Friend Module ProjectLoader
             page.Controls.Add(t.Grid)
             Syscmd.Column.ApplySettings(t)
             Syscmd.Table.ReadGridSettings(t.DataTable)
-            Syscmd.Table.ShowFilterTree(t, Syscmd.Table.FilterTreeColumns(t), False)
             form.MainPages.TabPages.Add(page)
             Dim dock As Dictionary(Of String, String) = Syscmd.Table.DockSettings(t)
             If dock.ContainsKey("AutoOpen") AndAlso CBool(dock("AutoOpen")) Then Syscmd.Table.DockTable(form, t, dock)
@@ -137,25 +139,30 @@ Friend Module ProjectLoader
             form.AddChildTable(child)
         Next
         Syscmd.Table.ShowOuterTables(form, sys.Tables(ProjectConfigTableName))
-        Syscmd.Table.ShowLoadTrees(sys.Tables(ProjectConfigTableName))
         For Each r As System.Data.DataRow In tableRows
             If r("Assembly").ToString() <> "" Then BindTable(GlobalProperties.Tables(r("Name").ToString()), LoadPart(r("Assembly").ToString()))
         Next
         ProjectCode.Load()
+        ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
+        If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
+        If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
+        ' The rows, once the code of the tables and forms is there (each table's BeforeLoad and AfterLoad
+        ' run), then the data maps and trees built from them.
+        loads.ForEach(Sub(dt) dt.Load(True))
+        For Each r As System.Data.DataRow In tableRows
+            Dim t As Table = GlobalProperties.Tables(r("Name").ToString())
+            Syscmd.Column.FillDataMaps(t.DataTable)
+            Syscmd.Table.ShowFilterTree(t, Syscmd.Table.FilterTreeColumns(t), False)
+        Next
+        Syscmd.Table.ShowLoadTrees(sys.Tables(ProjectConfigTableName))
         Dim opening As New BeforeOpenProjectEventArgs(file)
         ProjectCode.RaiseProjectEvent("BeforeOpenProject", opening)
         If opening.Cancelled Then
             CloseProject(form, False)
             Return
         End If
-        ' A new project (Syscmd.Project.Create) has no parts for its forms and ribbon yet.
-        If setting("FormsAssembly") <> "" Then BuildForms(sys.Tables(ComponentTableName), LoadPart(setting("FormsAssembly")), sys.Tables(DataConfigTableName))
-        If setting("RibbonAssembly") <> "" Then BuildRibbon(form, sys.Tables(RibbonTableName), LoadPart(setting("RibbonAssembly")))
         For Each t As Table In GlobalProperties.Tables.ToList()
             RaiseTableEvent(t, "AfterLoadTableSetting", New TableEventArgs(t))
-        Next
-        For Each dt As DataTable In tables
-            If dt.LoadedMethod IsNot Nothing Then RunUserCode(dt.LoadedMethod, New LoadEventArgs(dt))
         Next
         DeviceEvents.Start(form, sys)
         LoadRecentFiles()
@@ -756,11 +763,12 @@ Friend Module ProjectLoader
                           Next
                           Return e.Value
                       End Function
-        ' The current data row; Nothing while there is none (or the grid is between rows).
+        ' The current data row; Nothing while there is none (or the grid is between rows) and when the
+        ' table has no such column (renamed or deleted): the control then shows nothing.
         Dim current = Function() As System.Data.DataRow
                           Dim drv As DataRowView = If(t.Position < 0, Nothing, t.Grid.RowView(t.Position + t.Grid.Rows.Fixed))
                           Dim row As System.Data.DataRow = If(drv Is Nothing, Nothing, drv.Row)
-                          Return If(row Is Nothing OrElse row.RowState = System.Data.DataRowState.Deleted, Nothing, row)
+                          Return If(row Is Nothing OrElse row.RowState = System.Data.DataRowState.Deleted OrElse Not row.Table.Columns.Contains(column), Nothing, row)
                       End Function
         Dim show = Sub()
                        showing = True

@@ -277,6 +277,24 @@ Public Module Column
     End Function
 
     ''' <summary>
+    ''' The text each column's 表数据映射 shows for a value: the list column of the mapped table's rows
+    ''' by their value column, taken once the rows are loaded (at the open).
+    ''' </summary>
+    Friend Sub FillDataMaps(ByVal table As Evvivia.DataTable)
+        For Each dc As System.Data.DataColumn In table.BaseTable.Columns
+            Dim settings As ColumnProperties = TryCast(dc.ExtendedProperties("ColumnProperties"), ColumnProperties)
+            If settings IsNot Nothing AndAlso settings.DataMapTable <> "" AndAlso GlobalProperties.DataTables.Any(Function(d) d.Name = settings.DataMapTable) Then
+                Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
+                If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
+                For Each r As DataRowView In New DataView(GlobalProperties.DataTables(settings.DataMapTable).BaseTable, settings.DataMapFilter, settings.DataMapSort, DataViewRowState.CurrentRows)
+                    Dim key As String = Convert.ToString(r(settings.DataMapValueColumn), Globalization.CultureInfo.InvariantCulture)
+                    If Not map.ContainsKey(key) Then map(key) = Convert.ToString(r(settings.DataMapListColumn))
+                Next
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Puts the columns' settings in force in the table's grid: caption, editing, default value,
     ''' decimals, thousands separator, percent and currency of numbers, date and logical formats,
     ''' alignment of cells and headers, the text the data map shows for a value, the 输入掩码 and
@@ -297,14 +315,6 @@ Public Module Column
                 For Each row As String In settings.MultiDataMap.Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
                     Dim cells() As String = row.Split(vbTab)
                     If cells.Length > Math.Max(settings.MultiDataMapValueCol, settings.MultiDataMapDisplayCol) AndAlso Not map.ContainsKey(cells(settings.MultiDataMapValueCol)) Then map(cells(settings.MultiDataMapValueCol)) = cells(settings.MultiDataMapDisplayCol)
-                Next
-            End If
-            If settings.DataMapTable <> "" AndAlso GlobalProperties.DataTables.Any(Function(d) d.Name = settings.DataMapTable) Then
-                Dim map As Dictionary(Of String, String) = TryCast(dc.ExtendedProperties("DataMap"), Dictionary(Of String, String))
-                If map Is Nothing Then map = New Dictionary(Of String, String) : dc.ExtendedProperties("DataMap") = map
-                For Each r As DataRowView In New DataView(GlobalProperties.DataTables(settings.DataMapTable).BaseTable, settings.DataMapFilter, settings.DataMapSort, DataViewRowState.CurrentRows)
-                    Dim key As String = Convert.ToString(r(settings.DataMapValueColumn), Globalization.CultureInfo.InvariantCulture)
-                    If Not map.ContainsKey(key) Then map(key) = Convert.ToString(r(settings.DataMapListColumn))
                 Next
             End If
             If settings.ImageMap <> "" Then dc.ExtendedProperties("ImageMap") = New DataCol(dc).imageDictionary

@@ -311,8 +311,7 @@ Partial Public Module Project
     Public Sub Save()
         If GlobalProperties.DataTables Is Nothing Then Return
         ProjectCode.RaiseProjectEvent("BeforeSaveProject", EventArgs.Empty)
-        Dim t As Evvivia.Table = GlobalProperties.CurrentTable
-        If t IsNot Nothing AndAlso t.Grid.EndEdit() Then t.Grid.RowView(t.Grid.CurrentCell.Row)?.EndEdit()
+        Table.EndEdit()
         For Each dt As DataTable In GlobalProperties.DataTables
             If dt.HasChanges Then dt.Save()
         Next

@@ -132,7 +132,8 @@ Namespace Syscmd
         End Sub
 
         ''' <summary>
-        ''' Reads the data of the current table from the database again, through its adapter.
+        ''' Reads the data of the current table from the database again, through its DataTable.Load:
+        ''' its load filter kept, its BeforeLoad run (a Cancel keeps the rows as they are).
         ''' </summary>
         Private Sub Load()
             Dim t As Evvivia.Table = GlobalProperties.CurrentTable
@@ -140,8 +141,7 @@ Namespace Syscmd
         End Sub
 
         Friend Sub Reload(ByVal dt As DataTable)
-            dt.BaseTable.Clear()
-            DataTable.FillTable(dt._Adapter.SelectCommand, dt.BaseTable)
+            dt.Load(True)
             dt.Refresh()
         End Sub
 
@@ -217,12 +217,22 @@ Namespace Syscmd
         End Function
 
         ''' <summary>
+        ''' Ends the edit of the current table's grid before its rows are saved (保存, the table changes):
+        ''' the value typed goes into its row.
+        ''' </summary>
+        Friend Sub EndEdit()
+            Dim t As Evvivia.Table = GlobalProperties.CurrentTable
+            If t IsNot Nothing AndAlso t.Grid.EndEdit() Then t.Grid.RowView(t.Grid.CurrentCell.Row)?.EndEdit()
+        End Sub
+
+        ''' <summary>
         ''' Makes the table anew with the columns given (name, declaration, and the expression over
         ''' the old table that fills it, Nothing for none), copies the rows, drops the old table and
         ''' gives the new one its name; with the other commands, in one transaction. The table's
-        ''' changed rows are saved first, under the old names.
+        ''' changed rows (the grid's edit ended) are saved first, under the old names.
         ''' </summary>
         Friend Sub RebuildTable(ByVal table As String, ByVal columns As List(Of String()), ByVal ParamArray others As OdbcCommand())
+            EndEdit()
             GlobalProperties.DataTables(table).Save()
             Dim temp As String = TemporaryTableName & "_" & Guid.NewGuid().ToString("N")
             Dim filled As List(Of String()) = columns.Where(Function(c) c(2) IsNot Nothing).ToList()
@@ -236,12 +246,13 @@ Namespace Syscmd
         End Sub
 
         ''' <summary>
-        ''' The main window follows a change of the project's tables: the changed rows are saved,
-        ''' the project opens again in place for the same user, and the page of the table (when
-        ''' given) is shown and current.
+        ''' The main window follows a change of the project's tables: the changed rows are saved
+        ''' (the grid's edit ended), the project opens again in place for the same user, and the page
+        ''' of the table (when given) is shown and current.
         ''' </summary>
         Friend Sub Reopen(ByVal table As String)
             Dim form As frmMain = Application.OpenForms.OfType(Of frmMain)().First()
+            EndEdit()
             For Each dt As DataTable In GlobalProperties.DataTables
                 dt.Save()
             Next

@@ -24,7 +24,8 @@ Namespace WinForm
         End Sub
 
         ''' <summary>
-        ''' The name of the table whose current row is shown.
+        ''' The name of the table whose current row is shown; once the record grid is closed
+        ''' (disposed) it no longer follows the table.
         ''' </summary>
         Public Property TableName() As String
             Get
@@ -32,8 +33,14 @@ Namespace WinForm
             End Get
             Set(ByVal value As String)
                 _table = GlobalProperties.Tables(value)
-                AddHandler _table.Grid.CurrentCellChanged, Sub() Fill()
-                AddHandler _table.View.ListChanged, Sub() Fill()
+                Dim grid As DataGridView = _table.Grid, view As DataView = _table.View
+                Dim cellChanged As EventHandler = Sub() Fill(), listChanged As System.ComponentModel.ListChangedEventHandler = Sub() Fill()
+                AddHandler grid.CurrentCellChanged, cellChanged
+                AddHandler view.ListChanged, listChanged
+                AddHandler _grid.Disposed, Sub()
+                                               RemoveHandler grid.CurrentCellChanged, cellChanged
+                                               RemoveHandler view.ListChanged, listChanged
+                                           End Sub
                 Fill()
             End Set
         End Property
