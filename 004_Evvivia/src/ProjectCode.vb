@@ -173,8 +173,8 @@ Friend Module ProjectCode
 
     ''' <summary>
     ''' Compiles the shared code and the event code into ScriptAssembly and binds each table's event
-    ''' code to its table (the handlers of the code it replaces no longer run). Shows the errors and
-    ''' returns them.
+    ''' code, then the project's table events, to its table (the handlers of the code it replaces no
+    ''' longer run). Shows the errors and returns them.
     ''' </summary>
     Friend Function Compile() As List(Of String)
         Dim pieces As New List(Of (Place As String, Header As String, Code As String, Footer As String)) From {("VB代码", "Public Module SharedCode", GetConfigValue(SharedCodeKey, ""), "End Module")}
@@ -212,8 +212,10 @@ Friend Module ProjectCode
         If old IsNot Nothing Then Replaced.Add(old)
         ScriptAssembly = asm
         If asm IsNot Nothing Then
-            For Each m In modules.Where(Function(x) x.Key <> "Project" AndAlso GlobalProperties.Tables(x.Key) IsNot Nothing)
-                BindTable(GlobalProperties.Tables(m.Key), asm.GetType(m.Value))
+            For Each o In EventObjects().Where(Function(x) x.Name <> "Project" AndAlso GlobalProperties.Tables(x.Name) IsNot Nothing)
+                For Each name As String In {o.Name, "Project"}.Where(AddressOf modules.ContainsKey)
+                    BindTable(GlobalProperties.Tables(o.Name), asm.GetType(modules(name)))
+                Next
             Next
         End If
         If Errors.Count > 0 Then MessageBox.Show(String.Join(vbCrLf, Errors), "项目代码有错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
