@@ -128,7 +128,7 @@ Public Class JobFormTests
 
     ''' <summary>
     ''' J22: a double click on 飞信通知 needs an engineer with a QQ number, then starts the tencent://
-    ''' link; no program takes that link here, so Start fails (traced) before SendKeys.
+    ''' link; no program takes that link here, so Start fails (shown and traced) before SendKeys.
     ''' </summary>
     <Fact>
     Public Sub NoticeDoubleClickNeedsTheEngineersQQAndStartsTheChatLink()
@@ -140,7 +140,7 @@ Public Class JobFormTests
         t.Current("工程师") = "王工"
         Assert.Equal({"请先设置工程师的QQ号码!"}, Answering(DialogResult.OK, Sub() Raise(notice, "OnDoubleClick", EventArgs.Empty)))
         t.Current("工程师") = "李工"
-        Assert.Empty(Answering(DialogResult.OK, Sub() Raise(notice, "OnDoubleClick", EventArgs.Empty)))
+        Assert.Equal({"Cannot find the specified file"}, Answering(DialogResult.OK, Sub() Raise(notice, "OnDoubleClick", EventArgs.Empty)))
         Assert.Contains("DoubleClick_dd5ba137: System.ComponentModel.Win32Exception", Errors)
     End Sub
 

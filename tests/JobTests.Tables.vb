@@ -244,15 +244,17 @@ Public Class JobTablesTests
     <Fact>
     Public Sub J15VisitWebsiteStartsTheVendorUrlOrReportsWhyNot()
         ' Process.Start of a URL goes to the desktop's opener (xdg-open); with none installed Mono
-        ' throws Win32Exception, which the host reports as an error of the handler.
-        Dim log As New StringTraceListener
+        ' throws Win32Exception, which the host shows (and traces) as an error of the handler.
+        Dim log As New StringTraceListener, shown As New List(Of String)
         Trace.Listeners.Add(log)
+        If Not IO.File.Exists("/usr/bin/xdg-open") Then Answer(DialogResult.OK, shown)
         Try
             ClickRibbon("8bb5d436")
         Finally
             Trace.Listeners.Remove(log)
         End Try
         If IO.File.Exists("/usr/bin/xdg-open") Then Return
+        Assert.Equal({"Click_8bb5d436"}, shown)
         Assert.Contains("Click_8bb5d436: System.ComponentModel.Win32Exception", log.Text.ToString())
     End Sub
 

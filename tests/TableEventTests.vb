@@ -103,7 +103,7 @@ Public Class TableEventTests
         _table.DataTable.Save()
         Assert.Equal({2L, 0L}, {CLng(Scalar("SELECT COUNT(*) FROM 维修工单")), CLng(Scalar("SELECT COUNT(*) FROM 维修工单 WHERE 客户姓名 = '新客户'"))})
         Assert.Equal("BeforeAddDataRow;BeforeAddDataRow;DataRowAdding;DataRowAdded;DataRowLockedChanging;DataRowLockedChanging;DataRowLockedChanged;" &
-                     "BeforeDeleteDataRow;BeforeDeleteDataRow;DataRowDeleting;DataRowDeleted;BeforeSaveDataRow;BeforeSaveDataRow;", Seen)
+                     "BeforeDeleteDataRow;BeforeDeleteDataRow;DataRowDeleting;DataRowDeleted;BeforeSaveDataRow;", Seen)
         Assert.Equal("", Errors)
     End Sub
 

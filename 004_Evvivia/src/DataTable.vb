@@ -658,11 +658,12 @@ Public Class DataTable
 
     ''' <summary>
     ''' Writes the given rows of this table to the database through the adapter, which accepts
-    ''' their changes; a failure is shown to the user and leaves the rows unsaved. A row whose
-    ''' BeforeSaveDataRow (of the table's code) cancels is not saved.
+    ''' their changes; a failure is shown to the user and leaves the rows unsaved. An added or changed
+    ''' row whose BeforeSaveDataRow (of the table's code) cancels is not saved.
     ''' </summary>
     Friend Sub SaveRows(ByVal rows As System.Data.DataRow())
         rows = rows.Where(Function(r)
+                              If r.RowState = DataRowState.Deleted Then Return True
                               Dim e As New DataRowEventArgs(Me, New DataRow(r))
                               ProjectLoader.RaiseTableEvent(GlobalProperties.Tables?(Name), "BeforeSaveDataRow", e)
                               Return Not e.Canceled

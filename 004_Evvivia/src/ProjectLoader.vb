@@ -249,9 +249,9 @@ Friend Module ProjectLoader
     End Function
 
     ''' <summary>
-    ''' Runs a user-code handler; an error in it is reported (unless the project's BeforeShowErrorMessage
-    ''' cancels that) and does not stop the program. Of the project's code replaced by a later compile
-    ''' only a designed object's handler runs, in its new version.
+    ''' Runs a user-code handler; an error in it is shown in a message box (the text the project's
+    ''' BeforeShowErrorMessage is given, unless it cancels) and does not stop the program. Of the
+    ''' project's code replaced by a later compile only a designed object's handler runs, in its new version.
     ''' </summary>
     Friend Sub RunUserCode(ByVal method As MethodInfo, ByVal e As Object)
         If ProjectCode.IsReplaced(method) Then method = ProjectCode.Renewed(method)
@@ -261,7 +261,9 @@ Friend Module ProjectLoader
         Catch ex As TargetInvocationException
             Dim showing As New ShowErrorMessageEventArgs(ex.InnerException, method.Name, ex.InnerException.Message, ex.InnerException.StackTrace)
             If method.Name <> "BeforeShowErrorMessage" Then ProjectCode.RaiseProjectEvent("BeforeShowErrorMessage", showing)
-            If Not showing.Cancel Then Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
+            If showing.Cancel Then Return
+            Trace.TraceError(method.Name & ": " & ex.InnerException.ToString())
+            MessageBox.Show(showing.Message1, showing.Event, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -401,14 +403,18 @@ Friend Module ProjectLoader
                                          e.Cancel = e.Cancel OrElse args.Cancel
                                      End Sub
         Dim dt As DataTable = t.DataTable
+        ' DataColChanged, after a change DataColChanging let through, has the value before it (the same e reaches both).
+        Dim changing As New Dictionary(Of DataColumnChangeEventArgs, DataColEventArgs)
         AddHandler dt.BaseTable.ColumnChanging, Sub(s As Object, e As DataColumnChangeEventArgs)
                                                     If dt.DataCols(e.Column.ColumnName) Is Nothing Then Return
                                                     Dim args As New DataColEventArgs(dt, New DataRow(e.Row), dt.DataCols(e.Column.ColumnName), e.ProposedValue, e.Row(e.Column))
                                                     RaiseTableEvent(t, "DataColChanging", args)
                                                     e.ProposedValue = If(args.Canceled, args.OldValue, args.NewValue)
+                                                    changing(e) = args
                                                 End Sub
         AddHandler dt.BaseTable.ColumnChanged, Sub(s As Object, e As DataColumnChangeEventArgs)
-                                                   If dt.DataCols(e.Column.ColumnName) IsNot Nothing Then RaiseTableEvent(t, "DataColChanged", New DataColEventArgs(dt, New DataRow(e.Row), dt.DataCols(e.Column.ColumnName), e.ProposedValue, e.ProposedValue))
+                                                   Dim before As DataColEventArgs = Nothing
+                                                   If changing.TryGetValue(e, before) AndAlso changing.Remove(e) AndAlso Not before.Canceled Then RaiseTableEvent(t, "DataColChanged", New DataColEventArgs(dt, New DataRow(e.Row), before.DataCol, e.ProposedValue, before.OldValue))
                                                End Sub
         AddHandler g.CellClick, Sub(s As Object, e As DataGridViewCellEventArgs) If e.RowIndex >= 0 Then RaiseTableEvent(t, "Click", New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex)))
         AddHandler g.CellMouseEnter, Sub(s As Object, e As DataGridViewCellEventArgs) If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then RaiseTableEvent(t, "MouseEnterCell", New RowColEventArgs(t, t.Rows(e.RowIndex), colAt(e.ColumnIndex)))
