@@ -57,11 +57,12 @@ Partial Public Module Main
 
     ''' <summary>
     ''' Opens the project in the main window, asks for the user when the project has users (False
-    ''' when the login is cancelled), marks the system ready and shows the development tabs as the
-    ''' project's lock allows for that user.
+    ''' when the open or the login is cancelled), marks the system ready and shows the development tabs
+    ''' as the project's lock allows for that user.
     ''' </summary>
     Friend Function OpenWithLogin(ByVal form As frmMain, ByVal file As String) As Boolean
         OpenProject(form, file)
+        If Not SystemReady Then Return False
         If CurrentSettings.HasUsers Then
             Using login As New UserLoginForm
                 If login.ShowDialog() <> DialogResult.OK Then Return False
