@@ -47,7 +47,16 @@ Friend Module DeviceEvents
         AddHandler Application.Idle, AddressOf Idle
         AddHandler NetworkChange.NetworkAvailabilityChanged, AddressOf AvailabilityChanged
         AddHandler NetworkChange.NetworkAddressChanged, AddressOf AddressChanged
+        WatchFolder()
+    End Sub
+
+    ''' <summary>
+    ''' The folder watcher as the settings set it, at the open and when 项目属性 are applied: stopped,
+    ''' then started when enabled with a path.
+    ''' </summary>
+    Friend Sub WatchFolder()
         Dim s As ProjectSettings = CurrentSettings
+        GlobalProperties.FileWatcher.Enabled = False
         If Not s.FWEnabled OrElse s.FWPath = "" Then Return
         GlobalProperties.FileWatcher.Path = s.FWPath
         GlobalProperties.FileWatcher.Filter = s.FWFilter

@@ -80,7 +80,8 @@ Partial Public Module Project
 
     ''' <summary>
     ''' Puts the project's settings in force in the main window: its title, the captions of the
-    ''' table pages, the window's size, the developer lock; and makes the backup when it is due.
+    ''' table pages, the window's size, the developer lock, the folder watcher; and makes the backup
+    ''' when it is due.
     ''' </summary>
     Friend Sub ApplySettings(ByVal form As frmMain)
         Dim s As ProjectSettings = CurrentSettings
@@ -94,6 +95,7 @@ Partial Public Module Project
             form.Size = New Size(s.FormWidth, s.FormHeight)
         End If
         form.ApplyDevelopLock()
+        DeviceEvents.WatchFolder()
         Backup()
     End Sub
 
