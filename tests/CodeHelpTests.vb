@@ -97,35 +97,47 @@ Public Class CodeHelpTests
     End Sub
 
     ''' <summary>
-    ''' The event code editor opened from 项目属性's grid lists the members of the event's argument e.
+    ''' 文件|项目属性: opens the code editor of the event (on the grid of the page given), runs act on it
+    ''' and cancels the dialog; the code the editor gives back.
     ''' </summary>
-    <Fact>
-    Public Sub EventPageListsTheEventArguments()
-        Dim events As New List(Of String)
+    Friend Shared Function EditEvent(ByVal form As frmMain, ByVal page As Integer, ByVal grid As Func(Of PropertyPagesForm, PropertyGrid), ByVal name As String, ByVal act As Action(Of CodeEditorForm2)) As Object
+        Dim code As Object = Nothing
         JobTablesTests.Later(Function()
                                  Dim f As CodeEditorForm2 = ProjectCodeTests.Dialog(Of CodeEditorForm2)()
                                  If f Is Nothing Then Return False
-                                 events.AddRange(f.MyCodeEditor1.lstEvents.Items.Cast(Of String)())
-                                 f.MyCodeEditor1.lstEvents.SelectedItem = "e.Cancel"
-                                 GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.MyCodeEditor1.lstEvents, {EventArgs.Empty})
-                                 f.Button1.PerformClick()
+                                 act(f)
                                  Return True
                              End Function)
         JobTablesTests.Later(Function()
                                  Dim f As PropertyPagesForm = ProjectCodeTests.Dialog(Of PropertyPagesForm)()
                                  If f Is Nothing Then Return False
-                                 f.C1DockingTab1.SelectedTabIndex = 1
+                                 f.C1DockingTab1.SelectedTabIndex = page
                                  Application.DoEvents()
-                                 EventCodeTests.ChooseEvent(f.PropertyGrid2, "BeforeOpenProject")
-                                 Dim item As GridItem = f.PropertyGrid2.SelectedGridItem
-                                 Dim code = item.PropertyDescriptor.GetEditor(GetType(Drawing.Design.UITypeEditor)).EditValue(DirectCast(item, ComponentModel.ITypeDescriptorContext), Nothing, item.Value)
-                                 events.Add(code.ToString())
+                                 EventCodeTests.ChooseEvent(grid(f), name)
+                                 Dim item As GridItem = grid(f).SelectedGridItem
+                                 code = item.PropertyDescriptor.GetEditor(GetType(Drawing.Design.UITypeEditor)).EditValue(DirectCast(item, ComponentModel.ITypeDescriptorContext), Nothing, item.Value)
                                  f.btnCancel.PerformClick()
                                  Return True
                              End Function)
-        CommandMenuTests.ClickEntry(_form, "文件", "项目属性")
+        CommandMenuTests.ClickEntry(form, "文件", "项目属性")
+        Return code
+    End Function
+
+    ''' <summary>
+    ''' The event code editor opened from 项目属性's grid lists the members of the event's argument e.
+    ''' </summary>
+    <Fact>
+    Public Sub EventPageListsTheEventArguments()
+        Dim events As New List(Of String)
+        Dim code As Object = EditEvent(_form, 1, Function(f) f.PropertyGrid2, "BeforeOpenProject",
+                                       Sub(f)
+                                           events.AddRange(f.MyCodeEditor1.lstEvents.Items.Cast(Of String)())
+                                           f.MyCodeEditor1.lstEvents.SelectedItem = "e.Cancel"
+                                           GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.MyCodeEditor1.lstEvents, {EventArgs.Empty})
+                                           f.Button1.PerformClick()
+                                       End Sub)
         Assert.Contains("e.Cancel", events)
-        Assert.Equal("e.Cancel", events.Last())
+        Assert.Equal("e.Cancel", code.ToString())
     End Sub
 
 End Class

@@ -63,7 +63,7 @@ Friend Class CodeEditor
     _EditorService = If(provider Is Nothing, Nothing, TryCast(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService))
     _EditorForm = New CodeEditorForm2 With {.SourceCode = Convert.ToString(value)}
     If context IsNot Nothing AndAlso context.PropertyDescriptor IsNot Nothing Then _EditorForm.Text = context.PropertyDescriptor.DisplayName
-    If context IsNot Nothing AndAlso context.PropertyDescriptor IsNot Nothing Then _EditorForm.MyCodeEditor1.Tag = context.PropertyDescriptor.Name
+    If context IsNot Nothing AndAlso context.PropertyDescriptor IsNot Nothing Then _EditorForm.MyCodeEditor1.Tag = context.PropertyDescriptor
     Dim result As DialogResult = If(_EditorService Is Nothing, _EditorForm.ShowDialog(), _EditorService.ShowDialog(_EditorForm))
     Dim code As String = _EditorForm.SourceCode
     _EditorForm.Dispose()

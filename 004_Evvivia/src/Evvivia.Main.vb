@@ -159,7 +159,7 @@ Partial Friend Class CodeHelpPanel
 
     ''' <summary>
     ''' Fills the pages from the open project: its tables, forms, ribbon, variables and shared
-    ''' functions, and the members of the argument e of the event edited (its name the Tag).
+    ''' functions, and the members of the argument e of the event edited (its property the Tag).
     ''' </summary>
     Private Sub CodeHelpPanel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         _undoList = New List(Of UndoEntry)
@@ -183,9 +183,38 @@ Partial Friend Class CodeHelpPanel
         If vars IsNot Nothing Then lstVars.Items.AddRange(vars.Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r("Name").ToString()).ToArray())
         Dim sharedCode As Type = If(ScriptAssembly Is Nothing, Nothing, ScriptAssembly.GetType("SharedCode"))
         If sharedCode IsNot Nothing Then lstFunctions.Items.AddRange(sharedCode.GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.DeclaredOnly).Select(Function(m) m.Name & "(" & String.Join(", ", m.GetParameters().Select(Function(p) p.Name)) & ")").ToArray())
-        Dim args As Type = If(Tag Is Nothing, Nothing, GetType(CodeHelpPanel).Assembly.GetType("Evvivia." & Tag.ToString() & "EventArgs"))
+        Dim args As Type = If(Tag Is Nothing, Nothing, ArgsType(DirectCast(Tag, ComponentModel.PropertyDescriptor)))
         If args IsNot Nothing Then lstEvents.Items.AddRange(args.GetProperties().Select(Function(p) "e." & p.Name).ToArray())
     End Sub
+
+    ''' <summary>
+    ''' The class of e of the project's and the tables' events (of the sheets of CodeCategory Project
+    ''' and Table) that are not run with Evvivia.&lt;Event&gt;EventArgs, as the program raises them.
+    ''' </summary>
+    Private Shared ReadOnly ArgsOf As New Dictionary(Of Type, String) From {
+        {GetType(RowColEventArgs), "PrepareEdit StartEdit AfterEdit Click DoubleClick MouseEnterCell MouseLeaveCell BeforeCheckRow AfterCheckRow"},
+        {GetType(TableEventArgs), "PositionChanged CurrentChanged AfterScroll AfterLoadTableSetting"}, {GetType(DataColEventArgs), "DataColChanging DataColChanged"},
+        {GetType(DataRowEventArgs), "BeforeAddDataRow DataRowAdding DataRowAdded BeforeDeleteDataRow DataRowDeleting DataRowDeleted DataRowLockedChanging DataRowLockedChanged BeforeSaveDataRow"},
+        {GetType(RowColPositionEventArgs), "BeforeResizeColumn AfterResizeColumn BeforeResizeRow AfterResizeRow BeforeFreezeColumn AfterFreezeColumn"},
+        {GetType(CellRangeChangeEventArgs), "BeforeSelChange AfterSelChange BeforeSelRangeChange AfterSelRangeChange"}, {GetType(KeyEditEventArgs), "KeyDownEdit KeyUpEdit"},
+        {GetType(KeyEventArgs), "KeyDown KeyUp"}, {GetType(MoveRowEventArgs), "BeforeMoveRow AfterMoveRow"}, {GetType(DrawRowEventArgs), "BeforeDrawRow"},
+        {GetType(FilterEventArgs), "BeforeFilter AfterFilter"}, {GetType(SortEventArgs), "BeforeSort AfterSort"}, {GetType(LoadEventArgs), "BeforeLoad AfterLoad"},
+        {GetType(BeforeAttachFileEvents), "BeforeAttachFile"}, {GetType(BuildEventArgs), "BeforeBuild AfterBuild"}, {GetType(ShowErrorMessageEventArgs), "BeforeShowErrorMessage"},
+        {GetType(MaintableChangingEventArgs), "MainTableChanging"}, {GetType(FileWatchEventArgs), "FileCreated FileDeleted FileChanged"},
+        {GetType(NetworkAvailabilityEventArgs), "NetworkAvailabilityChanged"}}
+
+    ''' <summary>
+    ''' The class of e the event of the property is run with: for a report event the one XLS.Book
+    ''' declares it with, for another of the project or a table the one ArgsOf names, else
+    ''' Evvivia.&lt;Event&gt;EventArgs.
+    ''' </summary>
+    Private Shared Function ArgsType(ByVal p As ComponentModel.PropertyDescriptor) As Type
+        Dim declared As Reflection.EventInfo = GetType(XLS.Book).GetEvent(p.Name)
+        If declared IsNot Nothing Then Return declared.EventHandlerType.GetMethod("Invoke").GetParameters()(1).ParameterType
+        Dim category = TryCast(ComponentModel.TypeDescriptor.GetAttributes(p.ComponentType)(GetType(CodeCategoryAttribute)), CodeCategoryAttribute)
+        Dim listed As Type = If(category IsNot Nothing AndAlso {"Project", "Table"}.Contains(category.Category), ArgsOf.FirstOrDefault(Function(a) a.Value.Split(" "c).Contains(p.Name)).Key, Nothing)
+        Return If(listed, GetType(CodeHelpPanel).Assembly.GetType("Evvivia." & p.Name & "EventArgs"))
+    End Function
 
     Private Sub cmbDataTables_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDataTables.SelectedIndexChanged
         lstFields.Items.Clear()
