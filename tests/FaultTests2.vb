@@ -68,7 +68,7 @@ Public Class FaultTests2
 
     ''' <summary>
     ''' The folder watcher takes its folder, filter and delay before it is enabled, and a new file is
-    ''' reported as created (once), not changed.
+    ''' reported as created (once), not changed; turned off, it drops what it has not reported yet.
     ''' </summary>
     <Fact>
     Public Sub FolderWatcherSetFirstReportsCreated()
@@ -81,13 +81,24 @@ Public Class FaultTests2
         w.Enabled = True
         IO.File.WriteAllText(IO.Path.Combine(dir, "a.txt"), "1")
         IO.File.WriteAllText(IO.Path.Combine(dir, "b.log"), "1")
-        Dim deadline As Date = Now.AddSeconds(5)
-        While Now < deadline AndAlso seen.Count = 0
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        End While
-        w.Enabled = False
+        Dim pump = Sub(count As Integer)
+                       Dim deadline As Date = Now.AddSeconds(5)
+                       While Now < deadline AndAlso seen.Count < count
+                           Application.DoEvents()
+                           Threading.Thread.Sleep(50)
+                       End While
+                   End Sub
+        pump(1)
         Assert.Equal({"Created a.txt"}, seen)
+        ' Turned off before a change is reported: the change goes with it, not to the next watch.
+        IO.File.WriteAllText(IO.Path.Combine(dir, "c.txt"), "1")
+        Threading.Thread.Sleep(100)
+        w.Enabled = False
+        w.Enabled = True
+        IO.File.WriteAllText(IO.Path.Combine(dir, "d.txt"), "1")
+        pump(2)
+        w.Enabled = False
+        Assert.Equal({"Created a.txt", "Created d.txt"}, seen)
         IO.Directory.Delete(dir, True)
     End Sub
 End Class

@@ -58,7 +58,7 @@ Public Class FileSystemWatcher
 
             Else
                 ' Handlers are detached before Dispose, and the field is cleared so Enabled then
-                ' reads False.
+                ' reads False; changes not reported yet are dropped with it.
                 RemoveHandler fw.Created, AddressOf Me.OnChanged
                 RemoveHandler fw.Changed, AddressOf Me.OnChanged
                 RemoveHandler fw.Deleted, AddressOf Me.OnChanged
@@ -71,6 +71,9 @@ Public Class FileSystemWatcher
                     Me.Timer1.Dispose()
                     Me.Timer1 = Nothing
                 End If
+                SyncLock Me
+                    Me.UniqueChangeEvent.Clear()
+                End SyncLock
 
 
             End If
