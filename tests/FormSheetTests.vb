@@ -56,7 +56,7 @@ Public Class FormSheetTests
         Dim d As frmMdi = FormDesignerKindTests.NewForm(_form, "ComboBox", "NumericComboBox", "DateTimePicker", "ProgressBar", "TrackBar", "BarCode", "TreeView", "TabControl", "NavBar", "Line", "FileManager", "Table")
         For Each e As String() In {({"ComboBox1", "自定义项目", "甲|乙|丙"}), ({"ComboBox1", "背景颜色", "Red"}), ({"NumericComboBox1", "微调增量", "5"}), ({"NumericComboBox1", "格式符号", "0.00"}),
                                    ({"DateTimePicker1", "日期时间格式", "LongTime"}), ({"ProgressBar1", "最大值", "200"}), ({"ProgressBar1", "当前值", "150"}), ({"TrackBar1", "最大值", "50"}), ({"TrackBar1", "当前值", "40"}),
-                                   ({"BarCode1", "Code", "12345"}), ({"TreeView1", "节点高度", "30"}), ({"TabControl1", "页面标题", "受理"}), ({"NavBar1", "页面标题", "工单"}), ({"Line1", "线宽", "3"}),
+                                   ({"BarCode1", "Code", "12345"}), ({"BarCode1", "条码类型", "Code39"}), ({"TreeView1", "节点高度", "30"}), ({"TabControl1", "页面标题", "受理"}), ({"NavBar1", "页面标题", "工单"}), ({"Line1", "线宽", "3"}),
                                    ({"FileManager1", "只读", "True"}), ({"FileManager1", "左", "300"}), ({"Table1", "绑定表", "维修工单"}), ({"Table1", "左", "320"})}
             Edit(d, e(0), e(1), e(2))
         Next
@@ -77,6 +77,7 @@ Public Class FormSheetTests
         Assert.Equal({300, 320}, {FormDesignerKindTests.RunTime("FileManager1").Left, FormDesignerKindTests.RunTime("Table1").Left})
         Assert.Equal("甲|乙|丙", DirectCast(FormDesignerKindTests.SheetOf(d, "ComboBox1"), ComboboxProperty).ComboList)
         Assert.Equal(200, DirectCast(FormDesignerKindTests.SheetOf(d, "ProgressBar1"), ProgressBarProperty).Maximum)
+        Assert.Equal("Code39", DirectCast(FormDesignerKindTests.SheetOf(d, "BarCode1"), BarCodeProperty).CodeType)
         Assert.Equal(320, DirectCast(FormDesignerKindTests.SheetOf(d, "Table1"), TableGridProperty).Left)
         Assert.Equal("", Errors)
     End Sub

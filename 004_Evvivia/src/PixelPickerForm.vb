@@ -426,7 +426,7 @@ Partial Friend Class PixelPickerForm
             ' Not kept: the row's own entries, events and the rows of what is selected in the designer.
             Dim d As System.ComponentModel.PropertyDescriptor = If(edited Is Nothing, Nothing, props(edited))
             If d Is Nothing OrElse edited = "Name" OrElse d.PropertyType Is GetType(EventString) OrElse SheetColumns.Any(Function(x) x(0) = edited) OrElse
-                d.Attributes(GetType(OnlyForDesignerAttribute)) IsNot Nothing OrElse Not d.Converter.CanConvertFrom(GetType(String)) Then Continue For
+                {"选定页面", "选定节点"}.Contains(d.Category) OrElse Not d.Converter.CanConvertFrom(GetType(String)) Then Continue For
             If Placement.Contains(edited) Then
                 CallByName(p, edited, CallType.Let, d.GetValue(s))
                 Continue For
