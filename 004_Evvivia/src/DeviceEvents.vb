@@ -27,7 +27,7 @@ Friend Module DeviceEvents
     ''' <summary>
     ''' Starts the project's devices: its parts' handlers, its watched serial ports (the SysProject
     ''' row "Ports": name:baud, ...), its timers (rows "Timer:name", TimerSettings), the idle and
-    ''' network events, the folder watcher of its settings (FWEnabled, FWPath, FWFilter, FWDelay).
+    ''' network events; the folder watcher of its settings follows with Syscmd.Project.ApplySettings.
     ''' </summary>
     Friend Sub Start(ByVal form As Control, ByVal sys As DataSet)
         [Stop]()
@@ -47,7 +47,6 @@ Friend Module DeviceEvents
         AddHandler Application.Idle, AddressOf Idle
         AddHandler NetworkChange.NetworkAvailabilityChanged, AddressOf AvailabilityChanged
         AddHandler NetworkChange.NetworkAddressChanged, AddressOf AddressChanged
-        WatchFolder()
     End Sub
 
     ''' <summary>
