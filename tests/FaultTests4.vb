@@ -1,9 +1,10 @@
 Imports Evvivia
 
 ''' <summary>
-''' Behind the key check: faults found by use (issue 42) of the project's event code, on a temp copy of
-''' the shipped project: the project's table events, DataColChanged, BeforeSaveDataRow, an error of
-''' event code, a cancelled open, the folder watcher of 项目属性 and the event code editor's 事件 page.
+''' Behind the key check: faults found by use (issues 42 and 46) of the project's event code, on a temp
+''' copy of the shipped project: the project's table events, AfterLoad and BeforeShowContextMenu in each
+''' code bound to a table, DataColChanged, BeforeSaveDataRow, an error of event code, a cancelled open,
+''' the folder watcher of 项目属性 and the event code editor's 事件 page.
 ''' </summary>
 Public Class FaultTests4
     Inherits JobTests
@@ -58,6 +59,35 @@ Public Class FaultTests4
         g.Focus()
         g.CurrentCell = g.Rows(0).Cells(g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "员工姓名").Index)
         Assert.False(g.BeginEdit(True))
+    End Sub
+
+    ''' <summary>
+    ''' With AfterLoad written for 配件 and for all tables, the reopened project still runs 维修工单's part
+    ''' (售出配件 loads those orders' parts) and 数据表|刷新 on 配件 runs the table's AfterLoad, then the project's.
+    ''' </summary>
+    <Fact>
+    Public Sub AfterLoadRunsInEachBoundCode()
+        Code(GlobalProperties.DataTables("配件")._frdSetting, "AfterLoad", "RibbonMenu.StatusBar.Message1 &= ""T "" & e.DataTable.Name & "";""")
+        Code(CurrentSettings, "AfterLoad", "RibbonMenu.StatusBar.Message1 &= ""P "" & e.DataTable.Name & "";""")
+        ProjectLoader.CloseProject(_form)
+        ProjectLoader.OpenProject(_form, _file)
+        Assert.Equal("工单编号 In ('GD0001','GD0002','GD0003')", GlobalProperties.DataTables("售出配件").LoadFilter)
+        RibbonMenu.StatusBar.Message1 = ""
+        UseCell("配件", "产品名称")
+        CommandMenuTests.ClickEntry(_form, "数据表", "刷新")
+        Assert.Equal("T 配件;P 配件;", RibbonMenu.StatusBar.Message1)
+    End Sub
+
+    ''' <summary>A right click on 技术资料 runs its BeforeShowContextMenu, then the project's, which sees its Cancel.</summary>
+    <Fact>
+    Public Sub BeforeShowContextMenuRunsInEachBoundCode()
+        Code(GlobalProperties.DataTables("技术资料")._frdSetting, "BeforeShowContextMenu", "RibbonMenu.StatusBar.Message1 &= ""T;"" : e.Cancel = True")
+        Code(CurrentSettings, "BeforeShowContextMenu", "RibbonMenu.StatusBar.Message1 &= ""P"" & e.Cancel & "";""")
+        Dim g As DataGridView = UseCell("技术资料", "适用品牌")
+        g.ContextMenuStrip.Show(g, New Point(60, 40))
+        Application.DoEvents()
+        Assert.Equal("T;PTrue;", RibbonMenu.StatusBar.Message1)
+        Assert.False(g.ContextMenuStrip.Visible)
     End Sub
 
     ''' <summary>DataColChanged gives the value before the change; a change DataColChanging cancels raises none.</summary>

@@ -643,10 +643,10 @@ Public Class DataTable
     End Sub
 
     ''' <summary>
-    ''' Runs the table's AfterLoad user code, when its part has one.
+    ''' Raises the table's AfterLoad in each code bound to it (ProjectLoader.RaiseTableEvent).
     ''' </summary>
     Private Sub OnLoaded()
-        If LoadedMethod IsNot Nothing Then ProjectLoader.RunUserCode(LoadedMethod, New LoadEventArgs(Me))
+        ProjectLoader.RaiseTableEvent(GlobalProperties.Tables?(Name), "AfterLoad", New LoadEventArgs(Me))
     End Sub
 
     ''' <summary>

@@ -277,8 +277,8 @@ Friend Module ProjectLoader
     ''' <summary>
     ''' Joins the table's grid events to the handlers of its part: PrepareEdit (may cancel the edit),
     ''' AfterEdit, PositionChanged and CurrentChanged, DrawCell (the cell shows the colours of the data
-    ''' table's style it names), DoubleClick; AfterLoad follows each
-    ''' Load of the data table.
+    ''' table's style it names), DoubleClick; the grid's context menu, whose opening raises
+    ''' BeforeShowContextMenu in each bound code.
     ''' </summary>
     Friend Sub BindTable(ByVal t As Table, ByVal code As Type)
         t._assembly = code.Assembly
@@ -286,7 +286,6 @@ Friend Module ProjectLoader
         If t._codes.Count = 1 Then BindGridEvents(t)
         Dim dt As DataTable = t.DataTable
         dt._pluginAssembly = code.Assembly
-        dt.LoadedMethod = If(Handler(code, "AfterLoad"), dt.LoadedMethod)
         dt._isPluginLoaded = True
         Dim g As FlexGridEx = t.Grid
         Dim colAt = Function(i As Integer) DirectCast(g.Cols(i).UserData, Col)
@@ -330,13 +329,13 @@ Friend Module ProjectLoader
         End If
         ' BeforeShowContextMenu picks the menu (ContextMenus) a right-click on the grid shows, or cancels it.
         Dim beforeShowContextMenu As MethodInfo = Handler(code, "BeforeShowContextMenu")
-        If beforeShowContextMenu IsNot Nothing Then
+        If beforeShowContextMenu IsNot Nothing AndAlso g.ContextMenuStrip Is Nothing Then
             g.ContextMenuStrip = New ContextMenuStrip
             AddHandler g.ContextMenuStrip.Opening, Sub(s As Object, e As System.ComponentModel.CancelEventArgs)
                                                        Dim at As Point = g.PointToClient(Control.MousePosition)
                                                        Dim hit As DataGridViewHitTestType = g.HitTest(at.X, at.Y).Type
                                                        Dim args As New BeforeShowContextMenuEventArgs(t, If(hit = DataGridViewHitTestType.Cell, HitTypeEnum.Cell, If(hit = DataGridViewHitTestType.ColumnHeader, HitTypeEnum.ColumnHeader, If(hit = DataGridViewHitTestType.RowHeader, HitTypeEnum.RowHeader, HitTypeEnum.None))))
-                                                       RunUserCode(beforeShowContextMenu, args)
+                                                       RaiseTableEvent(t, "BeforeShowContextMenu", args)
                                                        Dim menu As C1ContextMenu = Nothing
                                                        e.Cancel = args.Cancel OrElse args.Menu Is Nothing OrElse Not C1ContextMenus.TryGetValue(args.Menu.Name, menu)
                                                        If Not e.Cancel Then menu.PerformPopup() : C1ContextMenu.Fill(g.ContextMenuStrip.Items, menu.CommandLinks)
