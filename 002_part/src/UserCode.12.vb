@@ -80,7 +80,7 @@ Partial Public Module UserCode
         Dim mFilterText As String = Replace(mText, "'", "''")
         '"一类, 二类, 三类"
         Dim Rows As Evvivia.DataRow
-        Rows = DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" + mFilterText + "' or 二类 = '" + mFilterText + "' Or 三类 = '" + mFilterText + "'")
+        Rows = DataTables("基础信息").Find("名称 = '反映型号' and (一类 = '" + mFilterText + "' or 二类 = '" + mFilterText + "' Or 三类 = '" + mFilterText + "')")
         ' Any matching row means the text is already a list entry, so the user is sent back to
         ' pick it.
         If Rows IsNot Nothing Then
