@@ -134,9 +134,9 @@ Partial Public Module UserCode
         Dim Row As Evvivia.DataRow
         If e.Node.Level = 0 Then
             Dim Group As String() = e.Node.FullPath.Split("\")
-            ' Node text goes inside a quoted filter literal, so text holding a single quote breaks
-            ' the expression. Only level-0 clicks do anything.
-            Row = GlobalProperties.DataTables("基础信息").Find("名称 = '销售人' and 一类 = '" & Group(0) & "'", "", 0)
+            ' Node text goes inside a quoted filter literal, with single quotes doubled. Only level-0
+            ' clicks do anything.
+            Row = GlobalProperties.DataTables("基础信息").Find("名称 = '销售人' and 一类 = '" & Group(0).Replace("'", "''") & "'", "", 0)
             If Not Row Is Nothing Then
                 e.Form.DropDownBox.Value = Row.Item("一类")
                 e.Form.DropDownBox.CloseDropdown()
@@ -252,7 +252,7 @@ Partial Public Module UserCode
         ' The value written is the clicked level's own category, not the full path.
         If e.Node.Level = 0 Then
             Dim Group As String() = e.Node.FullPath.Split("\")
-            Row = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Group(0) & "' And 二类 is null", "", 0)
+            Row = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Group(0).Replace("'", "''") & "' And 二类 is null", "", 0)
             If Not Row Is Nothing Then
                 e.Form.DropDownBox.Value = Row.Item("一类")
                 e.Form.DropDownBox.CloseDropdown()
@@ -260,7 +260,7 @@ Partial Public Module UserCode
         End If
         If e.Node.Level = 1 Then
             Dim Group As String() = e.Node.FullPath.Split("\")
-            Row1 = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Group(0) & "' And 二类 = '" & Group(1) & "' and 三类 is null", "", 0)
+            Row1 = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Group(0).Replace("'", "''") & "' And 二类 = '" & Group(1).Replace("'", "''") & "' and 三类 is null", "", 0)
             If Not Row1 Is Nothing Then
                 e.Form.DropDownBox.Value = Row1.Item("二类")
                 e.Form.DropDownBox.CloseDropdown()
@@ -268,7 +268,7 @@ Partial Public Module UserCode
         End If
         If e.Node.Level = 2 Then
             Dim Group As String() = e.Node.FullPath.Split("\")
-            Row2 = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Group(0) & "' And 二类 = '" & Group(1) & "' and 三类 = '" & Group(2) & "'", "", 0)
+            Row2 = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Group(0).Replace("'", "''") & "' And 二类 = '" & Group(1).Replace("'", "''") & "' and 三类 = '" & Group(2).Replace("'", "''") & "'", "", 0)
             If Not Row2 Is Nothing Then
                 e.Form.DropDownBox.Value = Row2.Item("三类")
             End If
@@ -317,9 +317,8 @@ Partial Public Module UserCode
     Public Sub Click_6c57e92a(ByVal e As Evvivia.ControlEventArgs)
         Dim Text As String = e.Form.Controls("DropBox1").Text
         Dim Row As Evvivia.DataRow
-        ' And binds tighter than Or, so 名称 = '客户需求' only limits the 一类 match. A 二类 or 三类 match
-        ' under any 名称 also rejects the typed text.
-        Row = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and 一类 = '" & Text & "' or 二类 = '" & Text & "' Or 三类 = '" & Text & "'", "", 0)
+        ' The Or terms are grouped, so 名称 = '客户需求' limits the 一类, 二类 and 三类 matches alike.
+        Row = GlobalProperties.DataTables("基础信息").Find("名称 = '客户需求' and (一类 = '" & Text.Replace("'", "''") & "' or 二类 = '" & Text.Replace("'", "''") & "' Or 三类 = '" & Text.Replace("'", "''") & "')", "", 0)
         If Not Row Is Nothing Then
             MessageBox.Show("您输入的内容已存在下拉列表中,请在下拉列表中选择!", "提示!")
         Else
@@ -459,8 +458,8 @@ Partial Public Module UserCode
             End If
 
             ' The text is wrapped as a '*text*' substring pattern and tested against all listed
-            ' columns. A single quote in the text breaks the filter.
-            Value = "'*" & Value & "*'"
+            ' columns. A single quote in the text is doubled so the filter stays valid.
+            Value = "'*" & Value.Replace("'", "''") & "*'"
             .Filter = "员工工号 Like " & Value & " Or 上海暂住地 Like " & Value & " Or 员工姓名 Like " & Value & " Or 身份证号 Like " & Value & " Or 员工电话 Like " & Value & " Or 配偶电话 Like " & Value & " Or 户籍所在地 Like " & Value & " Or 工商银行开户行 Like " & Value & " Or 工商银行卡号 Like " & Value & " Or 配偶姓名 Like " & Value & " Or 配偶单位电话 Like " & Value & " Or 配偶工作单位地址 Like " & Value & " Or 配偶工作单位名称 Like " & Value & " Or 燃气上岗证编号 Like " & Value & " Or 所属网点 Like " & Value & " Or 交通工具 Like " & Value
         End With
 
@@ -499,7 +498,7 @@ Partial Public Module UserCode
                         ' The flag above is written before this lookup. If 基础信息 has no level-0
                         ' 处理状态 row for this text, the flag is kept but the dropdown value stays
                         ' unchanged.
-                        Row = GlobalProperties.DataTables("基础信息").Find("名称 = '处理状态' and 一类 = '" & Group(0) & "' And 二类 is null", "", 0)
+                        Row = GlobalProperties.DataTables("基础信息").Find("名称 = '处理状态' and 一类 = '" & Group(0).Replace("'", "''") & "' And 二类 is null", "", 0)
                         If Not Row Is Nothing Then
                             e.Form.DropDownBox.Value = Row.Item("一类")
                             e.Form.DropDownBox.CloseDropdown()
