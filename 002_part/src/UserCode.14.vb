@@ -128,7 +128,7 @@ Partial Public Module UserCode
         Dim DR As DataRow
         Dim Name As String
         Name = e.Form.Controls("DropBox1").Text
-        DR = DataTables("基础信息").Find("名称 = '产品品牌' and (一类 = '" & Name & "' or 二类 = '" & Name & "')", "", 0)
+        DR = DataTables("基础信息").Find("名称 = '产品品牌' and (一类 = '" & Name.Replace("'", "''") & "' or 二类 = '" & Name.Replace("'", "''") & "')", "", 0)
         If DR IsNot Nothing Then
             MessageBox.Show("您输入的内容已存在下拉列表中,请在下拉列表中选择!", "提示!")
             Exit Sub
@@ -228,7 +228,7 @@ Partial Public Module UserCode
             Exit Sub
         End If
         Dim DR As DataRow
-        DR = DataTables("users").Find("[用户名]= '" & Name & "'", "", 0)
+        DR = DataTables("users").Find("[用户名]= '" & Replace(Name, "'", "''") & "'", "", 0)
         If DR IsNot Nothing Then
             DR.Item("密码") = Pwd
             DataTables("users").Save()
@@ -294,7 +294,7 @@ Partial Public Module UserCode
         Dim DR As DataRow
         Dim Name As String
         Name = e.Form.Controls("DropBox1").Text
-        DR = DataTables("基础信息").Find("名称 = '反应问题' and (一类 = '" & Name & "' or 二类 = '" & Name & "' Or 三类 = '" & Name & "')", "", 0)
+        DR = DataTables("基础信息").Find("名称 = '反应问题' and (一类 = '" & Name.Replace("'", "''") & "' or 二类 = '" & Name.Replace("'", "''") & "' Or 三类 = '" & Name.Replace("'", "''") & "')", "", 0)
         If DR IsNot Nothing Then
             MessageBox.Show("您输入的内容已存在下拉列表中,请在下拉列表中选择!", "提示!")
             Exit Sub
@@ -326,7 +326,7 @@ Partial Public Module UserCode
 
         Next
 
-        Tables("配件设置_Table1").Current.Reject()
+        If Tables("配件设置_Table1").Current IsNot Nothing Then Tables("配件设置_Table1").Current.Reject()
 
     End Sub
 
@@ -416,7 +416,7 @@ Partial Public Module UserCode
             Dim strArr() As String
             strArr = e.Node.FullPath.Split("\")
             Dim dr As DataRow
-            dr = DataTables("基础信息").Find("名称 = '产品品牌' and 一类 = '" & strArr(0) & "' And 二类 is null", "", 0)
+            dr = DataTables("基础信息").Find("名称 = '产品品牌' and 一类 = '" & strArr(0).Replace("'", "''") & "' And 二类 is null", "", 0)
 
             If dr IsNot Nothing Then
                 e.Form.DropDownBox.Value = dr.Item("一类")
@@ -431,7 +431,7 @@ Partial Public Module UserCode
             strArr = e.Node.FullPath.Split("\")
 
             Dim dr As DataRow
-            dr = DataTables("基础信息").Find("名称 = '产品品牌' and 一类 = '" & strArr(0) & "' And 二类 = '" & strArr(1) & "' and 三类 is null", "", 0)
+            dr = DataTables("基础信息").Find("名称 = '产品品牌' and 一类 = '" & strArr(0).Replace("'", "''") & "' And 二类 = '" & strArr(1).Replace("'", "''") & "' and 三类 is null", "", 0)
             If dr IsNot Nothing Then
                 e.Form.DropDownBox.Value = dr.Item("二类")
                 e.Form.DropDownBox.CloseDropdown()
