@@ -34,7 +34,7 @@ Partial Public Module UserCode
             path = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" & path(0) & "' And 二类 is null")
+            Dim rowa As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" & path(0).Replace("'", "''") & "' And 二类 is null")
             ' 二类 is null in the lookup, so only the top-level record for this 一类 matches, not its
             ' child rows. For a node path "A\B\C", index 0 is A, index 1 is B and index 2 is C.
             If rowa IsNot Nothing Then
@@ -48,7 +48,7 @@ Partial Public Module UserCode
             path1 = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa1 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" & path1(0) & "' And 二类 = '" & path1(1) & "' and 三类 is null")
+            Dim rowa1 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" & path1(0).Replace("'", "''") & "' And 二类 = '" & path1(1).Replace("'", "''") & "' and 三类 is null")
             ' The level-1 record is the one with this 一类 and 二类 and an empty 三类. Without that
             ' condition a level-2 row could match first.
             If rowa1 IsNot Nothing Then
@@ -62,7 +62,7 @@ Partial Public Module UserCode
             path2 = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa2 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" & path2(0) & "' And 二类 = '" & path2(1) & "' and 三类 = '" & path2(2) & "'")
+            Dim rowa2 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '反映型号' and 一类 = '" & path2(0).Replace("'", "''") & "' And 二类 = '" & path2(1).Replace("'", "''") & "' and 三类 = '" & path2(2).Replace("'", "''") & "'")
             ' At level 2 the dropdown is closed even when no matching row exists. At levels 0 and
             ' 1 it stays open when the lookup fails.
             If rowa2 IsNot Nothing Then
@@ -115,7 +115,7 @@ Partial Public Module UserCode
             path = e.Node.FullPath.Split("\")
 
             ' A top-level node filters on product attribute only.
-            GlobalProperties.Tables("配件设置_Table1").Filter = "[产品属性] = '" & path(0) & "'"
+            GlobalProperties.Tables("配件设置_Table1").Filter = "[产品属性] = '" & path(0).Replace("'", "''") & "'"
 
         End If
         If e.Node.Level = 1 Then
@@ -123,7 +123,7 @@ Partial Public Module UserCode
 
             ' Path index 1 is the brand and index 0 the product attribute, so a second-level node
             ' narrows the parts list to one attribute plus one brand.
-            GlobalProperties.Tables("配件设置_Table1").Filter = "[适用品牌] = '" & path1(1) & "' and [产品属性] = '" & path1(0) & "'"
+            GlobalProperties.Tables("配件设置_Table1").Filter = "[适用品牌] = '" & path1(1).Replace("'", "''") & "' and [产品属性] = '" & path1(0).Replace("'", "''") & "'"
 
         End If
         If e.Node.Level = 2 Then
@@ -131,7 +131,7 @@ Partial Public Module UserCode
 
             ' A third-level node adds the product kind from path index 2 on top of the brand and
             ' attribute conditions.
-            GlobalProperties.Tables("配件设置_Table1").Filter = "[适用品牌] = '" & path2(1) & "' and [产品属性] = '" & path2(0) & "' and [产品种类] = '" & path2(2) & "'"
+            GlobalProperties.Tables("配件设置_Table1").Filter = "[适用品牌] = '" & path2(1).Replace("'", "''") & "' and [产品属性] = '" & path2(0).Replace("'", "''") & "' and [产品种类] = '" & path2(2).Replace("'", "''") & "'"
 
         End If
 
@@ -146,7 +146,7 @@ Partial Public Module UserCode
         GlobalProperties.Tables("员工资料").AllowEdit = False
         ' Editing is switched off first. After that, a current row that was added and never saved
         ' is deleted, so closing the form discards an unfinished new record.
-        If GlobalProperties.Tables("员工资料").Current.DataRow.RowState = DataRowState.Added Then
+        If GlobalProperties.Tables("员工资料").Current IsNot Nothing AndAlso GlobalProperties.Tables("员工资料").Current.DataRow.RowState = DataRowState.Added Then
             GlobalProperties.Tables("员工资料").Current.DataRow.Delete()
         End If
 
@@ -199,7 +199,7 @@ Partial Public Module UserCode
             path = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '区块' and 一类 = '" & path(0) & "' And 二类 is null")
+            Dim rowa As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '区块' and 一类 = '" & path(0).Replace("'", "''") & "' And 二类 is null")
             If rowa IsNot Nothing Then
                 '一类对应的是下拉框的值
                 e.Form.DropDownBox.Value = rowa("一类")
@@ -230,7 +230,7 @@ Partial Public Module UserCode
             '获取当前节点及父节点的名称（节点全路径）
             Dim path() As String = e.Node.FullPath.Split("\")
             '获取一类对应的数据行
-            Dim row As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '工程师' and 一类 = '" & path(0) & "'")
+            Dim row As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '工程师' and 一类 = '" & path(0).Replace("'", "''") & "'")
             ' This lookup has no 二类 condition, so any row with this 一类 under 工程师 can be the one
             ' returned. Only top-level nodes are handled.
             If row IsNot Nothing Then
@@ -366,7 +366,7 @@ Partial Public Module UserCode
             path = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '单据' and 一类 = '" & path(0) & "' And 二类 is null")
+            Dim rowa As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '单据' and 一类 = '" & path(0).Replace("'", "''") & "' And 二类 is null")
             If rowa IsNot Nothing Then
                 '一类对应的是下拉框的值
                 e.Form.DropDownBox.Value = rowa("一类")
@@ -378,7 +378,7 @@ Partial Public Module UserCode
             path1 = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa1 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '单据' and 一类 = '" & path1(0) & "' And 二类 = '" & path1(1) & "' and 三类 is null")
+            Dim rowa1 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '单据' and 一类 = '" & path1(0).Replace("'", "''") & "' And 二类 = '" & path1(1).Replace("'", "''") & "' and 三类 is null")
             If rowa1 IsNot Nothing Then
                 '一类对应的是下拉框的值
                 e.Form.DropDownBox.Value = rowa1("二类")
@@ -390,7 +390,7 @@ Partial Public Module UserCode
             path2 = e.Node.FullPath.Split("\")
 
             '按一类路径，找到数据行
-            Dim rowa2 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '单据' and 一类 = '" & path2(0) & "' And 二类 = '" & path2(1) & "' and 三类 = '" & path2(2) & "'")
+            Dim rowa2 As DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '单据' and 一类 = '" & path2(0).Replace("'", "''") & "' And 二类 = '" & path2(1).Replace("'", "''") & "' and 三类 = '" & path2(2).Replace("'", "''") & "'")
             If rowa2 IsNot Nothing Then
                 '一类对应的是下拉框的值
                 e.Form.DropDownBox.Value = rowa2("三类")
