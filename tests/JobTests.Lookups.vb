@@ -83,6 +83,12 @@ Public Class JobLookupTests
         Click(Drop("DropBox3"), "洗衣机\漏水\进水阀")
         Assert.False(picker.Opened)
         Assert.Equal("进水阀", t.Current("反应问题"))
+        Dim r As Row = GlobalProperties.Tables("基础信息").AddNew()
+        r("名称") = "反应问题"
+        r("一类") = "空调"
+        r("二类") = "won't cool"
+        Assert.Empty(JobFormTests.Answering(DialogResult.OK, Sub() Click(Drop("DropBox3"), "空调\won't cool")))
+        Assert.Equal("won't cool", t.Current("反应问题"))
     End Sub
 
     ''' <summary>

@@ -185,7 +185,7 @@ Partial Public Module UserCode
 
     Public Sub Click_cbb128b9(ByVal e As Evvivia.ControlEventArgs)
         '判断用户名是否已经存在
-        Dim p As Evvivia.DataRow = DataTables("users").Find("用户名 = '" & e.Form.Controls("TextBox1").value & "'")
+        Dim p As Evvivia.DataRow = DataTables("users").Find("用户名 = '" & CStr(e.Form.Controls("TextBox1").value & "").Replace("'", "''") & "'")
         If Not p Is Nothing Then
             MessageBox.Show("与登陆用户名重复!","提示")
         Else
@@ -336,15 +336,15 @@ Partial Public Module UserCode
     Public Sub NodeMouseClick_cdf1d35c(ByVal e As Evvivia.TreeViewEventArgs)
         If e.Node.Level = 0 Then
             Dim s() As String = e.Node.FullPath.Split("\")
-            Tables("选择配件_Table1").Filter = "[产品属性] = '" & s(0) & "'"
+            Tables("选择配件_Table1").Filter = "[产品属性] = '" & s(0).Replace("'", "''") & "'"
         End If
         If e.Node.Level = 1 Then
             Dim s() As String = e.Node.FullPath.Split("\")
-            Tables("选择配件_Table1").Filter = "[适用品牌] = '" & s(1) & "' and [产品属性] = '" & s(0) & "'"
+            Tables("选择配件_Table1").Filter = "[适用品牌] = '" & s(1).Replace("'", "''") & "' and [产品属性] = '" & s(0).Replace("'", "''") & "'"
         End If
         If e.Node.Level = 2 Then
             Dim s() As String = e.Node.FullPath.Split("\")
-            Tables("选择配件_Table1").Filter = "[适用品牌] = '" & s(1) & "' and [产品属性] = '" & s(0) & "' and [产品种类] = '" & s(2) & "'"
+            Tables("选择配件_Table1").Filter = "[适用品牌] = '" & s(1).Replace("'", "''") & "' and [产品属性] = '" & s(0).Replace("'", "''") & "' and [产品种类] = '" & s(2).Replace("'", "''") & "'"
         End If
 
         ' The label is refreshed on every click, even when no filter changed.
@@ -357,7 +357,7 @@ Partial Public Module UserCode
             dim  s() As String= e.Node.FullPath.Split("\")
             ' A row matches only when its columns below the clicked depth are null, so a level-0
             ' click picks a 一类-only entry and not a deeper one.
-            dim row As Evvivia.DataRow = DataTables("基础信息").Find("名称 = '反应问题' and 一类 = '" & s(0) & "' And 二类 is null")
+            dim row As Evvivia.DataRow = DataTables("基础信息").Find("名称 = '反应问题' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 is null")
             If Not row Is Nothing Then
                 e.Form.DropDownBox.Value = row.Item("一类")
             e.Form.DropDownBox.CloseDropdown()
@@ -365,7 +365,7 @@ Partial Public Module UserCode
         End If
         If e.Node.Level = 1 Then
         dim  s() As String= e.Node.FullPath.Split("\")
-            dim row As Evvivia.DataRow = DataTables("基础信息").Find("名称 = '反应问题' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) & "' and 三类 is null")
+            dim row As Evvivia.DataRow = DataTables("基础信息").Find("名称 = '反应问题' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") & "' and 三类 is null")
             If Not row Is Nothing Then
             e.Form.DropDownBox.Value = row.Item("二类")
             e.Form.DropDownBox.CloseDropdown()
@@ -373,7 +373,7 @@ Partial Public Module UserCode
         End If
         If e.Node.Level = 2 Then
         dim  s() As String= e.Node.FullPath.Split("\")
-            dim row As Evvivia.DataRow = DataTables("基础信息").Find("名称 = '反应问题' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) & "' and 三类 = '" & s(2) & "'")
+            dim row As Evvivia.DataRow = DataTables("基础信息").Find("名称 = '反应问题' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") & "' and 三类 = '" & s(2).Replace("'", "''") & "'")
             If Not row Is Nothing Then
                 e.Form.DropDownBox.Value = row.Item("三类")
             End If
@@ -421,7 +421,7 @@ Partial Public Module UserCode
 
     Public Sub ValueChanged_d8861d0c(ByVal e As Evvivia.ControlEventArgs)
         Dim s As String=e.Form.Controls("DropBox1").value
-        Dim p As Evvivia.DataRow = DataTables("网点浏览").Find("网点 = '" & s & "'")
+        Dim p As Evvivia.DataRow = DataTables("网点浏览").Find("网点 = '" & Replace(s, "'", "''") & "'")
         If p Is Nothing Then exit sub
         ' The popup's ComboBox1 follows DropBox1 only when the value is a known 网点 and the popup
         ' is already open.
@@ -566,7 +566,7 @@ Partial Public Module UserCode
             ' Waits two seconds for the chat window to open, because SendKeys types into whichever
             ' window has focus at that moment.
             System.Threading.Thread.Sleep(2000)
-            SendKeys.Send(CStr(Tables("维修工单").Current.Item("飞信通知")))
+            SendKeys.Send(System.Text.RegularExpressions.Regex.Replace(CStr(Tables("维修工单").Current.Item("飞信通知")), "[+^%~(){}\[\]]", "{$0}"))
         Else
             MessageBox.Show("请先设置工程师的QQ号码!", "提示")
         End If
@@ -578,7 +578,7 @@ Partial Public Module UserCode
         Tables("技术资料").AllowEdit = False
         ' A row still in the Added state is removed when the form closes, and the save makes that
         ' removal stick. AllowEdit is turned off first.
-        If Tables("技术资料").Current.DataRow.RowState = Evvivia.DataRowState.Added Then
+        If Tables("技术资料").Current IsNot Nothing AndAlso Tables("技术资料").Current.DataRow.RowState = Evvivia.DataRowState.Added Then
             Tables("技术资料").Current.DataRow.Delete
             DataTables("技术资料").Save
         End If
