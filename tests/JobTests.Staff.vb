@@ -140,6 +140,8 @@ Public Class JobStaffTests
         FormTests.Ctl("技术资料", "TextBox1").Text = "格"
         Application.DoEvents()
         Assert.Equal({"格力"}, t.Rows.Select(Function(r) CStr(r("适用品牌"))))
+        Assert.Empty(JobFormTests.Answering(DialogResult.OK, Sub() FormTests.Ctl("技术资料", "TextBox1").Text = "格'"))
+        Assert.Empty(t.Rows)
         FormTests.Ctl("技术资料", "TextBox1").Text = ""
         Application.DoEvents()
         Assert.Equal(2, t.Rows.Count)

@@ -91,7 +91,7 @@ Partial Public Module UserCode
         ' selects the row that defines exactly this level.
         If e.Node.Level = 0 Then
             Dim l() As String = e.Node.FullPath.Split("\")
-            Dim r As Evvivia.DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '投诉定性' and 一类 = '" & l(0) & "' And 二类 is null", "", 0)
+            Dim r As Evvivia.DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '投诉定性' and 一类 = '" & l(0).Replace("'", "''") & "' And 二类 is null", "", 0)
             If r IsNot Nothing Then
                 e.Form.DropDownBox.Value = r.item("一类")
                 e.Form.DropDownBox.CloseDropdown()
@@ -99,7 +99,7 @@ Partial Public Module UserCode
         End If
         If e.Node.Level = 1 Then
             Dim l() As String = e.Node.FullPath.Split("\")
-            Dim r As Evvivia.DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '投诉定性' and 一类 = '" & l(0) & "' And 二类 = '" & l(1) & "' and 三类 is null", "", 0)
+            Dim r As Evvivia.DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '投诉定性' and 一类 = '" & l(0).Replace("'", "''") & "' And 二类 = '" & l(1).Replace("'", "''") & "' and 三类 is null", "", 0)
             If r IsNot Nothing Then
                 e.Form.DropDownBox.Value = r.item("二类")
                 e.Form.DropDownBox.CloseDropdown()
@@ -107,7 +107,7 @@ Partial Public Module UserCode
         End If
         If e.Node.Level = 2 Then
             Dim l() As String = e.Node.FullPath.Split("\")
-            Dim r As Evvivia.DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '投诉定性' and 一类 = '" & l(0) & "' And 二类 = '" & l(1) & "' and 三类 = '" & l(2) & "'", "", 0)
+            Dim r As Evvivia.DataRow = GlobalProperties.DataTables("基础信息").Find("名称 = '投诉定性' and 一类 = '" & l(0).Replace("'", "''") & "' And 二类 = '" & l(1).Replace("'", "''") & "' and 三类 = '" & l(2).Replace("'", "''") & "'", "", 0)
             If r IsNot Nothing Then
                 e.Form.DropDownBox.Value = r.item("三类")
             End If
@@ -208,7 +208,7 @@ Partial Public Module UserCode
 
     Public Sub AfterClose_f0865793(ByVal e As Evvivia.FormEventArgs)
         ' Edits left unsaved on the current row are discarded when the form closes.
-        Tables("注册管理").Current.Reject()
+        If Tables("注册管理").Current IsNot Nothing Then Tables("注册管理").Current.Reject()
     End Sub
 
     Public Sub Click_f0d153c6(ByVal e As Evvivia.ControlEventArgs)
@@ -331,7 +331,7 @@ Partial Public Module UserCode
         Else
             ' Wrapping the text in wildcards matches it anywhere in any of the five columns, with
             ' case ignored.
-            FltText = "'*" & FltText & "*'"
+            FltText = "'*" & FltText.Replace("'", "''") & "*'"
             t.Filter = "文档类别 Like " & FltText & " Or 适用品牌 Like " & FltText & " Or 适用型号 Like " & FltText & " Or 文件来源 Like " & FltText & " Or 发布人员 Like " & FltText
         End If
     End Sub
