@@ -12,7 +12,7 @@ Partial Public Module UserCode
         Else
             ' Wrapping the text in * matches it anywhere in either column; empty text clears the
             ' filter.
-            strText = "'*" & strText & "*'"
+            strText = "'*" & strText.Replace("'", "''") & "*'"
             tbl.Filter = "用户组名 Like " & strText & " Or 用户名 Like " & strText
         End If
     End Sub
