@@ -161,5 +161,11 @@ Public Class JobStaffTests
             t.AllowEdit = True
         Next
         Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM 技术资料")))
+        For Each form In {"技术资料", "技术资料编辑"}
+            JobFormTests.Show(form)
+            t.Filter = "适用品牌 = '海尔'"
+            Assert.Empty(JobFormTests.Answering(DialogResult.OK, Sub() Close(form)))
+            t.Filter = ""
+        Next
     End Sub
 End Class
