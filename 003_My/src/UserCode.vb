@@ -18,6 +18,7 @@ Public Module UserCode
         Dim newrow As Row
         Dim enhmno As String
         Dim oldrow2 As Row = GlobalProperties.Tables("维修工单").Current
+        If oldrow2 Is Nothing Then Return
         Dim enhmcode As String = CStr(oldrow("内部代码"))
         enhmno = CStr(oldrow2("工单编号"))
         '=================================================================
