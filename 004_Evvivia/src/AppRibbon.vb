@@ -407,12 +407,14 @@ Imports System.ComponentModel
     End Property
 
     ''' <summary>
-    ''' This property is write-only, with no getter. The assigned script can be read back only
-    ''' through _loadUserSetting inside this class.
+    ''' This property reads and writes the assigned script, which is held in _loadUserSetting.
     ''' </summary>
     <Description("打开系统或者切换用户之后执行，可以在此针对用户进行权限方面的设置。"), Category("系统事件"), PropertyOrder(8), HelpID("1130"), IsEventProperty(True)> _
       <Editor(GetType(CodeEditor), GetType(Drawing.Design.UITypeEditor))> _
-    WriteOnly Property LoadUserSetting() As EventString
+    Property LoadUserSetting() As EventString
+        Get
+            Return _loadUserSetting
+        End Get
         Set(ByVal Value As EventString)
             _loadUserSetting = Value
         End Set
