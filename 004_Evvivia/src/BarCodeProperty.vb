@@ -156,28 +156,28 @@ Friend Class BarCodeProperty
 
     ' 条码内容的字体
     <DisplayName("文本字体"), Category("条码设置 - 文本"), PropertyOrder(10)> _
-    <DefaultValue("宋体,9")> _
+    <DefaultValue(GetType(System.Drawing.Font), "宋体,9")> _
     <MergableProperty(True)> _
     Public Overrides Property Font() As System.Drawing.Font
 
 
     ' 条码内容的字体颜色
     <DisplayName("文本颜色"), Category("条码设置 - 文本"), PropertyOrder(11)> _
-    <DefaultValue(&HFF000000)> _
+    <DefaultValue(GetType(System.Drawing.Color), "Black")> _
     <MergableProperty(True)> _
     Public Overrides Property ForeColor() As System.Drawing.Color
 
 
     ' 说明文本的字体
     <DisplayName("说明字体"), Category("条码设置 - 文本"), PropertyOrder(12)> _
-    <DefaultValue("宋体,9")> _
+    <DefaultValue(GetType(System.Drawing.Font), "宋体,9")> _
     <MergableProperty(True)> _
     Public Property TextFont() As System.Drawing.Font
 
 
     ' 说明文本的字体颜色
     <DisplayName("说明颜色"), Category("条码设置 - 文本"), PropertyOrder(13)> _
-    <DefaultValue(&HFF000000)> _
+    <DefaultValue(GetType(System.Drawing.Color), "Black")> _
     <MergableProperty(True)> _
     Public Property TextForeColor() As System.Drawing.Color
 
