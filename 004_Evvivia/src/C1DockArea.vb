@@ -22,6 +22,7 @@ Partial Friend Class C1DockArea
                 Exit Property
             End If
             If _autohide = True Then
+                If Me.Timer IsNot Nothing Then Me.Timer.Stop() : Me.Timer.Dispose()
                 Me.Timer = New Windows.Forms.Timer
                 ' The auto-hide state is checked every 500 ms.
                 Me.Timer.Interval = 500
