@@ -117,10 +117,13 @@ Friend Class CheckedComboBoxProperty
     <Category("事件"), Description("选择不同项目后执行。"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), HelpID("0937"), IsEventProperty(True), PropertyOrder(0.1)> Public Property SelectedIndexChanged() As EventString
     <Category("事件"), Description("内容改变后执行"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), HelpID("0768"), IsEventProperty(True), PropertyOrder(0.3)> Public Property TextChanged() As EventString
     ''' <summary>
-    ''' Write-only: the grid can assign script code, but it cannot be read back through this
-    ''' property. The value is kept in m_ListItemFormat.
+    ''' The grid can assign script code and read it back through this property. The value is
+    ''' kept in m_ListItemFormat.
     ''' </summary>
-    <Category("事件"), Description("格式化列表项目显示值的时候执行！"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), HelpID("0938"), IsEventProperty(True), PropertyOrder(0.4)> Public WriteOnly Property ListItemFormat() As EventString
+    <Category("事件"), Description("格式化列表项目显示值的时候执行！"), Editor(GetType(CodeEditor), GetType(UITypeEditor)), HelpID("0938"), IsEventProperty(True), PropertyOrder(0.4)> Public Property ListItemFormat() As EventString
+        Get
+            Return m_ListItemFormat
+        End Get
         Set(ByVal value As EventString)
             m_ListItemFormat = value
         End Set
