@@ -6,7 +6,10 @@ Friend Class CodeHolder
     System.ComponentModel.Category("属性"), _
     PropertyOrder(3), _
     System.ComponentModel.DisplayName("代码")> _
-    Public WriteOnly Property Code() As EventString
+    Public Property Code() As EventString
+        Get
+            Return FCode
+        End Get
         Set(ByVal value As EventString)
             FCode = value
         End Set
