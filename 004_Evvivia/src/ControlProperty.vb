@@ -113,7 +113,7 @@ Imports System.ComponentModel
             Me.ChildCtl.BackColor = Value
         End Set
     End Property
-    <Category("外观"), DisplayName("字体"), DefaultValue("宋体,9"), PropertyOrder(3), MergableProperty(True)> _
+    <Category("外观"), DisplayName("字体"), DefaultValue(GetType(Font), "宋体,9"), PropertyOrder(3), MergableProperty(True)> _
    Public Overridable Overloads Property Font() As Font
         Get
             Return Me.ChildCtl.Font
@@ -387,7 +387,10 @@ Public Shadows Property MouseDown() As EventString
     End Property
 
     <Category("事件"), Description("松开鼠标后执行"), PropertyOrder(14), HelpID("0747"), Editor(GetType(CodeEditor), GetType(Drawing.Design.UITypeEditor)), IsEventProperty(True)> _
-Public WriteOnly Shadows Property MouseUp() As EventString
+Public Shadows Property MouseUp() As EventString
+        Get
+            Return m_MouseUp
+        End Get
         Set(ByVal Value As EventString)
             m_MouseUp = Value
         End Set
@@ -455,7 +458,7 @@ Friend Class CalendarProperty
             CType(ChildCtl, MonthCalendar).CalendarDimensions = New Size(CType(ChildCtl, MonthCalendar).CalendarDimensions.Width, value)
         End Set
     End Property
-    <PropertyOrder(2.1), Category("外观"), DefaultValue(CInt(-16777216)), DisplayName("标题背景颜色"), MergableProperty(True)> _
+    <PropertyOrder(2.1), Category("外观"), DefaultValue(GetType(Color), "Black"), DisplayName("标题背景颜色"), MergableProperty(True)> _
   Overloads Property TitleBackColor() As Color
         Get
             Return CType(ChildCtl, MonthCalendar).TitleBackColor
@@ -466,7 +469,7 @@ Friend Class CalendarProperty
     End Property
 
 
-    <PropertyOrder(2.2), Category("外观"), DefaultValue(CInt(-16777216)), DisplayName("标题字体颜色"), MergableProperty(True)> _
+    <PropertyOrder(2.2), Category("外观"), DefaultValue(GetType(Color), "Black"), DisplayName("标题字体颜色"), MergableProperty(True)> _
 Overloads Property TitleForeColor() As Color
         Get
             Return CType(ChildCtl, MonthCalendar).TitleForeColor
@@ -476,7 +479,7 @@ Overloads Property TitleForeColor() As Color
         End Set
     End Property
 
-    <PropertyOrder(2.3), Category("外观"), DefaultValue(CInt(-16777216)), DisplayName("非本月日期颜色"), MergableProperty(True)> _
+    <PropertyOrder(2.3), Category("外观"), DefaultValue(GetType(Color), "Black"), DisplayName("非本月日期颜色"), MergableProperty(True)> _
  Overloads Property TrailingForeColor() As Color
         Get
             Return CType(ChildCtl, MonthCalendar).TrailingForeColor
@@ -498,7 +501,10 @@ Public Overloads Property DateChanged() As EventString
         End Set
     End Property
     <Category("事件"), Description("用鼠标选定日期后执行"), PropertyOrder(0.2), HelpID("2120"), Editor(GetType(CodeEditor), GetType(Drawing.Design.UITypeEditor)), IsEventProperty(True)> _
-   Public WriteOnly Overloads Property DateSelected() As EventString
+   Public Overloads Property DateSelected() As EventString
+        Get
+            Return m_DateSelected
+        End Get
         Set(ByVal Value As EventString)
             m_DateSelected = Value
         End Set
@@ -534,7 +540,7 @@ Friend Class LineProperty
         End Set
     End Property
     Private m_Line As LineControl
-    <Category("外观"), DefaultValue(CInt(-16777216)), DisplayName("颜色"), PropertyOrder(2), MergableProperty(True)> _
+    <Category("外观"), DefaultValue(GetType(Color), "Black"), DisplayName("颜色"), PropertyOrder(2), MergableProperty(True)> _
    Public Overrides Property ForeColor() As Color
         Get
             Return MyBase.ForeColor
@@ -630,7 +636,10 @@ Friend Class ColorLabelProperty
         End Set
     End Property
     <Category("事件"), Description("值改变后执行"), PropertyOrder(0.2), HelpID("0792"), Editor(GetType(CodeEditor), GetType(Drawing.Design.UITypeEditor)), IsEventProperty(True)> _
-Public WriteOnly Overloads Property ValueChanged() As EventString
+Public Overloads Property ValueChanged() As EventString
+        Get
+            Return m_ValueChanged
+        End Get
         Set(ByVal Value As EventString)
             m_ValueChanged = Value
         End Set
@@ -712,7 +721,7 @@ Public Shadows Property DoubleClick() As EventString
         End Set
     End Property
 
-    <Category("样式"), DisplayName("边框颜色"), PropertyOrder(1), DefaultValue(0), MergableProperty(True)> _
+    <Category("样式"), DisplayName("边框颜色"), PropertyOrder(1), DefaultValue(GetType(Color), ""), MergableProperty(True)> _
     Public Property BorderColor() As Color
         Get
             ' The style rows cast to Button and use its FlatAppearance (border and mouse colours).
@@ -743,7 +752,7 @@ Public Shadows Property DoubleClick() As EventString
     End Property
 
 
-    <Category("样式"), DisplayName("鼠标按下时的背景颜色"), PropertyOrder(3), MergableProperty(True), DefaultValue(0)> _
+    <Category("样式"), DisplayName("鼠标按下时的背景颜色"), PropertyOrder(3), MergableProperty(True), DefaultValue(GetType(Color), "")> _
  Public Property MouseDownBackColor() As Color
         Get
             Return CType(Me.ChildCtl, Button).FlatAppearance.MouseDownBackColor
@@ -752,7 +761,7 @@ Public Shadows Property DoubleClick() As EventString
             CType(Me.ChildCtl, Button).FlatAppearance.MouseDownBackColor = value
         End Set
     End Property
-    <Category("样式"), DisplayName("鼠标经过时的背景颜色"), PropertyOrder(4), DefaultValue(0), MergableProperty(True)> _
+    <Category("样式"), DisplayName("鼠标经过时的背景颜色"), PropertyOrder(4), DefaultValue(GetType(Color), ""), MergableProperty(True)> _
    Public Property MouseOverBackColor() As Color
         Get
             Return CType(Me.ChildCtl, Button).FlatAppearance.MouseOverBackColor
