@@ -333,7 +333,10 @@ Friend Class ComboboxProperty
     <Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     <Description("格式化列表项目显示值的时候执行！")> _
     <Category("事件")> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return _listItemFormat
+        End Get
         Set(ByVal value As EventString)
             _listItemFormat = value
         End Set
@@ -469,7 +472,10 @@ Friend Class ListBoxProperty
     <Description("格式化列表项目显示值的时候执行！")> _
     <IsEventProperty(True)> _
     <Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-    Public WriteOnly Property ListItemFormat() As EventString
+    Public Property ListItemFormat() As EventString
+        Get
+            Return _listItemFormat
+        End Get
         Set(ByVal value As EventString)
             _listItemFormat = value
         End Set
@@ -643,7 +649,7 @@ Friend Class CheckedListBoxProperty
 
     ''' <summary>
     ''' In this class ListItemFormat is a read-write auto-property, while the other two classes
-    ''' declare it WriteOnly with a backing field.
+    ''' declare it with a backing field.
     ''' </summary>
     <Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     <IsEventProperty(True)> _
