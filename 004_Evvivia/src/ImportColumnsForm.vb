@@ -59,11 +59,13 @@ Friend Class ImportColumnsForm
             If lstCols.CheckedItems.Count = 0 Then
                 MessageBox.Show("请至少选择一个列！", "信息", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.lstCols.Select()
+                Cn.Close()
                 Return
             End If
         Catch ex As Exception
             MessageBox.Show("无法介入到数据库！", "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Cn.Close()
+            Return
         End Try
         Me.Cn.Close()
         Me.DialogResult = Windows.Forms.DialogResult.OK
