@@ -26,10 +26,10 @@ Public Class PrintPageProperty
     End Property
     ''' <summary>
     ''' DefaultValue only guides the designer's reset and serialisation. It does not set this field,
-    ''' which starts at the enum's zero value rather than A4. The same applies to PaperSourceKind
-    ''' and to the margins, which start at 0, not 25.4.
+    ''' so the field is initialised to A4 to match it. The same applies to PaperSourceKind
+    ''' and to the margins, which start at 25.4.
     ''' </summary>
-    Private _PaperKind As System.Drawing.Printing.PaperKind
+    Private _PaperKind As System.Drawing.Printing.PaperKind = System.Drawing.Printing.PaperKind.A4
 
     ''' <summary>
     '''  纸张来源
@@ -43,7 +43,7 @@ Public Class PrintPageProperty
             _PaperSourceKind = value
         End Set
     End Property
-    Private _PaperSourceKind As PaperSourceKind
+    Private _PaperSourceKind As PaperSourceKind = System.Drawing.Printing.PaperSourceKind.FormSource
 
     ''' <summary>
     ''' 是否横向打印
@@ -65,24 +65,24 @@ Public Class PrintPageProperty
     ''' 左边距
     ''' </summary>
     <DefaultValue(25.4)> _
-    Public Property LeftMargin() As Double
+    Public Property LeftMargin() As Double = 25.4
 
     ''' <summary>
     ''' 右边距
     ''' </summary>
     <DefaultValue(25.4)> _
-      Public Property RightMargin() As Double
+      Public Property RightMargin() As Double = 25.4
 
     ''' <summary>
     ''' 上边距
     ''' </summary>
     <DefaultValue(25.4)> _
-    Public Property TopMargin() As Double
+    Public Property TopMargin() As Double = 25.4
     ''' <summary>
     ''' 下边距
     ''' </summary>
     <DefaultValue(25.4)> _
-    Public Property BottomMargin() As Double
+    Public Property BottomMargin() As Double = 25.4
 
     Private _printerSettings As PrinterSettings
 
