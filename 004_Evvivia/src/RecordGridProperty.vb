@@ -96,7 +96,7 @@ Public Class RecordGridProperty
             _visible = value
         End Set
     End Property
-    Private _visible As Boolean
+    Private _visible As Boolean = True
 
     ''' <summary>
     ''' MergableProperty(False) hides this property when several controls are selected, because
@@ -109,7 +109,7 @@ Public Class RecordGridProperty
 #End Region
 
 #Region "外观" '外观类型的属性
-    <DisplayName("字体"), DefaultValue("宋体,9"), PropertyOrderAttribute(3), MergableProperty(True), CategoryAttribute("外观")> _
+    <DisplayName("字体"), DefaultValue(GetType(Font), "宋体,9"), PropertyOrderAttribute(3), MergableProperty(True), CategoryAttribute("外观")> _
     Public Overridable Property Font() As Font
 
 #End Region
