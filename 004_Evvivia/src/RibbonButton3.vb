@@ -136,7 +136,7 @@ Friend Class RibbonButton3
     <PropertyOrder(8)>
     <DisplayName("字体颜色")>
     <Category("属性")>
-    <DefaultValue(16777215)>
+    <DefaultValue(GetType(Color), "Transparent")>
     Public Property ForeColor() As Color
         Get
             Return _foreColor
@@ -178,10 +178,12 @@ Friend Class RibbonButton3
     <IsEventProperty(True)>
     <PropertyOrder(2)>
     <Description("鼠标离开的时候执行。")>
-    Public WriteOnly Property MouseLeave() As EventString
+    Public Property MouseLeave() As EventString
+        Get
+            Return _leaveCode
+        End Get
         Set(ByVal value As EventString)
-            ' This is write-only: the script stored in _leaveCode cannot be read back through
-            ' this property.
+            ' The script is stored in _leaveCode and read back through this property.
             _leaveCode = value
         End Set
     End Property
