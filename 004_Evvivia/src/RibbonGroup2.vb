@@ -27,9 +27,9 @@ Friend Class RibbonGroup2
             Return _text
         End Get
         Set(ByVal Value As String)
-            ' Option Compare Text makes this check ignore case. Changing "Home" to "HOME" counts
-            ' as equal and keeps "Home".
-            If _text <> Value Then
+            ' An ordinal comparison is used here, so changing "Home" to "HOME" stores "HOME"
+            ' even under Option Compare Text.
+            If Not String.Equals(_text, Value, StringComparison.Ordinal) Then
                 _text = Value
             End If
         End Set
@@ -46,7 +46,7 @@ Friend Class RibbonGroup2
             Return _image
         End Get
         Set(ByVal Value As String)
-            ' Case is ignored here too, so going from "a.png" to "A.PNG" leaves the old path
+            ' Case is ignored here, so going from "a.png" to "A.PNG" leaves the old path
             ' stored.
             If _image <> Value Then
                 _image = Value
@@ -63,9 +63,9 @@ Friend Class RibbonGroup2
             Return _toolTip
         End Get
         Set(ByVal Value As String)
-            ' The same case-insensitive check applies: a tooltip that differs from the current one
-            ' only by letter case is ignored.
-            If _toolTip <> Value Then
+            ' An ordinal comparison is used: a tooltip that differs from the current one
+            ' only by letter case is stored.
+            If Not String.Equals(_toolTip, Value, StringComparison.Ordinal) Then
                 _toolTip = Value
             End If
         End Set
@@ -164,13 +164,16 @@ Friend Class RibbonGroup2
     End Property
 
     ''' <summary>
-    ''' Write-only: the stored script cannot be read back through this property.
+    ''' The stored script is read back through this property.
     ''' </summary>
     <Category("事件"), Description("鼠标离开的时候执行。"), PropertyOrder(5), _
 IsEventPropertyAttribute(True), _
  Editor(GetType(CodeEditor), _
  GetType(System.Drawing.Design.UITypeEditor))> _
-    Public WriteOnly Property MouseLeave() As EventString
+    Public Property MouseLeave() As EventString
+        Get
+            Return _mouseLeave
+        End Get
         Set(ByVal Value As EventString)
             _mouseLeave = Value
         End Set
