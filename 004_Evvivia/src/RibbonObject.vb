@@ -166,9 +166,9 @@ HelpID("1122")> _
 Friend Class RibbonColorPicker2
     Inherits RibbonSplitButton2
 
-    Private FColor As System.Drawing.Color
+    Private FColor As System.Drawing.Color = System.Drawing.Color.Red
     <PropertyOrder(1.2), _
-    System.ComponentModel.DefaultValue(-65536), _
+    System.ComponentModel.DefaultValue(GetType(System.Drawing.Color), "Red"), _
        System.ComponentModel.Category("属性"), _
        System.ComponentModel.DisplayName("颜色")> _
    Public Property Color() As System.Drawing.Color
@@ -218,7 +218,7 @@ End Class
 
 
 ''' <summary>
-''' Split button: RibbonDropDownItem plus a write-only Click script and a caption.
+''' Split button: RibbonDropDownItem plus a Click script and a caption.
 ''' </summary>
 <HelpID("1107"), _
 CodeCategory("RibbonSplitButton")> _
@@ -232,7 +232,10 @@ Friend Class RibbonSplitButton2
     System.ComponentModel.Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), _
     PropertyOrder(0.1), _
     System.ComponentModel.Description("单击按钮后执行。")> _
-    Public WriteOnly Property Click() As EventString
+    Public Property Click() As EventString
+        Get
+            Return FClick
+        End Get
         Set(ByVal value As EventString)
             FClick = value
         End Set
