@@ -282,8 +282,7 @@ Public Property DropDown() As EventString
     End Property
 
     ''' <summary>
-    ''' Write-only, unlike DropDown above, so FDropDownClosed cannot be read back through this
-    ''' class.
+    ''' Like DropDown above, FDropDownClosed is read back through this property.
     ''' </summary>
     Private FDropDownClosed As EventString
     <System.ComponentModel.Category("事件"), _
@@ -291,7 +290,10 @@ Public Property DropDown() As EventString
     PropertyOrder(4), _
         IsEventProperty(True), _
     System.ComponentModel.Description("关闭下拉列表或菜单的时候执行。")> _
-Public WriteOnly Property DropDownClosed() As EventString
+Public Property DropDownClosed() As EventString
+        Get
+            Return FDropDownClosed
+        End Get
         Set(ByVal value As EventString)
             FDropDownClosed = value
         End Set
@@ -403,7 +405,7 @@ CodeCategory("RibbonTextBox")> _
 Friend Class RibbonTextBox2
     Inherits RibbonButton3
 
-    Private FLabel As String
+    Private FLabel As String = "标题:"
     <System.ComponentModel.Category("属性"), _
     System.ComponentModel.DefaultValue("标题:"), _
     PropertyOrder(1.1), _
@@ -642,7 +644,7 @@ Friend Class RibbonItem3
     End Property
 
     ''' <summary>
-    ''' Write-only, so FMouseLeave cannot be read back through this class.
+    ''' FMouseLeave is read back through this property.
     ''' </summary>
     Private FMouseLeave As EventString
     <System.ComponentModel.Category("事件"), _
@@ -650,7 +652,10 @@ Friend Class RibbonItem3
     PropertyOrder(2), _
     System.ComponentModel.Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), _
      System.ComponentModel.Description("鼠标离开的时候执行。")> _
- Public WriteOnly Property MouseLeave() As EventString
+ Public Property MouseLeave() As EventString
+        Get
+            Return FMouseLeave
+        End Get
         Set(ByVal value As EventString)
             FMouseLeave = value
         End Set
