@@ -139,9 +139,12 @@ Friend Class RibbonTab2
     <PropertyOrder(5), IsEventPropertyAttribute(True), Category("事件"), _
     Description("鼠标离开的时候执行。"), _
     Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-    Public WriteOnly Property MouseLeave() As EventString
+    Public Property MouseLeave() As EventString
+        Get
+            Return _mouseLeave
+        End Get
         Set(ByVal Value As EventString)
-            ' Write-only: the stored script cannot be read back through this property.
+            ' The stored script is read back through this property.
             _mouseLeave = Value
         End Set
     End Property
