@@ -66,7 +66,7 @@ Friend Class TableBrowserForm
 
                     ' Each column starts unchecked.
                     row(0) = False
-                    row(-1) = dr("COLUMN_NAME")
+                    row(1) = dr("COLUMN_NAME")
                 Next
             Catch ex As Exception
                 MessageBox.Show("无法连接到目标数据库！", "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
