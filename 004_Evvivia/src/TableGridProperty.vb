@@ -202,7 +202,7 @@ Inherits PropertyBase
     <DisplayName("字体")> _
     <Category("外观")> _
     <MergableProperty(True)> _
-    <DefaultValue("宋体,9")> _
+    <DefaultValue(GetType(Font), "宋体,9")> _
     <PropertyOrder(1)> _
     Public Overridable Property Font() As Font
 
@@ -952,10 +952,13 @@ Inherits PropertyBase
     <Category("O.杂项")> _
   <EditorAttribute(GetType(CodeEditor), GetType(UITypeEditor))> _
   <Description("滚动表格后执行")> _
-    Public WriteOnly Property AfterScroll() As EventString
+    Public Property AfterScroll() As EventString
+        Get
+            Return _afterScrollCode
+        End Get
         Set(ByVal value As EventString)
-            ' This setter is the only way this class touches _afterScrollCode, since the property
-            ' has no getter. The value is stored as given, including Nothing.
+            ' This property's getter and setter are the only members that touch _afterScrollCode.
+            ' The value is stored as given, including Nothing.
             _afterScrollCode = value
         End Set
     End Property
