@@ -39,9 +39,12 @@ Friend Class TrackBarProperty
     ''' The Scroll event has no HelpID, unlike the other event settings. Order 0.1 places it within
     ''' 事件.
     ''' </summary>
-    <PropertyOrderAttribute(0.1)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("移动滑块后执行。")> Public WriteOnly Property Scroll() As EventString
+    <PropertyOrderAttribute(0.1)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("移动滑块后执行。")> Public Property Scroll() As EventString
+        Get
+            Return m_Scroll
+        End Get
         Set(ByVal value As EventString)
-            ' The Scroll property is write-only, so this field is the only place the assigned
+            ' The Scroll property is backed by this field, the only place the assigned
             ' script is kept.
             m_Scroll = value
         End Set
