@@ -103,6 +103,7 @@ Namespace WinForm
                 ' New Bitmap(_img) draws a separate copy, so the link keeps its own bitmap apart
                 ' from the decoded image.
                 _page = New System.Drawing.Bitmap(_img)
+                _img.Dispose()
                 ' The link now holds the copy, and each read of Image encodes it again through
                 ' Common.
                 _Link.Image = _page
