@@ -115,6 +115,7 @@ Namespace WinForm
                 ' New Bitmap(_img) draws a separate copy, so the page keeps its own bitmap apart
                 ' from the decoded image.
                 _bitmap = New System.Drawing.Bitmap(_img)
+                _img.Dispose()
                 _Page.Image = _bitmap
             End Set
 
