@@ -33,8 +33,10 @@ Namespace WinForm
         Default Public ReadOnly Property Item(ByVal key As String) As Evvivia.WinForm.TreeNode
             Get
                 ' The WinForms key lookup ignores case and returns Nothing for an unknown key.
-                ' That Nothing is passed on to the wrapper.
-                Return New TreeNode(_Nodes(key))
+                ' That Nothing is returned without building a wrapper.
+                Dim node As System.Windows.Forms.TreeNode = _Nodes(key)
+                If node Is Nothing Then Return Nothing
+                Return New TreeNode(node)
             End Get
         End Property
 
