@@ -23,11 +23,10 @@ Public Class Cell
             Return Me.xlcell.Value
         End Get
         Set(ByVal Value As Object)
-            ' This is a late-bound comparison under Option Compare Text, so strings that differ
-            ' only in letter case count as equal. Writing "ABC" over "abc" therefore leaves the
-            ' cell unchanged. Values that cannot be converted for comparison, such as a
-            ' non-numeric string against a number, make this line throw.
-            If Me.xlcell.Value <> Value Then
+            ' Object.Equals compares type and value, so strings that differ only in letter case,
+            ' a blank cell against zero, or text against a number all count as different and
+            ' are written.
+            If Not Object.Equals(Me.xlcell.Value, Value) Then
                 ' Any value whose text form is empty is stored as Nothing, so the cell ends up
                 ' blank rather than holding an empty string.
                 If Value IsNot Nothing AndAlso Value.ToString = "" Then
