@@ -35,8 +35,9 @@ Public Class EventCodeTests
     End Sub
 
     ''' <summary>
-    ''' 主窗体设计: a Click written on the event page for a new form's button is kept with the project and
-    ''' runs when the button is clicked on the run-time form.
+    ''' 主窗体设计: a Click written on the event page for a new form's button, and a CheckedChanged for its
+    ''' check box, are kept with the project and run when the button is clicked and the box checked on
+    ''' the run-time form.
     ''' </summary>
     <Fact>
     Public Sub ClickWrittenForADesignedButtonRunsAtRunTime()
@@ -48,6 +49,10 @@ Public Class EventCodeTests
         Application.DoEvents()
         ChooseEvent(d.ControlEventGrid, "Click")
         d.txtEventCode.Text = "e.Sender.Text = ""已单击"""
+        GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.ControlTree, {New TreeNodeMouseClickEventArgs(d.ControlTree.Nodes("CheckBox"), MouseButtons.Left, 2, 0, 0)})
+        Application.DoEvents()
+        ChooseEvent(d.ControlEventGrid, "CheckedChanged")
+        d.txtEventCode.Text = "e.Sender.Text = ""已选中"""
         d.C1ToolBar1.Items("CommandSave").PerformClick()
         d.Close()
         Assert.Equal("e.Sender.Text = ""已单击""", Scalar("SELECT Config FROM SysProject WHERE Name LIKE 'ObjectEvent.Click_%'"))
@@ -57,6 +62,9 @@ Public Class EventCodeTests
         Dim button As Control = DirectCast(f.Controls("Button1"), WinForm.Control).BaseControl
         JobFormTests.Raise(button, "OnClick", EventArgs.Empty)
         Assert.Equal("已单击", button.Text)
+        Dim box As CheckBox = DirectCast(f.Controls("CheckBox1"), WinForm.Control).BaseControl
+        box.Checked = True
+        Assert.Equal("已选中", box.Text)
         Assert.True(Errors = "", Errors)
     End Sub
 

@@ -188,10 +188,13 @@ Friend Class TextBoxProperty
     PropertyOrder(0.2), _
     HelpID("0768"), _
     Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-    WriteOnly Property TextChanged() As EventString
+    Property TextChanged() As EventString
+        Get
+            Return mTextChanged
+        End Get
         Set(value As EventString)
-            ' With no getter, the stored script cannot be read back through this property.
-            ' Only mTextChanged holds it, while ValueChanged in this class is read-write.
+            ' The stored script is held in mTextChanged and read back through the getter.
+            ' ValueChanged in this class is read-write as well.
             mTextChanged = value
         End Set
     End Property
@@ -302,9 +305,12 @@ Editor(GetType(BindingFieldPropertyEditor), GetType(System.Drawing.Design.UIType
     PropertyOrder(0.2), _
     HelpID("0768"), _
     Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> _
-    WriteOnly Property TextChanged() As EventString
+    Property TextChanged() As EventString
+        Get
+            Return mTextChanged
+        End Get
         Set(value As EventString)
-            ' As in the text box sheet, this script can be set but not read back through the
+            ' As in the text box sheet, this script is set and read back through the
             ' property.
             mTextChanged = value
         End Set
@@ -417,9 +423,12 @@ Friend Class DateTimePickerProperty
     IsEventProperty(True), _
     PropertyOrder(0.2), _
     HelpID("0769"), _
-    Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> WriteOnly Property ValueChanged() As EventString
+    Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> Property ValueChanged() As EventString
+        Get
+            Return mValueChanged
+        End Get
         Set(value As EventString)
-            ' Here ValueChanged is the write-only event and TextChanged stays read-write, the
+            ' Here ValueChanged is the field-backed event and TextChanged is auto-implemented, the
             ' reverse of the text box sheet. The event orders are swapped to match: text first
             ' at 0.1, value second at 0.2.
             mValueChanged = value
@@ -531,9 +540,12 @@ MergableProperty(False)> Property BindingField() As String
     IsEventProperty(True), _
     PropertyOrder(0.2), _
     HelpID("0769"), _
-    Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> WriteOnly Property ValueChanged() As EventString
+    Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> Property ValueChanged() As EventString
+        Get
+            Return mValueChanged
+        End Get
         Set(value As EventString)
-            ' Write-only like the date picker's ValueChanged. The script is only stored in
+            ' Like the date picker's ValueChanged, the script is stored in
             ' mValueChanged.
             mValueChanged = value
         End Set
@@ -637,9 +649,12 @@ Friend Class CheckBoxProperty
     IsEventProperty(True), _
     PropertyOrder(0.1), _
     HelpID("0781"), _
-    Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> WriteOnly Property CheckedChanged() As EventString
+    Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor))> Property CheckedChanged() As EventString
+        Get
+            Return mCheckedChanged
+        End Get
         Set(value As EventString)
-            ' The checked-change script can be set but not read back through this property.
+            ' The checked-change script is set and read back through this property.
             mCheckedChanged = value
         End Set
     End Property
@@ -652,7 +667,7 @@ End Class
 ''' 外观(Panel1) and 外观(Panel2), and both reuse orders 1, 4 and 5. Dock and the per-panel scroll
 ''' and collapse switches are MergableProperty(False), so they are set one container at a time.
 ''' SplitterWidth 4, vertical orientation and no border match the Windows Forms SplitContainer
-''' defaults. FixedPanel is marked with Panel1 as its default.
+''' defaults. FixedPanel is marked with None as its default.
 ''' </summary>
 Friend Class SplitContainerProperty
     Inherits ControlPropertyBase
@@ -718,7 +733,7 @@ Friend Class SplitContainerProperty
     MergableProperty(True), _
     PropertyOrder(3.6), _
     OnlyForDesigner(True), _
-      DefaultValue(System.Windows.Forms.FixedPanel.Panel1), _
+      DefaultValue(System.Windows.Forms.FixedPanel.None), _
        DisplayName("固定分区")> Property FixedPanel() As System.Windows.Forms.FixedPanel
 
     '背景颜色
