@@ -282,7 +282,7 @@ Partial Public Module UserCode
             ' FullPath splits at the backslash into one part per level, e.g. A\B gives 一类 A and 二类
             ' B.
             vFields = n.Split("\"c)
-            drbx = DataTables("基础信息").Find("名称 = '产品种类' and 一类 = '" & vFields(0) & "' And 二类 is null", "", 0)
+            drbx = DataTables("基础信息").Find("名称 = '产品种类' and 一类 = '" & vFields(0).Replace("'", "''") & "' And 二类 is null", "", 0)
             ' No matching row leaves the value unchanged and the dropdown open.
             If Not drbx Is Nothing Then
                 e.Form.DropDownBox.Value = drbx.item("一类")
@@ -292,7 +292,7 @@ Partial Public Module UserCode
         If e.Node.Level = 1 Then
             n = e.Node.FullPath
             vFields = n.Split("\"c)
-            drbx = DataTables("基础信息").Find("名称 = '产品种类' and 一类 = '" & vFields(0) & "' And 二类 = '" & vFields(1) & "' and 三类 is null", "", 0)
+            drbx = DataTables("基础信息").Find("名称 = '产品种类' and 一类 = '" & vFields(0).Replace("'", "''") & "' And 二类 = '" & vFields(1).Replace("'", "''") & "' and 三类 is null", "", 0)
             If Not drbx Is Nothing Then
                 e.Form.DropDownBox.Value = drbx.item("二类")
                 e.Form.DropDownBox.CloseDropdown()
@@ -302,7 +302,7 @@ Partial Public Module UserCode
         If e.Node.Level = 2 Then
             n = e.Node.FullPath
             vFields = n.Split("\"c)
-            drbx1 = DataTables("基础信息").Find("名称 = '产品种类' and 一类 = '" & vFields(0) & "' And 二类 = '" & vFields(1) & "' and 三类 = '" & vFields(2) & "'", "", 0)
+            drbx1 = DataTables("基础信息").Find("名称 = '产品种类' and 一类 = '" & vFields(0).Replace("'", "''") & "' And 二类 = '" & vFields(1).Replace("'", "''") & "' and 三类 = '" & vFields(2).Replace("'", "''") & "'", "", 0)
             If Not drbx1 Is Nothing Then
                 e.Form.DropDownBox.Value = drbx1.item("三类")
 

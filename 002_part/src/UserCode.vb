@@ -75,7 +75,7 @@ Public Sub NodeMouseClick_042ef3cd(ByVal e As Evvivia.TreeViewEventArgs)
 	s=e.Node.FullPath.Split("\")
 	' Requiring the next category to be null matches only the row that sits exactly at this level,
 	' not one of its children.
-	r = GlobalProperties.DataTables("基础信息").Find("名称 = '电话标贴' and 一类 = '" & s(0) & "' And 二类 is null","",0)
+	r = GlobalProperties.DataTables("基础信息").Find("名称 = '电话标贴' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 is null","",0)
 	If Not r Is Nothing Then
 		e.Form.DropDownBox.Value = r("一类")
 		e.Form.DropDownBox.CloseDropdown()
@@ -86,7 +86,7 @@ If e.Node.Level = 1 Then
 	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
 	Dim r1 As DataRow
-r1 = GlobalProperties.DataTables("基础信息").Find("名称 = '电话标贴' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) &  "' and 三类 is null","",0)
+r1 = GlobalProperties.DataTables("基础信息").Find("名称 = '电话标贴' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") &  "' and 三类 is null","",0)
 	If Not r1 Is Nothing Then
 		e.Form.DropDownBox.Value = r1("二类")
 		e.Form.DropDownBox.CloseDropdown()
@@ -99,7 +99,7 @@ End If
 	s=e.Node.FullPath.Split("\")
 	Dim r2 As DataRow
 	' Unlike levels 0 and 1, level 2 closes the dropdown even when no row matches.
-	r2 = GlobalProperties.DataTables("基础信息").Find("名称 = '电话标贴' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) & "' and 三类 = '"&s(2)&"'","",0)
+	r2 = GlobalProperties.DataTables("基础信息").Find("名称 = '电话标贴' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") & "' and 三类 = '"&s(2).Replace("'", "''")&"'","",0)
 	If Not r2 Is Nothing Then
 		e.Form.DropDownBox.Value = r2("三类")
 	End If
@@ -263,7 +263,7 @@ Public Sub NodeMouseClick_0f01d9e8(ByVal e As Evvivia.TreeViewEventArgs)
 	If e.Node.Level = 0 Then
 	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
-	r = GlobalProperties.DataTables("基础信息").Find("名称 = '短信调查' and 一类 = '" & s(0) & "' And 二类 is null","",0)
+	r = GlobalProperties.DataTables("基础信息").Find("名称 = '短信调查' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 is null","",0)
 	If Not r Is Nothing Then
 		e.Form.DropDownBox.Value = r("一类")
 		e.Form.DropDownBox.CloseDropdown()
@@ -274,7 +274,7 @@ If e.Node.Level = 1 Then
 	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
 	Dim r1 As DataRow
-r1 = GlobalProperties.DataTables("基础信息").Find("名称 = '短信调查' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) &  "' and 三类 is null","",0)
+r1 = GlobalProperties.DataTables("基础信息").Find("名称 = '短信调查' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") &  "' and 三类 is null","",0)
 	If Not r1 Is Nothing Then
 		e.Form.DropDownBox.Value = r1("二类")
 		e.Form.DropDownBox.CloseDropdown()
@@ -286,7 +286,7 @@ End If
  	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
 	Dim r2 As DataRow
-	r2 = GlobalProperties.DataTables("基础信息").Find("名称 = '短信调查' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) & "' and 三类 = '"&s(2)&"'","",0)
+	r2 = GlobalProperties.DataTables("基础信息").Find("名称 = '短信调查' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") & "' and 三类 = '"&s(2).Replace("'", "''")&"'","",0)
 	If Not r2 Is Nothing Then
 		e.Form.DropDownBox.Value = r2("三类")
 	End If
@@ -306,7 +306,7 @@ Public Sub NodeMouseClick_14296325(ByVal e As Evvivia.TreeViewEventArgs)
 	If e.Node.Level = 0 Then
 	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
-	r = GlobalProperties.DataTables("基础信息").Find("名称 = '网点' and 一类 = '" & s(0) & "' And 二类 is null","",0)
+	r = GlobalProperties.DataTables("基础信息").Find("名称 = '网点' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 is null","",0)
 	If Not r Is Nothing Then
 		e.Form.DropDownBox.Value = r("一类")
 		e.Form.DropDownBox.CloseDropdown()
@@ -317,7 +317,7 @@ If e.Node.Level = 1 Then
 	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
 	Dim r1 As DataRow
-r1 = GlobalProperties.DataTables("基础信息").Find("名称 = '网点' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) &  "' and 三类 is null","",0)
+r1 = GlobalProperties.DataTables("基础信息").Find("名称 = '网点' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") &  "' and 三类 is null","",0)
 	If Not r1 Is Nothing Then
 		e.Form.DropDownBox.Value = r1("二类")
 		e.Form.DropDownBox.CloseDropdown()
@@ -329,7 +329,7 @@ End If
  	Dim s() as string	
 	s=e.Node.FullPath.Split("\")
 	Dim r2 As DataRow
-	r2 = GlobalProperties.DataTables("基础信息").Find("名称 = '网点' and 一类 = '" & s(0) & "' And 二类 = '" & s(1) & "' and 三类 = '"&s(2)&"'","",0)
+	r2 = GlobalProperties.DataTables("基础信息").Find("名称 = '网点' and 一类 = '" & s(0).Replace("'", "''") & "' And 二类 = '" & s(1).Replace("'", "''") & "' and 三类 = '"&s(2).Replace("'", "''")&"'","",0)
 	If Not r2 Is Nothing Then
 		e.Form.DropDownBox.Value = r2("三类")
 	End If
