@@ -11,7 +11,7 @@ Friend Class PanelProperty
     ''' </summary>
     Private WithEvents ChildControl As System.Windows.Forms.Panel
     ''' <summary>
-    ''' The AfterScroll property is write-only, so the assigned script lives only in this field.
+    ''' The AfterScroll property reads and writes the assigned script in this field.
     ''' Order 0 puts it first in the 事件 group.
     ''' </summary>
     Private m_AfterScroll As EventString
@@ -28,7 +28,10 @@ Friend Class PanelProperty
     ''' <summary>
     ''' 滚动事件
     ''' </summary>
-    <PropertyOrderAttribute(0)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("滚动面板后执行"), HelpID("2397")> Public WriteOnly Property AfterScroll() As EventString
+    <PropertyOrderAttribute(0)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("滚动面板后执行"), HelpID("2397")> Public Property AfterScroll() As EventString
+        Get
+            Return m_AfterScroll
+        End Get
         Set(ByVal value As EventString)
             m_AfterScroll = value
         End Set

@@ -19,8 +19,7 @@ Friend Class RadioButtonProperty
     Private m_ReadOnly As BooleanEnum
     Private m_ImageFile As String
     ''' <summary>
-    ''' The checked-change script has a write-only property, so this field is the only place the
-    ''' assigned value is kept.
+    ''' The checked-change script is kept in this field, which its property reads and writes.
     ''' </summary>
     Private m_CheckedChanged As EventString
 
@@ -43,7 +42,10 @@ Friend Class RadioButtonProperty
     ''' <summary>
     ''' 选中事件
     ''' </summary>
-    <PropertyOrderAttribute(0.1)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("选中属性发生变化后执行。"), HelpID("0781")> Public WriteOnly Property CheckedChanged() As EventString
+    <PropertyOrderAttribute(0.1)> <IsEventPropertyAttribute(True), Category("事件"), Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), Description("选中属性发生变化后执行。"), HelpID("0781")> Public Property CheckedChanged() As EventString
+        Get
+            Return m_CheckedChanged
+        End Get
         Set(ByVal value As EventString)
             m_CheckedChanged = value
         End Set

@@ -150,7 +150,7 @@ Public Property Click() As EventString
 
     Private FCheckedChanged As EventString
     ''' <summary>
-    ''' Write-only: the grid can assign the script, but FCheckedChanged has no getter here.
+    ''' The grid assigns the script and reads it back from FCheckedChanged.
     ''' </summary>
     <System.ComponentModel.Editor(GetType(CodeEditor), GetType(System.Drawing.Design.UITypeEditor)), _
     System.ComponentModel.Category("事件"), _
@@ -158,7 +158,10 @@ Public Property Click() As EventString
     HelpID("1332"), _
     PropertyOrder(0.2), _
     System.ComponentModel.Description("选中状态改变后执行。")> _
-    Public WriteOnly Property CheckedChanged() As EventString
+    Public Property CheckedChanged() As EventString
+        Get
+            Return FCheckedChanged
+        End Get
         Set(ByVal value As EventString)
             FCheckedChanged = value
         End Set
@@ -295,7 +298,10 @@ Public Property Popup() As EventString
         HelpID("1330"), _
         PropertyOrder(3), _
         System.ComponentModel.Description("关闭快捷菜单的时候执行。")> _
-Public WriteOnly Property Closed() As EventString
+Public Property Closed() As EventString
+        Get
+            Return FClosed
+        End Get
         Set(ByVal value As EventString)
             FClosed = value
         End Set

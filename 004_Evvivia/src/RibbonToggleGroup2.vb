@@ -36,9 +36,11 @@ Friend Class RibbonToggleGroup2
 PropertyOrder(0.01), _
 Editor(GetType(CodeEditor), _
 GetType(System.Drawing.Design.UITypeEditor))> _
-    Public WriteOnly Property PressedButtonChanged() As EventString
+    Public Property PressedButtonChanged() As EventString
+        Get
+            Return _pressedButtonChanged
+        End Get
         Set(ByVal Value As EventString)
-            ' Write-only: the script cannot be read back through this property.
             _pressedButtonChanged = Value
         End Set
     End Property
