@@ -16,7 +16,7 @@ Friend Class NavBarProperty
      MergableProperty(True), _
      PropertyOrder(4), _
      DisplayName("按钮字体"), _
-     DefaultValue("宋体,9")> _
+     DefaultValue(GetType(Font), "宋体,9")> _
     Public Property ButtonFont() As Font
 
 
@@ -39,7 +39,7 @@ Friend Class NavBarProperty
     MergableProperty(True), _
     PropertyOrder(7), _
     DisplayName("标题字体"), _
-    DefaultValue("宋体,9")> _
+    DefaultValue(GetType(Font), "宋体,9")> _
     Public Property HeaderFont() As Font
 
     <Category("外观"), _
