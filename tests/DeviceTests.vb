@@ -2,7 +2,7 @@ Imports Evvivia
 
 ''' <summary>
 ''' Behind the key check: barcodes, serial ports, the SMS modem, fingerprint reader and camera, the
-''' project's timers and network events (issue 29), from the 项目 tab's 设备 entries, on a temp copy of
+''' project's timers and network events, from the 项目 tab's 设备 entries, on a temp copy of
 ''' the shipped project.
 ''' </summary>
 Public Class DeviceTests

@@ -2,7 +2,7 @@ Imports Evvivia
 
 ''' <summary>
 ''' Behind the key check: dialogs opened from their entries with the controls their first-commit
-''' Designer declares (issue 37: 项目属性, 图表), on a temp copy of the shipped project.
+''' Designer declares (项目属性, 图表), on a temp copy of the shipped project.
 ''' </summary>
 Public Class DialogTests1
     Inherits JobTests

@@ -1,7 +1,7 @@
 Imports Evvivia
 
 ''' <summary>
-''' Behind the key check: controls of dialogs that the first commit declares (issue 37, items 4-9),
+''' Behind the key check: controls of dialogs that the first commit declares,
 ''' each dialog opened from its entry on a temp copy of the shipped project and answered as a user does.
 ''' </summary>
 Public Class DialogTests2

@@ -1,8 +1,8 @@
 Imports Evvivia
 
 ''' <summary>
-''' Behind the key check: the totals, report and export of 售出配件 and 服务费用查询 (usercode.md J36..J40;
-''' J37, AllowEdit on and off, is run by ChildTableTests), run as a user runs them on a temp copy.
+''' Behind the key check: the totals, report and export of 售出配件 and 服务费用查询 (switching
+''' AllowEdit on and off is run by ChildTableTests), run as a user runs them on a temp copy.
 ''' </summary>
 Public Class JobFeesTests
     Inherits JobTests
@@ -26,9 +26,9 @@ Public Class JobFeesTests
         Return summed
     End Function
 
-    ''' <summary>J36: 合计 on 售出配件 adds one 总计 row below the order's parts, summing the money columns.</summary>
+    ''' <summary>合计 on 售出配件 adds one 总计 row below the order's parts, summing the money columns.</summary>
     <Fact>
-    Public Sub J36PartsGrandTotal()
+    Public Sub PartsGrandTotal()
         Dim parent As Table = GlobalProperties.Tables("维修工单"), child As Table = GlobalProperties.Tables("维修工单.售出配件")
         parent.Position = parent.FindRow("工单编号 = 'GD0002'", 0, True)
         JobFormTests.Show("售出配件")
@@ -39,11 +39,11 @@ Public Class JobFeesTests
     End Sub
 
     ''' <summary>
-    ''' J39: 合计 on 服务费用查询 adds one 总计 row below the orders, summing the visible fee columns; with
+    ''' 合计 on 服务费用查询 adds one 总计 row below the orders, summing the visible fee columns; with
     ''' 日常工作窗口 open 001's PositionChanged runs as the rows are shown again and on the 总计 row.
     ''' </summary>
     <Fact>
-    Public Sub J39FeesGrandTotal()
+    Public Sub FeesGrandTotal()
         JobFormTests.Show("日常工作窗口")
         JobFormTests.Show("服务费用查询")
         JobFormTests.Press("服务费用查询", "Button合计")
@@ -54,9 +54,9 @@ Public Class JobFeesTests
         Assert.Equal("", Errors)
     End Sub
 
-    ''' <summary>J38: 预览 on 服务费用查询 previews the landscape report 服务费用统计报表 of the visible order columns.</summary>
+    ''' <summary>预览 on 服务费用查询 previews the landscape report 服务费用统计报表 of the visible order columns.</summary>
     <Fact>
-    Public Sub J38FeesReportPreview()
+    Public Sub FeesReportPreview()
         JobFormTests.Show("服务费用查询")
         Dim pages As List(Of Image) = Nothing
         JobTablesTests.Later(Function()
@@ -71,9 +71,9 @@ Public Class JobFeesTests
         Assert.True(pages(0).Width > pages(0).Height)
     End Sub
 
-    ''' <summary>J40: 导出 on 服务费用查询 saves the orders as an Excel file named in the save dialog.</summary>
+    ''' <summary>导出 on 服务费用查询 saves the orders as an Excel file named in the save dialog.</summary>
     <Fact>
-    Public Sub J40FeesExportToExcel()
+    Public Sub FeesExportToExcel()
         JobFormTests.Show("服务费用查询")
         Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(_file), "维修工单.xls")
         Assert.Equal({"数据导出成功!"}, JobFormTests.Answering(DialogResult.OK, Sub() JobFormTests.Press("服务费用查询", "Button导出"), Sub() JobFormTests.SaveAs(file)))

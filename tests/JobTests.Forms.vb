@@ -3,7 +3,7 @@ Imports Evvivia
 
 ''' <summary>
 ''' Behind the key check: the jobs of the work-order entry form, the parts picker and the parts
-''' master (usercode.md J17..J35), run as a user runs them on a temp copy of the shipped project.
+''' master, run as a user runs them on a temp copy of the shipped project.
 ''' </summary>
 Public Class JobFormTests
     Inherits JobTests
@@ -62,7 +62,7 @@ Public Class JobFormTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>J17, J18: the nav bars check the required fields, move only a saved row; 保存 saves it.</summary>
+    ''' <summary>The nav bars check the required fields, move only a saved row; 保存 saves it.</summary>
     <Fact>
     Public Sub WorkOrderNavigationChecksRequiredFieldsAndMovesOnlyASavedRow()
         Dim t As Table = GlobalProperties.Tables("维修工单")
@@ -85,7 +85,7 @@ Public Class JobFormTests
         Next
     End Sub
 
-    ''' <summary>J19: a value chosen in DropBox配件 writes TextBox1 to 实际配件收费 and saves the order.</summary>
+    ''' <summary>A value chosen in DropBox配件 writes TextBox1 to 实际配件收费 and saves the order.</summary>
     <Fact>
     Public Sub PartsBoxValueWritesTheChargeAndSaves()
         Show("日常工作窗口")
@@ -96,7 +96,7 @@ Public Class JobFormTests
     End Sub
 
     ''' <summary>
-    ''' J20, J21: 处理状态 locks DropBox8 and picks the lock image (关锁.ico/开锁.ico of the project, shown when
+    ''' 处理状态 locks DropBox8 and picks the lock image (关锁.ico/开锁.ico of the project, shown when
     ''' the page comes into view); entering DateTimePicker2 sets 预约时间.
     ''' </summary>
     <Fact>
@@ -127,7 +127,7 @@ Public Class JobFormTests
     End Sub
 
     ''' <summary>
-    ''' J22: a double click on 飞信通知 needs an engineer with a QQ number, then starts the tencent://
+    ''' A double click on 飞信通知 needs an engineer with a QQ number, then starts the tencent://
     ''' link; no program takes that link here, so Start fails (shown and traced) before SendKeys.
     ''' </summary>
     <Fact>
@@ -144,7 +144,7 @@ Public Class JobFormTests
         Assert.Contains("DoubleClick_dd5ba137: System.ComponentModel.Win32Exception", Errors)
     End Sub
 
-    ''' <summary>J23: 填入 on 工单 writes its seven text boxes to the current order.</summary>
+    ''' <summary>填入 on 工单 writes its seven text boxes to the current order.</summary>
     <Fact>
     Public Sub FillInWritesTheSevenFields()
         Dim t As Table = GlobalProperties.Tables("维修工单")
@@ -159,7 +159,7 @@ Public Class JobFormTests
         Assert.Equal(values.Select(Function(v) v.Item3), values.Select(Function(v) CStr(t.Current(v.Item2))))
     End Sub
 
-    ''' <summary>J24: 批量建单 checks its fields, then adds and saves the number of orders asked for and closes.</summary>
+    ''' <summary>批量建单 checks its fields, then adds and saves the number of orders asked for and closes.</summary>
     <Fact>
     Public Sub BatchEntryAddsAndSavesTheOrders()
         Show("批量建单")
@@ -179,7 +179,7 @@ Public Class JobFormTests
     End Sub
 
     ''' <summary>
-    ''' J25..J28, J18 (保存配件): the picker filters its parts, picks all not sold yet, removes picks,
+    ''' The picker filters its parts, picks all not sold yet, removes picks,
     ''' confirms them into the order's 售出配件 with the prices and the engineer's rate; closing
     ''' empties the list.
     ''' </summary>
@@ -222,7 +222,7 @@ Public Class JobFormTests
         Assert.Equal("", Errors)
     End Sub
 
-    ''' <summary>J29, J30: 配件设置 moves only a saved row and filters by text, tree node or not at all.</summary>
+    ''' <summary>配件设置 moves only a saved row and filters by text, tree node or not at all.</summary>
     <Fact>
     Public Sub PartsMasterNavigatesAndFilters()
         Dim t As Table = GlobalProperties.Tables("配件设置_Table1")
@@ -248,7 +248,7 @@ Public Class JobFormTests
         Assert.Equal("", Errors)
     End Sub
 
-    ''' <summary>J31: 导出 saves the parts as an Excel file named in the save dialog.</summary>
+    ''' <summary>导出 saves the parts as an Excel file named in the save dialog.</summary>
     <Fact>
     Public Sub PartsMasterExportsToExcelThroughTheSaveDialog()
         Show("配件设置")
@@ -267,7 +267,7 @@ Public Class JobFormTests
     End Sub
 
     ''' <summary>
-    ''' J32..J35: 删除 deletes after Yes and saves; 新增 adds a part and opens 配件维护, whose 保存
+    ''' 删除 deletes after Yes and saves; 新增 adds a part and opens 配件维护, whose 保存
     ''' checks the fields and saves; closing 配件设置 drops unsaved new parts.
     ''' </summary>
     <Fact>

@@ -2,7 +2,7 @@ Imports Evvivia
 
 ''' <summary>
 ''' Behind the key check: the jobs of the lookup pickers (trees over the table 基础信息), the entry
-''' forms of 基础信息 and the column choosers (usercode.md J51..J56), run as a user runs them on a
+''' forms of 基础信息 and the column choosers, run as a user runs them on a
 ''' temp copy of the shipped project.
 ''' </summary>
 Public Class JobLookupTests
@@ -37,7 +37,7 @@ Public Class JobLookupTests
     End Sub
 
     ''' <summary>
-    ''' J51: each picker's AfterLoad builds its tree from the 基础信息 rows of its category, one level
+    ''' Each picker's AfterLoad builds its tree from the 基础信息 rows of its category, one level
     ''' per column, at each load; 处理状态 adds 等待调度 and 正在处理 while 组合查询 is open.
     ''' </summary>
     <Fact>
@@ -65,7 +65,7 @@ Public Class JobLookupTests
     End Sub
 
     ''' <summary>
-    ''' J52 (3 levels, 反应问题): a node sets the box only where a 基础信息 row ends at it (the value of
+    ''' With 3 levels (反应问题), a node sets the box only where a 基础信息 row ends at it (the value of
     ''' its own level) and closes the drop-down; elsewhere the drop-down stays open.
     ''' </summary>
     <Fact>
@@ -92,7 +92,7 @@ Public Class JobLookupTests
     End Sub
 
     ''' <summary>
-    ''' J52 (2 levels and level 0): the pickers whose trees come from their SysForm row (产品品牌, 网点,
+    ''' With 2 levels and level 0, the pickers whose trees come from their SysForm row (产品品牌, 网点,
     ''' 工程师, 销售人) set the box from a level-0 node (网点: its 二类 under a level-0 group).
     ''' </summary>
     <Fact>
@@ -113,7 +113,7 @@ Public Class JobLookupTests
     End Sub
 
     ''' <summary>
-    ''' J53: 满意结单 (or a status with 无效) needs 服务跟踪, then Yes; 满意结单 sets an empty 是否超时 to 是 from
+    ''' 满意结单 (or a status with 无效) needs 服务跟踪, then Yes; 满意结单 sets an empty 是否超时 to 是 from
     ''' 72 hours after 建单时间, else 否. Other statuses are taken at once.
     ''' </summary>
     <Fact>
@@ -144,7 +144,7 @@ Public Class JobLookupTests
         Assert.Equal("", Errors)
     End Sub
 
-    ''' <summary>J54: 添加 takes the text typed in the picker when no 反映型号 row has it.</summary>
+    ''' <summary>添加 takes the text typed in the picker when no 反映型号 row has it.</summary>
     <Fact>
     Public Sub PickerTakesATypedNewValue()
         Dim t As Table = GlobalProperties.Tables("维修工单")
@@ -163,7 +163,7 @@ Public Class JobLookupTests
     End Sub
 
     ''' <summary>
-    ''' J55: an entry form starts on the last 基础信息 row and writes TextBox1 to its 一类, then closes
+    ''' An entry form starts on the last 基础信息 row and writes TextBox1 to its 一类, then closes
     ''' (录入4 refuses a login name); 基础信息's 保存 and its closing save the table.
     ''' </summary>
     <Fact>
@@ -195,7 +195,7 @@ Public Class JobLookupTests
     End Sub
 
     ''' <summary>
-    ''' J56: the ribbon's 列显示 opens 维修工单列显示, whose buttons move one or all column names to
+    ''' The ribbon's 列显示 opens 维修工单列显示, whose buttons move one or all column names to
     ''' TreeView2 (with "|80|") and back; a form's 列显示 opens its chooser modal.
     ''' </summary>
     <Fact>

@@ -2,7 +2,7 @@ Imports Evvivia
 
 ''' <summary>
 ''' Behind the key check: the jobs of the combined query, the outlet popup, the web pages and the
-''' hint images (usercode.md J64..J67), run as a user runs them on a temp copy of the shipped project.
+''' hint images, run as a user runs them on a temp copy of the shipped project.
 ''' </summary>
 Public Class JobOtherTests
     Inherits JobTests
@@ -21,9 +21,9 @@ Public Class JobOtherTests
         Return QueryBoxes.Select(Function(n) FormTests.Ctl("组合查询", n).Value).ToArray()
     End Function
 
-    ''' <summary>J64: 组合查询 opens (modal) from 日常工作窗口; 清空 empties its 24 boxes.</summary>
+    ''' <summary>组合查询 opens (modal) from 日常工作窗口; 清空 empties its 24 boxes.</summary>
     <Fact>
-    Public Sub J64QueryOpensFromTheOrderWindowAndClearEmptiesItsBoxes()
+    Public Sub QueryOpensFromTheOrderWindowAndClearEmptiesItsBoxes()
         Dim filled As Object() = Nothing, cleared As Object() = Nothing
         JobFormTests.Show("日常工作窗口")
         JobFormTests.Answering(DialogResult.OK, Sub() JobFormTests.Press("日常工作窗口", "Button组合查询"),
@@ -38,9 +38,9 @@ Public Class JobOtherTests
         Assert.Equal("", Errors)
     End Sub
 
-    ''' <summary>J64: a double click on each query box empties that box only.</summary>
+    ''' <summary>A double click on each query box empties that box only.</summary>
     <Fact>
-    Public Sub J64DoubleClickEmptiesThatQueryBox()
+    Public Sub DoubleClickEmptiesThatQueryBox()
         JobFormTests.Show("组合查询")
         FillQueryBoxes()
         For i As Integer = 0 To QueryBoxes.Length - 1
@@ -53,11 +53,11 @@ Public Class JobOtherTests
     End Sub
 
     ''' <summary>
-    ''' J65: the outlet popup's ComboBox1 follows 组合查询's DropBox1; typing in its TextBox1 moves
+    ''' The outlet popup's ComboBox1 follows 组合查询's DropBox1; typing in its TextBox1 moves
     ''' 网点浏览 to that outlet; it closes without error.
     ''' </summary>
     <Fact>
-    Public Sub J65OutletPopupFollowsTheQueryFindsTheOutletAndCloses()
+    Public Sub OutletPopupFollowsTheQueryFindsTheOutletAndCloses()
         Dim t As Table = GlobalProperties.Tables("网点浏览")
         JobFormTests.Show("组合查询")
         JobFormTests.Show("网点浏览弹窗")
@@ -74,12 +74,12 @@ Public Class JobOtherTests
     End Sub
 
     ''' <summary>
-    ''' J66: 更新历史 and 联系我们 set their page's address as they load (the fixed server is mapped to
+    ''' 更新历史 and 联系我们 set their page's address as they load (the fixed server is mapped to
     ''' this machine); the refresh buttons and a click on 更新历史 reload the page. No browser engine
     ''' runs here: the job is that the handlers run without error.
     ''' </summary>
     <Fact>
-    Public Sub J66WebPagesSetTheirAddressAndRefresh()
+    Public Sub WebPagesSetTheirAddressAndRefresh()
         For Each page As String In {"更新历史", "当前版本", "联系我们"}
             JobFormTests.Show(page)
             JobFormTests.Press(page, "Button刷新")
@@ -89,11 +89,11 @@ Public Class JobOtherTests
     End Sub
 
     ''' <summary>
-    ''' J67: 选择提示 puts the project's 选择提示.jpg into 下拉图片提示; 下拉列表提示 opens though its
+    ''' 选择提示 puts the project's 选择提示.jpg into 下拉图片提示; 下拉列表提示 opens though its
     ''' picture names a file that is not there (C:\Sample.bmp).
     ''' </summary>
     <Fact>
-    Public Sub J67HintFormsShowTheProjectsImage()
+    Public Sub HintFormsShowTheProjectsImage()
         JobFormTests.Show("选择提示")
         Dim hint As Image = FormTests.Ctl("下拉图片提示", "PictureBox1").Image
         Assert.Equal(New Size(240, 180), hint.Size)

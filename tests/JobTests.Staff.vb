@@ -2,7 +2,7 @@ Imports Evvivia
 
 ''' <summary>
 ''' Behind the key check: the jobs of the staff forms 员工资料 / 员工资料维护 and the tech docs forms
-''' 技术资料 / 技术资料编辑 (usercode.md J41..J50), run as a user runs them on a temp copy of the project.
+''' 技术资料 / 技术资料编辑, run as a user runs them on a temp copy of the project.
 ''' </summary>
 Public Class JobStaffTests
     Inherits JobTests
@@ -16,9 +16,9 @@ Public Class JobStaffTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>J41: the nav bar of 员工资料 moves a saved row and refuses to move an edited one.</summary>
+    ''' <summary>The nav bar of 员工资料 moves a saved row and refuses to move an edited one.</summary>
     <Fact>
-    Public Sub J41StaffNavigationMovesOnlyASavedRow()
+    Public Sub StaffNavigationMovesOnlyASavedRow()
         Dim t As Table = GlobalProperties.Tables("员工资料")
         JobFormTests.Show("员工资料")
         t.Position = 0
@@ -33,9 +33,9 @@ Public Class JobStaffTests
         Next
     End Sub
 
-    ''' <summary>J42: text in TextBox1 of 员工资料 filters the staff over their columns; empty text shows all.</summary>
+    ''' <summary>Text in TextBox1 of 员工资料 filters the staff over their columns; empty text shows all.</summary>
     <Fact>
-    Public Sub J42StaffFilter()
+    Public Sub StaffFilter()
         Dim t As Table = GlobalProperties.Tables("员工资料")
         JobFormTests.Show("员工资料")
         FormTests.Ctl("员工资料", "TextBox1").Text = "徐汇"
@@ -50,11 +50,11 @@ Public Class JobStaffTests
     End Sub
 
     ''' <summary>
-    ''' J43, J45: 新增 adds a staff row and shows 员工资料维护 on it; 保存 there needs 所属网点, then
+    ''' 新增 adds a staff row and shows 员工资料维护 on it; 保存 there needs 所属网点, then
     ''' saves the row; 关闭 keeps the saved row.
     ''' </summary>
     <Fact>
-    Public Sub J43J45NewStaffIsEnteredInTheMaintenanceFormAndSaved()
+    Public Sub NewStaffIsEnteredInTheMaintenanceFormAndSaved()
         Dim t As Table = GlobalProperties.Tables("员工资料")
         JobFormTests.Show("员工资料")
         JobFormTests.Press("员工资料", "Button新增")
@@ -73,9 +73,9 @@ Public Class JobStaffTests
         Assert.Equal(3, t.Rows.Count)
     End Sub
 
-    ''' <summary>J44: 删除 asks first; Yes deletes the current staff row and saves.</summary>
+    ''' <summary>删除 asks first; Yes deletes the current staff row and saves.</summary>
     <Fact>
-    Public Sub J44StaffDeleteAfterConfirmation()
+    Public Sub StaffDeleteAfterConfirmation()
         Dim t As Table = GlobalProperties.Tables("员工资料")
         JobFormTests.Show("员工资料")
         t.Position = 1
@@ -86,9 +86,9 @@ Public Class JobStaffTests
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 员工资料 WHERE 员工工号 = 'E002'")))
     End Sub
 
-    ''' <summary>J46: 撤销 on 员工资料 and 取消 / 关闭 on 员工资料维护 drop the row's unsaved edits and close.</summary>
+    ''' <summary>撤销 on 员工资料 and 取消 / 关闭 on 员工资料维护 drop the row's unsaved edits and close.</summary>
     <Fact>
-    Public Sub J46RejectAndClose()
+    Public Sub RejectAndClose()
         Dim t As Table = GlobalProperties.Tables("员工资料")
         For Each press In {("员工资料", "Button撤销"), ("员工资料维护", "Button取消"), ("员工资料维护", "Button关闭")}
             JobFormTests.Show(press.Item1)
@@ -101,9 +101,9 @@ Public Class JobStaffTests
         Next
     End Sub
 
-    ''' <summary>J47: closing 员工资料维护 turns editing off and drops a new staff row never saved.</summary>
+    ''' <summary>Closing 员工资料维护 turns editing off and drops a new staff row never saved.</summary>
     <Fact>
-    Public Sub J47ClosingTheStaffMaintenanceDropsAnUnsavedNewRow()
+    Public Sub ClosingTheStaffMaintenanceDropsAnUnsavedNewRow()
         Dim t As Table = GlobalProperties.Tables("员工资料")
         JobFormTests.Show("员工资料")
         JobFormTests.Press("员工资料", "Button新增")
@@ -114,9 +114,9 @@ Public Class JobStaffTests
         Assert.Equal(2L, CLng(Scalar("SELECT COUNT(*) FROM 员工资料")))
     End Sub
 
-    ''' <summary>J48: 保存 on 技术资料 checks the five fields in order, then saves the row.</summary>
+    ''' <summary>保存 on 技术资料 checks the five fields in order, then saves the row.</summary>
     <Fact>
-    Public Sub J48TechDocSaveChecksItsFields()
+    Public Sub TechDocSaveChecksItsFields()
         Dim t As Table = GlobalProperties.Tables("技术资料")
         JobFormTests.Show("技术资料")
         t.AddNew()
@@ -131,9 +131,9 @@ Public Class JobStaffTests
         Assert.Equal("张工", Scalar("SELECT 发布人员 FROM 技术资料 WHERE 适用型号 = 'XQG70'"))
     End Sub
 
-    ''' <summary>J49: text in TextBox1 of 技术资料 filters the docs over their five columns; empty text shows all.</summary>
+    ''' <summary>Text in TextBox1 of 技术资料 filters the docs over their five columns; empty text shows all.</summary>
     <Fact>
-    Public Sub J49TechDocFilter()
+    Public Sub TechDocFilter()
         Dim t As Table = GlobalProperties.Tables("技术资料")
         t.AddNew()("适用品牌") = "海尔"
         JobFormTests.Show("技术资料")
@@ -147,9 +147,9 @@ Public Class JobStaffTests
         Assert.Equal(2, t.Rows.Count)
     End Sub
 
-    ''' <summary>J50: closing 技术资料 or 技术资料编辑 turns editing off and drops a new doc never saved.</summary>
+    ''' <summary>Closing 技术资料 or 技术资料编辑 turns editing off and drops a new doc never saved.</summary>
     <Fact>
-    Public Sub J50ClosingTheTechDocFormsDropsAnUnsavedNewRow()
+    Public Sub ClosingTheTechDocFormsDropsAnUnsavedNewRow()
         Dim t As Table = GlobalProperties.Tables("技术资料")
         For Each form In {"技术资料", "技术资料编辑"}
             JobFormTests.Show(form)

@@ -50,7 +50,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J01PrepareEditRefusesTheEngineerOfASalesWageOrder()
+    Public Sub PrepareEditRefusesTheEngineerOfASalesWageOrder()
         Dim t As Table = GlobalProperties.Tables("维修工单")
         _form.MainPages.SelectedTabIndex = 0
         Application.DoEvents()
@@ -65,7 +65,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J03PositionChangedLocksFieldsOfTheRequestKind()
+    Public Sub PositionChangedLocksFieldsOfTheRequestKind()
         Dim t As Table = GlobalProperties.Tables("维修工单")
         GlobalProperties.Forms("日常工作窗口").Show()
         Application.DoEvents()
@@ -81,7 +81,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J06J08J16DoubleClicksOfTheGrids()
+    Public Sub DoubleClicksOfTheGrids()
         ' 001: with 工单 open, a double click on the orders shows 日常工作窗口.
         GlobalProperties.Forms("工单").Show()
         Application.DoEvents()
@@ -115,7 +115,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J07CurrentChangedKeepsThePartTablesTogether()
+    Public Sub CurrentChangedKeepsThePartTablesTogether()
         ' 005: 基础信息 moves 基础信息_Table1 while its form is open.
         GlobalProperties.Forms("基础信息").Show()
         Application.DoEvents()
@@ -134,7 +134,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J09RibbonButtonsOpenTheirForms()
+    Public Sub RibbonButtonsOpenTheirForms()
         For Each pair As String() In {({"839bc310", "技术资料"}), ({"c154062f", "密码修改"}), ({"d041da87", "配件设置"}), ({"af462371", "维修工单列显示"}),
                                       ({"933f462c", "服务费用查询"}), ({"5795d8df", "员工资料"})}
             ClickRibbon(pair(0))
@@ -155,7 +155,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J10DeleteOrderAsksAndDeletesTheCurrentOrder()
+    Public Sub DeleteOrderAsksAndDeletesTheCurrentOrder()
         Dim t As Table = GlobalProperties.Tables("维修工单")
         t.Position = 1
         Answer(DialogResult.No)
@@ -168,7 +168,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J11J12NewOrderAndBatchShowOnlyNewRows()
+    Public Sub NewOrderAndBatchShowOnlyNewRows()
         Dim t As Table = GlobalProperties.Tables("维修工单")
         ClickRibbon("172c7cef")
         Assert.True(GlobalProperties.Forms("工单").Opened)
@@ -182,7 +182,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J14J68SyscmdMovesColumnsAndRowsUndoesRedoesAndSaves()
+    Public Sub SyscmdMovesColumnsAndRowsUndoesRedoesAndSaves()
         ' The ribbon's column moves act on the grid the user works in.
         Dim t As Table = GlobalProperties.Tables("维修工单")
         _form.MainPages.SelectedTabIndex = 0
@@ -213,7 +213,7 @@ Public Class JobTablesTests
         Answer(DialogResult.OK, shown)
         ClickRibbon("2376ae22")
         Assert.Equal({"检查更新"}, shown.ToArray())
-        ' 002's grid buttons of a form (J68) move the columns and rows of its table.
+        ' 002's grid buttons of a form move the columns and rows of its table.
         GlobalProperties.Forms("配件设置").Show()
         Application.DoEvents()
         Dim pg As DataGridView = GlobalProperties.Tables("配件设置_Table1").Grid
@@ -242,7 +242,7 @@ Public Class JobTablesTests
     End Sub
 
     <Fact>
-    Public Sub J15VisitWebsiteStartsTheVendorUrlOrReportsWhyNot()
+    Public Sub VisitWebsiteStartsTheVendorUrlOrReportsWhyNot()
         ' Process.Start of a URL goes to the desktop's opener (xdg-open); with none installed Mono
         ' throws Win32Exception, which the host shows (and traces) as an error of the handler.
         Dim log As New StringTraceListener, shown As New List(Of String)
@@ -272,7 +272,7 @@ Public Class JobTablesTests
     End Class
 
     <Fact>
-    Public Sub J69CloseButtonsCloseTheirForms()
+    Public Sub CloseButtonsCloseTheirForms()
         Dim ids() As String = {"03019ade", "040b6c6b", "20dc186b", "34447b48", "2a6ed3d9", "2e4eb5c7", "3bdf88ef", "4e511390", "524e4bd1", "5b02193f", "670c877b", "6bbe126f", "7ef813dc",
                                "8fcd9a62", "96c44575", "a10b8072", "a6537adc", "a90107f8", "b49782f1", "babc452d", "bc3c139b", "c2c6f51a", "df8c758f", "f24f629a", "f65ba46d"}
         For Each id As String In ids

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Evvivia
 
 ''' <summary>
-''' Behind the key check: the jobs of users, login and registration (usercode.md J57..J63), run as a
+''' Behind the key check: the jobs of users, login and registration, run as a
 ''' user runs them on a temp copy of the shipped project.
 ''' </summary>
 Public Class JobUserTests
@@ -18,7 +18,7 @@ Public Class JobUserTests
     End Sub
 
     ''' <summary>
-    ''' J57, J58: 用户管理 stretches its last column and filters; 新增 adds a user and opens 添加用户,
+    ''' 用户管理 stretches its last column and filters; 新增 adds a user and opens 添加用户,
     ''' which checks name, group and password (picking a group clears the name) and saves; closing it
     ''' drops a user not saved.
     ''' </summary>
@@ -69,7 +69,7 @@ Public Class JobUserTests
         Return shown
     End Function
 
-    ''' <summary>J57: 保存 and closing 用户管理 save the users edited there; 提示 shows its tip while held.</summary>
+    ''' <summary>保存 and closing 用户管理 save the users edited there; 提示 shows its tip while held.</summary>
     <Fact>
     Public Sub UserManagementSavesOnSaveAndOnCloseAndShowsItsTip()
         Dim t As Table = GlobalProperties.Tables("用户管理_Table1")
@@ -86,7 +86,7 @@ Public Class JobUserTests
         Assert.StartsWith("1: 排序列的顺序就是用户登录时用户组名的下拉列表顺序", TipWhileHeld("用户管理", "Button提示"))
     End Sub
 
-    ''' <summary>J58: 新增用户 checks the name is not taken before it saves the user.</summary>
+    ''' <summary>新增用户 checks the name is not taken before it saves the user.</summary>
     <Fact>
     Public Sub NewUserRefusesANameTaken()
         GlobalProperties.Tables("Users").AddNew()
@@ -103,7 +103,7 @@ Public Class JobUserTests
     End Sub
 
     ''' <summary>
-    ''' J59: 登录 lists the user groups by 排序列 and, on entering 用户名, the users of the group chosen;
+    ''' 登录 lists the user groups by 排序列 and, on entering 用户名, the users of the group chosen;
     ''' 登录公告 shows the user name remembered in the config "dengluyonghuming".
     ''' </summary>
     <Fact>
@@ -123,7 +123,7 @@ Public Class JobUserTests
         Assert.Equal("", Errors)
     End Sub
 
-    ''' <summary>J60: 密码修改 needs both entries, the same, then sets the user's password and closes.</summary>
+    ''' <summary>密码修改 needs both entries, the same, then sets the user's password and closes.</summary>
     <Fact>
     Public Sub PasswordChangeNeedsTwoEqualEntriesAndSaves()
         JobFormTests.Show("密码修改")
@@ -140,7 +140,7 @@ Public Class JobUserTests
     End Sub
 
     ''' <summary>
-    ''' J61: 注册申请 shows this machine's id and files a request in 注册管理; 注册码 shows the id and the
+    ''' 注册申请 shows this machine's id and files a request in 注册管理; 注册码 shows the id and the
     ''' code kept for it, keeping a new one of 5 or more characters.
     ''' </summary>
     <Fact>
@@ -170,7 +170,7 @@ Public Class JobUserTests
     End Sub
 
     ''' <summary>
-    ''' J61: 注册管理修改 lists the kinds of user in use, 加密 fills TextBox5 from the machine code, and
+    ''' 注册管理修改 lists the kinds of user in use, 加密 fills TextBox5 from the machine code, and
     ''' closing drops the edits of the request.
     ''' </summary>
     <Fact>
@@ -192,7 +192,7 @@ Public Class JobUserTests
     End Sub
 
     ''' <summary>
-    ''' J62: 注册管理 stretches its last column, filters, saves the current request or all, deletes after Yes, reloads, saves on
+    ''' 注册管理 stretches its last column, filters, saves the current request or all, deletes after Yes, reloads, saves on
     ''' close and shows its tip while held.
     ''' </summary>
     <Fact>
@@ -228,7 +228,7 @@ Public Class JobUserTests
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM 注册管理")))
     End Sub
 
-    ''' <summary>J63: closing 授权, 临时授权 or 始终授权 saves 授权表.</summary>
+    ''' <summary>Closing 授权, 临时授权 or 始终授权 saves 授权表.</summary>
     <Fact>
     Public Sub ClosingAnAuthorizationFormSavesTheAuthorizations()
         Dim t As Table = GlobalProperties.Tables("授权表")

@@ -1,7 +1,7 @@
 Imports Evvivia
 
 ''' <summary>
-''' Behind the key check: the project commands (issue 16) from their entries in the main window, on a
+''' Behind the key check: the project commands from their entries in the main window, on a
 ''' temp copy of the shipped project; the main window is the program's (_mainForm).
 ''' </summary>
 Public Class ProjectCommandTests

@@ -3,7 +3,7 @@ Imports Evvivia
 ''' <summary>
 ''' Behind the key check: the project's events, each written as the project's own code in the
 ''' program's editors (项目|VB代码 and its 事件代码 page), raised where the program does that thing
-''' (issue 34: project, device, report and form events), on a temp copy of the shipped project. The
+''' (project, device, report and form events), on a temp copy of the shipped project. The
 ''' code adds what it saw to the shared field Seen.
 ''' </summary>
 Public Class ProjectEventTests

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports Evvivia
 
 ''' <summary>
-''' Behind the key check (issue 43): 可用/可见 set in 项目|功能区设计 are kept with the project, in force
+''' Behind the key check: 可用/可见 set in 项目|功能区设计 are kept with the project, in force
 ''' on the ribbon at once and after a reopen, and shown by the designer again.
 ''' </summary>
 Public Class RibbonStateTests
