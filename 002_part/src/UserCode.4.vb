@@ -1,3 +1,0 @@
-Partial Public Module UserCode
-
-End Module
