@@ -187,11 +187,11 @@ Public Class PrintInfo
     Friend Property PaperSize() As System.Drawing.Printing.PaperSize
         Get
             ' PaperSize is Friend. Outside callers use PaperRawKind, PaperKind, PaperWidth and
-            ' PaperHeight instead.
-            Return Me.PageSettings.PaperSize
+            ' PaperHeight instead; it reads and writes the same kept values.
+            Return New System.Drawing.Printing.PaperSize(CType(Me._paperRawKind, System.Drawing.Printing.PaperKind).ToString(), CInt(Me._paperWidth), CInt(Me._paperHeight)) With {.RawKind = Me._paperRawKind}
         End Get
         Set(ByVal value As System.Drawing.Printing.PaperSize)
-            Me.PageSettings.PaperSize = value
+            Me._paperRawKind = value.RawKind : Me._paperWidth = value.Width : Me._paperHeight = value.Height
         End Set
     End Property
 
